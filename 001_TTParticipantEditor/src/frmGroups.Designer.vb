@@ -1,0 +1,210 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmGroups
+    Inherits TTUI.TTForm
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmGroups))
+        Me.btnOK = New TTUI.TTButton()
+        Me.btnCancel = New TTUI.TTButton()
+        Me.cbxCompetition = New System.Windows.Forms.CheckBox()
+        Me.lblGroupName = New TTUI.TTLabel()
+        Me.txtGroupName = New System.Windows.Forms.TextBox()
+        Me.lblGroupOptions = New TTUI.TTLabel()
+        Me.txtGroupOptions = New System.Windows.Forms.TextBox()
+        Me.btnAdd = New TTUI.TTButton()
+        Me.lbxGroups = New System.Windows.Forms.ListBox()
+        Me.btnRemove = New TTUI.TTButton()
+        Me.SuspendLayout()
+        '
+        'btnOK
+        '
+        Me.btnOK.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        resources.ApplyResources(Me.btnOK, "btnOK")
+        Me.btnOK.AntiAlias = False
+        Me.btnOK.AsHyperlink = False
+        Me.btnOK.AutoAdjustImageColor = True
+        Me.btnOK.BackColor = System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(238, Byte), Integer), CType(CType(238, Byte), Integer))
+        Me.btnOK.BorderColor = System.Drawing.Color.FromArgb(CType(CType(125, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btnOK.ButtonAlpha = 255
+        Me.btnOK.CornerRadius = 7
+        Me.btnOK.DefaultImageColor = TTUI.Common.DefaultImageColor.Dark
+        Me.btnOK.DrawBGColor = False
+        Me.btnOK.DropDownContextMenuStrip = Nothing
+        Me.btnOK.Highlight = True
+        Me.btnOK.HighlightColor = System.Drawing.Color.FromArgb(CType(CType(157, Byte), Integer), CType(CType(214, Byte), Integer), CType(CType(244, Byte), Integer))
+        Me.btnOK.Image = Nothing
+        Me.btnOK.Name = "btnOK"
+        Me.btnOK.RoundCorners = CType(0, TTUI.Common.Corners)
+        Me.btnOK.Selected = False
+        Me.btnOK.ShowFocus = True
+        Me.btnOK.Toggleable = False
+        Me.btnOK.UseDarkStyle = True
+        Me.btnOK.UseTPStyle = True
+        '
+        'btnCancel
+        '
+        Me.btnCancel.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        resources.ApplyResources(Me.btnCancel, "btnCancel")
+        Me.btnCancel.AntiAlias = False
+        Me.btnCancel.AsHyperlink = False
+        Me.btnCancel.AutoAdjustImageColor = True
+        Me.btnCancel.BackColor = System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(238, Byte), Integer), CType(CType(238, Byte), Integer))
+        Me.btnCancel.BorderColor = System.Drawing.Color.FromArgb(CType(CType(125, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btnCancel.ButtonAlpha = 255
+        Me.btnCancel.CornerRadius = 7
+        Me.btnCancel.DefaultImageColor = TTUI.Common.DefaultImageColor.Dark
+        Me.btnCancel.DrawBGColor = False
+        Me.btnCancel.DropDownContextMenuStrip = Nothing
+        Me.btnCancel.Highlight = True
+        Me.btnCancel.HighlightColor = System.Drawing.Color.FromArgb(CType(CType(157, Byte), Integer), CType(CType(214, Byte), Integer), CType(CType(244, Byte), Integer))
+        Me.btnCancel.Image = Nothing
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.RoundCorners = CType(0, TTUI.Common.Corners)
+        Me.btnCancel.Selected = False
+        Me.btnCancel.ShowFocus = True
+        Me.btnCancel.Toggleable = False
+        Me.btnCancel.UseDarkStyle = True
+        Me.btnCancel.UseTPStyle = True
+        '
+        'cbxCompetition
+        '
+        resources.ApplyResources(Me.cbxCompetition, "cbxCompetition")
+        Me.cbxCompetition.BackColor = System.Drawing.Color.Transparent
+        Me.cbxCompetition.ForeColor = System.Drawing.Color.Black
+        Me.cbxCompetition.Name = "cbxCompetition"
+        Me.cbxCompetition.UseVisualStyleBackColor = False
+        '
+        'lblGroupName
+        '
+        resources.ApplyResources(Me.lblGroupName, "lblGroupName")
+        Me.lblGroupName.BackColor = System.Drawing.Color.Transparent
+        Me.lblGroupName.ForeColor = System.Drawing.Color.Black
+        Me.lblGroupName.Name = "lblGroupName"
+        '
+        'txtGroupName
+        '
+        resources.ApplyResources(Me.txtGroupName, "txtGroupName")
+        Me.txtGroupName.Name = "txtGroupName"
+        '
+        'lblGroupOptions
+        '
+        resources.ApplyResources(Me.lblGroupOptions, "lblGroupOptions")
+        Me.lblGroupOptions.BackColor = System.Drawing.Color.Transparent
+        Me.lblGroupOptions.ForeColor = System.Drawing.Color.Black
+        Me.lblGroupOptions.Name = "lblGroupOptions"
+        '
+        'txtGroupOptions
+        '
+        resources.ApplyResources(Me.txtGroupOptions, "txtGroupOptions")
+        Me.txtGroupOptions.Name = "txtGroupOptions"
+        '
+        'btnAdd
+        '
+        Me.btnAdd.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.btnAdd.AntiAlias = False
+        Me.btnAdd.AsHyperlink = False
+        Me.btnAdd.AutoAdjustImageColor = True
+        Me.btnAdd.BackColor = System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(238, Byte), Integer), CType(CType(238, Byte), Integer))
+        Me.btnAdd.BorderColor = System.Drawing.Color.FromArgb(CType(CType(125, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btnAdd.ButtonAlpha = 255
+        resources.ApplyResources(Me.btnAdd, "btnAdd")
+        Me.btnAdd.CornerRadius = 7
+        Me.btnAdd.DefaultImageColor = TTUI.Common.DefaultImageColor.Dark
+        Me.btnAdd.DrawBGColor = False
+        Me.btnAdd.DropDownContextMenuStrip = Nothing
+        Me.btnAdd.Highlight = True
+        Me.btnAdd.HighlightColor = System.Drawing.Color.FromArgb(CType(CType(157, Byte), Integer), CType(CType(214, Byte), Integer), CType(CType(244, Byte), Integer))
+        Me.btnAdd.Image = Nothing
+        Me.btnAdd.Name = "btnAdd"
+        Me.btnAdd.RoundCorners = CType(0, TTUI.Common.Corners)
+        Me.btnAdd.Selected = False
+        Me.btnAdd.ShowFocus = True
+        Me.btnAdd.Toggleable = False
+        Me.btnAdd.UseDarkStyle = True
+        Me.btnAdd.UseTPStyle = True
+        '
+        'lbxGroups
+        '
+        Me.lbxGroups.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lbxGroups.FormattingEnabled = True
+        resources.ApplyResources(Me.lbxGroups, "lbxGroups")
+        Me.lbxGroups.Name = "lbxGroups"
+        '
+        'btnRemove
+        '
+        Me.btnRemove.AccessibleRole = System.Windows.Forms.AccessibleRole.PushButton
+        Me.btnRemove.AntiAlias = False
+        Me.btnRemove.AsHyperlink = False
+        Me.btnRemove.AutoAdjustImageColor = True
+        Me.btnRemove.BackColor = System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(238, Byte), Integer), CType(CType(238, Byte), Integer))
+        Me.btnRemove.BorderColor = System.Drawing.Color.FromArgb(CType(CType(125, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.btnRemove.ButtonAlpha = 255
+        resources.ApplyResources(Me.btnRemove, "btnRemove")
+        Me.btnRemove.CornerRadius = 7
+        Me.btnRemove.DefaultImageColor = TTUI.Common.DefaultImageColor.Dark
+        Me.btnRemove.DrawBGColor = False
+        Me.btnRemove.DropDownContextMenuStrip = Nothing
+        Me.btnRemove.Highlight = True
+        Me.btnRemove.HighlightColor = System.Drawing.Color.FromArgb(CType(CType(157, Byte), Integer), CType(CType(214, Byte), Integer), CType(CType(244, Byte), Integer))
+        Me.btnRemove.Image = Nothing
+        Me.btnRemove.Name = "btnRemove"
+        Me.btnRemove.RoundCorners = CType(0, TTUI.Common.Corners)
+        Me.btnRemove.Selected = False
+        Me.btnRemove.ShowFocus = True
+        Me.btnRemove.Toggleable = False
+        Me.btnRemove.UseDarkStyle = True
+        Me.btnRemove.UseTPStyle = True
+        '
+        'frmGroups
+        '
+        resources.ApplyResources(Me, "$this")
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(237, Byte), Integer), CType(CType(237, Byte), Integer), CType(CType(237, Byte), Integer))
+        Me.Controls.Add(Me.btnRemove)
+        Me.Controls.Add(Me.lbxGroups)
+        Me.Controls.Add(Me.btnAdd)
+        Me.Controls.Add(Me.txtGroupOptions)
+        Me.Controls.Add(Me.lblGroupOptions)
+        Me.Controls.Add(Me.txtGroupName)
+        Me.Controls.Add(Me.lblGroupName)
+        Me.Controls.Add(Me.cbxCompetition)
+        Me.Controls.Add(Me.btnCancel)
+        Me.Controls.Add(Me.btnOK)
+        Me.DrawGlossGradient = False
+        Me.InvertDrawGradientFill = True
+        Me.Name = "frmGroups"
+        Me.ShowInTaskbar = False
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents btnOK As TTUI.TTButton
+    Friend WithEvents btnCancel As TTUI.TTButton
+    Friend WithEvents cbxCompetition As System.Windows.Forms.CheckBox
+    Friend WithEvents lblGroupName As TTUI.TTLabel
+    Friend WithEvents txtGroupName As System.Windows.Forms.TextBox
+    Friend WithEvents lblGroupOptions As TTUI.TTLabel
+    Friend WithEvents txtGroupOptions As System.Windows.Forms.TextBox
+    Friend WithEvents btnAdd As TTUI.TTButton
+    Friend WithEvents lbxGroups As System.Windows.Forms.ListBox
+    Friend WithEvents btnRemove As TTUI.TTButton
+End Class

@@ -1,0 +1,10 @@
+Namespace DraleZa
+
+    ''' <summary>
+    ''' Each settings panel implements this so it can reset its own values.
+    ''' </summary>
+    Public Interface iTTSettingsControl
+        Sub RestoreDefaults()
+    End Interface
+
+End Namespace

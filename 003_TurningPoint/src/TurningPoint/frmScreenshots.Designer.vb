@@ -1,0 +1,51 @@
+Namespace TurningPoint
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmScreenshots
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmScreenshots))
+        Me.pbScreenshot = New System.Windows.Forms.PictureBox()
+        CType(Me.pbScreenshot, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'pbScreenshot
+        '
+        resources.ApplyResources(Me.pbScreenshot, "pbScreenshot")
+        Me.pbScreenshot.Name = "pbScreenshot"
+        Me.pbScreenshot.TabStop = False
+        '
+        'frmScreenshots
+        '
+        resources.ApplyResources(Me, "$this")
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.Controls.Add(Me.pbScreenshot)
+        Me.Name = "frmScreenshots"
+        Me.ShowIcon = False
+        Me.TopMost = True
+        CType(Me.pbScreenshot, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents pbScreenshot As System.Windows.Forms.PictureBox 
+End Class
+End Namespace

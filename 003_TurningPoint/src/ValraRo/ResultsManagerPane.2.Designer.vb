@@ -1,0 +1,69 @@
+Namespace ValraRo
+Partial Class ResultsManagerPane
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents chkBenchmark As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAttendancePerSession As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAttendance As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPerformancePerSession As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPerformance As System.Windows.Forms.CheckBox
+    Friend WithEvents lblViewOptions As System.Windows.Forms.Label
+    Friend WithEvents lblAttendance As System.Windows.Forms.Label
+    Friend WithEvents lblThreshold As System.Windows.Forms.Label
+    Friend WithEvents txtThreshold As TTUI.TTNumericBox
+    Friend WithEvents lblBenchmark As System.Windows.Forms.Label
+    Friend WithEvents txtBenchmark As TTUI.TTNumericBox
+    Friend WithEvents pnlViewOptions As TTUI.TTExpandingPanel
+    Friend WithEvents pnlAttendance As TTUI.TTExpandingPanel
+    Friend WithEvents pnlBenchmark As TTUI.TTExpandingPanel
+    Friend WithEvents pnlCourse As System.Windows.Forms.Panel
+    Friend WithEvents btnShowAll As System.Windows.Forms.Button
+    Friend WithEvents pnlSession As System.Windows.Forms.Panel
+    Friend WithEvents pnlSessionAttendance As TTUI.TTExpandingPanel
+    Friend WithEvents txtSessionThreshold As TTUI.TTNumericBox
+    Friend WithEvents lblSessionThreshold As System.Windows.Forms.Label
+    Friend WithEvents txtSessionAttendance As TTUI.TTNumericBox
+    Friend WithEvents lblSessionAttendance As System.Windows.Forms.Label
+    Friend WithEvents pnlSessionPerformance As TTUI.TTExpandingPanel
+    Friend WithEvents txtMaxPoints As TTUI.TTNumericBox
+    Friend WithEvents lblMaxPoints As System.Windows.Forms.Label
+    Friend WithEvents chkExcluded As System.Windows.Forms.CheckBox
+    Friend WithEvents pnlParticipant As System.Windows.Forms.Panel
+    Friend WithEvents pnlPartOverview As TTUI.TTExpandingPanel
+    Friend WithEvents lblTotalPercentage As System.Windows.Forms.Label
+    Friend WithEvents lblTotalPoints As System.Windows.Forms.Label
+    Friend WithEvents lblPerformancePoints As System.Windows.Forms.Label
+    Friend WithEvents lblAttendancePoints As System.Windows.Forms.Label
+    Friend WithEvents lblSessionCount As System.Windows.Forms.Label
+    Friend WithEvents lblTotalPercentageLabel As System.Windows.Forms.Label
+    Friend WithEvents lblTotalPointsLabel As System.Windows.Forms.Label
+    Friend WithEvents lblPerformancePointsLabel As System.Windows.Forms.Label
+    Friend WithEvents lblAttendancePointsLabel As System.Windows.Forms.Label
+    Friend WithEvents lblSessionCountLabel As System.Windows.Forms.Label
+    Friend WithEvents pnlParticipantDevices As TTUI.TTExpandingPanel
+    Friend WithEvents pnlPartInfo As TTUI.TTExpandingPanel
+    Friend WithEvents txtUserID As System.Windows.Forms.TextBox
+    Friend WithEvents txtLastName As System.Windows.Forms.TextBox
+    Friend WithEvents txtFirstName As System.Windows.Forms.TextBox
+    Friend WithEvents lblUserID As System.Windows.Forms.Label
+    Friend WithEvents lblLastName As System.Windows.Forms.Label
+    Friend WithEvents lblFirstName As System.Windows.Forms.Label
+    Friend WithEvents lstGroups As System.Windows.Forms.ListBox
+    Friend WithEvents pnlGroups As TTUI.TTExpandingPanel
+    Friend WithEvents btnRemoveDevice As System.Windows.Forms.Button
+    Friend WithEvents btnAddDevice As System.Windows.Forms.Button
+    Friend WithEvents lstDevices As System.Windows.Forms.ListBox
+    Friend WithEvents chkPerformanceIndex As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPossible As System.Windows.Forms.CheckBox
+    Friend WithEvents btnPerformanceScale As System.Windows.Forms.Button
+    Friend WithEvents txtAttendancePoints As TTUI.TTNumericBox
+    Friend WithEvents pnlAssignDevice As TTUI.TTExpandingPanel
+    Friend WithEvents btnAssignParticipant As TTUI.TTButton
+    Friend WithEvents lblDeviceID As System.Windows.Forms.Label
+    Friend WithEvents btnCreateParticipant As TTUI.TTButton
+    Friend WithEvents cboAssignableParticipants As System.Windows.Forms.ComboBox
+    Friend WithEvents pnlGradeEntry As System.Windows.Forms.Panel
+    Friend WithEvents pnlGEPartInfo As TTUI.TTExpandingPanel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+End Class
+End Namespace

@@ -1,0 +1,22 @@
+Imports Newtonsoft.Json
+
+Friend Class GetUnmanagedCoursesResponse
+    Inherits TurningApi.PagingModel
+    Public unmanagedCourses As List(Of RosterServer.UnmanagedCourse)
+
+    Public Overrides ReadOnly Property CurrentCount As Integer
+        Get
+            Return unmanagedCourses.Count
+        End Get
+    End Property
+
+    Public Overrides Sub Load(additionalData As String)
+        ' No date converter is passed here, unlike the result sessions page. Courses are appended,
+        ' so unmanagedCourses must already exist before Load runs.
+        Dim ob As GetUnmanagedCoursesResponse = JsonConvert.DeserializeObject(Of GetUnmanagedCoursesResponse)(additionalData)
+        For Each course As RosterServer.UnmanagedCourse In ob.unmanagedCourses
+            Me.unmanagedCourses.Add(course)
+        Next
+        Me.paginginfo.maxResults = ob.paginginfo.maxResults
+    End Sub
+End Class
