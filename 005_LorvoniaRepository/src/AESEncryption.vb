@@ -3,7 +3,7 @@ Imports System.Runtime.InteropServices
 Imports System.Security.Cryptography
 Imports System.Text
 Imports System.Xml.Serialization
-Imports Lorvonia.TTSessionLibrary
+Imports Turning.TTSessionLibrary
 
 ''' <summary>
 ''' A class that implements the use of AES encryption

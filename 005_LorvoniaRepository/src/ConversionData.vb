@@ -1,4 +1,4 @@
-Imports Lorvonia.TTSessionLibrary
+Imports Turning.TTSessionLibrary
 
 ''' <summary>
 ''' Statistics for one conversion, destined for TABLE_NAME. The comments on the fields give the

@@ -1,7 +1,7 @@
 Imports System.Net
 Imports Newtonsoft
 Imports LorvoniaAccountLib
-Imports Lorvonia.TTSessionLibrary
+Imports Turning.TTSessionLibrary
 
 ''' <summary>
 ''' A class for interfacing with the Gradebook API

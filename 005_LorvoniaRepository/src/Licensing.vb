@@ -1,4 +1,4 @@
-Imports Lorvonia.TTSessionLibrary
+Imports Turning.TTSessionLibrary
 
 Public Module Licensing
     Public Class DisplayNameComparer

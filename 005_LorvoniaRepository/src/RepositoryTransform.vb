@@ -1,5 +1,5 @@
 Imports Ionic.Zip
-Imports Lorvonia.TTSessionLibrary
+Imports Turning.TTSessionLibrary
 Imports Lorvonia.LorvoniaConstants
 Imports Lorvonia.LorvoniaStorageConstants
 

@@ -1,4 +1,4 @@
-Imports Lorvonia.TTSessionLibrary
+Imports Turning.TTSessionLibrary
 Imports TTUI
 
 Public Class DemographicOptions

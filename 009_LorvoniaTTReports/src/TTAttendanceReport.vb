@@ -1,4 +1,4 @@
-Imports Lorvonia.TTSessionLibrary
+Imports Turning.TTSessionLibrary
 Imports Lorvonia.Repository
 Imports Lorvonia.TTUI.XMLTile
 Imports TTUI

@@ -2,7 +2,7 @@ Imports System.Drawing.Imaging
 Imports System.IO
 Imports System.Web.HttpUtility
 Imports Lorvonia.Repository
-Imports Lorvonia.TTSessionLibrary
+Imports Turning.TTSessionLibrary
 Imports Lorvonia.TTReports.Common
 Imports Lorvonia.TTReports.My.Resources
 Imports ChartFonts = System.Drawing.Font

@@ -1,7 +1,7 @@
 #Region "Namespaces"
 
 Imports System.IO
-Imports Lorvonia.TTSessionLibrary
+Imports Turning.TTSessionLibrary
 Imports TTChart
 Imports TTChartEngine
 Imports TTUI

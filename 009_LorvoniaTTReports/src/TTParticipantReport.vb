@@ -1,5 +1,5 @@
 Imports System.Net
-Imports Lorvonia.TTSessionLibrary
+Imports Turning.TTSessionLibrary
 ''' <summary>
 ''' Builds the HTML for either one selected participant or every participant in the course. Each one
 ''' gets an info section followed by a table of included sessions and a totals row.

@@ -5,8 +5,8 @@
 Public Class AKProgress
 
     Private eProgressType As AKProgressType
-    Private oParticipant As Lorvonia.TTSessionLibrary.TTParticipant
-    Private oResponse As Lorvonia.TTSessionLibrary.TTResponse
+    Private oParticipant As Turning.TTSessionLibrary.TTParticipant
+    Private oResponse As Turning.TTSessionLibrary.TTResponse
     ''' <summary>
     ''' Stays -1 unless the response constructor supplies an index.
     ''' </summary>
@@ -17,10 +17,10 @@ Public Class AKProgress
     ''' Left at DateTime.MinValue except for feedback updates.
     ''' </summary>
     Private oTimeStamp As DateTime
-    Private oQuestion As Lorvonia.TTSessionLibrary.TTQuestion
+    Private oQuestion As Turning.TTSessionLibrary.TTQuestion
 
 #Region " Constructors "
-    Public Sub New(ByVal _Participant As Lorvonia.TTSessionLibrary.TTParticipant)
+    Public Sub New(ByVal _Participant As Turning.TTSessionLibrary.TTParticipant)
         oParticipant = _Participant
         sDeviceID = ControlModule.GetParticipantDeviceID(oParticipant)
         eProgressType = AKProgressType.UpdateParticipantInfo
@@ -29,7 +29,7 @@ Public Class AKProgress
     ''' <summary>
     ''' The response must have a Responder, because its participant and device ID are read from it.
     ''' </summary>
-    Public Sub New(ByVal _Response As Lorvonia.TTSessionLibrary.TTResponse, ByVal QuestionIndex As Integer)
+    Public Sub New(ByVal _Response As Turning.TTSessionLibrary.TTResponse, ByVal QuestionIndex As Integer)
         oParticipant = _Response.Responder.Participant
         sDeviceID = ControlModule.GetParticipantDeviceID(oParticipant)
         oResponse = _Response
@@ -51,7 +51,7 @@ Public Class AKProgress
     ''' <summary>
     ''' Question updates set no participant or device ID, so DeviceID is Nothing.
     ''' </summary>
-    Public Sub New(ByVal _Question As Lorvonia.TTSessionLibrary.TTQuestion)
+    Public Sub New(ByVal _Question As Turning.TTSessionLibrary.TTQuestion)
         oQuestion = _Question
         eProgressType = AKProgressType.UpdateAnswer
     End Sub
@@ -64,13 +64,13 @@ Public Class AKProgress
         End Get
     End Property
 
-    Public ReadOnly Property Participant() As Lorvonia.TTSessionLibrary.TTParticipant
+    Public ReadOnly Property Participant() As Turning.TTSessionLibrary.TTParticipant
         Get
             Return oParticipant
         End Get
     End Property
 
-    Public ReadOnly Property Response() As Lorvonia.TTSessionLibrary.TTResponse
+    Public ReadOnly Property Response() As Turning.TTSessionLibrary.TTResponse
         Get
             Return oResponse
         End Get
@@ -100,7 +100,7 @@ Public Class AKProgress
         End Get
     End Property
 
-    Public ReadOnly Property Question() As Lorvonia.TTSessionLibrary.TTQuestion
+    Public ReadOnly Property Question() As Turning.TTSessionLibrary.TTQuestion
         Get
             Return oQuestion
         End Get

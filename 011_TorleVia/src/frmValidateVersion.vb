@@ -1,4 +1,4 @@
-Imports Lorvonia.TTSessionLibrary
+Imports Turning.TTSessionLibrary
 
 Public Class frmValidateVersion
 #Region "Members"

@@ -1,4 +1,4 @@
-Namespace QuabeNix
+Namespace TTChart
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class TTSimpleLineChart
     Inherits System.Windows.Forms.UserControl

@@ -2,7 +2,7 @@ Imports System.Collections.Generic
 Imports System.ComponentModel
 Imports System.Math
 
-Namespace QuabeNix
+Namespace TTChart
 ''' <summary>
 ''' A very basic chart control that tries to mimic the basic shape of a matrix on a one hour scale.
 ''' </summary>

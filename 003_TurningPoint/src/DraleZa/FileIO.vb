@@ -5,7 +5,7 @@ Imports Lorvonia.Repository
 Imports Turning.TTSessionLibrary
 Imports TTUI
 
-Namespace DraleZa
+Namespace TurningPoint
 Module FileIO
     Public Const ACUITYNAME As String = "Acuity"
     Public Const IGORNAME As String = "BRIRERA"

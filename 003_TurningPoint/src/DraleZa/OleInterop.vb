@@ -1,7 +1,7 @@
 Imports System.Runtime.InteropServices
 Imports ComTypes = System.Runtime.InteropServices.ComTypes
 
-Namespace DraleZa
+Namespace TurningPoint
 
     ''' <summary>
     ''' Values only make sense against the URL action they answer, so members from different groups

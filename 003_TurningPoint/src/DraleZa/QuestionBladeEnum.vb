@@ -1,4 +1,4 @@
-Namespace DraleZa
+Namespace TurningPoint
 Friend Class QuestionBladeEnum
     Public Function GetContentEditorValues() As Array
         ' Same types as the session list minus MOMENT2_MOMENT. Callers receive them in this order.

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace DraleZa
+Namespace TurningPoint
 Friend Class QuestionBladeTypeConverter
     Inherits EnumConverter
 

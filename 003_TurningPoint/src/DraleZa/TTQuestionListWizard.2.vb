@@ -3,7 +3,7 @@ Imports Turning.TTSelfPaced
 Imports Turning.TTSessionLibrary
 Imports Turning.TTSessionLibrary.Utils
 
-Namespace DraleZa
+Namespace TurningPoint
 Friend Partial Class TTQuestionListWizard
     Inherits System.Windows.Forms.UserControl
 

@@ -2,19 +2,19 @@ Imports System.Collections.Generic
 Imports Lorvonia.Repository.Repository
 Imports Turning.TTSessionLibrary
 Imports System.IO.Path
-Imports DraleZa.Enums
-Imports DraleZa.TTUserControls
+Imports TurningPoint.Enums
+Imports TurningPoint.TTUserControls
 Imports System.Runtime.InteropServices
 Imports Turning
 Imports Turning.CPL
 Imports DotNetZip = Ionic.Zip
-Imports DraleZa.Util
+Imports TurningPoint.Util
 Imports Newtonsoft.Json
 Imports Turning.VelviTra.WebServices
 Imports Turning.VelviTra.WebServices.GetUserPlanFromExistingTurningAccountResult
 Imports Turning.TTSessionLibrary.SessionWriterReader
 Imports Turning.TTSessionLibrary.RevertScreenSession
-Namespace DraleZa
+Namespace TurningPoint
 Partial Friend Class TTQuestionListWizard
     Inherits System.Windows.Forms.UserControl
 

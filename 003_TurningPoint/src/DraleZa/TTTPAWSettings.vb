@@ -1,8 +1,8 @@
 Imports TTChart.ITTChartSettings
 Imports Turning
-Imports DraleZa_Anywhere
+Imports TurningPoint_Anywhere
 
-Namespace DraleZa
+Namespace TurningPoint
 Partial Friend Class TTTPAWSettings
 
     Implements iTTSettingsControl

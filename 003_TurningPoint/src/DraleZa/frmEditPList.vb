@@ -1,7 +1,7 @@
 Imports Lorvonia.Repository
 Imports System.IO
 
-Namespace DraleZa
+Namespace TurningPoint
 Public Class frmEditPList
     Sub New(courseInfo As TTCourseInfo)
 

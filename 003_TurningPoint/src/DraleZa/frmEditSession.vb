@@ -1,7 +1,7 @@
 Imports Lorvonia.Repository
 Imports System.ComponentModel
 
-Namespace DraleZa
+Namespace TurningPoint
 Public Class frmEditSession
     Sub New(ByVal sessionInfo As TTSessionInfo)
 

@@ -1,6 +1,6 @@
 Imports Lorvonia.Repository
 
-Namespace DraleZa
+Namespace TurningPoint
 Public Class frmExportSessionOptions
 
     Public Property SelectedSession As Lorvonia.Repository.TTSessionInfo

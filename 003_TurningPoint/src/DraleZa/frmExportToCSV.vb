@@ -3,7 +3,7 @@ Imports Turning.TTSessionLibrary
 Imports Lorvonia.Repository
 Imports TTUI
 
-Namespace DraleZa
+Namespace TurningPoint
 ''' <summary>
 ''' Dialog that writes either a course grade report from a grid or a participant results report as a
 ''' comma-separated file. Fields are never quoted, so the code replaces commas in free text with
@@ -326,7 +326,7 @@ Public Class frmExportToCSV
             Me.Close()
 
         Catch ex As Exception
-            TTMsgBox.ShowForm(DraleZa.Common.DisplayString(My.Resources.Localization.ExportingListErrorMessage, _pListName), MsgBoxStyle.OkOnly, "", Nothing, "OK")
+            TTMsgBox.ShowForm(TurningPoint.Common.DisplayString(My.Resources.Localization.ExportingListErrorMessage, _pListName), MsgBoxStyle.OkOnly, "", Nothing, "OK")
         End Try
     End Sub
 

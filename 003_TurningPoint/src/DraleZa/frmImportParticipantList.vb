@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Xml
 
-Namespace DraleZa
+Namespace TurningPoint
 Public Class frmImportParticipantList
     ''' <summary>
     ''' This is set only by the combo box selection event.

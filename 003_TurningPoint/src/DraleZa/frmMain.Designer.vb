@@ -1,4 +1,4 @@
-Namespace DraleZa
+Namespace TurningPoint
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmMain
     Inherits System.Windows.Forms.Form
@@ -29,7 +29,7 @@ Partial Class frmMain
         Me.pnlTop = New TTUI.TTGradientPanel()
         Me.pbExamViewLogoSMBlack = New System.Windows.Forms.PictureBox()
         Me.pbExamViewLogoSMWhite = New System.Windows.Forms.PictureBox()
-        Me.taskStatusDisplay = New DraleZa.TaskStatus()
+        Me.taskStatusDisplay = New TurningPoint.TaskStatus()
         Me.pnlOfflineReceiver = New TTUI.SelectablePanel()
         Me.lblOfflineReceiver = New System.Windows.Forms.Label()
         Me.picOfflineReceiver = New System.Windows.Forms.PictureBox()

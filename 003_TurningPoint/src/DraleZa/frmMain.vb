@@ -14,7 +14,7 @@ Imports TTRegisterAddIn
 Imports TurningControls
 Imports TTUserControls
 
-Namespace DraleZa
+Namespace TurningPoint
 Public Class frmMain
 
 #Region "Global Variables"

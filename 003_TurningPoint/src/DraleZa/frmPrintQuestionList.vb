@@ -8,7 +8,7 @@ Imports System.Drawing.Font
 Imports System.Drawing
 Imports System.IO
 
-Namespace DraleZa
+Namespace TurningPoint
 Public Class frmPrintQuestionList
     Private _questionList As TTSession = Nothing
     Private _sQuestionListHtml As String = ""

@@ -1,7 +1,7 @@
-Namespace DraleZa
+Namespace TurningPoint
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmQuestionListView
-    Inherits DraleZa.frmQuestionListViewBase
+    Inherits TurningPoint.frmQuestionListViewBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -9,15 +9,15 @@ Imports TTSessionLibrary
 Imports TTSessionLibrary.Objects
 Imports TTUI
 Imports TTRegisterAddIn
-Imports DraleZa.Interfaces
-Imports DraleZa.UserControls
+Imports TurningPoint.Interfaces
+Imports TurningPoint.UserControls
 Imports Lorvonia.Repository
 Imports My.Resources
 Imports CefSharp
 Imports CefSharp.WinForms
 Imports TTUserControls
 
-Namespace DraleZa
+Namespace TurningPoint
 ''' <summary>
 ''' The View tab > Content Editor area can display several different types of information.
 '''   1) No information when a directory is selected

@@ -1,4 +1,4 @@
-Namespace DraleZa
+Namespace TurningPoint
 Public Class frmSessionImportSummary
     ''' <summary>
     ''' Needs both designer columns, and drops any existing rows.

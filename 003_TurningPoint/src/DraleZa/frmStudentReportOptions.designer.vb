@@ -1,4 +1,4 @@
-Namespace DraleZa
+Namespace TurningPoint
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class frmStudentReportOptions
     Inherits System.Windows.Forms.Form

@@ -5,7 +5,7 @@ Imports Turning.TTSessionLibrary
 Imports Lorvonia.Repository
 Imports Lorvonia.TTReports
 
-Namespace DraleZa
+Namespace TurningPoint
 ''' <summary>
 ''' Dialog that turns the chosen options into one course report. Preview and Print build a PDF in a
 ''' temp folder, and Export passes the same choices to frmExportToCSV.

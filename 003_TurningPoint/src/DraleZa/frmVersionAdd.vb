@@ -2,7 +2,7 @@ Imports System.Text.RegularExpressions
 Imports Turning.TTSessionLibrary
 Imports TTUI
 
-Namespace DraleZa
+Namespace TurningPoint
 Public Class frmVersionAdd
 
     Private _questionList As TTSession

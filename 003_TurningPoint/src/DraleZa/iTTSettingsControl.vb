@@ -1,4 +1,4 @@
-Namespace DraleZa
+Namespace TurningPoint
 
     ''' <summary>
     ''' Each settings panel implements this so it can reset its own values.

@@ -2,14 +2,14 @@ Imports System.Windows
 Imports System
 Imports System.IO
 Imports Lorvonia.Repository
-Imports DraleZa.Common
+Imports TurningPoint.Common
 Imports TTRegisterAddIn
 Imports System.Windows.Input
 Imports System.Windows.Media
 Imports System.Windows.Controls
 
 
-Namespace DraleZa
+Namespace TurningPoint
 Partial Public Class v
     Inherits UserControl
     ''' <summary>
