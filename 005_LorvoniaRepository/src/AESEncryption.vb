@@ -11,14 +11,14 @@ Imports Turning.TTSessionLibrary
 ''' <remarks></remarks>
 <ComVisible(False)>
 Friend Class AESEncryption
-    Implements ILorvoniaEncryption
+    Implements ITurningEncryption
 
     Public m_AES As New System.Security.Cryptography.AesCryptoServiceProvider
     Private m_utf8 As New System.Text.UTF8Encoding
     Private m_key() As Byte
     Private m_iv() As Byte
 
-    Private _encryptionType As LorvoniaFileIO.TTEncryptionType
+    Private _encryptionType As TurningFileIO.TTEncryptionType
     Private _encryptionIdentifier As String
 
     ''' <summary>
@@ -29,7 +29,7 @@ Friend Class AESEncryption
     ''' <param name="key">Key to use for AES encryption.  Must be 32 bytes (256 bits)</param>
     ''' <param name="iv">Initialization vector to use for the process.  Must be 16 bytes</param>
     ''' <remarks></remarks>
-    Public Sub New(ByVal encryptionType As LorvoniaFileIO.TTEncryptionType, ByVal identifier As String, ByVal key() As Byte, ByVal iv() As Byte)
+    Public Sub New(ByVal encryptionType As TurningFileIO.TTEncryptionType, ByVal identifier As String, ByVal key() As Byte, ByVal iv() As Byte)
         ' Key and IV lengths are not checked here. A wrong size shows up only when the first
         ' transform is created.
         m_key = key
@@ -38,34 +38,34 @@ Friend Class AESEncryption
         _encryptionType = encryptionType
     End Sub
 
-    Public ReadOnly Property EncryptionType As LorvoniaFileIO.TTEncryptionType Implements ILorvoniaEncryption.EncryptionType
+    Public ReadOnly Property EncryptionType As TurningFileIO.TTEncryptionType Implements ITurningEncryption.EncryptionType
         Get
             Return _encryptionType
         End Get
     End Property
 
-    Public ReadOnly Property EncryptionIdentifier As String Implements ILorvoniaEncryption.EncryptionIdentifier
+    Public ReadOnly Property EncryptionIdentifier As String Implements ITurningEncryption.EncryptionIdentifier
         Get
             Return _encryptionIdentifier
         End Get
     End Property
 
-    Public Function Encrypt(input() As Byte) As Byte() Implements ILorvoniaEncryption.Encrypt
+    Public Function Encrypt(input() As Byte) As Byte() Implements ITurningEncryption.Encrypt
         ' Every call builds a new transform from the same key and IV, so equal input always
         ' gives equal output.
         Return Transform(input, m_AES.CreateEncryptor(m_key, m_iv))
     End Function
 
-    Public Function Decrypt(input() As Byte) As Byte() Implements ILorvoniaEncryption.Decrypt
+    Public Function Decrypt(input() As Byte) As Byte() Implements ITurningEncryption.Decrypt
         Return Transform(input, m_AES.CreateDecryptor(m_key, m_iv))
     End Function
 
-    Public Function Encrypt(text As String) As String Implements ILorvoniaEncryption.Encrypt
+    Public Function Encrypt(text As String) As String Implements ITurningEncryption.Encrypt
         Dim a() As Byte = m_utf8.GetBytes(text)
         Return Convert.ToBase64String(Transform(a, m_AES.CreateEncryptor(m_key, m_iv)))
     End Function
 
-    Function Decrypt(text As String) As String Implements ILorvoniaEncryption.Decrypt
+    Function Decrypt(text As String) As String Implements ITurningEncryption.Decrypt
         ' Input must be Base64 as produced by Encrypt(String); other text throws
         ' FormatException.
         Dim a() As Byte = Convert.FromBase64String(text)

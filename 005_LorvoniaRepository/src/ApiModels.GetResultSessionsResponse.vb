@@ -4,7 +4,7 @@ Imports Newtonsoft.Json
 ''' Holds one page of result sessions, merged into this object by Load.
 ''' </summary>
 Friend Class GetResultSessionsResponse
-    Inherits TurningApi.PagingModel
+    Inherits LorvoniaApi.PagingModel
 
     Public sessions As List(Of ResultSessionInfo)
 
@@ -32,7 +32,7 @@ Friend Class GetResultSessionsResponse
     ''' already be non-null; only maxResults is taken from the page's paging info.
     ''' </summary>
     Public Overrides Sub Load(additionalData As String)
-        Dim ob As GetResultSessionsResponse = JsonConvert.DeserializeObject(Of GetResultSessionsResponse)(additionalData, TurningApi.jsonDateConverter)
+        Dim ob As GetResultSessionsResponse = JsonConvert.DeserializeObject(Of GetResultSessionsResponse)(additionalData, LorvoniaApi.jsonDateConverter)
         For Each session As ResultSessionInfo In ob.sessions
             Me.sessions.Add(session)
         Next

@@ -1,7 +1,7 @@
 Imports Newtonsoft.Json
 
 Friend Class GetUnmanagedCoursesResponse
-    Inherits TurningApi.PagingModel
+    Inherits LorvoniaApi.PagingModel
     Public unmanagedCourses As List(Of RosterServer.UnmanagedCourse)
 
     Public Overrides ReadOnly Property CurrentCount As Integer

@@ -104,33 +104,33 @@ End Module
 ''' Returns every input unchanged; the identifier is Nothing and the type is NONE.
 ''' </summary>
 Friend Class NoEncryption
-    Implements ILorvoniaEncryption
+    Implements ITurningEncryption
 
-    Public ReadOnly Property EncryptionIdentifier As String Implements ILorvoniaEncryption.EncryptionIdentifier
+    Public ReadOnly Property EncryptionIdentifier As String Implements ITurningEncryption.EncryptionIdentifier
         Get
             Return Nothing
         End Get
     End Property
 
-    Public ReadOnly Property EncryptionType As LorvoniaFileIO.TTEncryptionType Implements ILorvoniaEncryption.EncryptionType
+    Public ReadOnly Property EncryptionType As TurningFileIO.TTEncryptionType Implements ITurningEncryption.EncryptionType
         Get
-            Return LorvoniaFileIO.TTEncryptionType.NONE
+            Return TurningFileIO.TTEncryptionType.NONE
         End Get
     End Property
 
-    Public Function Decrypt(text As String) As String Implements ILorvoniaEncryption.Decrypt
+    Public Function Decrypt(text As String) As String Implements ITurningEncryption.Decrypt
         Return text
     End Function
 
-    Public Function Decrypt(input() As Byte) As Byte() Implements ILorvoniaEncryption.Decrypt
+    Public Function Decrypt(input() As Byte) As Byte() Implements ITurningEncryption.Decrypt
         Return input
     End Function
 
-    Public Function Encrypt(text As String) As String Implements ILorvoniaEncryption.Encrypt
+    Public Function Encrypt(text As String) As String Implements ITurningEncryption.Encrypt
         Return text
     End Function
 
-    Public Function Encrypt(input() As Byte) As Byte() Implements ILorvoniaEncryption.Encrypt
+    Public Function Encrypt(input() As Byte) As Byte() Implements ITurningEncryption.Encrypt
         Return input
     End Function
 End Class

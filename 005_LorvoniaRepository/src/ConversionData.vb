@@ -10,8 +10,10 @@ Public Class ConversionData
 		NO_SUPPORTED_QUESTIONS
 		CONVERSION_ERROR
 		UNKNOWN_INDENTIFIER
+		UNKNOWN_IDENTIFIER = UNKNOWN_INDENTIFIER
 		UNSUPPORTED_FILE
 		FILE_TOO_LARGE
+		FILE_TOO_BIG = FILE_TOO_LARGE
 		EXAMVIEW_VERSION_UNSUPPORTED
 	End Enum
 
@@ -21,7 +23,7 @@ Public Class ConversionData
 	Public examview_conversions_id As String = Guid.NewGuid.ToString()
 
 	' guid not null
-	Public software_log_id As String = Lorvonia.Analytics.SoftwareLogId
+	Public software_log_id As String = Analytics.SoftwareLogId
 
 	' varchar(256)
 	Public file_name As String

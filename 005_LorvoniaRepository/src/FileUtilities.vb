@@ -107,7 +107,7 @@ Friend Class FileUtilities
         Return New FileStream(path, mode, access)
     End Function
 
-    Public Function GetLorvoniaPointEXEVersion(ByVal filename As String) As Version Implements IFileUtilities.GetLorvoniaPointEXEVersion
+    Public Function GetTurningPointEXEVersion(ByVal filename As String) As Version Implements IFileUtilities.GetTurningPointEXEVersion
         Dim fileDetails As FileVersionInfo = FileVersionInfo.GetVersionInfo(filename)
         Return New Version(fileDetails.FileVersion)
     End Function
@@ -210,7 +210,7 @@ Friend Class FileUtilities
             zip.AlternateEncodingUsage = ZipOption.Always
 
             ' read the zip file
-            zip = ZipFile.Read(zipFile)
+            zip = Ionic.Zip.ZipFile.Read(zipFile)
 
             ' extract all files
             zip.ExtractAll(output)

@@ -1,6 +1,6 @@
 Imports System.Net
 Imports Newtonsoft
-Imports LorvoniaAccountLib
+Imports TurningAccountLib
 Imports Turning.TTSessionLibrary
 
 ''' <summary>
@@ -108,7 +108,7 @@ Public Class GradebookServer
     ''' </summary>
     Public Function UploadTotalColumn(info As TTCourseInfo, totalColumn As TotalColumnEnum, columnName As String, description As String, participants As List(Of TTParticipant), columnId As String) As String
         ' Sums Score and ParticipationPoints over the non-excluded sessions for each participant
-        ' who has a LorvoniaId. Example: scores 8 and 6 with participation 2 and 1 give
+        ' who has a TurningId. Example: scores 8 and 6 with participation 2 and 1 give
         ' Performance 14, Participation 3 and Overall 17.
         Dim gradeData As New GradeUploadData
         Dim cumulativeScore As Double = 0
@@ -121,7 +121,7 @@ Public Class GradebookServer
             ' Reset for each participant so totals do not carry over.
             cumulativeScore = 0
             cumulativeParticipation = 0
-            If p.LorvoniaId IsNot Nothing Then
+            If p.TurningId IsNot Nothing Then
                 ' Sum up this grade from all sessions
                 For Each sess In thisCourse.Sessions
                     If Not sess.IsExcluded Then
@@ -138,11 +138,11 @@ Public Class GradebookServer
                 ' Set up the appropriate column
                 Select Case totalColumn
                     Case TotalColumnEnum.Participation
-                        gradeData.AddScore(p.LorvoniaId, cumulativeParticipation)
+                        gradeData.AddScore(p.TurningId, cumulativeParticipation)
                     Case TotalColumnEnum.Performance
-                        gradeData.AddScore(p.LorvoniaId, cumulativeScore)
+                        gradeData.AddScore(p.TurningId, cumulativeScore)
                     Case TotalColumnEnum.Overall
-                        gradeData.AddScore(p.LorvoniaId, cumulativeScore + cumulativeParticipation)
+                        gradeData.AddScore(p.TurningId, cumulativeScore + cumulativeParticipation)
                     ' None sends no scores, leaves maxScore at 0 and adds no column tag to the
                     ' metadata.
                     Case Else
@@ -171,7 +171,7 @@ Public Class GradebookServer
 
         gradeData.transactionDescription = description
         gradeData.columnId = columnId
-        gradeData.userId = LorvoniaAccount.LorvoniaId
+        gradeData.userId = TurningAccount.TurningId
 
         ' Pass the returned column id back as columnId to update the same column instead of
         ' creating another.
@@ -201,14 +201,14 @@ Public Class GradebookServer
     Private Function GenerateAndUploadGrades(thisMetadata As TTSessionLibrary.TTSessionMetaData, gradeData As GradeUploadData, participants As List(Of TTParticipant)) As GradebookTask
         Dim reply As GradebookTask = Nothing
         Analytics.LMSExport(Analytics.LMSType.LORVONIA_ACCOUNT_SERVER)
-        gradeData.userId = LorvoniaAccount.LorvoniaId
+        gradeData.userId = TurningAccount.TurningId
 
         Dim grade As TTSessionLibrary.TTGradeEntry
         For Each p As TTSessionLibrary.TTParticipant In participants
-            If p.LorvoniaId IsNot Nothing Then
+            If p.TurningId IsNot Nothing Then
                 grade = thisMetadata.GradeEntry(p.ID)
                 If grade IsNot Nothing Then
-                    If grade.HasScore Then gradeData.AddScore(p.LorvoniaId, grade.Total)
+                    If grade.HasScore Then gradeData.AddScore(p.TurningId, grade.Total)
                 End If
             End If
         Next
@@ -220,7 +220,7 @@ Public Class GradebookServer
         ' Uses the same filter as the upload loop, so exactly the grades that were sent get
         ' UploadedScore.
         For Each p As TTSessionLibrary.TTParticipant In participants
-            If p.LorvoniaId IsNot Nothing Then
+            If p.TurningId IsNot Nothing Then
                 grade = thisMetadata.GradeEntry(p.ID)
                 If grade IsNot Nothing Then
                     If grade.HasScore Then grade.UploadedScore = grade.Total
@@ -302,7 +302,7 @@ Public Class GradebookServer
         While IsEnabled
             ' This thread deals with checking the status of tasks on our server
             ' It will keep running a check every second until all tasks are completed.  After that it will operate on the ForceCheck parameter - if a function needs status now it will set it
-            If forceCheck OrElse LorvoniaTasks.GetTasksByState(ILorvoniaTask.TaskState.Inprogress).Count > 0 Then
+            If forceCheck OrElse TurningTasks.GetTasksByState(ITurningTask.TaskState.Inprogress).Count > 0 Then
                 If (Now - _lastCheck).TotalMilliseconds > _checkDelay Then
                     Try
                         ' Open the Server Transactions file and get all tasks
@@ -340,7 +340,7 @@ Public Class GradebookServer
                             ' Failed tasks from AddFailedTask are not in tasks, so this cleanup
                             ' never removes them.
                             tasks.Remove(task.Id)
-                            LorvoniaTasks.ClearTask(task)
+                            TurningTasks.ClearTask(task)
                         Next
 
                         ' Cleared only on success. A failed poll keeps retrying on the growing
@@ -394,13 +394,13 @@ Public Class GradebookServer
     ''' </summary>
     Public Sub UpdateTransaction(transaction As GradebookServerClasses.Transaction)
         ' Known ids are updated in place. New ids get a task registered in both tasks and
-        ' LorvoniaTasks.
+        ' TurningTasks.
         If tasks.ContainsKey(transaction.id) Then
             tasks.Item(transaction.id).Update(transaction)
         Else
             Dim t As New GradebookTask(transaction)
             tasks.Add(transaction.id, t)
-            LorvoniaTasks.AddTask(t)
+            TurningTasks.AddTask(t)
         End If
     End Sub
 
@@ -414,7 +414,7 @@ Public Class GradebookServer
         Else
             Dim task As New GradebookTask(id, name, columnId)
             tasks.Add(id, task)
-            LorvoniaTasks.AddTask(task)
+            TurningTasks.AddTask(task)
             Return task
         End If
     End Function
@@ -426,7 +426,7 @@ Public Class GradebookServer
         ' Uses a random GUID id and is never added to tasks, so polling never updates or removes
         ' it.
         Dim t As New GradebookTask(Guid.NewGuid.ToString, description, Nothing)
-        LorvoniaTasks.AddTask(t)
+        TurningTasks.AddTask(t)
         t.FailTask()
         Return t
     End Function

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Text
 Imports Lorvonia.Analytics.Framework
 Imports Newtonsoft.Json
-Imports LorvoniaAccountLib
+Imports TurningAccountLib
 Imports TTSEncryptionTool
 
 ''' <summary>
@@ -36,7 +36,7 @@ Public Class IRFileAccount
 	Private _capacity As Integer = 0
 	Private _organizationId As Guid = Guid.Empty
 	Private Const LICENSE_CODE As String = "IR_LICENSE"
-	Private _encryptionType As LorvoniaAccountLib.IUserAccount.AccountEncryption
+	Private _encryptionType As IUserAccount.AccountEncryption
 
 	''' <summary>
 	''' Any exception during construction gives Nothing instead of propagating to the caller.
@@ -58,13 +58,13 @@ Public Class IRFileAccount
 	''' </summary>
 	Private Sub New(licenseData() As Byte)
 		Try
-			Dim license = JsonConvert.DeserializeObject(Of License)(Encoding.UTF8.GetString(LorvoniaFileIO.DecryptData(licenseData, TTConfig.configEncryption)))
+			Dim license = JsonConvert.DeserializeObject(Of License)(Encoding.UTF8.GetString(TurningFileIO.DecryptData(licenseData, TTConfig.configEncryption)))
 			_capacity = license.capacity
 			_organizationId = license.organizationId
 			' A day count outside DateTime's range makes AddDays throw. The catch then leaves
 			' the expiration unset and the licence reads as expired.
 			_expiration = New DateTime(2016, 1, 1).AddDays(license.expirationDaysFrom2016Jan1)
-			_encryptionType = LorvoniaAccountLib.IUserAccount.AccountEncryption.Unencrypted
+			_encryptionType = IUserAccount.AccountEncryption.Unencrypted
 		Catch ex As Exception
 		End Try
 
@@ -80,7 +80,7 @@ Public Class IRFileAccount
 		license.expirationDaysFrom2016Jan1 = CInt((_expiration - New DateTime(2016, 1, 1)).TotalDays)
 		Dim json = JsonConvert.SerializeObject(license)
 		Dim jsonData = Encoding.UTF8.GetBytes(json)
-		Dim encryptedData = LorvoniaFileIO.EncryptData(jsonData, TTConfig.configEncryption)
+		Dim encryptedData = TurningFileIO.EncryptData(jsonData, TTConfig.configEncryption)
 		IO.File.WriteAllBytes(filename, encryptedData)
 	End Sub
 
@@ -171,7 +171,7 @@ Public Class IRFileAccount
 	Public ReadOnly Property OrganizationId As String Implements IUserAccount.OrganizationId
 		Get
 			' The GUID becomes 32 hex digits without hyphens. The same string serves as Email,
-			' LorvoniaId and OriginalEncryptionKey.
+			' TurningId and OriginalEncryptionKey.
 			Return _organizationId.ToString.Replace("-", "")
 		End Get
 	End Property
@@ -214,7 +214,7 @@ Public Class IRFileAccount
 		End Get
 	End Property
 
-	Public ReadOnly Property LorvoniaId As String Implements IUserAccount.LorvoniaId
+	Public ReadOnly Property TurningId As String Implements IUserAccount.TurningId
 		Get
 			Return OrganizationId
 		End Get
@@ -222,7 +222,7 @@ Public Class IRFileAccount
 
 	Public ReadOnly Property UsesEncryption As Boolean Implements IUserAccount.UsesEncryption
 		Get
-			Return _encryptionType <> LorvoniaAccountLib.IUserAccount.AccountEncryption.Unencrypted
+			Return _encryptionType <> IUserAccount.AccountEncryption.Unencrypted
 		End Get
 	End Property
 
@@ -230,10 +230,10 @@ Public Class IRFileAccount
 		Get
 			' Unencrypted accounts get a trailing U, so their directory name never equals that
 			' of an encrypted account with the same id.
-			If _encryptionType = LorvoniaAccountLib.IUserAccount.AccountEncryption.Unencrypted Then
-				Return UCase(Replace(UserAccount.LorvoniaId, "-", "") & "U")
+			If _encryptionType = IUserAccount.AccountEncryption.Unencrypted Then
+				Return UCase(Replace(UserAccount.TurningId, "-", "") & "U")
 			Else
-				Return UCase(Replace(UserAccount.LorvoniaId, "-", ""))
+				Return UCase(Replace(UserAccount.TurningId, "-", ""))
 			End If
 		End Get
 	End Property
@@ -244,7 +244,7 @@ Public Class IRFileAccount
 		End Get
 	End Property
 
-	Public ReadOnly Property HighestIntegrationVersion As LorvoniaAccount.IntegrationVersion Implements IUserAccount.HighestIntegrationVersion
+	Public ReadOnly Property HighestIntegrationVersion As TurningAccount.IntegrationVersion Implements IUserAccount.HighestIntegrationVersion
 		Get
 			Return -1
 		End Get

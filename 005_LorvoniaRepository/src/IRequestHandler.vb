@@ -13,7 +13,7 @@ Friend Interface IRequestHandler
                                  ByVal version As String,
                                  ByVal body As String,
                                  Optional ByVal timeout As Integer = 10000,
-                                 Optional ByVal appKey As String = "00000000-0000-0000-0000-000000000000",
+                                 Optional ByVal appKey As String = "YOUR-APPLICATION-KEY",
                                  Optional ByVal useGzip As Boolean = True) As String
 
     ''' <summary>

@@ -33,6 +33,7 @@ Public Interface IUserAccount
     ''' </summary>
     Enum AccountEncryption
         Unencrypted = 0
+        NONE = 0
         TurningIdEncrypted
         OrganizationEncrypted
         ReceiverEncrypted

@@ -8,8 +8,8 @@ Imports Lorvonia.LorvoniaStorageConstants
 ''' keeps a single backup of the data directory that can be restored.
 ''' </summary>
 Public Class RepositoryTransform
-    Private _incoming As ILorvoniaEncryption
-    Private _outgoing As ILorvoniaEncryption
+    Private _incoming As ITurningEncryption
+    Private _outgoing As ITurningEncryption
     ''' <summary>
     ''' Fixed when the instance is built; RestoreRepository recomputes it so a restore follows
     ''' the current data directory.
@@ -32,7 +32,7 @@ Public Class RepositoryTransform
     ''' <summary>
     ''' A Nothing encryption or one of type None means the data is plain on that side.
     ''' </summary>
-    Friend Sub SetEncryption(ByVal incoming As ILorvoniaEncryption, ByVal outgoing As ILorvoniaEncryption)
+    Friend Sub SetEncryption(ByVal incoming As ITurningEncryption, ByVal outgoing As ITurningEncryption)
         _incoming = incoming
         _outgoing = outgoing
     End Sub
@@ -49,7 +49,7 @@ Public Class RepositoryTransform
 
         PublicMethods.SetCultureInfo()
         Dim sessionListContent() As Byte = FileUtilities.Instance.FileReadAllBytes(_repositoryDataDirectory & "discovered.dat")
-        sessionListContent = LorvoniaFileIO.DecryptData(sessionListContent, _incoming)
+        sessionListContent = TurningFileIO.DecryptData(sessionListContent, _incoming)
         Dim memSession As New IO.MemoryStream(sessionListContent)
         Dim sessionList As Xml.XmlReader
         sessionList = Xml.XmlReader.Create(memSession)
@@ -124,7 +124,7 @@ Public Class RepositoryTransform
         Return returnList
     End Function
 
-    Friend Sub UpdateRepository(ByVal incoming As ILorvoniaEncryption, ByVal outgoing As ILorvoniaEncryption)
+    Friend Sub UpdateRepository(ByVal incoming As ITurningEncryption, ByVal outgoing As ITurningEncryption)
         ' The session list comes from discovered.dat, so it has to be read before the loop
         ' below rewrites that file.
         Dim AvailableSessions As List(Of String) = GetAvailableSessionFileList()
@@ -148,8 +148,8 @@ Public Class RepositoryTransform
     ''' </summary>
     Friend Sub UpdateRepositoryFile(ByVal path As String)
         If FileUtilities.Instance.FileExists(path) Then
-            Dim data() As Byte = LorvoniaFileIO.DecryptData(FileUtilities.Instance.FileReadAllBytes(path), _incoming)
-            FileUtilities.Instance.SecureFileWrite(path, LorvoniaFileIO.EncryptData(data, _outgoing))
+            Dim data() As Byte = TurningFileIO.DecryptData(FileUtilities.Instance.FileReadAllBytes(path), _incoming)
+            FileUtilities.Instance.SecureFileWrite(path, TurningFileIO.EncryptData(data, _outgoing))
         End If
     End Sub
     ''' <summary>
@@ -210,19 +210,19 @@ Public Class RepositoryTransform
                         ' DotNetZip's AddEntry throws if the name already exists, so foundInfo
                         ' decides between update and add.
                         If foundInfo Then
-                            output.UpdateEntry("Info.json", System.Text.UTF8Encoding.UTF8.GetBytes(LorvoniaFileIO.GenerateInfo(_outgoing)))
+                            output.UpdateEntry("Info.json", System.Text.UTF8Encoding.UTF8.GetBytes(TurningFileIO.GenerateInfo(_outgoing)))
                         Else
-                            output.AddEntry("Info.json", System.Text.UTF8Encoding.UTF8.GetBytes(LorvoniaFileIO.GenerateInfo(_outgoing)))
+                            output.AddEntry("Info.json", System.Text.UTF8Encoding.UTF8.GetBytes(TurningFileIO.GenerateInfo(_outgoing)))
                         End If
                         If TTSession IsNot Nothing Then
                             ' Plain to encrypted: each .xml entry is replaced by its encrypted
                             ' .dat counterpart.
                             output.RemoveEntry("TTSession.xml")
-                            output.AddEntry("TTSession.dat", LorvoniaFileIO.EncryptData(TTSession, _outgoing))
+                            output.AddEntry("TTSession.dat", TurningFileIO.EncryptData(TTSession, _outgoing))
                         End If
                         If Metadata IsNot Nothing Then
                             output.RemoveEntry("Metadata.xml")
-                            output.AddEntry("Metadata.dat", LorvoniaFileIO.EncryptData(Metadata, _outgoing))
+                            output.AddEntry("Metadata.dat", TurningFileIO.EncryptData(Metadata, _outgoing))
                         End If
                     End If
                 Else
@@ -239,14 +239,14 @@ Public Class RepositoryTransform
                             filestream = New IO.MemoryStream
                             entry.Extract(filestream)
                             TTSession = filestream.ToArray
-                            TTSession = LorvoniaFileIO.DecryptData(TTSession, _incoming)
+                            TTSession = TurningFileIO.DecryptData(TTSession, _incoming)
                             filestream.Close()
                         End If
                         If entry.FileName = "Metadata.dat" Then
                             filestream = New IO.MemoryStream
                             entry.Extract(filestream)
                             Metadata = filestream.ToArray
-                            Metadata = LorvoniaFileIO.DecryptData(Metadata, _incoming)
+                            Metadata = TurningFileIO.DecryptData(Metadata, _incoming)
                             filestream.Close()
                         End If
                     Next
@@ -256,9 +256,9 @@ Public Class RepositoryTransform
                     If _outgoing Is Nothing OrElse _outgoing.EncryptionType = EncryptionTypes.None Then
 
                         If foundInfo Then
-                            output.UpdateEntry("Info.json", System.Text.UTF8Encoding.UTF8.GetBytes(LorvoniaFileIO.GenerateInfo(_outgoing)))
+                            output.UpdateEntry("Info.json", System.Text.UTF8Encoding.UTF8.GetBytes(TurningFileIO.GenerateInfo(_outgoing)))
                         Else
-                            output.AddEntry("Info.json", System.Text.UTF8Encoding.UTF8.GetBytes(LorvoniaFileIO.GenerateInfo(_outgoing)))
+                            output.AddEntry("Info.json", System.Text.UTF8Encoding.UTF8.GetBytes(TurningFileIO.GenerateInfo(_outgoing)))
                         End If
                         If TTSession IsNot Nothing Then
                             output.RemoveEntry("TTSession.dat")
@@ -273,15 +273,15 @@ Public Class RepositoryTransform
                         ' Encrypted to encrypted: the entries keep their names and are
                         ' re-encrypted with _outgoing.
                         If foundInfo Then
-                            output.UpdateEntry("Info.json", System.Text.UTF8Encoding.UTF8.GetBytes(LorvoniaFileIO.GenerateInfo(_outgoing)))
+                            output.UpdateEntry("Info.json", System.Text.UTF8Encoding.UTF8.GetBytes(TurningFileIO.GenerateInfo(_outgoing)))
                         Else
-                            output.AddEntry("Info.json", System.Text.UTF8Encoding.UTF8.GetBytes(LorvoniaFileIO.GenerateInfo(_outgoing)))
+                            output.AddEntry("Info.json", System.Text.UTF8Encoding.UTF8.GetBytes(TurningFileIO.GenerateInfo(_outgoing)))
                         End If
                         If TTSession IsNot Nothing Then
-                            output.UpdateEntry("TTSession.dat", LorvoniaFileIO.EncryptData(TTSession, _outgoing))
+                            output.UpdateEntry("TTSession.dat", TurningFileIO.EncryptData(TTSession, _outgoing))
                         End If
                         If Metadata IsNot Nothing Then
-                            output.UpdateEntry("Metadata.dat", LorvoniaFileIO.EncryptData(Metadata, _outgoing))
+                            output.UpdateEntry("Metadata.dat", TurningFileIO.EncryptData(Metadata, _outgoing))
                         End If
                     End If
                 End If
@@ -326,7 +326,7 @@ Public Class RepositoryTransform
     ''' original becomes _incoming so that discovered.dat can be read to find the sessions to
     ''' copy.
     ''' </summary>
-    Friend Sub BackupRepository(ByVal original As ILorvoniaEncryption)
+    Friend Sub BackupRepository(ByVal original As ITurningEncryption)
         _incoming = original
         sessionBackups = New Dictionary(Of String, String)
         ' Any earlier backup is removed first, so only one backup exists at a time.

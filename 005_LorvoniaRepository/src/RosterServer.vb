@@ -1,4 +1,4 @@
-Imports Lorvonia.Repository.TurningApi
+Imports Lorvonia.Repository.LorvoniaApi
 
 ''' <summary>
 ''' Roster Server access
@@ -620,7 +620,7 @@ Public Class RosterServer
 End Class
 
 Friend Class GetCourseListResponse
-    Inherits TurningApi.PagingModel
+    Inherits LorvoniaApi.PagingModel
 
     ''' <summary>
     ''' Counts the courses collected so far, including pages appended by Load. Throws if courses
@@ -674,7 +674,7 @@ Friend Class GetCourseListResponse
 End Class
 
 Friend Class GetCourseEnrollmentListResponse
-    Inherits TurningApi.PagingModel
+    Inherits LorvoniaApi.PagingModel
 
     Public participants As List(Of TurningAccountInfo)
 
@@ -698,7 +698,7 @@ Friend Class GetCourseEnrollmentListResponse
 End Class
 
 Friend Class GetCoursePendingListResponse
-    Inherits TurningApi.PagingModel
+    Inherits LorvoniaApi.PagingModel
 
     Public participants As List(Of LMSUserInfo)
 

@@ -9,7 +9,7 @@ Public Module TTConfig
     Dim myConfigFile As String
     Private myConfig As ConfigData = Nothing
     Private _debugMode As Boolean = False
-    Friend configEncryption As AESEncryption = LorvoniaFileIO.GenerateEncryptionFromPassword("CONFIG_ENCRYPTION_PASSWORD_PLACEHOLDER")
+    Friend configEncryption As AESEncryption = TurningFileIO.GenerateEncryptionFromPassword("CONFIG_ENCRYPTION_PASSWORD_PLACEHOLDER")
     Private ReadOnly _jsonDateConverter As Newtonsoft.Json.Converters.IsoDateTimeConverter = New Newtonsoft.Json.Converters.IsoDateTimeConverter
 
 #Region "Class Starts Here"

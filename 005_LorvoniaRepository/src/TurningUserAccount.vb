@@ -169,7 +169,7 @@ Public Class TurningUserAccount
 #Region "Repository Properties"
   Public ReadOnly Property UsesEncryption() As Boolean Implements IUserAccount.UsesEncryption
     Get
-      Return TurningFileIO._turningEncryption.EncryptionType <> TurningEncryption.AccountEncryption.NONE
+      Return TurningFileIO._turningEncryption.EncryptionType <> TurningFileIO.TTEncryptionType.NONE
     End Get
   End Property
 
