@@ -318,6 +318,7 @@ Public Module Messages
 
     ToggleFlashChart = 300
     ShowAttendance = 400
+    ResponseDevice_UserExitRequest = 401 'The user leaves through a modal receiver warning
 
 
     'Client Focus:
