@@ -62,6 +62,9 @@ Public Class PipeServerTests
 
   Private Sub _server_ReceivedMessage(MsgID As ClientMessages, oMsg As TTMessage) Handles _server.ReceivedMessage
     If MsgID = ClientMessages.GetResults Then
+      ' A Temp reply first: the add-in keeps waiting for the final one.
+      _server.SendMessage(_server.CreateMessage(ServerMessages.Temp, oMsg.ID))
+      Thread.Sleep(50)
       Dim reply As TTMessage = _server.CreateMessage(ServerMessages.FetchedResults, oMsg.ID)
       reply(Messages.Results) = "results of " & oMsg(Messages.Question)
       _server.SendMessage(reply)
