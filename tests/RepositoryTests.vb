@@ -1,0 +1,145 @@
+Imports System.IO
+Imports System.Net
+Imports System.Text
+Imports Lorvonia.Repository
+Imports Newtonsoft.Json
+Imports TurningAccountLib
+Imports Xunit
+
+<Collection("Repository")>
+Public Class RepositoryTests
+
+  Private Shared Function TempFolder() As String
+    Dim folder = Path.Combine(Path.GetTempPath(), "repotest-" & Guid.NewGuid().ToString("N"))
+    Directory.CreateDirectory(folder)
+    Return folder
+  End Function
+
+  ''' <summary>
+  ''' TTConfig's own code fetches the stand-in's region and writes the config file that ships
+  ''' beside the program (003_TurningPoint/src/TurningPointCloud.config).
+  ''' </summary>
+  <Fact>
+  Public Sub ConfigFromTheServerStandInPointsEveryUrlAtIt()
+    Dim server As New Server.CloudServer(8765, Nothing)
+    server.Start()
+    Try
+      Dim file = Path.Combine(TempFolder(), "TurningPointCloud.config")
+      Dim bootstrap As New TTConfig.ConfigData With {.regionIdentifier = "127.0.0.1", .gatewayUrl = server.BaseUrl & "/api"}
+      IO.File.WriteAllBytes(file, TTConfig.configEncryption.Encrypt(Encoding.UTF8.GetBytes(JsonConvert.SerializeObject(bootstrap))))
+      TTConfig.LoadConfig(file)
+      TTConfig.UpdateConfig()
+      TTConfig.LoadConfig(file)
+
+      Assert.Equal("http://127.0.0.1:8765/account", TTConfig.AccountServerUrl)
+      Assert.Equal("http://127.0.0.1:8765/responseware", TTConfig.ResponsewareUrl)
+      Assert.Equal("http://127.0.0.1:8765/api", TTConfig.GatewayUrl)
+      Assert.Equal("http://127.0.0.1:8765/upload", TTConfig.SessionUploadUrl)
+      Assert.Equal("http://127.0.0.1:8765/cdn", TTConfig.CdnContentUrl)
+      Assert.Equal("http://127.0.0.1:8765/polling", TTConfig.PollingUrl)
+
+      Dim shipped = FindShippedConfig()
+      If shipped IsNot Nothing Then IO.File.Copy(file, shipped, True)
+    Finally
+      server.Stop()
+    End Try
+  End Sub
+
+  Private Shared Function FindShippedConfig() As String
+    Dim folder = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+    While folder IsNot Nothing
+      Dim target = Path.Combine(folder.FullName, "003_TurningPoint", "src")
+      If Directory.Exists(target) Then Return Path.Combine(target, "TurningPointCloud.config")
+      folder = folder.Parent
+    End While
+    Return Nothing
+  End Function
+
+  ''' <summary>The repository keeps its file list on disk and finds a file again after a restart.</summary>
+  <Fact>
+  Public Sub RepositoryFindsItsFilesAfterRestart()
+    Dim root = TempFolder()
+    Repository.SetPaths(Path.Combine(root, "Documents"), Path.Combine(root, "Data"))
+    Repository.Initialize(Nothing, Nothing, New GuestUserAccount)
+    Dim sessionFile = Path.Combine(Repository.SessionDirectory, "Monday.tpzx")
+    IO.File.WriteAllText(sessionFile, "x")
+    Dim id = Repository.AddFile(sessionFile, Guid.Empty).RepositoryID
+    Repository.Terminate()
+
+    Repository.Initialize(Nothing, Nothing, New GuestUserAccount)
+    Assert.Equal(id, Repository.FindRepositoryFileByPath(sessionFile.ToUpper).RepositoryID)
+    Assert.Equal(sessionFile, Repository.FindRepositoryFileByGUID(id).Path)
+
+    Repository.FindRepositoryFileByGUID(id).RecycleFile()
+    Assert.False(IO.File.Exists(sessionFile))
+    Assert.Null(Repository.FindRepositoryFileByPath(sessionFile))
+  End Sub
+
+  ''' <summary>An offline licence file past its date gives no seats, whatever its capacity.</summary>
+  <Fact>
+  Public Sub ExpiredLicenceFileGivesNoSeats()
+    Dim expired = JsonConvert.SerializeObject(New With {.organizationId = Guid.NewGuid, .expirationDaysFrom2016Jan1 = 10, .capacity = 40})
+    Dim account = IRFileAccount.LoadLicense(TurningFileIO.EncryptData(Encoding.UTF8.GetBytes(expired), TTConfig.configEncryption))
+    Assert.False(account.HasValidLicense)
+    Assert.Equal(0, account.SeatCount)
+    Assert.Equal(New Date(2016, 1, 11), account.LicenseExpiration)
+  End Sub
+
+  ''' <summary>Data encrypted with one password does not open with another.</summary>
+  <Fact>
+  Public Sub PasswordEncryptionOpensOnlyWithTheSamePassword()
+    Dim data = Encoding.UTF8.GetBytes("<TTSession/>")
+    Dim sealed = TurningFileIO.EncryptData(data, TurningFileIO.GenerateEncryptionFromPassword("s3cret"))
+    Assert.Equal(data, TurningFileIO.DecryptData(sealed, TurningFileIO.GenerateEncryptionFromPassword("s3cret")))
+    Assert.ThrowsAny(Of System.Security.Cryptography.CryptographicException)(Sub() TurningFileIO.DecryptData(sealed, TurningFileIO.GenerateEncryptionFromPassword("other")))
+  End Sub
+
+  ''' <summary>Below the trace level LogTrace is dropped; LogMessage reaches the viewer and the file.</summary>
+  <Fact>
+  Public Sub LogWritesMessagesAndDropsTracesBelowTraceLevel()
+    TTLog.LogDirectory = TempFolder()
+    TTLog.Initialize("1.0")
+    TTLog.SetLevel(TTLog.LogEventDetail.Minimal)
+    Dim seen As New List(Of String)
+    Dim handler As TTLog.NewLogMessageEventHandler = Sub(m) seen.Add(m.name)
+    AddHandler TTLog.NewLogMessage, handler
+    TTLog.LogMessage(TTLog.LogEventType.Warning, "kept", "detail")
+    TTLog.LogTrace(TTLog.LogEventType.Verbose, "dropped")
+    RemoveHandler TTLog.NewLogMessage, handler
+    Dim logFile = TTLog.LogFile
+    TTLog.Terminate("DONE")
+    Assert.Equal({"kept"}, seen.ToArray)
+    Assert.Contains("""name"":""kept""", IO.File.ReadAllText(logFile))
+    Assert.DoesNotContain("dropped", IO.File.ReadAllText(logFile))
+  End Sub
+
+  ''' <summary>Sign-in at the stand-in, then the user store lets the same user in offline with the password only.</summary>
+  <Fact(Skip:="the server stand-in does not answer GET /api/account-api/user yet")>
+  Public Sub OfflineLoginWithTheStoredPassword()
+    Dim stub As New Server.CloudServer(8766, Nothing)
+    stub.Start()
+    Try
+      Dim store = Path.Combine(TempFolder(), "userstore.json")
+      TurningAccount.Initialize(stub.BaseUrl & "/api/account-api", stub.BaseUrl & "/account", "client", store)
+      Assert.Equal(TurningAccount.AuthenticationResult.NoStoreFound, TurningAccount.LoginOffline(Global.Server.CloudServer.UserName, "pw"))
+      Dim cookies As New CookieContainer
+      Dim request = DirectCast(WebRequest.Create(stub.BaseUrl & "/account/signin"), HttpWebRequest)
+      request.Method = "POST" : request.CookieContainer = cookies : request.ContentType = "application/json"
+      Dim body = Encoding.UTF8.GetBytes("{""username"":""" & Global.Server.CloudServer.UserName & """,""password"":""classroom""}")
+      request.GetRequestStream.Write(body, 0, body.Length)
+      request.GetResponse.Close()
+      Dim list = cookies.GetCookies(New Uri(stub.BaseUrl)).Cast(Of Cookie).ToList
+      Assert.Equal(TurningAccount.AuthenticationResult.Succeeded, TurningAccount.LoginWithCookie(list))
+      Assert.False(TurningAccount.HasValidLicense("TURNING_ACCOUNT", "INSTRUCTOR"))
+      TurningAccount.WriteUserDataToStore("pw")
+
+      TurningAccount.Initialize(stub.BaseUrl & "/api/account-api", stub.BaseUrl & "/account", "client", store)
+      Assert.Equal(TurningAccount.AuthenticationResult.LocalLoginFailed, TurningAccount.LoginOffline(Global.Server.CloudServer.UserName, "wrong"))
+      Assert.Equal(TurningAccount.AuthenticationResult.LocalSucceeded, TurningAccount.LoginOffline(Global.Server.CloudServer.UserName, "pw"))
+      Assert.True(TurningAccount.IsOfflineLogin)
+      Assert.Equal(Global.Server.CloudServer.UserName, TurningAccount.Email)
+    Finally
+      stub.Stop()
+    End Try
+  End Sub
+End Class
