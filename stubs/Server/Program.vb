@@ -105,11 +105,11 @@ Public Class CloudServer
       End If
     ElseIf Not SignedIn(req) Then
       Respond(ctx, 401, New JObject From {{"error", "AUTHENTICATION_EXCEPTION"}})
-    ElseIf route("POST", "/signout") Then
-      _tokens.Remove(Token(req))
-      Respond(ctx, 200, New JObject)
-    ElseIf route("GET", "/licenses?") Then
-      Respond(ctx, 200, Licence())
+    ElseIf route("GET", "/account-api/user") Then
+      Respond(ctx, 200, User())
+    ElseIf route("GET", "/account-api/keysets/([^/]+)") Then
+      Dim k = Data.keySets.Find(Function(x) String.Equals(x.id, m.Groups(1).Value, StringComparison.OrdinalIgnoreCase))
+      If k Is Nothing Then Respond(ctx, 404, Nothing) Else Respond(ctx, 200, JObject.FromObject(k))
     ElseIf route("POST", "/authenticateApi/request") Then
       Dim callback As String = CStr(ParseJson(body)("callback"))
       Respond(ctx, 200, New JObject From {{"callback", callback & If(callback.Contains("?"), "&", "?") & "token=" & Token(req)}})
@@ -188,18 +188,30 @@ Public Class CloudServer
     _tokens.Add(tokenValue)
     ctx.Response.AppendHeader("Set-Cookie", "auth=" & tokenValue & "; Path=/")
     ctx.Response.AppendHeader("Set-Cookie", "ident=" & _userId & "; Path=/")
-    Dim account = Licence()
+    Dim account = User()
     account("token") = tokenValue
-    account("id") = _userId
-    account("email") = UserName
-    account("firstName") = "Test"
-    account("lastName") = "Instructor"
     Respond(ctx, 200, account)
   End Sub
 
-  ''' <summary>The licence server always refuses: no valid licence and no seats.</summary>
-  Private Function Licence() As JObject
-    Return New JObject From {{"isLicensed", False}, {"licenseValid", False}, {"seatCount", 0}, {"expirationDate", Nothing}}
+  ''' <summary>
+  ''' The signed-in account, as TurningAccountLib reads it: no LMS, grades through the gradebook API
+  ''' (integration version 2), its encryption key set (made once and kept), and the licence answer,
+  ''' which always refuses: no valid licence, no seats, no expiry date.
+  ''' </summary>
+  Private Function User() As JObject
+    If Data.keySets.Count = 0 Then
+      Dim bytes(47) As Byte
+      Using rng As New System.Security.Cryptography.RNGCryptoServiceProvider
+        rng.GetBytes(bytes)
+      End Using
+      Data.keySets.Add(New KeySet With {.id = Guid.NewGuid().ToString(), .key = Convert.ToBase64String(bytes, 0, 32), .vector = Convert.ToBase64String(bytes, 32, 16)})
+      Data.Save()
+    End If
+    Dim keys = Data.keySets(0)
+    Return New JObject From {{"id", _userId}, {"firstName", "Test"}, {"lastName", "Instructor"}, {"email", UserName},
+      {"integrationVersion", 2}, {"allowOfflineLogin", True}, {"lms", New JArray}, {"defaultKeySet", JObject.FromObject(keys)},
+      {"originalKey", keys.key}, {"originalIV", keys.vector},
+      {"licenseValid", False}, {"seatCount", 0}, {"expirationDate", Nothing}, {"licenseCode", Nothing}}
   End Function
 
   Private Function Token(req As HttpListenerRequest) As String

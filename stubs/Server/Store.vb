@@ -1,6 +1,6 @@
 ' Stand-in for the cloud servers (data part): what the server keeps — courses with their rosters,
 ' grade columns, gradebook transactions, user settings, uploaded files and sessions, product
-' updates — in memory, and in store.json when a data folder is given.
+' updates, the account's encryption key set — in memory, and in store.json when a data folder is given.
 Imports System.IO
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
@@ -92,6 +92,12 @@ Public Class UploadedSession
   Public content As String
 End Class
 
+Public Class KeySet
+  Public id As String
+  Public key As String
+  Public vector As String
+End Class
+
 Public Class Store
   Public courses As New List(Of Course)
   Public columns As New List(Of GradeColumn)
@@ -99,6 +105,7 @@ Public Class Store
   Public userSettings As String
   Public files As New Dictionary(Of String, StoredFile)
   Public sessions As New List(Of UploadedSession)
+  Public keySets As New List(Of KeySet)
   ''' <summary>Product updates on offer (GetUpdatesResponse.ProductUpdate); none unless the data file lists some.</summary>
   Public products As New JArray
 
