@@ -1,9 +1,15 @@
 Imports System.ComponentModel
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Text
 Imports System.Threading
+Imports Lorvonia.Repository
+Imports Lorvonia.Repository.GradebookServerClasses
 Imports Lorvonia.TTNamedPipe
+Imports Newtonsoft.Json
+Imports Newtonsoft.Json.Linq
 Imports TTMessaging
 Imports Xunit
-
 Public Class PipeServerTests
 
   ''' <summary>Runs what the pipe hands over at once, on the pipe's own thread.</summary>
@@ -91,6 +97,68 @@ Public Class PipeServerTests
     Finally
       _server.Disconnect()
       AppDomain.Unload(domain)
+    End Try
+  End Sub
+End Class
+
+Public Class PipeServerGradeTests
+
+  Private Shared Function FreePort() As Integer
+    Dim probe As New TcpListener(IPAddress.Loopback, 0)
+    probe.Start()
+    Dim port = CType(probe.LocalEndpoint, IPEndPoint).Port
+    probe.Stop()
+    Return port
+  End Function
+
+  ''' <summary>
+  ''' Grades go up through 005's request handler and grade data, the server keeps the column and
+  ''' reports the transaction: a grade for an enrolled account posts, any other fails; a second
+  ''' upload to the column replaces its grades; an acknowledged transaction is gone.
+  ''' </summary>
+  <Fact>
+  Public Sub GradeUploadRoundTripAgainstTheServerStandIn()
+    Dim server As New Server.CloudServer(FreePort(), Nothing)
+    server.Start()
+    Try
+      Dim cookies As New CookieContainer
+      Dim signIn = DirectCast(WebRequest.Create(server.BaseUrl & "/account/signin"), HttpWebRequest)
+      signIn.Method = "POST" : signIn.CookieContainer = cookies
+      Dim body = Encoding.UTF8.GetBytes("{""username"":""instructor@example.edu"",""password"":""classroom""}")
+      signIn.GetRequestStream.Write(body, 0, body.Length)
+      signIn.GetResponse.Close()
+      Dim jar = cookies.GetCookies(New Uri(server.BaseUrl))
+      Dim gateway = server.BaseUrl & "/api"
+      Dim api = LorvoniaApi.NewInstance(jar("auth"), jar("ident"), gateway)
+
+      Dim course = JObject.Parse(api.Request(gateway & "/courses", "POST", "01", "{""name"":""Biology"",""enrolled"":[{""id"":""u1"",""lmsUserId"":""L1""},{""id"":""u2""}]}"))
+      Dim grades As New GradeUploadData With {.participantListId = CStr(course("id")), .name = "Quiz 1", .maxScore = 10, .transactionDescription = "Quiz 1 grades"}
+      grades.AddScore("u1", 8) : grades.AddScore("u2", 6) : grades.AddScore("stranger", 9)
+      Dim posted = JsonConvert.DeserializeObject(Of PostGradeResponse)(api.Request(LorvoniaApi.ConstructUri(gateway, "/gradebook/courses/{0}/columns", grades.participantListId), "POST", "01", JsonConvert.SerializeObject(grades)))
+
+      Dim list = JsonConvert.DeserializeObject(Of ListTransactionsResponse)(api.Request(gateway & "/gradebook/transactions", "GET", "01", Nothing))
+      list.FetchRemainingData(api, gateway & "/gradebook/transactions", "GET", "01", Nothing)
+      Dim t = list.transactions.Single(Function(x) x.id = posted.transactionId)
+      Assert.Equal("ERROR", t.status)
+      Assert.Equal({"u1", "u2"}, t.resultSuccess.Select(Function(r) r.accountUserId).ToArray())
+      Assert.Equal("L1", t.resultSuccess(0).lmsUserId)
+      Assert.Equal("stranger", t.resultFailure.Single().accountUserId)
+
+      Dim again As New GradeUploadData With {.name = "Quiz 1", .maxScore = 10}
+      again.AddScore("u2", 7)
+      Dim reposted = JsonConvert.DeserializeObject(Of PostGradeResponse)(api.Request(LorvoniaApi.ConstructUri(gateway, "/gradebook/courses/{0}/columns/{1}", grades.participantListId, posted.columnId), "PUT", "01", JsonConvert.SerializeObject(again)))
+      Assert.Equal(posted.columnId, reposted.columnId)
+      Dim column = server.Data.columns.Single()
+      Assert.Equal({"u1:8", "u2:7"}, column.scores.Select(Function(s) s.userId & ":" & s.grade).OrderBy(Function(s) s).ToArray())
+
+      Dim ack As New AcknowledgeTransactionsRequest
+      ack.transactionIds.Add(posted.transactionId)
+      api.Request(gateway & "/gradebook/transactions", "DELETE", "01", JsonConvert.SerializeObject(ack))
+      list = JsonConvert.DeserializeObject(Of ListTransactionsResponse)(api.Request(gateway & "/gradebook/transactions", "GET", "01", Nothing))
+      Assert.Equal({reposted.transactionId}, list.transactions.Select(Function(x) x.id).ToArray())
+      Assert.Equal("SUCCESS", list.transactions(0).status)
+    Finally
+      server.Stop()
     End Try
   End Sub
 End Class
