@@ -2,10 +2,10 @@
 ' sign-in, courses and rosters, gradebook columns and transactions, results, user settings,
 ' product updates, content (CDN) and session upload. One HttpListener on 127.0.0.1 only
 ' (default port 8765; arguments: [port] [data folder]). URL roots: /account, /responseware, /api,
-' /upload, /cdn, /polling; the path after the root is matched whatever the root. It keeps what it
-' is given (courses, grades, settings, files, sessions) and answers later requests from it. The
-' licence answers always refuse: no valid licence, no seats. One account signs in:
-' instructor@example.edu / classroom.
+' /upload, /cdn, /polling; the path after the root (and an optional /roster) is matched whatever
+' the root. It keeps what it is given (courses, grades, settings, files, sessions) and answers
+' later requests from it. The licence answers always refuse: no valid licence, no seats.
+' One account signs in (POST /account/signin): instructor@example.edu / classroom.
 Imports System.IO
 Imports System.IO.Compression
 Imports System.Net
@@ -75,6 +75,8 @@ Public Class CloudServer
     Dim parts As New List(Of String)(req.Url.AbsolutePath.Split({"/"c}, StringSplitOptions.RemoveEmptyEntries))
     Dim root As String = ""
     If parts.Count > 0 AndAlso Roots.Contains(parts(0).ToLowerInvariant()) Then root = parts(0).ToLowerInvariant() : parts.RemoveAt(0)
+    ' The roster service may also be addressed as <gateway>/roster (the LMS address of a cloud course).
+    If parts.Count > 1 AndAlso parts(0).ToLowerInvariant() = "roster" Then parts.RemoveAt(0)
     Dim p As String = "/" & String.Join("/", parts)
     Dim method As String = req.HttpMethod.ToUpperInvariant()
     Dim body As Byte() = ReadBody(req)
