@@ -49,6 +49,10 @@ Public Class PipeServerTests
       Return If(reply Is Nothing, "none", reply.Msg & ":" & reply(Messages.Results))
     End Function
 
+    Public Sub Close()
+      _client.Disconnect()
+    End Sub
+
     Private Sub _client_ReceivedMessage(MsgID As ServerMessages, oMsg As TTMessage) Handles _client.ReceivedMessage
       If MsgID = ServerMessages.PollingQuestion Then
         Dim reply As TTMessage = _client.CreateMessage(ClientMessages.Done)
@@ -62,8 +66,14 @@ Public Class PipeServerTests
   Private WithEvents _server As TTPipeServer
   Private _connected As Boolean
 
+  Private _lost As Boolean
+
   Private Sub _server_ClientConnected() Handles _server.ClientConnected
     _connected = True
+  End Sub
+
+  Private Sub _server_LostClient() Handles _server.LostClient
+    _lost = True
   End Sub
 
   Private Sub _server_ReceivedMessage(MsgID As ClientMessages, oMsg As TTMessage) Handles _server.ReceivedMessage
@@ -83,8 +93,9 @@ Public Class PipeServerTests
     _server = New TTPipeServer(New RunAtOnce, pipeName)
     Assert.False(_server.IsDisabled)
     Dim domain As AppDomain = AppDomain.CreateDomain("AddIn", Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory})
+    Dim addIn As AddInEnd = Nothing
     Try
-      Dim addIn = CType(domain.CreateInstanceAndUnwrap(GetType(AddInEnd).Assembly.FullName, GetType(AddInEnd).FullName), AddInEnd)
+      addIn = CType(domain.CreateInstanceAndUnwrap(GetType(AddInEnd).Assembly.FullName, GetType(AddInEnd).FullName), AddInEnd)
       ' The add-in asks, the program answers under the same ID.
       Assert.Equal(CLng(ServerMessages.FetchedResults) & ":results of Q7", addIn.AskResults(pipeName, "Q7"))
       Assert.True(_connected)
@@ -94,7 +105,17 @@ Public Class PipeServerTests
       Dim answer As TTMessage = _server.WaitForResponse(question, 5000)
       Assert.Equal(CLng(ClientMessages.Done), answer.Msg)
       Assert.Equal("seen 42", answer(Messages.Count))
+      ' The add-in leaves; the program hears of it and takes the next add-in that comes.
+      addIn.Close()
+      Dim until As Date = Now.AddSeconds(5)
+      While Not _lost AndAlso Now < until
+        Thread.Sleep(10)
+      End While
+      Assert.True(_lost)
+      Assert.Equal(CLng(ServerMessages.FetchedResults) & ":results of Q8", addIn.AskResults(pipeName, "Q8"))
     Finally
+      ' Both ends close before the add-in's domain goes, so no pipe thread is left in it.
+      If addIn IsNot Nothing Then addIn.Close()
       _server.Disconnect()
       AppDomain.Unload(domain)
     End Try

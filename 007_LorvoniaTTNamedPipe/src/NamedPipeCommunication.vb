@@ -19,6 +19,7 @@ Public Module NamedPipeCommunication
   Private _isServer As Boolean
   ' A new object on each startup; a reading thread stops once its own one is no longer current.
   Private _run As Object
+  Private _thread As Thread
   Private ReadOnly _writeLock As New Object
   Private ReadOnly _results As New Dictionary(Of Integer, TTMessage)
   Private ReadOnly _queue As New Queue(Of TTMessage)
@@ -56,6 +57,9 @@ Public Module NamedPipeCommunication
     Dim pipe As PipeStream = _pipe
     _pipe = Nothing
     If pipe IsNot Nothing Then pipe.Dispose()
+    ' The pipe thread ends within a connection attempt; waiting for it leaves nothing running.
+    If _thread IsNot Nothing AndAlso _thread IsNot Thread.CurrentThread Then _thread.Join(1000)
+    _thread = Nothing
     SyncLock _results
       _results.Clear()
     End SyncLock
@@ -109,8 +113,8 @@ Public Module NamedPipeCommunication
     _isServer = isServer
     _pipeName = pipeName
     _run = run
-    Dim t As New Thread(Sub() body(run)) With {.IsBackground = True, .Name = "TTNamedPipe"}
-    t.Start()
+    _thread = New Thread(Sub() body(run)) With {.IsBackground = True, .Name = "TTNamedPipe"}
+    _thread.Start()
     _timer.Start()
   End Sub
 
