@@ -65,7 +65,11 @@ Public Class CloudServer
           Handle(ctx)
         End SyncLock
       Catch ex As Exception
-        Respond(ctx, 500, New JObject From {{"error", ex.Message}})
+        Try
+          Respond(ctx, 500, New JObject From {{"error", ex.Message}})
+        Catch gone As Exception
+          ' The caller has gone; the next request is served all the same.
+        End Try
       End Try
     End While
   End Sub
