@@ -54,7 +54,7 @@ Public Class frmParticipantEditor
 
     End Sub
 
-    Public Event StatusChange(sStatusText As String, Optional MarqueeState As Boolean = False) Implements TTUI.iTTPhoenixChild.StatusChange
+    Public Event StatusChange(state As TTUI.iTTPhoenixChild.eTTStateType, text As String) Implements TTUI.iTTPhoenixChild.StatusChange
 
     ''' <summary>
     ''' One of ShowParticipantList, ShowParticiapntListTemplate or CreateParticipantList must run
@@ -96,7 +96,7 @@ Public Class frmParticipantEditor
 
     End Sub
 
-    Public Sub UpdateUI() Implements TTUI.iTTPhoenixChild.UpdateUI
+    Public Sub UpdateUI()
         Me.oTTParticipantEditor.ShowUIDisplay()
     End Sub
 

@@ -1,6 +1,6 @@
 Imports Turning.TTSessionLibrary
 Imports Lorvonia.Repository
-Imports Lorvonia.TTUI.XMLTile
+Imports TTUI.XMLTile
 Imports TTUI
 
 ''' <summary>

@@ -27,11 +27,11 @@ Partial Class TTReports
         Me.cboAvailableReports = New System.Windows.Forms.ComboBox()
         Me.lblReportType = New System.Windows.Forms.Label()
         Me.pnlTop = New System.Windows.Forms.Panel()
-        Me.btnPrint = New Global.Lorvonia.TTUI.TTButton()
+        Me.btnPrint = New Global.TTUI.TTButton()
         Me.cmnuPrint = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mnuPreview = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuPrint = New System.Windows.Forms.ToolStripMenuItem()
-        Me.btnData = New Global.Lorvonia.TTUI.TTButton()
+        Me.btnData = New Global.TTUI.TTButton()
         Me.cmnuExport = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.CSVToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExcelToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -42,14 +42,14 @@ Partial Class TTReports
         Me.pnlUI2 = New System.Windows.Forms.Panel()
         Me.btnPrint2 = New LorvoniaControls.StandardButton()
         Me.btnExport2 = New LorvoniaControls.StandardButton()
-        Me.oBrowser = New Global.Lorvonia.TTUI.TTBrowser()
+        Me.oBrowser = New Global.TTUI.TTBrowser()
         Me.cmnuReportOptions = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.CopyToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SelectAllToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.sessionInfoBrowser = New Global.Lorvonia.TTUI.TTBrowser()
-        Me.pnlRight = New Global.Lorvonia.TTUI.TTGradientPanel()
-        Me.btnFind = New Global.Lorvonia.TTUI.TTButton()
-        Me.btnClose = New Global.Lorvonia.TTUI.TTButton()
+        Me.sessionInfoBrowser = New Global.TTUI.TTBrowser()
+        Me.pnlRight = New Global.TTUI.TTGradientPanel()
+        Me.btnFind = New Global.TTUI.TTButton()
+        Me.btnClose = New Global.TTUI.TTButton()
         Me.lblZoom = New System.Windows.Forms.Label()
         Me.lblOptions = New System.Windows.Forms.Label()
         Me.cboZoom = New System.Windows.Forms.ComboBox()
@@ -98,8 +98,8 @@ Partial Class TTReports
         Me.btnPrint.ButtonAlpha = 0
         resources.ApplyResources(Me.btnPrint, "btnPrint")
         Me.btnPrint.CornerRadius = 5
-        Me.btnPrint.DefaultImageColor = Global.Lorvonia.TTUI.Common.DefaultImageColor.Themed
-        Me.btnPrint.DisplayMenuArrow = Global.Lorvonia.TTUI.Common.MenuArrow.Visible
+        Me.btnPrint.DefaultImageColor = Global.TTUI.Common.DefaultImageColor.Themed
+        Me.btnPrint.DisplayMenuArrow = Global.TTUI.Common.MenuArrow.Visible
         Me.btnPrint.DrawBGColor = False
         Me.btnPrint.DropDownContextMenuStrip = Me.cmnuPrint
         Me.btnPrint.ForeColor = System.Drawing.Color.FromArgb(CType(CType(60, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(60, Byte), Integer))
@@ -143,8 +143,8 @@ Partial Class TTReports
         Me.btnData.ButtonAlpha = 0
         resources.ApplyResources(Me.btnData, "btnData")
         Me.btnData.CornerRadius = 5
-        Me.btnData.DefaultImageColor = Global.Lorvonia.TTUI.Common.DefaultImageColor.Themed
-        Me.btnData.DisplayMenuArrow = Global.Lorvonia.TTUI.Common.MenuArrow.Visible
+        Me.btnData.DefaultImageColor = Global.TTUI.Common.DefaultImageColor.Themed
+        Me.btnData.DisplayMenuArrow = Global.TTUI.Common.MenuArrow.Visible
         Me.btnData.DrawBGColor = False
         Me.btnData.DropDownContextMenuStrip = Me.cmnuExport
         Me.btnData.ForeColor = System.Drawing.Color.FromArgb(CType(CType(60, Byte), Integer), CType(CType(60, Byte), Integer), CType(CType(60, Byte), Integer))
@@ -298,7 +298,7 @@ Partial Class TTReports
         Me.btnFind.ButtonAlpha = 255
         resources.ApplyResources(Me.btnFind, "btnFind")
         Me.btnFind.CornerRadius = 7
-        Me.btnFind.DefaultImageColor = Global.Lorvonia.TTUI.Common.DefaultImageColor.Themed
+        Me.btnFind.DefaultImageColor = Global.TTUI.Common.DefaultImageColor.Themed
         Me.btnFind.DrawBGColor = False
         Me.btnFind.DropDownContextMenuStrip = Nothing
         Me.btnFind.ForeColor = System.Drawing.Color.Black
@@ -323,7 +323,7 @@ Partial Class TTReports
         Me.btnClose.BorderColor = System.Drawing.Color.FromArgb(CType(CType(125, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.btnClose.ButtonAlpha = 255
         Me.btnClose.CornerRadius = 7
-        Me.btnClose.DefaultImageColor = Global.Lorvonia.TTUI.Common.DefaultImageColor.Themed
+        Me.btnClose.DefaultImageColor = Global.TTUI.Common.DefaultImageColor.Themed
         Me.btnClose.DrawBGColor = False
         Me.btnClose.DropDownContextMenuStrip = Nothing
         Me.btnClose.ForeColor = System.Drawing.Color.Black
@@ -391,20 +391,20 @@ Partial Class TTReports
     Friend WithEvents cmnuExport As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents CSVToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExcelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents pnlRight As Lorvonia.TTUI.TTGradientPanel
-    Friend WithEvents btnFind As Lorvonia.TTUI.TTButton
+    Friend WithEvents pnlRight As TTUI.TTGradientPanel
+    Friend WithEvents btnFind As TTUI.TTButton
     Friend WithEvents cboZoom As System.Windows.Forms.ComboBox
     Friend WithEvents lblZoom As System.Windows.Forms.Label
     Friend WithEvents lblOptions As System.Windows.Forms.Label
-    Friend WithEvents btnClose As Lorvonia.TTUI.TTButton
-    Friend WithEvents btnData As Lorvonia.TTUI.TTButton
-    Friend WithEvents btnPrint As Lorvonia.TTUI.TTButton
+    Friend WithEvents btnClose As TTUI.TTButton
+    Friend WithEvents btnData As TTUI.TTButton
+    Friend WithEvents btnPrint As TTUI.TTButton
     Friend WithEvents cmnuPrint As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents mnuPrint As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuPreview As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuHtml As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents oBrowser As Lorvonia.TTUI.TTBrowser
-    Friend WithEvents sessionInfoBrowser As Lorvonia.TTUI.TTBrowser
+    Friend WithEvents oBrowser As TTUI.TTBrowser
+    Friend WithEvents sessionInfoBrowser As TTUI.TTBrowser
     Friend WithEvents cmnuReportOptions As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents CopyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SelectAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

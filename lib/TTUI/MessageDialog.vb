@@ -3,17 +3,18 @@
 ''' message, optionally a text box, a details box and a "do not show again" box, and a row of
 ''' buttons (btn1, btn2, ... from the left), each closing the dialog with its own result.
 ''' </summary>
-Friend Class MessageDialog
+Public Class MessageDialog
     Inherits TTForm
 
     Friend ReadOnly Buttons As New List(Of Button)
     Friend txtInput As TextBox
     Friend chkSuppress As CheckBox
     Friend txtDetails As TextBox
-    Private ReadOnly _layout As New TableLayoutPanel() With {.AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink, .ColumnCount = 2, .Padding = New Padding(10), .Dock = DockStyle.Fill}
-    Private ReadOnly _buttons As New FlowLayoutPanel() With {.AutoSize = True, .FlowDirection = FlowDirection.RightToLeft, .Dock = DockStyle.Fill, .WrapContents = False}
+    Private ReadOnly _layout As New TableLayoutPanel() With {.AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink, .ColumnCount = 2, .Padding = New Padding(10), .Location = New Point(0, 0)}
+    Private ReadOnly _buttons As New FlowLayoutPanel() With {.AutoSize = True, .FlowDirection = FlowDirection.RightToLeft, .Anchor = AnchorStyles.Right, .WrapContents = False}
     ''' <summary>The button a closed dialog (Esc, the close box) counts as.</summary>
     Friend CancelTag As Object
+    Private _pressed As Boolean
 
     Friend Sub New(title As String, prompt As String, icon As Icon)
         Text = If(String.IsNullOrEmpty(title), Application.ProductName, title)
@@ -30,32 +31,32 @@ Friend Class MessageDialog
         Controls.Add(_layout)
     End Sub
 
-    Private Sub AddRow(c As Control)
+    Friend Sub AddRowControl(c As Control)
         _layout.RowCount += 1
         _layout.Controls.Add(c, 1, _layout.RowCount)
     End Sub
 
     Friend Sub AddInput(defaultText As String)
         txtInput = New TextBox() With {.Name = "txtInput", .Text = defaultText, .Width = 380}
-        AddRow(txtInput)
+        AddRowControl(txtInput)
     End Sub
 
     Friend Sub AddDetails(details As String)
         txtDetails = New TextBox() With {.Name = "txtDetails", .Text = details, .Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .WordWrap = False, .Size = New Size(420, 150)}
-        AddRow(txtDetails)
+        AddRowControl(txtDetails)
     End Sub
 
     Friend Sub AddSuppress(text As String)
         chkSuppress = New CheckBox() With {.Name = "chkSuppress", .Text = text, .AutoSize = True}
-        AddRow(chkSuppress)
+        AddRowControl(chkSuppress)
     End Sub
 
     ''' <summary>Adds a button; the buttons stand in the order added, from the left.</summary>
     Friend Function AddButton(text As String, result As Object) As Button
         Dim b As New Button() With {.Text = text, .AutoSize = True, .MinimumSize = New Size(80, 26), .Tag = result}
         AddHandler b.Click, Sub()
-                                Tag = b.Tag
-                                DialogResult = DialogResult.OK
+                                Tag = b.Tag : _pressed = True
+                                DialogResult = If(TypeOf b.Tag Is DialogResult, CType(b.Tag, DialogResult), DialogResult.OK)
                             End Sub
         Buttons.Add(b)
         b.Name = "btn" & Buttons.Count
@@ -75,12 +76,12 @@ Friend Class MessageDialog
     End Sub
 
     Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
-        If e.KeyCode = Keys.Escape Then Tag = CancelTag : DialogResult = DialogResult.Cancel : e.Handled = True : Return
+        If e.KeyCode = Keys.Escape Then Tag = CancelTag : _pressed = True : DialogResult = DialogResult.Cancel : e.Handled = True : Return
         MyBase.OnKeyDown(e)
     End Sub
 
     Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
-        If DialogResult <> DialogResult.OK Then Tag = CancelTag
+        If Not _pressed Then Tag = CancelTag
         MyBase.OnFormClosing(e)
     End Sub
 
@@ -189,7 +190,7 @@ Public NotInheritable Class TTInputBox
             If CBool(dlg.Run(Owner)) Then
                 Dim text As String = dlg.txtInput.Text
                 If InvalidChars IsNot Nothing Then text = String.Concat(text.Where(Function(c) Array.IndexOf(InvalidChars, c) < 0))
-                Return text
+                Return If(MaxLength > 0 AndAlso text.Length > MaxLength, text.Substring(0, MaxLength), text)
             End If
             Return ""
         End Using

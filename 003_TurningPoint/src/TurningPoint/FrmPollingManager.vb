@@ -41,9 +41,9 @@ Public Class frmPollingManager
     '********************************** Browser related variables ********************************************
     Private WithEvents brwLogin As ChromiumWebBrowser
     Public Event CloseMe() Implements iTTPhoenixChild.CloseMe
-    Public Event ShowAltForm(ByVal sender As Object, ByVal e As TTUI.iTTPhoenixChild.ShowFormEventArgs) Implements iTTPhoenixChild.ShowAltForm
-    Public Event ShowSubForm(ByVal sender As Object, ByVal e As TTUI.iTTPhoenixChild.ShowFormEventArgs) Implements iTTPhoenixChild.ShowSubForm
-    Public Event StatusChange(ByVal newStatus As TTUI.iTTPhoenixChild.eTTStateType) Implements iTTPhoenixChild.StatusChange
+    Public Event ShowAltForm(ByVal newForm As Form) Implements iTTPhoenixChild.ShowAltForm
+    Public Event ShowSubForm(ByVal newForm As Form) Implements iTTPhoenixChild.ShowSubForm
+    Public Event StatusChange(ByVal newStatus As TTUI.iTTPhoenixChild.eTTStateType, ByVal text As String) Implements iTTPhoenixChild.StatusChange
     Const POWER_POINT_EXTENSION = ".pptx"
     Const POWER_POINT_EXTENSION_97_TO_2003 = ".ppt"
     Const POWER_POINT_TUTORIAL_LINK = "https://videos.example/medias/powerpoint-tutorial"
@@ -1004,7 +1004,7 @@ Public Class frmPollingManager
         End If
     End Sub
 
-    Public Sub ShowingAgain() 'Piggyback on TurningPoint close
+    Public Sub ShowingAgain() Implements iTTPhoenixChild.ShowingAgain 'Piggyback on TurningPoint close
         TTLog.LogTrace(TTLog.LogEventType.Trace)
         PopulateCourses()
     End Sub
@@ -1305,7 +1305,7 @@ Public Class frmPollingManager
         DrawPanelHeader(pnlTKIcon, e, My.Resources.Localization.SelfPaced, My.Resources.Localization.SelfPacedDescription, tkTransitionColor)
     End Sub
 
-    Public Sub DisplayHelp()
+    Public Sub DisplayHelp() Implements iTTPhoenixChild.DisplayHelp
         TTUserControls.frmHelp.DisplayHelp(TTUserControls.frmHelp.eHelpType.frmPollingManager)
     End Sub
 

@@ -322,7 +322,7 @@ Partial Class frmCourseListView
         Me.pnlCourseOverview.PillFillColor = System.Drawing.Color.White
         Me.pnlCourseOverview.PillHeight = 8
         Me.pnlCourseOverview.PillText = Nothing
-        Me.pnlCourseOverview.RoundCorners = TurningPoint.TTUI.TTPanel.TTFormCorners.All
+        Me.pnlCourseOverview.RoundCorners = TTUI.TTPanel.TTFormCorners.All
         Me.pnlCourseOverview.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'gbxCourseOverview

@@ -4,8 +4,8 @@ Imports System.Windows
 Imports Turning.TTSessionLibrary
 Imports Turning.TTResponseSources
 Imports System.IO
-Imports TurningPoint.TTUI
-Imports TurningPoint.TTUI.Common
+Imports TTUI
+Imports TTUI.Common
 Imports System.ComponentModel
 Imports TTResponseWare
 Imports Lorvonia.Repository

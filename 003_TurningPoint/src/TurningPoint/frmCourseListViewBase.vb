@@ -46,8 +46,8 @@ Friend Class frmCourseListViewBase
 
     Public Event CloseMe() Implements TTUI.iTTPhoenixChild.CloseMe
     Public Event ShowAltForm(ByVal newForm As System.Windows.Forms.Form) Implements TTUI.iTTPhoenixChild.ShowAltForm
-    Public Event ShowSubForm(ByVal newForm As System.Windows.Forms.Form, ByVal MainChildToUnload As System.Windows.Forms.Form) Implements TTUI.iTTPhoenixChild.ShowSubForm
-    Public Event StatusChange(ByVal StatusText As String) Implements TTUI.iTTPhoenixChild.StatusChange
+    Public Event ShowSubForm(ByVal newForm As System.Windows.Forms.Form) Implements TTUI.iTTPhoenixChild.ShowSubForm
+    Public Event StatusChange(ByVal state As TTUI.iTTPhoenixChild.eTTStateType, ByVal StatusText As String) Implements TTUI.iTTPhoenixChild.StatusChange
 
     Protected Overrides Sub ScaleControl(ByVal factor As System.Drawing.SizeF, ByVal specified As System.Windows.Forms.BoundsSpecified)
         MyBase.ScaleControl(factor, specified)
@@ -73,10 +73,10 @@ Friend Class frmCourseListViewBase
         End Get
     End Property
 
-    Public Overridable Sub DisplayHelp()
+    Public Overridable Sub DisplayHelp() Implements TTUI.iTTPhoenixChild.DisplayHelp
 
     End Sub
-    Public Overridable Sub ShowingAgain()
+    Public Overridable Sub ShowingAgain() Implements TTUI.iTTPhoenixChild.ShowingAgain
 
     End Sub
 

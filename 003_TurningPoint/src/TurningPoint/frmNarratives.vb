@@ -305,9 +305,9 @@ Public Class frmNarratives
     End Sub
 
     Public Event CloseMe() Implements TTUI.iTTPhoenixChild.CloseMe
-    Public Event ShowAltForm(newForm As Object, useSmallForm As Boolean) Implements TTUI.iTTPhoenixChild.ShowAltForm
-    Public Event ShowSubForm(newForm As Object) Implements TTUI.iTTPhoenixChild.ShowSubForm
-    Public Event StatusChange(status As String) Implements TTUI.iTTPhoenixChild.StatusChange
+    Public Event ShowAltForm(newForm As Form) Implements TTUI.iTTPhoenixChild.ShowAltForm
+    Public Event ShowSubForm(newForm As Form) Implements TTUI.iTTPhoenixChild.ShowSubForm
+    Public Event StatusChange(state As TTUI.iTTPhoenixChild.eTTStateType, text As String) Implements TTUI.iTTPhoenixChild.StatusChange
 
     Public Function RequestClose() As Boolean Implements TTUI.iTTPhoenixChild.RequestClose
         ' Close is always allowed, with no prompt about unsaved edits.

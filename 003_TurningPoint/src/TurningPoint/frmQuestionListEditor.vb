@@ -18,7 +18,7 @@ Public Class frmQuestionListEditor
 
 	Public Event CloseMe() Implements iTTPhoenixChild.CloseMe
 	Public Event ShowAltForm(frmPopup As Form) Implements iTTPhoenixChild.ShowAltForm
-	Public Event ShowSubForm(frmPopup As iTTPhoenixChild) Implements iTTPhoenixChild.ShowSubForm
+	Public Event ShowSubForm(frmPopup As Form) Implements iTTPhoenixChild.ShowSubForm
 	Public Event StatusChange(action As iTTPhoenixChild.eTTStateType, questionName As String) Implements iTTPhoenixChild.StatusChange
 	Private _versionList As New BindingList(Of ITTQuestionList)
 	Private WithEvents _currentBlade As QuestionBlade = Nothing

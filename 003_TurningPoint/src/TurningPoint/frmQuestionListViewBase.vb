@@ -861,8 +861,8 @@ Public MustInherit Class frmQuestionListViewBase
 #Region "IPhoenixChild"
     Public Event CloseMe() Implements TTUI.iTTPhoenixChild.CloseMe
     Public Event ShowAltForm As TTUI.iTTPhoenixChild.ShowAltFormEventHandler Implements TTUI.iTTPhoenixChild.ShowAltForm
-    Public Event ShowSubForm(childForm As Object) Implements TTUI.iTTPhoenixChild.ShowSubForm
-    Public Event StatusChange(childForm As Object, status As TTUI.iTTPhoenixChild.eTTStateType) Implements TTUI.iTTPhoenixChild.StatusChange
+    Public Event ShowSubForm(childForm As Form) Implements TTUI.iTTPhoenixChild.ShowSubForm
+    Public Event StatusChange(status As TTUI.iTTPhoenixChild.eTTStateType, text As String) Implements TTUI.iTTPhoenixChild.StatusChange
 
     ''' <summary>
     ''' Defaults report no help and never ask to close. Derived views may override them.

@@ -6,15 +6,15 @@ Imports TTUI
 Namespace TurningPoint
 Public Class frmReportsViewer : Implements iTTPhoenixChild
   Event CloseMe() Implements TTUI.iTTPhoenixChild.CloseMe
-  Event ShowAltForm(ByVal sType As String, ByVal PreferredSize As System.Drawing.Size) Implements iTTPhoenixChild.ShowAltForm
-  Event ShowSubForm(form As System.Windows.Forms.Form, sText As String, sTabImage As String, ByVal CloseActiveForm As Boolean) Implements iTTPhoenixChild.ShowSubForm
+  Event ShowAltForm(ByVal newForm As System.Windows.Forms.Form) Implements iTTPhoenixChild.ShowAltForm
+  Event ShowSubForm(form As System.Windows.Forms.Form) Implements iTTPhoenixChild.ShowSubForm
   Event StatusChange As iTTPhoenixChild.StatusChangeEventHandler Implements iTTPhoenixChild.StatusChange
 
   Public Sub New()
     InitializeComponent()
   End Sub
 
-  Public Sub InitializeForm(ByVal oSession As Object, ByVal oSessionInfo As Object) Implements iTTPhoenixChild.InitializeForm
+  Public Sub InitializeForm(ByVal oSession As Object, ByVal oSessionInfo As Object)
     TTLog.LogTrace()
 
     ' TryCast yields Nothing for an argument of another type, so the control then gets Nothing
@@ -71,7 +71,7 @@ Public Class frmReportsViewer : Implements iTTPhoenixChild
 
 #End Region
 
-  Public Sub UpdateUI() Implements iTTPhoenixChild.UpdateUI
+  Public Sub UpdateUI()
     ucTTReports.UpdateUI()
   End Sub
 End Class

@@ -55,9 +55,9 @@ Friend Class frmResultsManager
 
 #Region "iStateParent"
     Public Event CloseMe() Implements TTUI.iTTPhoenixChild.CloseMe
-    Public Event ShowAltForm(eFormID As TTUI.iTTPhoenixChild.eTTFormIDType, ByVal bModal As Boolean, ByVal oMsg As Object) Implements TTUI.iTTPhoenixChild.ShowAltForm
-    Public Event ShowSubForm(eFormID As TTUI.iTTPhoenixChild.eTTFormIDType, ByVal oMsg As Object) Implements TTUI.iTTPhoenixChild.ShowSubForm
-    Public Event StatusChange(StateChange As TTUI.iTTPhoenixChild.eTTStateType) Implements TTUI.iTTPhoenixChild.StatusChange
+    Public Event ShowAltForm(newForm As Form) Implements TTUI.iTTPhoenixChild.ShowAltForm
+    Public Event ShowSubForm(newForm As Form) Implements TTUI.iTTPhoenixChild.ShowSubForm
+    Public Event StatusChange(StateChange As TTUI.iTTPhoenixChild.eTTStateType, text As String) Implements TTUI.iTTPhoenixChild.StatusChange
 
     Public WithEvents gradeChangeWatcher As New GradeChangeWatcher
 
@@ -143,7 +143,7 @@ Friend Class frmResultsManager
     ''' <summary>
     ''' Always allows closing after saving the course.
     ''' </summary>
-    Public Function RequestClose() As Boolean
+    Public Function RequestClose() As Boolean Implements TTUI.iTTPhoenixChild.RequestClose
         _Course.SaveAll()
         _Course.UpdateInfo()
 
@@ -1534,7 +1534,7 @@ Friend Class frmResultsManager
         End If
     End Sub
 
-    Public Sub ShowingAgain()
+    Public Sub ShowingAgain() Implements TTUI.iTTPhoenixChild.ShowingAgain
         Repository.TTLog.LogTrace(Repository.TTLog.LogEventType.View)
     End Sub
 #End Region

@@ -62,19 +62,19 @@ Friend Class frmResultsManager2
     Public Event ShowSubForm As TTUI.iTTPhoenixChild.ShowSubFormEventHandler Implements TTUI.iTTPhoenixChild.ShowSubForm
     Public Event StatusChange As TTUI.iTTPhoenixChild.StatusChangeEventHandler Implements TTUI.iTTPhoenixChild.StatusChange
 
-    Public ReadOnly Property HasHelpLink As Boolean Implements TTUserControls.iHelpLink.HasHelpLink
+    Public ReadOnly Property HasHelpLink As Boolean Implements TTUserControls.iHelpLink.HasHelpLink, TTUI.iTTPhoenixChild.HasHelpLink
         Get
             Return False
         End Get
     End Property
 
-    Public ReadOnly Property HelpLink As String Implements TTUserControls.iHelpLink.HelpLink
+    Public ReadOnly Property HelpLink As String Implements TTUserControls.iHelpLink.HelpLink, TTUI.iTTPhoenixChild.HelpLink
         Get
             Return String.Empty
         End Get
     End Property
 
-    Public ReadOnly Property HelpLinkText As String Implements TTUserControls.iHelpLink.HelpLinkText
+    Public ReadOnly Property HelpLinkText As String Implements TTUserControls.iHelpLink.HelpLinkText, TTUI.iTTPhoenixChild.HelpLinkText
         Get
             Return String.Empty
         End Get
@@ -190,7 +190,7 @@ Friend Class frmResultsManager2
     ''' <summary>
     ''' Saves all data and stops the watcher. Closing is never refused.
     ''' </summary>
-    Public Function RequestClose() As Boolean
+    Public Function RequestClose() As Boolean Implements TTUI.iTTPhoenixChild.RequestClose
         Me._Course.SaveAll()
         Me._Course.UpdateInfo()
         Me.gradeChangeWatcher.Enabled = False
@@ -1370,7 +1370,7 @@ Friend Class frmResultsManager2
         End If
     End Sub
 
-    Public Sub ShowingAgain()
+    Public Sub ShowingAgain() Implements TTUI.iTTPhoenixChild.ShowingAgain
         TTLog.LogTrace(TTLog.LogEventType.NAVIGATE)
     End Sub
 
@@ -1427,7 +1427,7 @@ Friend Class frmResultsManager2
         End If
     End Sub
 
-    Public Sub DisplayHelp()
+    Public Sub DisplayHelp() Implements TTUI.iTTPhoenixChild.DisplayHelp
         TTUserControls.frmHelp.DisplayHelp(TTUserControls.frmHelp.eHelpType.INSTRUCTOR_RESULTS_MANAGER)
     End Sub
 
