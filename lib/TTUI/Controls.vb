@@ -55,13 +55,14 @@ Public Class TTSplitLabel
 
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
         If _parts.Count = 0 OrElse String.Concat(_parts.Select(Function(p) p.Key)) <> Text Then MyBase.OnPaint(e) : Return
-        Dim x As Integer = Padding.Left
-        Using bold As New Font(Font, FontStyle.Bold)
+        Dim x As Single = Padding.Left
+        Using bold As New Font(Font, FontStyle.Bold), fmt As StringFormat = CType(StringFormat.GenericTypographic.Clone(), StringFormat), b As New SolidBrush(ForeColor)
+            fmt.FormatFlags = fmt.FormatFlags Or StringFormatFlags.MeasureTrailingSpaces
             For Each p In _parts
                 Dim f As Font = If(p.Value, bold, Font)
-                Dim w As Integer = TextRenderer.MeasureText(e.Graphics, p.Key, f, New Size(Integer.MaxValue, Height), TextFormatFlags.NoPadding).Width
-                TextRenderer.DrawText(e.Graphics, p.Key, f, New Rectangle(x, 0, w + 1, Height), ForeColor, TextFormatFlags.NoPadding Or TextFormatFlags.VerticalCenter)
-                x += w
+                Dim sz As SizeF = e.Graphics.MeasureString(p.Key, f, New PointF(x, 0), fmt)
+                e.Graphics.DrawString(p.Key, f, b, x, (Height - sz.Height) / 2, fmt)
+                x += sz.Width
             Next
         End Using
     End Sub

@@ -121,9 +121,7 @@ Public Class TTGroupBox
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
         Dim g As Graphics = e.Graphics
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-        Using b As New SolidBrush(If(Parent IsNot Nothing, Parent.BackColor, BackColor))
-            g.FillRectangle(b, ClientRectangle)
-        End Using
+        ButtonRenderer.DrawParentBackground(g, ClientRectangle, Me)
         Dim ts As Size = TextRenderer.MeasureText(Text, Font)
         Dim top As Integer = If(String.IsNullOrEmpty(Text), 0, If(TitleInBorder, ts.Height \ 2, ts.Height + 2))
         Dim half As Integer = Math.Max(1, BorderThickness) \ 2
@@ -185,9 +183,7 @@ Public Class TTGradientPanel
 
     Protected Overrides Sub OnPaintBackground(e As PaintEventArgs)
         Dim g As Graphics = e.Graphics
-        Using b As New SolidBrush(If(Parent IsNot Nothing, Parent.BackColor, BackColor))
-            g.FillRectangle(b, ClientRectangle)
-        End Using
+        ButtonRenderer.DrawParentBackground(g, ClientRectangle, Me)
         If Width <= 0 OrElse Height <= 0 Then Return
         Dim r As New Rectangle(0, 0, Width, Height)
         Dim c1 As Color = If(Color1.IsEmpty, BackColor, Color1), c2 As Color = If(Color2.IsEmpty, BackColor, Color2)

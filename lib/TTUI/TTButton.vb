@@ -105,9 +105,7 @@ Public Class TTButton
         Dim g As Graphics = e.Graphics
         If AntiAlias OrElse NewLook Then g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         Dim parentBack As Color = If(Parent IsNot Nothing, Parent.BackColor, SystemColors.Control)
-        Using pb As New SolidBrush(parentBack)
-            g.FillRectangle(pb, ClientRectangle)
-        End Using
+        ButtonRenderer.DrawParentBackground(g, ClientRectangle, Me)
         Dim r As New Rectangle(0, 0, Width - 1, Height - 1)
         Dim fore As Color = ForeColor
         Dim back As Color
