@@ -3,6 +3,7 @@ Imports Xunit
 Imports TTUI
 
 ' Each dialog is opened for real (under Xvfb) and driven by a timer that acts as the user.
+<Collection("ui")>
 Public Class TTUITests
 
     ''' <summary>Runs show; once a dialog is up, act does to it what the user would.</summary>
@@ -177,5 +178,27 @@ Public Class TTUITests
         p.Expanded = True
         Assert.Equal(200, p.Height)
         Assert.Equal(2, changes)
+    End Sub
+End Class
+
+<Collection("ui")>
+Public Class TTStyleTests
+    <Fact>
+    Public Sub NewUISwitchesTheFormsLook()
+        Dim f As New TTForm() With {.BackColor = Drawing.Color.DarkRed, .ClientSize = New Drawing.Size(40, 40)}
+        Dim shot = Function()
+                       Dim bmp As New Drawing.Bitmap(f.Width, f.Height)
+                       f.DrawToBitmap(bmp, New Drawing.Rectangle(0, 0, f.Width, f.Height))
+                       Return bmp.GetPixel(f.Width \ 2, f.Height \ 2).ToArgb()
+                   End Function
+        Try
+            TTStyle.IsNewUI = False
+            Assert.NotEqual(Drawing.Color.White.ToArgb(), shot())
+            TTStyle.IsNewUI = True
+            Assert.Equal(Drawing.Color.White.ToArgb(), shot())
+        Finally
+            TTStyle.IsNewUI = False
+            f.Dispose()
+        End Try
     End Sub
 End Class
