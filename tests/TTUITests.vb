@@ -202,3 +202,27 @@ Public Class TTStyleTests
         End Try
     End Sub
 End Class
+
+Public Class TTChartTests
+    <Fact>
+    Public Sub ChartDrawsEachAnswerByItsShareAndValue()
+        Dim q As New Turning.TTSessionLibrary.MultiChoiceQuestion()
+        q.AddAnswer("Right", Turning.TTSessionLibrary.TTValueType.Correct)
+        q.AddAnswer("Wrong", Turning.TTSessionLibrary.TTValueType.Incorrect)
+        q.AddResponse("1A", "1", Now) : q.AddResponse("2B", "1", Now) : q.AddResponse("3C", "2", Now)
+        Dim chart As New TTUI.TTChart() With {.ChartType = TTUI.TTChart.TPAWChartType.Bar}
+        Assert.True(chart.CanGraphData(q.TPQuestionType))
+        Assert.False(chart.CanGraphData(Turning.TTSessionLibrary.TTQuestionType.Essay))
+        Dim bmp = chart.GetChartBitmap(q, 300, 120)
+        Dim right = 0, wrong = 0
+        For x = 0 To bmp.Width - 1
+            For y = 0 To bmp.Height - 1
+                Dim c = bmp.GetPixel(x, y).ToArgb()
+                If c = chart.CorrectColor.ToArgb() Then right += 1
+                If c = chart.IncorrectColor.ToArgb() Then wrong += 1
+            Next
+        Next
+        ' Two of three responders chose the right answer: its bar is twice as long.
+        Assert.InRange(right / CDbl(wrong), 1.9, 2.1)
+    End Sub
+End Class
