@@ -40,8 +40,8 @@ Partial Class TTReports
         Me.ViewExcelWorkbookQueueToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.cboVersions = New System.Windows.Forms.ComboBox()
         Me.pnlUI2 = New System.Windows.Forms.Panel()
-        Me.btnPrint2 = New LorvoniaControls.StandardButton()
-        Me.btnExport2 = New LorvoniaControls.StandardButton()
+        Me.btnPrint2 = New TurningControls.StandardButton()
+        Me.btnExport2 = New TurningControls.StandardButton()
         Me.oBrowser = New Global.Lorvonia.TTUI.TTBrowser()
         Me.cmnuReportOptions = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.CopyToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -210,10 +210,10 @@ Partial Class TTReports
         '
         resources.ApplyResources(Me.btnPrint2, "btnPrint2")
         Me.btnPrint2.BackColor = System.Drawing.SystemColors.Control
-        Me.btnPrint2.ButtonStyle = LorvoniaControls.LorvoniaButtonStyle.Transparent
+        Me.btnPrint2.ButtonStyle = TurningControls.TurningButtonStyle.Transparent
         Me.btnPrint2.ContextMenuStrip = Me.cmnuPrint
         Me.btnPrint2.HoverColor = System.Drawing.Color.FromArgb(CType(CType(24, Byte), Integer), CType(CType(61, Byte), Integer), CType(CType(78, Byte), Integer))
-        Me.btnPrint2.Icon = LorvoniaControls.LorvoniaIcon.LorvoniaIconEnum.Printer
+        Me.btnPrint2.Icon = TurningControls.TurningIcon.TurningIconEnum.Printer
         Me.btnPrint2.Name = "btnPrint2"
         Me.btnPrint2.UseVisualStyleBackColor = False
         '
@@ -221,10 +221,10 @@ Partial Class TTReports
         '
         resources.ApplyResources(Me.btnExport2, "btnExport2")
         Me.btnExport2.BackColor = System.Drawing.SystemColors.Control
-        Me.btnExport2.ButtonStyle = LorvoniaControls.LorvoniaButtonStyle.Transparent
+        Me.btnExport2.ButtonStyle = TurningControls.TurningButtonStyle.Transparent
         Me.btnExport2.ContextMenuStrip = Me.cmnuExport
         Me.btnExport2.HoverColor = System.Drawing.Color.FromArgb(CType(CType(24, Byte), Integer), CType(CType(61, Byte), Integer), CType(CType(78, Byte), Integer))
-        Me.btnExport2.Icon = LorvoniaControls.LorvoniaIcon.LorvoniaIconEnum.Excel_Reports
+        Me.btnExport2.Icon = TurningControls.TurningIcon.TurningIconEnum.Excel_Reports
         Me.btnExport2.Name = "btnExport2"
         Me.btnExport2.UseVisualStyleBackColor = False
         '
@@ -410,7 +410,7 @@ Partial Class TTReports
     Friend WithEvents SelectAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
     Friend WithEvents ViewExcelWorkbookQueueToolStripMenuItem As ToolStripMenuItem
-    Friend WithEvents btnPrint2 As LorvoniaControls.StandardButton
-    Friend WithEvents btnExport2 As LorvoniaControls.StandardButton
+    Friend WithEvents btnPrint2 As TurningControls.StandardButton
+    Friend WithEvents btnExport2 As TurningControls.StandardButton
     Friend WithEvents pnlUI2 As Panel
 End Class

@@ -4,7 +4,7 @@ Imports Turning.TTSessionLibrary
 Imports Turning.TurningChartsLib
 Imports Turning.TTHotSpotCanvas
 Imports Turning.TTChartEngine
-Imports Turning.TurningControls
+Imports TurningControls
 Imports Turning.TTParticipantEditor
 Imports Turning.TTRegisterAddIn
 Imports Turning.TTScheduling
