@@ -16,7 +16,6 @@ Public Class ScoreBox
     Private _nullText As String = ""
     Private _isAltered As Boolean
     Private _normalFore As Color
-    Private _committing As Boolean
 
     Public Sub New()
         TextAlign = HorizontalAlignment.Right
@@ -62,28 +61,24 @@ Public Class ScoreBox
         End Get
         Set(value As String)
             MyBase.Text = value
-            If Not _committing Then Commit(False)
+            Commit(False)
         End Set
     End Property
 
-    ''' <summary>Reads the number in the box. A typed entry out of range or with too many decimals is corrected in the box; text that is no number keeps no value.</summary>
+    ''' <summary>Reads the number in the box. A typed entry is limited to the range and decimals and shown so; typed text that is no number brings the last value back. Text set by the program is taken as it is.</summary>
     Private Sub Commit(fromUser As Boolean)
         Dim old As Double? = _value
         Dim d As Double
         If Double.TryParse(MyBase.Text.Trim(), NumberStyles.Float Or NumberStyles.AllowThousands, CultureInfo.CurrentCulture, d) Then
-            d = Math.Round(Math.Min(MaxValue, Math.Max(MinValue, d)), Math.Max(0, Math.Min(15, DecimalPlaces)))
-            _value = d
             If fromUser Then
-                _committing = True
+                d = Math.Round(Math.Min(MaxValue, Math.Max(MinValue, d)), Math.Max(0, Math.Min(15, DecimalPlaces)))
                 MyBase.Text = d.ToString(CultureInfo.CurrentCulture)
-                _committing = False
             End If
+            _value = d
         Else
             If fromUser AndAlso MyBase.Text.Trim() <> "" Then
                 ' Not a number: the last value stands.
-                _committing = True
                 MyBase.Text = If(_value.HasValue, _value.Value.ToString(CultureInfo.CurrentCulture), "")
-                _committing = False
                 Return
             End If
             _value = Nothing

@@ -3,7 +3,7 @@ Imports Lorvonia.Repository.Repository
 Imports Turning.TTSessionLibrary
 Imports System.IO.Path
 Imports TurningPoint.Enums
-Imports TurningPoint.TTUserControls
+Imports TTUserControls
 Imports System.Runtime.InteropServices
 Imports Turning
 Imports Turning.CPL

@@ -1,7 +1,7 @@
 Imports Turning
 Imports Turning.TTSessionLibrary
 Imports TTLms
-Imports Turning.CTUserControls
+Imports TTUserControls
 
 Namespace TurningPoint
 Partial Public Class frmEditSettings
