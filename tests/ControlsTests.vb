@@ -4,6 +4,9 @@ Imports System.Windows.Forms
 Imports TurningControls
 Imports Xunit
 
+' WinForms dialogs of different test classes must not run at once.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class ControlsTests
     ''' <summary>Opens the dialog, lets the test act on it once it shows, and returns what ShowDialog returned.</summary>
     Private Shared Function RunDialog(f As Form, act As Action(Of Form)) As DialogResult
