@@ -5,7 +5,7 @@ Imports TurningControls
 ''' is listed with its device and time, and the count of devices heard is shown. Close returns OK.
 ''' </summary>
 Public Class frmPollingTest
-    Inherits Form
+    Inherits TTUI.TTForm
 
     Friend WithEvents lblInfo As New Label
     Friend WithEvents lvResponses As New ListView

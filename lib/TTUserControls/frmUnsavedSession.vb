@@ -2,7 +2,7 @@ Imports TurningControls
 
 ''' <summary>Asks what to do with a session that has unsaved responses: Yes = save, No = close without saving, Cancel = keep it open.</summary>
 Public Class frmUnsavedSession
-    Inherits Form
+    Inherits TTUI.TTForm
 
     Friend WithEvents lblMessage As New Label
     Friend WithEvents btnSave As New StandardButton
