@@ -8,13 +8,17 @@ Public NotInheritable Class Common
         Image1 = 0 : ImageColor1 = 0 : [Default] = 0 : DefaultButton = 0 : UseTPDefault = 0 : Themed = 0 : AppStyle = 0
         ToolBarActionButtons = 0
         Black = 1 : Dark = 1 : Mono = 1
-        White = 2 : Light = 2 : Negative = 2
-        Gray = 3 : Grey = 3 : GrayScale = 3 : Color_Grey = 3 : Silver = 3 : Neutral = 3 : GraySoft = 3
+        Blue = 2
+        White = 5
+        Gray = 3 : Grey = 3 : GrayScale = 3 : Color_Grey = 3 : Silver = 3 : Neutral = 3 : GraySoft = 3 : Light = 3
         DarkGray = 4
-        Blue = 5
         Teal = 6 : TPTeal = 6 : Green = 6
         ' black or white, whichever stands out on the control's background
-        Auto = 7 : AutoDetect = 7 : Automatic = 7 : BlueOrWhite = 7
+        Auto = 7 : AutoDetect = 7 : Automatic = 7
+        ' blue, or white on a dark background
+        BlueOrWhite = 9
+        ' the image's colours inverted
+        Negative = 10
         ' the control's ForeColor
         TextColor = 8
     End Enum
@@ -58,12 +62,17 @@ Public NotInheritable Class Common
             Case DefaultImageColor.Teal : target = Drawing.Color.Teal
             Case DefaultImageColor.Auto : target = If(TTStyle.IsDarkBackground(backColor), Drawing.Color.White, Drawing.Color.Black)
             Case DefaultImageColor.TextColor : target = foreColor
+            Case DefaultImageColor.BlueOrWhite : target = If(TTStyle.IsDarkBackground(backColor), Drawing.Color.White, Drawing.Color.FromArgb(43, 91, 127))
         End Select
         Dim m As Imaging.ColorMatrix = Nothing
         If Not target.IsEmpty Then
             m = New Imaging.ColorMatrix(New Single()() {
                 New Single() {0, 0, 0, 0, 0}, New Single() {0, 0, 0, 0, 0}, New Single() {0, 0, 0, 0, 0},
                 New Single() {0, 0, 0, 1, 0}, New Single() {target.R / 255.0F, target.G / 255.0F, target.B / 255.0F, 0, 1}})
+        ElseIf mode = DefaultImageColor.Negative Then
+            m = New Imaging.ColorMatrix(New Single()() {
+                New Single() {-1, 0, 0, 0, 0}, New Single() {0, -1, 0, 0, 0}, New Single() {0, 0, -1, 0, 0},
+                New Single() {0, 0, 0, 1, 0}, New Single() {1, 1, 1, 0, 1}})
         ElseIf mode = DefaultImageColor.Gray OrElse Not enabled Then
             m = New Imaging.ColorMatrix(New Single()() {
                 New Single() {0.3F, 0.3F, 0.3F, 0, 0}, New Single() {0.59F, 0.59F, 0.59F, 0, 0}, New Single() {0.11F, 0.11F, 0.11F, 0, 0},
