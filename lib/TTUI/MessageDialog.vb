@@ -88,6 +88,8 @@ Public Class MessageDialog
     ''' <summary>Shows the dialog and returns the result of the button pressed.</summary>
     Friend Function Run(owner As IWin32Window) As Object
         If owner IsNot Nothing AndAlso TypeOf owner Is Control AndAlso DirectCast(owner, Control).IsDisposed Then owner = Nothing
+        ' Above the progress window, which stays on top while a task runs.
+        TopMost = Application.OpenForms.OfType(Of frmProgress)().Any(Function(p) p.Visible)
         ShowDialog(owner)
         Return Tag
     End Function
