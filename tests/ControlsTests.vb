@@ -90,4 +90,39 @@ Public Class ControlsTests
             Assert.Equal("0F0F0F", f.Controls.OfType(Of ListView)().First().Items(0).Text)
         End Using
     End Sub
+
+    ''' <summary>The field of a settings row, found by the text of its label.</summary>
+    Private Shared Function Field(Of T As Control)(root As Control, label As String) As T
+        For Each c As Control In root.Controls
+            Dim lbl = TryCast(c.Tag, Label)
+            If TypeOf c Is T AndAlso lbl IsNot Nothing AndAlso lbl.Text = label Then Return CType(c, T)
+            Dim inner As T = Field(Of T)(c, label)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
+    End Function
+
+    <Fact>
+    Public Sub QuestionSettings_ShowsTheQuestionAndHandsOnEdits()
+        Dim session As New Turning.TTSessionLibrary.TTSession()
+        Dim q As Turning.TTSessionLibrary.ShortAnswerQuestion = session.AddQuestion(Turning.TTSessionLibrary.TTQuestionType.ShortAnswer)
+        q.SetKeywords({"Paris", "Lutetia"})
+        Dim ucs As New TTUserControls.TTQuestionSettings()
+        Dim keywords As String = Nothing
+        AddHandler ucs.QuestionKeywords, Sub(v) keywords = v
+        ucs.SetQuestion(q, Nothing)
+        Dim txt = Field(Of TextBox)(ucs, "Keywords (separated by ;)")
+        Assert.Equal("Paris; Lutetia", txt.Text)
+        txt.Text = "Paris; Lutece"
+        ucs.LoseFocus()
+        Assert.Equal("Paris; Lutece", keywords)
+        Field(Of NumericUpDown)(ucs, "Correct points").Value = 5
+        Assert.Equal(5.0, q.ScoringInfo.Correct)
+        Using host As New Form
+            host.Controls.Add(ucs)
+            host.Show()
+            Assert.True(txt.Visible)
+            Assert.False(Field(Of TextBox)(ucs, "Correct value").Visible)
+        End Using
+    End Sub
 End Class
