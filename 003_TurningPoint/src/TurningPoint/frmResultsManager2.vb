@@ -13,7 +13,7 @@ Namespace TurningPoint
 ''' participants follow the participants.
 ''' </summary>
 Friend Class frmResultsManager2
-    Implements TTUI.iTTPhoenixChild
+    Implements TTUI.iTTPhoenixChild, TTUserControls.iHelpLink
 
     Friend _Course As TTCourse
     Private WithEvents oCellEditor As TextBox
