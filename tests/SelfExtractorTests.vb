@@ -68,70 +68,45 @@ Public Class SelfExtractorTests
         Public StayedOpen As Boolean
     End Class
 
-    ' Every window of these tests opens on one UI thread with a message loop of its own.
-    Private Shared ReadOnly Ui As Control = StartUiThread()
-
-    Private Shared Function StartUiThread() As Control
-        Dim ready As New ManualResetEvent(False)
-        Dim target As Control = Nothing
-        Dim ui As New Thread(Sub()
-                                 target = New Control()
-                                 Dim handle = target.Handle
-                                 ready.Set()
-                                 Application.Run()
-                             End Sub) With {.IsBackground = True}
-        ui.SetApartmentState(ApartmentState.STA)
-        ui.Start()
-        ready.WaitOne()
-        Return target
-    End Function
-
-    ' Opens frmMain of the given build on the UI thread in the given culture. With a folder, it types
-    ' the folder and clicks Unzip, reads every message box and answers it with its first button,
-    ' then closes the window if it stayed open; without one, it reads the texts and closes.
+    ' Opens frmMain of the given build on the test's thread, as the other dialog tests do, in the
+    ' given culture. With a folder, it types the folder and clicks Unzip, reads every message box
+    ' and answers it with its first button, then closes the window if it stayed open; without one,
+    ' it reads the texts and closes.
     Private Shared Function RunWindow(asm As Assembly, culture As String, folder As String) As WindowRun
         Dim run As New WindowRun
-        Dim failure As Exception = Nothing
-        Dim done As New ManualResetEvent(False)
-        Ui.BeginInvoke(New MethodInvoker(
-            Sub()
-                Try
-                    Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(culture)
-                    Using f = CType(asm.CreateInstance("SelfExtractor.frmMain"), Form), timer As New Windows.Forms.Timer With {.Interval = 100}
-                        Dim find = Function(name As String) f.Controls.Find(name, True)(0)
-                        AddHandler f.Shown,
-                            Sub()
-                                run.Texts.AddRange({find("lblUnzipFolder").Text, find("btnExtract").Text, find("btnClose").Text})
-                                If folder Is Nothing Then
-                                    f.Close()
-                                Else
-                                    find("txtFolder").Text = folder
-                                    CType(find("btnExtract"), Button).PerformClick()
-                                    timer.Start()
-                                End If
-                            End Sub
-                        AddHandler timer.Tick,
-                            Sub()
-                                Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.Visible AndAlso o.GetType().Name = "MessageBoxForm")
-                                If box IsNot Nothing Then
-                                    Dim field = Function(name As String) box.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
-                                    run.Messages.Add(field("msgbox_text"))
-                                    CType(field("buttons"), Button())(0).PerformClick()
-                                ElseIf run.Messages.Count > 0 AndAlso f.Visible Then
-                                    run.StayedOpen = True
-                                    f.Close()
-                                End If
-                            End Sub
-                        f.ShowDialog()
-                    End Using
-                Catch ex As Exception
-                    failure = ex
-                Finally
-                    done.Set()
-                End Try
-            End Sub))
-        Assert.True(done.WaitOne(60000), "the window did not close")
-        If failure IsNot Nothing Then Throw New Exception("UI thread failed", failure)
+        Dim saved = Thread.CurrentThread.CurrentCulture
+        Try
+            Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(culture)
+            Using f = CType(asm.CreateInstance("SelfExtractor.frmMain"), Form), timer As New Windows.Forms.Timer With {.Interval = 100}
+                Dim find = Function(name As String) f.Controls.Find(name, True)(0)
+                AddHandler f.Shown,
+                    Sub()
+                        run.Texts.AddRange({find("lblUnzipFolder").Text, find("btnExtract").Text, find("btnClose").Text})
+                        If folder Is Nothing Then
+                            f.Close()
+                        Else
+                            find("txtFolder").Text = folder
+                            CType(find("btnExtract"), Button).PerformClick()
+                            timer.Start()
+                        End If
+                    End Sub
+                AddHandler timer.Tick,
+                    Sub()
+                        Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.Visible AndAlso o.GetType().Name = "MessageBoxForm")
+                        If box IsNot Nothing Then
+                            Dim field = Function(name As String) box.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
+                            run.Messages.Add(field("msgbox_text"))
+                            CType(field("buttons"), Button())(0).PerformClick()
+                        ElseIf run.Messages.Count > 0 AndAlso f.Visible Then
+                            run.StayedOpen = True
+                            f.Close()
+                        End If
+                    End Sub
+                f.ShowDialog()
+            End Using
+        Finally
+            Thread.CurrentThread.CurrentCulture = saved
+        End Try
         Return run
     End Function
 
