@@ -325,7 +325,10 @@ Public Class TTParticipant
         End Get
     End Property
 
-    Public Function Attended(session As TTSession) As Boolean
+    ''' <summary>Whether the participant answered the attendance point, or anything in the session.</summary>
+    Public Function Attended(Optional point As Object = Nothing) As Boolean
+        If TypeOf point Is TTAttendance Then Return DirectCast(point, TTAttendance).Question.ResponseOf(Me) IsNot Nothing
+        Dim session As TTSession = TryCast(point, TTSession)
         If session Is Nothing Then session = Me.Session
         If session Is Nothing Then Return False
         For Each q In session.Questions
@@ -374,6 +377,16 @@ Public Class TTParticipant
             If s Is Nothing OrElse s.MetaData Is Nothing Then Return 0
             Dim g = s.MetaData.FindGradeEntryByParticipant(ID)
             Return If(g Is Nothing, 0, g.ParticipationPoints)
+        End Get
+    End Property
+
+    ''' <summary>Whether the participant's points in the session were overridden in its grade entry.</summary>
+    Public ReadOnly Property IsOverriden As Boolean
+        Get
+            Dim s = Session
+            If s Is Nothing OrElse s.MetaData Is Nothing Then Return False
+            Dim g = If(String.IsNullOrEmpty(ID), s.MetaData.FindUnassignedGradeEntry(AssignedDeviceID), s.MetaData.GradeEntry(ID))
+            Return g IsNot Nothing AndAlso g.IsOverriden
         End Get
     End Property
 
@@ -437,7 +450,7 @@ Public Class TTParticipantList
 
     Public Property Name As String = ""
     Public Property CreationDate As DateTime = DateTime.Now
-    Public Property GUID As String = System.Guid.NewGuid().ToString()
+    Public Property GUID As System.Guid = System.Guid.NewGuid()
     Public Property LmsUrl As String = ""
     Public Property LMSSource As String = ""
     Public Property IsLocked As Boolean
@@ -493,6 +506,15 @@ Public Class TTParticipantList
 
     Public Function AddParticipant() As TTParticipant
         Return AddParticipant(New TTParticipant With {.ID = System.Guid.NewGuid().ToString()})
+    End Function
+
+    ''' <summary>Adds a participant for a responder's device and names; permanent ones get an ID,
+    ''' others stay ID-less (a device in no list).</summary>
+    Public Function AddParticipant(responder As TTResponder, permanent As Boolean) As TTParticipant
+        Dim p As New TTParticipant With {.ID = If(permanent, System.Guid.NewGuid().ToString(), "")}
+        p.Devices.Add(responder.DeviceID)
+        p.FirstName = responder.FirstName : p.LastName = responder.LastName : p.Userinfo = responder.UserID
+        Return AddParticipant(p)
     End Function
 
     Public Function AddParticipant(p As TTParticipant) As TTParticipant

@@ -89,7 +89,7 @@ Public Class MultiChoiceQuestion
         Return PublicMethods.Bullet(BulletStyle, index)
     End Function
 
-    Public Function AddAnswer(text As String, valueType As TTValueType) As TTAnswer
+    Public Function AddAnswer(text As String, Optional valueType As TTValueType = TTValueType.NotSet) As TTAnswer
         Dim a As New TTAnswer With {.Text = text, .ValueType = valueType, .Question = Me}
         _answers.Add(a)
         Return a
@@ -286,9 +286,6 @@ Public Class MatchingQuestion
         End Get
     End Property
 
-    Public Overloads Function AddAnswer(text As String) As TTAnswer
-        Return AddAnswer(text, TTValueType.NotSet)
-    End Function
 
     ''' <summary>Sets (or appends, at index = MatchCount) a match and the answer it belongs to.</summary>
     Public Function SetMatch(index As Integer, text As String, html As String, answer As TTAnswer) As MatchAnswer

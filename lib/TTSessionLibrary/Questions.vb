@@ -190,6 +190,10 @@ Public Class TTNarrative
         End Set
     End Property
 
+    Public Function GetHTML() As String
+        Return html
+    End Function
+
     Public Function HTMLNarrativeWithFullImagePaths(workingDirectory As String) As String
         Return HTMLUtilities.WithFullImagePaths(html, Nothing, workingDirectory)
     End Function
@@ -257,7 +261,9 @@ Public Class TTQuestion
     Public Property EndTime As DateTime
     Public ReadOnly Property FilesRational As New List(Of String)
     Public Property NarrativeGUID As Guid Implements ITTQuestion.NarrativeGUID
-    Public Property RepollGUID As String
+    Public Property RepollGUID As Guid
+    ''' <summary>The question whose points are wagered on this one (Nothing: no wager).</summary>
+    Public Property Wager As TTQuestion
     Public ReadOnly Property Standards As New List(Of TTStandard)
 
     Public Sub New(Optional parent As TTSession = Nothing)

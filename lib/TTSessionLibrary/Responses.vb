@@ -242,6 +242,39 @@ Public Class TTResults
     End Function
 End Class
 
+''' <summary>An attendance point: a question of the session and who answered it.</summary>
+Public Class TTAttendance
+    Public ReadOnly Property Question As TTQuestion
+
+    Public Sub New(question As TTQuestion)
+        Me.Question = question
+    End Sub
+
+    Public ReadOnly Property Name As String
+        Get
+            Return If(String.IsNullOrEmpty(Question.Text), "#" & (Question.Key + 1), Question.Text)
+        End Get
+    End Property
+
+    Public ReadOnly Property Attendees As List(Of TTParticipant)
+        Get
+            If Question.Parent Is Nothing Then Return New List(Of TTParticipant)
+            Return Question.Parent.Participants.Where(Function(p) Question.ResponseOf(p) IsNot Nothing).ToList()
+        End Get
+    End Property
+
+    Public ReadOnly Property Absentees As List(Of TTParticipant)
+        Get
+            If Question.Parent Is Nothing Then Return New List(Of TTParticipant)
+            Return Question.Parent.Participants.Where(Function(p) Question.ResponseOf(p) Is Nothing).ToList()
+        End Get
+    End Property
+
+    Public Overrides Function ToString() As String
+        Return Name
+    End Function
+End Class
+
 Public Class TTTeam
     Public Property TeamName As String
     Public ReadOnly Property Participants As New List(Of TTParticipant)

@@ -453,9 +453,33 @@ Public Class TTSession
         End Get
     End Property
 
+    ''' <summary>The attendance points of the session: each question that was answered, with the
+    ''' participants who answered it as attendees.</summary>
+    Public Function AttendanceList() As List(Of TTAttendance)
+        Return _questions.Where(Function(q) q.ResponseCount > 0).Select(Function(q) New TTAttendance(q)).ToList()
+    End Function
+
     Public ReadOnly Property AttendanceCount As Integer
         Get
-            Return ActiveParticipantsCount
+            Return AttendanceList().Count
+        End Get
+    End Property
+
+    Public ReadOnly Property HasRecordableData As Boolean
+        Get
+            Return _questions.Any(Function(q) q.ResponseCount > 0)
+        End Get
+    End Property
+
+    Public ReadOnly Property InactiveParticipants As List(Of TTParticipant)
+        Get
+            Return Participants.Where(Function(p) p.ResponseCount = 0).ToList()
+        End Get
+    End Property
+
+    Public ReadOnly Property Anonymous As Boolean
+        Get
+            Return IsAnonymous
         End Get
     End Property
 
@@ -789,14 +813,14 @@ Public Class TTSession
         SessionXml.WriteSession(Me, stream)
     End Sub
 
-    ''' <summary>Writes TTSession.xml into the working directory.</summary>
-    Public Sub Save()
-        Directory.CreateDirectory(WorkingDirectory)
-        Using fs = File.Create(System.IO.Path.Combine(WorkingDirectory, "TTSession.xml"))
-            Save(fs)
-        End Using
+    ''' <summary>The session as TTSession.xml content.</summary>
+    Public Function Save() As MemoryStream
+        Dim ms As New MemoryStream()
+        Save(ms)
         WasSaved = True
         MakeClean()
-    End Sub
+        ms.Position = 0
+        Return ms
+    End Function
 #End Region
 End Class
