@@ -597,9 +597,10 @@ Public Class TTParticipantList
         SessionXml.ReadParticipantList(Me, root)
     End Sub
 
-    ''' <summary>Writes the list as one element of the given name (the .tplx layout).</summary>
-    Public Sub Save(writer As XmlWriter, elementName As String)
-        SessionXml.WriteParticipantList(Me, elementName).WriteTo(writer)
+    ''' <summary>Writes the list as one element of the given name (the .tplx layout); a template
+    ''' (.tptx) keeps the headers only.</summary>
+    Public Sub Save(writer As XmlWriter, elementName As String, Optional asTemplate As Boolean = False)
+        SessionXml.WriteParticipantList(Me, elementName, asTemplate).WriteTo(writer)
     End Sub
 
     Public Overrides Function ToString() As String

@@ -101,6 +101,25 @@ Public Class MultiChoiceQuestion
         Return a
     End Function
 
+    ''' <summary>Records each responder's chosen answer as its value in the list's group header
+    ''' named after the question (added when missing).</summary>
+    Public Sub AddToParticipantList()
+        If Parent Is Nothing Then Return
+        Dim name As String = If(String.IsNullOrEmpty(GroupName), Text, GroupName)
+        Dim header = Parent.ParticipantList.Header(name)
+        If header Is Nothing Then header = Parent.ParticipantList.AddGroupHeader(name, Team)
+        For Each a In _answers
+            header.AddChoice(a.Text)
+        Next
+        For Each p In Parent.Participants
+            Dim r = ResponseOf(p)
+            If r Is Nothing Then Continue For
+            Dim chosen = ChosenAnswers(r.Response)
+            If chosen.Count > 0 Then p.Header(name) = chosen(0).Text
+        Next
+        Parent.MakeDirty()
+    End Sub
+
     Public Sub RemoveAnswer(index As Integer)
         _answers.RemoveAt(index)
         Score()

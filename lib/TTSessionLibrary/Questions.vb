@@ -443,6 +443,23 @@ Public Class TTQuestion
         Return r
     End Function
 
+    ''' <summary>A response of the device (its responder found or added in the session), not yet recorded.</summary>
+    Friend Function NewResponse(session As TTSession, deviceID As String, response As String, time As DateTime) As TTResponse
+        Dim responder As TTResponder = Nothing
+        If session IsNot Nothing Then
+            responder = session.Responder(deviceID)
+            If responder Is Nothing Then
+                responder = New TTResponder(deviceID)
+                session.AddResponderObject(responder)
+            End If
+        Else
+            responder = New TTResponder(deviceID)
+        End If
+        Dim r As TTResponse = CreateResponse()
+        r.Question = Me : r.Responder = responder : r.Response = response : r.Time = time
+        Return r
+    End Function
+
     Protected Overridable Function CreateResponse() As TTResponse
         Return New TTResponse()
     End Function

@@ -759,6 +759,101 @@ Public Class TTSession
     End Function
 #End Region
 
+#Region "Self-paced testing"
+    Public Property ProductName As String = ""
+    Public Property ProductVersion As String = ""
+    Public Property AcceptNewDevices As Boolean = True
+    Public ReadOnly Property UserFeedBack As New List(Of TTUserFeedback)
+
+    Public Sub AddFeedback(deviceID As String, message As String, time As DateTime)
+        UserFeedBack.Add(New TTUserFeedback With {.ID = deviceID, .Message = message, .Time = time})
+        MakeDirty()
+    End Sub
+
+    Public Sub ClearUserFeedback()
+        UserFeedBack.Clear()
+    End Sub
+
+    Public ReadOnly Property UserSubmittedFeedbackCount As Integer
+        Get
+            Return UserFeedBack.Count
+        End Get
+    End Property
+
+    Public ReadOnly Property HasResponses As Boolean
+        Get
+            Return _questions.Any(Function(q) q.ResponseCount > 0)
+        End Get
+    End Property
+
+    Public Sub MakeAutoList()
+        IsAutoList = True
+    End Sub
+
+    Public Sub MakeAnonymous()
+        IsAnonymous = True
+    End Sub
+
+    Public Sub Clean()
+        MakeClean()
+    End Sub
+
+    ''' <summary>The responders whose test is complete.</summary>
+    Public ReadOnly Property CompletedTests As Integer
+        Get
+            Return _responders.Where(Function(r) r.TestState = TTResponder.eTestState.Complete).Count()
+        End Get
+    End Property
+
+    ''' <summary>How many responses each responder (of the version, or all) gave, over the given questions.</summary>
+    Friend Function ResponseCounts(questions As IEnumerable(Of TTQuestion), version As TTVersion) As List(Of Integer)
+        Dim rs = _responders.Where(Function(r) version Is Nothing OrElse r.Version Is version).ToList()
+        Return rs.Select(Function(r) questions.Where(Function(q) q.Responses(r.DeviceID) IsNot Nothing).Count()).ToList()
+    End Function
+
+    ''' <summary>The share (0 to 1) of the points possible that the responders earned on average.</summary>
+    Friend Function AverageScoreShare(questions As IEnumerable(Of TTQuestion), version As TTVersion) As Double
+        Dim total = questions.Sum(Function(q) q.MaxPoints)
+        Dim rs = _responders.Where(Function(r) version Is Nothing OrElse r.Version Is version).ToList()
+        If total = 0 OrElse rs.Count = 0 Then Return 0
+        Return rs.Average(Function(r) questions.Sum(Function(q) If(q.Responses(r.DeviceID) Is Nothing, 0, q.Responses(r.DeviceID).Points))) / total
+    End Function
+
+    Public ReadOnly Property AverageResponseCountPerResponder As Double
+        Get
+            Dim c = ResponseCounts(_questions, Nothing)
+            Return If(c.Count = 0, 0, c.Average())
+        End Get
+    End Property
+
+    Public ReadOnly Property HighestResponseCount As Integer
+        Get
+            Dim c = ResponseCounts(_questions, Nothing)
+            Return If(c.Count = 0, 0, c.Max())
+        End Get
+    End Property
+
+    Public ReadOnly Property AverageCalculatedScore As Double
+        Get
+            Return AverageScoreShare(_questions, Nothing)
+        End Get
+    End Property
+
+    ''' <summary>The versions that at least one responder answered.</summary>
+    Public ReadOnly Property RespondedVersionCount As Integer
+        Get
+            Return _versions.Where(Function(v) _responders.Any(Function(r) r.Version Is v AndAlso _questions.Any(Function(q) q.Responses(r.DeviceID) IsNot Nothing))).Count()
+        End Get
+    End Property
+
+    ''' <summary>Writes the session (TTSession.xml layout) to a file.</summary>
+    Public Sub SaveFile(path As String)
+        Using fs = File.Create(path)
+            Save(fs)
+        End Using
+    End Sub
+#End Region
+
 #Region "Files"
     ''' <summary>A question list (.tpqx content) of this session: its questions, versions,
     ''' narratives and template, without responses; files go to the working directory given.</summary>

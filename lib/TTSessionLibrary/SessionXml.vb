@@ -1,42 +1,493 @@
-' The file layouts: TTSession.xml, QuestionList.xml, Metadata.xml, participant lists and
-' templates, each read and written by the same code.
+' The file layouts: TTSession.xml (a whole session), QuestionList.xml (.tpqx content),
+' Metadata.xml, participant lists (.tplx, and .tptx templates) and question-list templates.
+' Each is read and written by the code here, numbers and dates in the invariant culture.
+Imports System.Drawing
+Imports System.Globalization
+Imports System.IO
 
 Friend Module SessionXml
-    Friend Function WriteParticipantList(list As TTParticipantList, elementName As String, Optional asTemplate As Boolean = False) As XElement
-        Return New XElement(elementName)
+    Private ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture
+
+#Region "Helpers"
+    Private Function Fmt(v As Object) As String
+        If v Is Nothing Then Return ""
+        If TypeOf v Is DateTime Then Return DirectCast(v, DateTime).ToString("o", Inv)
+        If TypeOf v Is Guid Then Return PublicMethods.ShowGUID(v)
+        If TypeOf v Is [Enum] Then Return Convert.ToInt32(v).ToString(Inv)
+        If TypeOf v Is IFormattable Then Return DirectCast(v, IFormattable).ToString(Nothing, Inv)
+        Return v.ToString()
     End Function
 
-    Friend Sub ReadParticipantList(list As TTParticipantList, e As XElement)
+    ''' <summary>An element with the attributes of the name/value pairs (Nothing values left out).</summary>
+    Private Function El(name As String, ParamArray pairs() As Object) As XElement
+        Dim e As New XElement(name)
+        For i As Integer = 0 To pairs.Length - 2 Step 2
+            If pairs(i + 1) IsNot Nothing Then e.SetAttributeValue(CStr(pairs(i)), Fmt(pairs(i + 1)))
+        Next
+        Return e
+    End Function
+
+    Private Function With2(e As XElement, ParamArray content() As Object) As XElement
+        e.Add(content)
+        Return e
+    End Function
+
+    Private Function A(e As XElement, name As String, Optional def As String = "") As String
+        Dim at = e.Attribute(name)
+        Return If(at Is Nothing, def, at.Value)
+    End Function
+
+    Private Function AI(e As XElement, name As String, Optional def As Integer = 0) As Integer
+        Dim v As Integer
+        Return If(Integer.TryParse(A(e, name), NumberStyles.Integer, Inv, v), v, def)
+    End Function
+
+    Private Function AD(e As XElement, name As String, Optional def As Double = 0) As Double
+        Dim v As Double
+        Return If(Double.TryParse(A(e, name), NumberStyles.Float, Inv, v), v, def)
+    End Function
+
+    Private Function AB(e As XElement, name As String, Optional def As Boolean = False) As Boolean
+        Dim v = A(e, name)
+        Return If(v = "", def, v = "true" OrElse v = "True" OrElse v = "1")
+    End Function
+
+    Private Function ADate(e As XElement, name As String) As DateTime
+        Dim v As DateTime
+        Return If(DateTime.TryParse(A(e, name), Inv, DateTimeStyles.RoundtripKind, v), v, DateTime.MinValue)
+    End Function
+
+    Private Function AG(e As XElement, name As String) As Guid
+        Return PublicMethods.ParseGUID(A(e, name))
+    End Function
+
+    Private Function ANullD(e As XElement, name As String) As Double?
+        If A(e, name) = "" Then Return Nothing
+        Return AD(e, name)
+    End Function
+
+    Private Function Txt(e As XElement, name As String) As String
+        Dim c = e.Element(name)
+        Return If(c Is Nothing, Nothing, c.Value)
+    End Function
+
+    Private Function Items(e As XElement, listName As String, itemName As String) As IEnumerable(Of XElement)
+        Dim l = e.Element(listName)
+        Return If(l Is Nothing, Enumerable.Empty(Of XElement)(), l.Elements(itemName))
+    End Function
+
+    Private Function StringList(name As String, itemName As String, values As IEnumerable(Of String)) As XElement
+        Return New XElement(name, values.Select(Function(v) New XElement(itemName, v)))
+    End Function
+
+    Private Sub SaveDoc(root As XElement, stream As Stream)
+        Dim settings As New Xml.XmlWriterSettings With {.Indent = True, .Encoding = New System.Text.UTF8Encoding(False)}
+        Using w = Xml.XmlWriter.Create(stream, settings)
+            root.WriteTo(w)
+        End Using
     End Sub
+#End Region
+
+#Region "Content items"
+    Private Sub WriteContent(e As XElement, c As TTContentItem)
+        e.Add(New XElement("text", If(c.Text, "")))
+        If c.RawHTML IsNot Nothing Then e.Add(New XElement("html", c.RawHTML))
+        If c.Files.Count > 0 Then e.Add(StringList("files", "file", c.Files))
+    End Sub
+
+    Private Sub ReadContent(e As XElement, c As TTContentItem)
+        Dim h = Txt(e, "html")
+        If h IsNot Nothing Then c.HTML = h
+        c.Text = If(Txt(e, "text"), "")
+        c.Files.Clear()
+        c.Files.AddRange(Items(e, "files", "file").Select(Function(x) x.Value))
+    End Sub
+#End Region
+
+#Region "Questions"
+    Friend Function WriteQuestion(q As TTQuestion, withResponses As Boolean) As XElement
+        Dim e = El("question", "type", KindOf(q), "guid", q.GUID, "source", q.SourceID,
+                   "countdown", q.CountdownTime, "timer", q.CountdownTimer, "grid", q.ResponseGrid, "showresults", q.ShowResults,
+                   "indicator", q.UseCorrectAnswerIndicator, "anonymous", q.Anonymous, "firstonly", q.FirstResponseOnly,
+                   "groupassignment", q.GroupAssignment, "narrative", If(q.NarrativeGUID = Guid.Empty, Nothing, CObj(q.NarrativeGUID)),
+                   "repoll", If(q.RepollGUID = Guid.Empty, Nothing, CObj(q.RepollGUID)),
+                   "start", If(q.StartTime = DateTime.MinValue, Nothing, CObj(q.StartTime)), "end", If(q.EndTime = DateTime.MinValue, Nothing, CObj(q.EndTime)),
+                   "correct", q.ScoringInfo.Correct, "incorrect", q.ScoringInfo.Incorrect, "keywordvalue", q.ScoringInfo.KeywordValueType, "speed", q.ScoringInfo.SpeedScoring)
+        WriteContent(e, q)
+        If q.HTMLRationale IsNot Nothing Then e.Add(New XElement("rationale", q.HTMLRationale))
+        If q.FilesRational.Count > 0 Then e.Add(StringList("rationalefiles", "file", q.FilesRational))
+        If q.Standards.Count > 0 Then e.Add(New XElement("standards", q.Standards.Select(Function(st) El("standard", "id", st.ID, "text", st.Text, "source", st.Source, "state", st.State))))
+        Dim mc = TryCast(q, MultiChoiceQuestion)
+        If mc IsNot Nothing Then
+            e.Add(New XAttribute("bullet", Fmt(mc.BulletStyle)), New XAttribute("truefalse", Fmt(mc.TrueFalse)), New XAttribute("limit", Fmt(mc.ResponseLimit)),
+                  New XAttribute("team", Fmt(mc.Team)), New XAttribute("allornothing", Fmt(mc.AllOrNothingScoring)), New XAttribute("duplicates", Fmt(mc.AllowDuplicates)),
+                  New XAttribute("inparticipantlist", Fmt(mc.IncludeinParticipantList)))
+            If mc.GroupName IsNot Nothing Then e.SetAttributeValue("groupname", mc.GroupName)
+            Dim answers As New XElement("answers")
+            For Each ans In mc.Answers
+                Dim ae = El("answer", "id", ans.ID, "value", ans.ValueType, "points", If(ans.IsOverriden, CObj(ans.Points), Nothing))
+                WriteContent(ae, ans)
+                answers.Add(ae)
+            Next
+            e.Add(answers)
+        End If
+        Dim ma = TryCast(q, MatchingQuestion)
+        If ma IsNot Nothing Then
+            e.Add(New XElement("matches", ma.Matches.Select(Function(m)
+                                                                 Dim me2 = El("match", "answer", If(m.Answer Is Nothing, -1, ma.Answers.IndexOf(m.Answer)))
+                                                                 WriteContent(me2, m)
+                                                                 Return me2
+                                                             End Function)))
+        End If
+        Dim nr = TryCast(q, NumericResponseQuestion)
+        If nr IsNot Nothing Then
+            e.Add(New XAttribute("acceptable", Fmt(nr.AcceptableValue)), New XAttribute("minimum", Fmt(nr.MinimumValue)), New XAttribute("maximum", Fmt(nr.MaximumValue)),
+                  New XAttribute("valuetype", Fmt(nr.NumericValueType)), New XAttribute("hascorrect", Fmt(nr.HasCorrectValue)))
+        End If
+        Dim sa = TryCast(q, ShortAnswerQuestion)
+        If sa IsNot Nothing Then
+            e.Add(New XAttribute("casesensitive", Fmt(sa.IsCaseSensitive)), StringList("keywords", "keyword", sa.Keywords))
+        End If
+        Dim m2m = TryCast(q, M2MQuestion)
+        If m2m IsNot Nothing Then
+            e.Add(New XAttribute("period", Fmt(m2m.PeriodLength)), New XAttribute("low", Fmt(m2m.LowValue)), New XAttribute("high", Fmt(m2m.HighValue)),
+                  New XElement("tags", m2m.Tags.Select(Function(t) El("tag", "name", t.Name, "period", t.Period, "description", t.Description))))
+        End If
+        Dim hs = TryCast(q, HotSpotQuestion)
+        If hs IsNot Nothing Then
+            If hs.ImageFile IsNot Nothing Then e.SetAttributeValue("image", hs.ImageFile)
+            e.Add(New XElement("areas", hs.Areas.Select(Function(ar) With2(El("area", "name", ar.Name, "value", ar.ValueType),
+                                                                               ar.Shapes.Select(AddressOf WriteShape)))))
+        End If
+        If withResponses Then
+            e.Add(New XElement("responses", q.ResponseList.Select(Function(r) El("response", "device", r.Responder.DeviceID, "time", r.Time, "value", r.Response))))
+            e.Add(New XElement("history", q.HistoryList.Select(Function(r) El("response", "device", r.Responder.DeviceID, "time", r.Time, "value", r.Response))))
+        End If
+        Return e
+    End Function
+
+    ''' <summary>The stored kind: the question's own type (multiple response and true/false are
+    ''' kept as attributes of multiple choice).</summary>
+    Private Function KindOf(q As TTQuestion) As TTQuestionType
+        If TypeOf q Is PriorityRankingQuestion Then Return TTQuestionType.PriorityRanking
+        If TypeOf q Is MatchingQuestion Then Return TTQuestionType.Matching
+        If TypeOf q Is MultiChoiceQuestion Then Return TTQuestionType.MultipleChoice
+        Return q.BaseQuestionType
+    End Function
+
+    Private Function WriteShape(sh As HotSpotShape) As XElement
+        Dim r = TryCast(sh, HotSpotRectangle)
+        If r IsNot Nothing Then Return El("rectangle", "x", r.rectangle.X, "y", r.rectangle.Y, "width", r.rectangle.Width, "height", r.rectangle.Height)
+        Return New XElement("polygon", sh.Points.Select(Function(p) El("point", "x", p.X, "y", p.Y)))
+    End Function
+
+    Private Function ReadShape(e As XElement) As HotSpotShape
+        If e.Name.LocalName = "rectangle" Then Return New HotSpotRectangle With {.rectangle = New Rectangle(AI(e, "x"), AI(e, "y"), AI(e, "width"), AI(e, "height"))}
+        Dim sh As New HotSpotShape()
+        sh.Points.AddRange(e.Elements("point").Select(Function(p) New Point(AI(p, "x"), AI(p, "y"))))
+        Return sh
+    End Function
+
+    ''' <summary>A question of the session from its element; responses are added when present.</summary>
+    Friend Function ReadQuestion(e As XElement, session As TTSession, withResponses As Boolean) As TTQuestion
+        Dim q = TTSession.CreateQuestion(CType(AI(e, "type"), TTQuestionType), session)
+        q.GUID = AG(e, "guid") : q.SourceID = A(e, "source", Nothing)
+        q.CountdownTime = AI(e, "countdown", 30) : q.CountdownTimer = AB(e, "timer")
+        q.ResponseGrid = CType(AI(e, "grid"), TTQuestion.TTResponseGrid) : q.ShowResults = AB(e, "showresults", True)
+        q.UseCorrectAnswerIndicator = AB(e, "indicator") : q.Anonymous = AB(e, "anonymous") : q.FirstResponseOnly = AB(e, "firstonly")
+        q.GroupAssignment = A(e, "groupassignment", Nothing)
+        q.NarrativeGUID = AG(e, "narrative") : q.RepollGUID = AG(e, "repoll")
+        q.StartTime = ADate(e, "start") : q.EndTime = ADate(e, "end")
+        q.ScoringInfo.Correct = AD(e, "correct", 1) : q.ScoringInfo.Incorrect = AD(e, "incorrect")
+        q.ScoringInfo.KeywordValueType = CType(AI(e, "keywordvalue", TTValueType.Correct), TTValueType) : q.ScoringInfo.SpeedScoring = AB(e, "speed")
+        ReadContent(e, q)
+        q.HTMLRationale = Txt(e, "rationale")
+        q.FilesRational.AddRange(Items(e, "rationalefiles", "file").Select(Function(x) x.Value))
+        q.Standards.AddRange(Items(e, "standards", "standard").Select(Function(x) New TTStandard(A(x, "id"), A(x, "text"), A(x, "source"), A(x, "state"))))
+        Dim mc = TryCast(q, MultiChoiceQuestion)
+        If mc IsNot Nothing Then
+            mc.BulletStyle = CType(AI(e, "bullet"), TTBulletStyle) : mc.TrueFalse = AB(e, "truefalse") : mc.ResponseLimit = AI(e, "limit", 1)
+            mc.Team = AB(e, "team") : mc.AllOrNothingScoring = AB(e, "allornothing") : mc.AllowDuplicates = AB(e, "duplicates")
+            mc.IncludeinParticipantList = AB(e, "inparticipantlist") : mc.GroupName = A(e, "groupname", Nothing)
+            For Each ae In Items(e, "answers", "answer")
+                Dim ans = mc.AddAnswer(A(ae, "text"), CType(AI(ae, "value"), TTValueType))
+                ans.ID = A(ae, "id", ans.ID)
+                ReadContent(ae, ans)
+                If A(ae, "points") <> "" Then ans.SetPoints(AD(ae, "points"))
+            Next
+        End If
+        Dim ma = TryCast(q, MatchingQuestion)
+        If ma IsNot Nothing Then
+            For Each me2 In Items(e, "matches", "match")
+                Dim i = AI(me2, "answer", -1)
+                Dim m = ma.SetMatch(ma.MatchCount, "", Nothing, If(i >= 0 AndAlso i < ma.Answers.Count, ma.Answers(i), Nothing))
+                ReadContent(me2, m)
+            Next
+        End If
+        Dim nr = TryCast(q, NumericResponseQuestion)
+        If nr IsNot Nothing Then
+            nr.AcceptableValue = AD(e, "acceptable") : nr.MinimumValue = AD(e, "minimum") : nr.MaximumValue = AD(e, "maximum")
+            nr.NumericValueType = CType(AI(e, "valuetype"), NumericResponseValueType) : nr.HasCorrectValue = AB(e, "hascorrect")
+        End If
+        Dim sa = TryCast(q, ShortAnswerQuestion)
+        If sa IsNot Nothing Then
+            sa.IsCaseSensitive = AB(e, "casesensitive")
+            sa.Keywords.AddRange(Items(e, "keywords", "keyword").Select(Function(x) x.Value))
+        End If
+        Dim m2m = TryCast(q, M2MQuestion)
+        If m2m IsNot Nothing Then
+            m2m.PeriodLength = AI(e, "period", 1) : m2m.LowValue = AI(e, "low", 1) : m2m.HighValue = AI(e, "high", 9)
+            For Each t In Items(e, "tags", "tag")
+                m2m.AddTag(A(t, "name"), AI(t, "period")).Description = A(t, "description", Nothing)
+            Next
+        End If
+        Dim hs = TryCast(q, HotSpotQuestion)
+        If hs IsNot Nothing Then
+            hs.ImageFile = A(e, "image", Nothing)
+            For Each ar In Items(e, "areas", "area")
+                Dim g As New HotSpotGroup With {.Name = A(ar, "name"), .ValueType = CType(AI(ar, "value", 1), TTValueType)}
+                g.Shapes.AddRange(ar.Elements().Select(AddressOf ReadShape))
+                hs.Areas.Add(g)
+            Next
+        End If
+        If withResponses Then
+            For Each re In Items(e, "history", "response")
+                Dim r = q.NewResponse(session, A(re, "device"), A(re, "value"), ADate(re, "time"))
+                q.HistoryList.Add(r)
+            Next
+            For Each re In Items(e, "responses", "response")
+                Dim device = PublicMethods.NormalizeDevice(A(re, "device")), time = ADate(re, "time")
+                Dim r = q.HistoryList.LastOrDefault(Function(h) h.Responder.DeviceID = device AndAlso h.Time = time AndAlso h.Response = A(re, "value"))
+                If r Is Nothing Then r = q.NewResponse(session, device, A(re, "value"), time)
+                q.ResponseList.Add(r)
+            Next
+            q.Score()
+        End If
+        Return q
+    End Function
 
     Friend Function CloneQuestion(q As TTQuestion, parent As TTSession) As TTQuestion
-        Return TTSession.CreateQuestion(q.TPQuestionType, parent)
+        Return ReadQuestion(WriteQuestion(q, False), parent, False)
     End Function
+#End Region
 
-    Friend Sub WriteQuestionList(s As TTSession, stream As IO.Stream)
-    End Sub
-
-    Friend Sub ReadQuestionList(s As TTSession, e As XElement)
-    End Sub
-
-    Friend Sub WriteSession(s As TTSession, stream As IO.Stream)
-    End Sub
-
-    Friend Sub ReadSession(s As TTSession, e As XElement)
-    End Sub
-
-    Friend Function WriteMetaData(m As TTSessionMetaData) As XDocument
-        Return New XDocument(New XElement("metadata"))
+#Region "Question lists and sessions"
+    Private Function WriteTemplateAttrs(t As TTQuestionListTemplate) As XElement
+        Return El("template", "name", t.Name, "type", t.QuestionType, "questions", t.NumberOfQuestions, "choices", t.NumberOfChoices, "bullet", t.BulletStyle,
+                  "indicator", t.CorrectAnswerIndicator, "correct", t.CorrectValue, "incorrect", t.IncorrectValue, "countdown", t.CountdownTime,
+                  "timer", t.CountdownTimer, "grid", t.ResponseGrid, "showresults", t.ShowResults,
+                  "questionfont", t.QuestionFont, "questionsize", t.QuestionFontSize, "answerfont", t.AnswerFont, "answersize", t.AnswerFontSize,
+                  "narrativefont", t.NarrativeFont, "narrativesize", t.NarrativeFontSize, "rationalefont", t.RationaleFont, "rationalesize", t.RationaleFontSize,
+                  "standardfont", t.StandardFont, "standardsize", t.StandardFontSize)
     End Function
-
-    Friend Sub ReadMetaData(m As TTSessionMetaData, e As XElement)
-    End Sub
 
     Friend Function WriteTemplate(t As TTQuestionListTemplate) As XElement
-        Return New XElement("template")
+        Return WriteTemplateAttrs(t)
     End Function
 
     Friend Function ReadTemplate(e As XElement) As TTQuestionListTemplate
-        Return New TTQuestionListTemplate()
+        Dim t As New TTQuestionListTemplate()
+        If e Is Nothing Then Return t
+        t.Name = A(e, "name") : t.QuestionType = CType(AI(e, "type"), TTQuestionListTemplate.TTExternalQuestionType)
+        t.NumberOfQuestions = AI(e, "questions", 1) : t.NumberOfChoices = AI(e, "choices", 4) : t.BulletStyle = CType(AI(e, "bullet"), TTBulletStyle)
+        t.CorrectAnswerIndicator = AB(e, "indicator") : t.CorrectValue = AD(e, "correct", 1) : t.IncorrectValue = AD(e, "incorrect")
+        t.CountdownTime = AI(e, "countdown", 30) : t.CountdownTimer = AB(e, "timer") : t.ResponseGrid = CType(AI(e, "grid"), TTQuestion.TTResponseGrid)
+        t.ShowResults = AB(e, "showresults", True)
+        t.QuestionFont = A(e, "questionfont", t.QuestionFont) : t.QuestionFontSize = CSng(AD(e, "questionsize", t.QuestionFontSize))
+        t.AnswerFont = A(e, "answerfont", t.AnswerFont) : t.AnswerFontSize = CSng(AD(e, "answersize", t.AnswerFontSize))
+        t.NarrativeFont = A(e, "narrativefont", t.NarrativeFont) : t.NarrativeFontSize = CSng(AD(e, "narrativesize", t.NarrativeFontSize))
+        t.RationaleFont = A(e, "rationalefont", t.RationaleFont) : t.RationaleFontSize = CSng(AD(e, "rationalesize", t.RationaleFontSize))
+        t.StandardFont = A(e, "standardfont", t.StandardFont) : t.StandardFontSize = CSng(AD(e, "standardsize", t.StandardFontSize))
+        Return t
     End Function
+
+    ''' <summary>The question-list part shared by both layouts: template, narratives, tags, sources,
+    ''' questions and versions.</summary>
+    Private Function WriteList(s As TTSession, rootName As String, withResponses As Boolean) As XElement
+        Dim root = El(rootName, "name", s.Name, "description", s.Description, "created", s.CreationDate, "type", s.SessionType,
+                      "anonymous", s.IsAnonymous, "readonly", s.IsReadOnly)
+        root.Add(WriteTemplateAttrs(s.Template))
+        root.Add(New XElement("sources", s.Sources.Select(Function(kv) El("source", "key", kv.Key, "value", kv.Value))))
+        root.Add(StringList("tags", "tag", s.Tags))
+        root.Add(New XElement("narratives", s.Narratives.Select(Function(n) With2(El("narrative", "guid", n.GUID, "title", n.title), n.html))))
+        root.Add(New XElement("questions", s.Questions.Select(Function(q) WriteQuestion(q, withResponses))))
+        root.Add(New XElement("versions", s.Versions.Select(Function(v) With2(El("version", "code", v.Code),
+            v.Questions.Select(Function(vq) El("question", "guid", vq.Base.GUID,
+                                               "map", If(TypeOf vq Is TTVersionedMultiChoiceQuestion, String.Join(",", DirectCast(vq, TTVersionedMultiChoiceQuestion).AnswerMap), Nothing)))))))
+        Return root
+    End Function
+
+    Private Sub ReadList(s As TTSession, root As XElement, withResponses As Boolean)
+        s.Name = A(root, "name") : s.Description = A(root, "description")
+        Dim created = ADate(root, "created")
+        If created <> DateTime.MinValue Then s.CreationDate = created
+        If A(root, "type") <> "" Then s.SessionType = CType(AI(root, "type"), TTSessionType)
+        s.IsAnonymous = AB(root, "anonymous") : s.IsReadOnly = AB(root, "readonly")
+        s.Template = ReadTemplate(root.Element("template"))
+        For Each src In Items(root, "sources", "source")
+            s.Sources(A(src, "key")) = A(src, "value")
+        Next
+        s.Tags.AddRange(Items(root, "tags", "tag").Select(Function(x) x.Value))
+        For Each n In Items(root, "narratives", "narrative")
+            s.Narratives.Add(New TTNarrative(s) With {.GUID = AG(n, "guid"), .title = A(n, "title"), .html = n.Value})
+        Next
+        For Each qe In Items(root, "questions", "question")
+            s.Questions.Add(ReadQuestion(qe, s, withResponses))
+        Next
+        For Each ve In Items(root, "versions", "version")
+            Dim v As New TTVersion(s) With {.Code = A(ve, "code")}
+            For Each vq In ve.Elements("question")
+                Dim g = AG(vq, "guid")
+                Dim baseQ = s.Questions.FirstOrDefault(Function(q) q.GUID = g)
+                If baseQ Is Nothing Then Continue For
+                Dim added = v.AddQuestion(baseQ)
+                Dim mv = TryCast(added, TTVersionedMultiChoiceQuestion)
+                If mv IsNot Nothing AndAlso A(vq, "map") <> "" Then
+                    mv.AnswerMap.Clear()
+                    mv.AnswerMap.AddRange(A(vq, "map").Split(","c).Select(Function(x) Integer.Parse(x, Inv)))
+                End If
+            Next
+            s.Versions.Add(v)
+        Next
+    End Sub
+
+    Friend Sub WriteQuestionList(s As TTSession, stream As Stream)
+        SaveDoc(WriteList(s, "questionlist", False), stream)
+    End Sub
+
+    Friend Sub ReadQuestionList(s As TTSession, root As XElement)
+        ReadList(s, root, False)
+    End Sub
+
+    Friend Sub WriteSession(s As TTSession, stream As Stream)
+        Dim root = WriteList(s, "session", True)
+        root.Add(New XAttribute("id", Fmt(s.SessionID)), New XAttribute("autolist", Fmt(s.IsAutoList)), New XAttribute("merged", Fmt(s.Merged)),
+                 New XAttribute("simulated", Fmt(s.Simulated)), New XAttribute("repositoryid", If(s.RepositoryID, "")), New XAttribute("sourceid", If(s.SourceID, "")),
+                 New XAttribute("seats", Fmt(s.ActiveSeatCount)), New XAttribute("product", If(s.ProductName, "")), New XAttribute("productversion", If(s.ProductVersion, "")))
+        root.Add(New XElement("feedback", s.UserFeedBack.Select(Function(f) With2(El("message", "device", f.ID, "time", f.Time), f.Message))))
+        root.AddFirst(WriteParticipantList(s.ParticipantList, "participantlist"))
+        root.Add(New XElement("responders", s.Responders.Select(Function(r) El("responder", "device", r.DeviceID, "first", r.FirstName, "last", r.LastName,
+                     "user", r.UserID, "anonymous", r.AnonymousID, "version", If(r.Version Is Nothing, Nothing, r.Version.Code),
+                     "testindex", r.DeviceTestIndex, "teststate", r.TestState))))
+        root.Add(New XElement("events", s.Events.Select(Function(ev) El("event", "time", ev.Time, "name", ev.Name, "detail", ev.Detail))))
+        root.Add(StringList("licenses", "license", s.InstructorLicenses))
+        SaveDoc(root, stream)
+    End Sub
+
+    Friend Sub ReadSession(s As TTSession, root As XElement)
+        Dim pl As New TTParticipantList()
+        Dim ple = root.Element("participantlist")
+        If ple IsNot Nothing Then ReadParticipantList(pl, ple)
+        s.ParticipantList = pl
+        ' Responders come before the questions so that responses find them.
+        For Each re In Items(root, "responders", "responder")
+            Dim r As New TTResponder(A(re, "device")) With {.FirstName = A(re, "first"), .LastName = A(re, "last"), .UserID = A(re, "user"),
+                .AnonymousID = A(re, "anonymous"), .DeviceTestIndex = AI(re, "testindex"), .TestState = CType(AI(re, "teststate"), TTResponder.eTestState)}
+            s.AddResponderObject(r)
+        Next
+        ReadList(s, root, True)
+        For Each re In Items(root, "responders", "responder")
+            If A(re, "version") <> "" Then s.Responder(A(re, "device")).Version = s.Version(A(re, "version"))
+        Next
+        s.SessionID = AG(root, "id") : s.IsAutoList = AB(root, "autolist") : s.Merged = AB(root, "merged") : s.Simulated = AB(root, "simulated")
+        s.RepositoryID = A(root, "repositoryid") : s.SourceID = A(root, "sourceid") : s.ActiveSeatCount = AI(root, "seats")
+        For Each ev In Items(root, "events", "event")
+            s.Events.Add(New TTSessionEvent With {.Time = ADate(ev, "time"), .Name = A(ev, "name"), .Detail = A(ev, "detail")})
+        Next
+        s.ProductName = A(root, "product") : s.ProductVersion = A(root, "productversion")
+        For Each f In Items(root, "feedback", "message")
+            s.UserFeedBack.Add(New TTUserFeedback With {.ID = A(f, "device"), .Time = ADate(f, "time"), .Message = f.Value})
+        Next
+        s.InstructorLicenses.AddRange(Items(root, "licenses", "license").Select(Function(x) x.Value))
+    End Sub
+#End Region
+
+#Region "Participant lists"
+    Friend Function WriteParticipantList(list As TTParticipantList, elementName As String, Optional asTemplate As Boolean = False) As XElement
+        Dim root = El(elementName, "name", list.Name, "guid", list.GUID, "created", list.CreationDate, "lmsurl", list.LmsUrl,
+                      "lmssource", list.LMSSource, "locked", list.IsLocked)
+        root.Add(New XElement("headers", list.Headers.Select(Function(h) With2(El("header", "name", h.Name, "hidden", h.IsHidden,
+            "standard", h.Standard, "group", h.Group, "readonly", h.IsReadOnly, "team", h.Team),
+            Enumerable.Range(0, h.ChoiceCount).Select(Function(i) New XElement("choice", h.Choice(i)))))))
+        If Not asTemplate Then
+            root.Add(New XElement("participants", list.Participants.Select(Function(p) With2(El("participant", "id", p.ID,
+                "userid", p.Userinfo, "email", p.Email, "lmsid", p.LmsId, "turningid", p.TurningId, "licensed", p.IsLicensed,
+                "viewable", p.IsViewable, "weight", p.VotingWeight, "initial", p.InitialPoints, "anonymous", p.AnonymousName, "status", p.TestSubmitStatus),
+                p.Devices.Select(Function(d) New XElement("device", d)),
+                p.Values.Select(Function(kv) With2(El("value", "name", kv.Key), kv.Value))))))
+        End If
+        Return root
+    End Function
+
+    Friend Sub ReadParticipantList(list As TTParticipantList, e As XElement)
+        list.Name = A(e, "name") : list.GUID = AG(e, "guid")
+        Dim created = ADate(e, "created")
+        If created <> DateTime.MinValue Then list.CreationDate = created
+        list.LmsUrl = A(e, "lmsurl") : list.LMSSource = A(e, "lmssource") : list.IsLocked = AB(e, "locked")
+        For Each he In Items(e, "headers", "header")
+            Dim h = list.AddHeader(A(he, "name"))
+            h.IsHidden = AB(he, "hidden") : h.Standard = AB(he, "standard") : h.Group = AB(he, "group") : h.IsReadOnly = AB(he, "readonly") : h.Team = AB(he, "team")
+            For Each c In he.Elements("choice")
+                h.AddChoice(c.Value)
+            Next
+        Next
+        For Each pe In Items(e, "participants", "participant")
+            Dim p As New TTParticipant With {.ID = A(pe, "id"), .Userinfo = A(pe, "userid", Nothing), .Email = A(pe, "email", Nothing),
+                .LmsId = A(pe, "lmsid", Nothing), .TurningId = A(pe, "turningid", Nothing), .IsLicensed = AB(pe, "licensed", True),
+                .IsViewable = AB(pe, "viewable", True), .VotingWeight = AD(pe, "weight", 1), .InitialPoints = AD(pe, "initial"),
+                .AnonymousName = A(pe, "anonymous", Nothing), .TestSubmitStatus = CType(AI(pe, "status"), TTSubmitStatus)}
+            p.Devices.AddRange(pe.Elements("device").Select(Function(d) d.Value))
+            For Each v In pe.Elements("value")
+                p.Values(A(v, "name")) = v.Value
+            Next
+            list.AddParticipant(p)
+        Next
+    End Sub
+#End Region
+
+#Region "Metadata"
+    Friend Function WriteMetaData(m As TTSessionMetaData) As XDocument
+        Dim root = El("metadata", "name", m.Name, "description", m.Description, "excluded", m.IsExcluded, "repositoryguid", m.RepositoryGUID,
+                      "created", m.DateCreated, "type", m.SessionType, "manual", m.IsManual, "participationpoints", m.ParticipationPoints,
+                      "participationthreshold", m.ParticipationThreshold, "attendancepoints", m.AttendancePoints, "attendancethreshold", m.AttendanceThreshold,
+                      "questioncount", m.QuestionCount, "activecount", m.ActiveParticipantsCount, "respondercount", m.ResponderCount,
+                      "maxpoints", m.CalculatedMaxPoints, "maxoverride", If(m.MaxOverride.HasValue, CObj(m.MaxOverride.Value), Nothing),
+                      "lastupload", If(m.LastUpload.HasValue, CObj(m.LastUpload.Value), Nothing))
+        For Each g In m.GradeEntries
+            root.Add(El("gradeentry", "participant", g.ParticipantID, "device", g.AssignedDevice, "responses", g.ResponseCount, "score", g.CalculatedScore,
+                        "showgrade", g.DoShowGrade, "email", g.DeviceEmail, "first", g.DeviceFirstName, "last", g.DeviceLastName, "userid", g.DeviceUserId,
+                        "uploaded", If(g.UploadedScore.HasValue, CObj(g.UploadedScore.Value), Nothing),
+                        "pointoverride", If(g.PointOverride.HasValue, CObj(g.PointOverride.Value), Nothing),
+                        "participationoverride", If(g.ParticipationOverride.HasValue, CObj(g.ParticipationOverride.Value), Nothing),
+                        "attendanceoverride", If(g.AttendanceOverride.HasValue, CObj(g.AttendanceOverride.Value), Nothing)))
+        Next
+        Return New XDocument(root)
+    End Function
+
+    Friend Sub ReadMetaData(m As TTSessionMetaData, e As XElement)
+        m.Name = A(e, "name") : m.Description = A(e, "description") : m.IsExcluded = AB(e, "excluded") : m.RepositoryGUID = A(e, "repositoryguid")
+        m.DateCreated = ADate(e, "created") : m.SessionType = CType(AI(e, "type", TTSessionType.Session), TTSessionType) : m.SetManual(AB(e, "manual"))
+        m.ParticipationPoints = AD(e, "participationpoints") : m.ParticipationThreshold = AD(e, "participationthreshold")
+        m.AttendancePoints = AD(e, "attendancepoints") : m.AttendanceThreshold = AD(e, "attendancethreshold")
+        m.QuestionCount = AI(e, "questioncount") : m.ActiveParticipantsCount = AI(e, "activecount") : m.ResponderCount = AI(e, "respondercount")
+        m.CalculatedMaxPoints = AD(e, "maxpoints")
+        Dim mo = ANullD(e, "maxoverride")
+        If mo.HasValue Then m.OverrideMaxPoints(mo.Value) Else m.UnsetMaxPoints()
+        If A(e, "lastupload") <> "" Then m.LastUpload = ADate(e, "lastupload")
+        For Each ge In e.Elements("gradeentry")
+            Dim g As New TTGradeEntry(m) With {.AssignedDevice = A(ge, "device"), .ResponseCount = AI(ge, "responses"), .CalculatedScore = AD(ge, "score"),
+                .DoShowGrade = AB(ge, "showgrade", True), .DeviceEmail = A(ge, "email"), .DeviceFirstName = A(ge, "first"), .DeviceLastName = A(ge, "last"),
+                .DeviceUserId = A(ge, "userid"), .UploadedScore = ANullD(ge, "uploaded")}
+            m.AddEntry(g)
+            g.ParticipantID = A(ge, "participant")
+            Dim v = ANullD(ge, "pointoverride")
+            If v.HasValue Then g.SetPointOverride(v.Value)
+            v = ANullD(ge, "participationoverride")
+            If v.HasValue Then g.OverrideParticipationPoints(v.Value)
+            v = ANullD(ge, "attendanceoverride")
+            If v.HasValue Then g.OverrideAttendancePoints(v.Value)
+        Next
+        m.IsDirty = False
+    End Sub
+#End Region
 End Module

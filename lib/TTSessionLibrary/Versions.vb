@@ -266,6 +266,35 @@ Public Class TTVersion
         End Get
     End Property
 
+    Private ReadOnly Property BaseQuestions As List(Of TTQuestion)
+        Get
+            Return _questions.Select(Function(q) q.Base).ToList()
+        End Get
+    End Property
+
+    Public ReadOnly Property AverageResponseCountPerResponder As Double
+        Get
+            If Session Is Nothing Then Return 0
+            Dim c = Session.ResponseCounts(BaseQuestions, Me)
+            Return If(c.Count = 0, 0, c.Average())
+        End Get
+    End Property
+
+    Public ReadOnly Property HighestResponseCount As Integer
+        Get
+            If Session Is Nothing Then Return 0
+            Dim c = Session.ResponseCounts(BaseQuestions, Me)
+            Return If(c.Count = 0, 0, c.Max())
+        End Get
+    End Property
+
+    ''' <summary>The share (0 to 1) of this version's points its responders earned on average.</summary>
+    Public ReadOnly Property AverageCalculatedScore As Double
+        Get
+            Return If(Session Is Nothing, 0, Session.AverageScoreShare(BaseQuestions, Me))
+        End Get
+    End Property
+
     Public ReadOnly Property VersionName As String
         Get
             Return Code
