@@ -2,18 +2,18 @@
 
 Public Enum TTQuestionType
     None = 0 : Undefined = 0 : Unknown = 0
-    MultipleChoice = 1 : MC = 1 : MultiChoice = 1 : MULTI_CHOICE = 1 : MULTIPLE_CHOICE = 1 : MultipleChoiceQuestion = 1 : QUESTION_MULTIPLE_CHOICE = 1 : MC_Question = 1 : tpMultipleChoiceQuestion = 1 : tpNominalQuestion = 1
+    MultipleChoice = 1 : SingleChoice = 1 : MC = 1 : MultiChoice = 1 : MULTI_CHOICE = 1 : MULTIPLE_CHOICE = 1 : MultipleChoiceQuestion = 1 : QUESTION_MULTIPLE_CHOICE = 1 : MC_Question = 1 : tpMultipleChoiceQuestion = 1 : tpNominalQuestion = 1
     TrueFalse = 2 : TF = 2 : TrueFalseQuestion = 2 : tpBinaryQuestion = 2
     MultipleResponse = 3 : MultiSelect = 3 : MULTI_RESPONSE = 3 : MULTIPLE_ANSWER = 3 : MultiChoiceMulti = 3 : MultiChoiceMultiResponse = 3 : QUESTION_MULTIPLE_RESPONSE = 3
     Matching = 4 : MatchingQuestion = 4 : QUESTION_MATCHING = 4
     PriorityRanking = 5 : RankOrder = 5 : PRIORITY_RANKING = 5 : Order = 5
     ShortAnswer = 6 : SA = 6 : SHORT_ANSWER = 6 : QUESTION_SHORTANSWER = 6 : Short_Fill_In = 6 : FillInTheBlank = 6
-    Numeric = 7 : NumericResponse = 7 : Numeric_Response = 7 : QUESTION_NUMERIC = 7
-    Essay = 8 : LongAnswer = 8 : Open = 8
-    M2M = 9 : Moment2Moment = 9 : M2MOld = 9
+    Numeric = 7 : NR = 7 : NumericResponse = 7 : Numeric_Response = 7 : QUESTION_NUMERIC = 7
+    Essay = 8 : QUESTION_ESSAY = 8 : LongAnswer = 8 : Open = 8
+    M2M = 9 : Moment2Moment = 9 : M2MOld = 9 : QUESTION_ONESTAR = 9 : QUESTION_MATCHINGMULTIPLE = 9
     Hotspot = 10
     Likert = 11 : LikertQuestion = 11
-    YesNo = 12
+    YesNo = 12 : QUESTION_YESNO = 12
     AdvancedMultipleChoice = 13
     Categorize = 14
     CustomQuestion = 15
@@ -32,6 +32,7 @@ Public Enum TTQuestionType
     PassageItem = 28
     Timer = 29
     WebBrowser = 30
+    Survey = 31
 End Enum
 
 Public Enum eQuestionType
@@ -52,14 +53,15 @@ Public Enum eQuestionType
 End Enum
 
 Public Enum TTBulletStyle
-    Alpha = 0 : UppercaseAlpha = 0 : UpperCaseLetter = 0 : Letter_Uppercase = 0 : easUpperAlpha = 0 : TTCapitalLetter = 0 : AlphaOrNumeric = 0 : AlphaNumeric = 0
-    Number = 1 : Numeric = 1 : Numerical = 1 : NumericBaseOne = 1 : TTNumber = 1
+    Alpha = 0 : UpperAlpha = 0 : UppercaseAlpha = 0 : UpperCaseLetter = 0 : Letter_Uppercase = 0 : easUpperAlpha = 0 : TTCapitalLetter = 0 : AlphaOrNumeric = 0 : AlphaNumeric = 0
+    Number = 1 : Numbers = 1 : Numeric = 1 : Numerical = 1 : NumericBaseOne = 1 : TTNumber = 1
     _0_9 = 2 : Number_Zero_Based = 2 : NumberZero = 2 : NumericBaseZero = 2 : O = 2
-    LowercaseAlpha = 3 : LowerCaseLetter = 3 : Letter_Lowercase = 3 : easLowerAlpha = 3
+    LowercaseAlpha = 3 : LowerAlpha = 3 : LowerCaseLetter = 3 : Letter_Lowercase = 3 : easLowerAlpha = 3
     easLowerRoman = 4
     easUpperRoman = 5
     TTSmallSquare = 6
     TTSmallTriangle = 7
+    None = 8
 End Enum
 
 Public Enum eBulletStyle
@@ -74,12 +76,12 @@ End Enum
 
 Public Enum TTSessionType
     None = 0
-    Session = 1 : SessionFile = 1 : TurningPointSession = 1 : IN_CLASS = 1
+    Session = 1 : SessionFile = 1 : TurningPointSession = 1 : TurningPoint = 1 : IN_CLASS = 1 : Roster = 1
     QuestionList = 2
     NewQuestionList = 3
-    Manual = 4
-    SELFPACED = 5 : SelfPacedSession = 5 : SELFPACED_POLL = 5
-    TurningPointAnywhereSession = 6
+    Manual = 4 : offline = 4
+    SELFPACED = 5 : SelfPacedSession = 5 : SELFPACED_POLL = 5 : TorleVia = 5
+    TurningPointAnywhereSession = 6 : TurningPointAnywhere = 6 : Anywhere = 6
     ClassTool = 7
     DeletedItemsLegacy = 8
     IGORASSESSMENT = 9

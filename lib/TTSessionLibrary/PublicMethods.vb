@@ -57,6 +57,7 @@ Public Module PublicMethods
     ''' <summary>The bullet of the answer at the 0-based index.</summary>
     Public Function Bullet(style As TTBulletStyle, index As Integer) As String
         Select Case style
+            Case TTBulletStyle.None : Return ""
             Case TTBulletStyle.Number : Return CStr(index + 1)
             Case TTBulletStyle._0_9 : Return CStr(index)
             Case TTBulletStyle.LowercaseAlpha : Return Letters(index).ToLowerInvariant()

@@ -222,6 +222,9 @@ Public Class TTQuestion
         Small = 8
         Medium = 9
         Large = 10
+        round = 11
+        square = 12
+        triangle = 13
     End Enum
 
     Public Enum eResponseGrid

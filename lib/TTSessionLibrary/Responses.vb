@@ -3,10 +3,12 @@ Imports System.Collections.ObjectModel
 
 Public Class TTResponder
     Public Enum eTestState
-        TestSent = 0
-        TestInitiated = 1
-        InProgress = 2
-        Complete = 3
+        None = 0
+        TestSent = 1
+        TestInitiated = 2
+        InProgress = 3
+        Complete = 4
+        DeviceMissing = 5
     End Enum
 
     Private _userData As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)

@@ -5,7 +5,7 @@ Public Class TTQuestionListTemplate
         MultipleChoice = 0 : eqtMultiChoice = 0
         TrueFalse = 1 : TOF = 1 : eqtTF = 1
         ShortAnswer = 2 : FIB = 2 : eqtShortAnswer = 2
-        NumericResponse = 3 : eqtNumeric = 3
+        NumericResponse = 3 : Numeric = 3 : eqtNumeric = 3
         Matching = 4 : eqtMatching = 4
         Essay = 5 : eqtEssay = 5
         Demographic = 6 : eqtSurvey = 6
