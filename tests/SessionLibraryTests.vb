@@ -288,4 +288,41 @@ Public Class SessionLibraryTests
         Assert.Equal(0, b.DeviceCount)
         Assert.Same(a, pl.Participants("0012"))      ' device IDs match without leading zeros
     End Sub
+    <Fact>
+    Public Sub HotspotAndMomentToMomentResponses()
+        Dim s As New TTSession()
+        Dim hs = DirectCast(s.AddQuestion(TTQuestionType.Hotspot), HotSpotQuestion)
+        Dim area As New HotSpotGroup With {.Name = "eye"}
+        area.Shapes.Add(New HotSpotRectangle With {.rectangle = New Drawing.Rectangle(10, 10, 20, 20)})
+        hs.Areas.Add(area)
+        Assert.Equal(TTValueType.Correct, hs.AddResponse("1", "15,25", Now).State)
+        Assert.Equal(TTValueType.Incorrect, hs.AddResponse("2", "5,5", Now).State)
+        Assert.Equal({1.0, 1.0}, hs.GetResults().GetCounts())
+        Dim m2m = DirectCast(s.AddQuestion(TTQuestionType.M2M), M2MQuestion)
+        m2m.AddResponse("1", "0=5;3=8", Now)
+        Dim r = m2m.M2MResponses(CType("1", TTDeviceID))
+        Assert.Equal({5.0, 5.0, 8.0}, {r.ValueAtPeriod(1), r.ValueAtPeriod(2), r.ValueAtPeriod(9)})
+        Assert.Equal(3, m2m.HighestPeriod)
+        ' Both come back from the session file with their areas and changes.
+        Dim copy As New TTSession()
+        copy.Load(s.Save())
+        Assert.Equal(TTValueType.Correct, copy.Question(0).Responses("1").State)
+        Assert.Equal(8.0, DirectCast(copy.Question(1), M2MQuestion).M2MResponses(CType("1", TTDeviceID)).ValueAtPeriod(4))
+    End Sub
+
+    <Fact>
+    Public Sub QuestionListTemplateRoundTripsAndShapesNewQuestions()
+        Dim t As New TTQuestionListTemplate With {.Name = "Fav", .QuestionType = TTQuestionListTemplate.TTExternalQuestionType.TrueFalse,
+            .CorrectValue = 3, .BulletStyle = TTBulletStyle.Number, .AnswerFont = "Verdana", .AnswerFontSize = 9.5F}
+        Dim back = TTQuestionListTemplate.FromXml(XElement.Parse(t.ToXml().ToString()))
+        Assert.Equal(t.Name, back.Name)
+        Assert.Equal(t.QuestionType, back.QuestionType)
+        Assert.Equal("Verdana", back.AnswerFont)
+        Assert.Equal(9.5F, back.AnswerFontSize)
+        Dim s As New TTSession() With {.Template = back}
+        Dim q = DirectCast(s.AddQuestionFromTemplate(back.QuestionType), MultiChoiceQuestion)
+        Assert.True(q.TrueFalse)
+        Assert.Equal(3.0, q.ScoringInfo.Correct)
+        Assert.Equal("1", q.GetBullet(0))
+    End Sub
 End Class
