@@ -11,8 +11,6 @@ Public Interface ITTPollingController
         None = 0
         ActivePolling = 1
     End Enum
-
-    ReadOnly Property State As PollingState
 End Interface
 
 Public Interface ITTParticipantListViewer

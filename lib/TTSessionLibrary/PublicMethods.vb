@@ -21,7 +21,7 @@ Public Module PublicMethods
     End Function
 
     ''' <summary>Reads a GUID written by ShowGUID (or any usual form); Guid.Empty when blank or invalid.</summary>
-    Public Function ParseGUID(text As String) As Guid
+    Friend Function ParseGUID(text As String) As Guid
         Dim g As Guid
         If Guid.TryParse(If(text, ""), g) Then Return g
         Return Guid.Empty
@@ -36,7 +36,7 @@ Public Module PublicMethods
     End Function
 
     ''' <summary>Device IDs are compared trimmed, uppercase and without leading zeros.</summary>
-    Public Function NormalizeDevice(deviceID As String) As String
+    Friend Function NormalizeDevice(deviceID As String) As String
         If deviceID Is Nothing Then Return ""
         Return LTrimZeros(deviceID.Trim().ToUpperInvariant())
     End Function
@@ -55,7 +55,7 @@ Public Module PublicMethods
     End Sub
 
     ''' <summary>The bullet of the answer at the 0-based index.</summary>
-    Public Function Bullet(style As TTBulletStyle, index As Integer) As String
+    Friend Function Bullet(style As TTBulletStyle, index As Integer) As String
         Select Case style
             Case TTBulletStyle.None : Return ""
             Case TTBulletStyle.Number : Return CStr(index + 1)
@@ -95,7 +95,7 @@ Public Module PublicMethods
     ''' <summary>The answer keys (0-based) of a keypad response. Without separators each character is
     ''' one key: 1-9 are answers 1-9, 0 is answer 10, A-Z/a-z are answers 1-26. With separators
     ''' (comma, semicolon, space, |) each token is a number (1-based) or a letter.</summary>
-    Public Function ParseKeys(response As String) As List(Of Integer)
+    Friend Function ParseKeys(response As String) As List(Of Integer)
         Dim keys As New List(Of Integer)
         If String.IsNullOrEmpty(response) Then Return keys
         Dim tokens = response.Split({","c, ";"c, " "c, "|"c}, StringSplitOptions.RemoveEmptyEntries)
@@ -120,7 +120,7 @@ Public Module PublicMethods
         Return keys
     End Function
 
-    Public Function ToQuestionType(t As eQuestionType) As TTQuestionType
+    Friend Function ToQuestionType(t As eQuestionType) As TTQuestionType
         Select Case t
             Case eQuestionType.MultiSelect : Return TTQuestionType.MultipleResponse
             Case eQuestionType.TrueFalse : Return TTQuestionType.TrueFalse
