@@ -89,7 +89,7 @@ Public Class MultiChoiceQuestion
         Return PublicMethods.Bullet(BulletStyle, index)
     End Function
 
-    Public Function AddAnswer(text As String, valueType As TTValueType) As TTAnswer
+    Public Function AddAnswer(text As String, Optional valueType As TTValueType = TTValueType.NotSet) As TTAnswer
         Dim a As New TTAnswer With {.Text = text, .ValueType = valueType, .Question = Me}
         _answers.Add(a)
         Return a
@@ -100,6 +100,25 @@ Public Class MultiChoiceQuestion
         _answers.Add(a)
         Return a
     End Function
+
+    ''' <summary>Records each responder's chosen answer as its value in the list's group header
+    ''' named after the question (added when missing).</summary>
+    Public Sub AddToParticipantList()
+        If Parent Is Nothing Then Return
+        Dim name As String = If(String.IsNullOrEmpty(GroupName), Text, GroupName)
+        Dim header = Parent.ParticipantList.Header(name)
+        If header Is Nothing Then header = Parent.ParticipantList.AddGroupHeader(name, Team)
+        For Each a In _answers
+            header.AddChoice(a.Text)
+        Next
+        For Each p In Parent.Participants
+            Dim r = ResponseOf(p)
+            If r Is Nothing Then Continue For
+            Dim chosen = ChosenAnswers(r.Response)
+            If chosen.Count > 0 Then p.Header(name) = chosen(0).Text
+        Next
+        Parent.MakeDirty()
+    End Sub
 
     Public Sub RemoveAnswer(index As Integer)
         _answers.RemoveAt(index)
@@ -286,9 +305,6 @@ Public Class MatchingQuestion
         End Get
     End Property
 
-    Public Overloads Function AddAnswer(text As String) As TTAnswer
-        Return AddAnswer(text, TTValueType.NotSet)
-    End Function
 
     ''' <summary>Sets (or appends, at index = MatchCount) a match and the answer it belongs to.</summary>
     Public Function SetMatch(index As Integer, text As String, html As String, answer As TTAnswer) As MatchAnswer

@@ -190,6 +190,10 @@ Public Class TTNarrative
         End Set
     End Property
 
+    Public Function GetHTML() As String
+        Return html
+    End Function
+
     Public Function HTMLNarrativeWithFullImagePaths(workingDirectory As String) As String
         Return HTMLUtilities.WithFullImagePaths(html, Nothing, workingDirectory)
     End Function
@@ -218,6 +222,9 @@ Public Class TTQuestion
         Small = 8
         Medium = 9
         Large = 10
+        round = 11
+        square = 12
+        triangle = 13
     End Enum
 
     Public Enum eResponseGrid
@@ -257,7 +264,9 @@ Public Class TTQuestion
     Public Property EndTime As DateTime
     Public ReadOnly Property FilesRational As New List(Of String)
     Public Property NarrativeGUID As Guid Implements ITTQuestion.NarrativeGUID
-    Public Property RepollGUID As String
+    Public Property RepollGUID As Guid
+    ''' <summary>The question whose points are wagered on this one (Nothing: no wager).</summary>
+    Public Property Wager As TTQuestion
     Public ReadOnly Property Standards As New List(Of TTStandard)
 
     Public Sub New(Optional parent As TTSession = Nothing)
@@ -434,6 +443,23 @@ Public Class TTQuestion
         If existing IsNot Nothing Then _responses(_responses.IndexOf(existing)) = r Else _responses.Add(r)
         ScoreResponse(r)
         If Parent IsNot Nothing Then Parent.MakeDirty()
+        Return r
+    End Function
+
+    ''' <summary>A response of the device (its responder found or added in the session), not yet recorded.</summary>
+    Friend Function NewResponse(session As TTSession, deviceID As String, response As String, time As DateTime) As TTResponse
+        Dim responder As TTResponder = Nothing
+        If session IsNot Nothing Then
+            responder = session.Responder(deviceID)
+            If responder Is Nothing Then
+                responder = New TTResponder(deviceID)
+                session.AddResponderObject(responder)
+            End If
+        Else
+            responder = New TTResponder(deviceID)
+        End If
+        Dim r As TTResponse = CreateResponse()
+        r.Question = Me : r.Responder = responder : r.Response = response : r.Time = time
         Return r
     End Function
 
