@@ -156,9 +156,9 @@ Public Class TTReports
         Dim warningMessage As String = DisplayString(My.Resources.Localization.WarningMoreSeatsNeeded, Repository.Repository.LorvoniaPhoneNumber)
         Dim showAgain As Boolean
         TTUI.TTMsgBox.ShowFormWithSuppression(showAgain, warningMessage, MsgBoxStyle.OkOnly, My.Resources.Localization.Warning, Nothing, "OK")
-        ' A False showAgain means the user asked not to see the warning again, so the current
-        ' license key is stored.
-        If Not showAgain Then
+        ' showAgain comes back True when the user ticked the box not to see the warning again
+        ' (as every caller of ShowFormWithSuppression reads it), so the current license key is stored.
+        If showAgain Then
             Repository.Repository.Settings.SuppressReportLicenseWarning = strLicenseString
             Repository.Repository.Settings.Save()
         End If
