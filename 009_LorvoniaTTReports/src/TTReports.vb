@@ -157,7 +157,7 @@ Public Class TTReports
         Dim showAgain As Boolean
         TTUI.TTMsgBox.ShowFormWithSuppression(showAgain, warningMessage, MsgBoxStyle.OkOnly, My.Resources.Localization.Warning, Nothing, "OK")
         ' showAgain comes back True when the user ticked the box not to see the warning again
-        ' (as every caller of ShowFormWithSuppression reads it), so the current license key is stored.
+        ' (as the other callers of ShowFormWithSuppression read it), so the current license key is stored.
         If showAgain Then
             Repository.Repository.Settings.SuppressReportLicenseWarning = strLicenseString
             Repository.Repository.Settings.Save()
