@@ -19,6 +19,7 @@ Partial Public Module Repository
         _initializationText = "Reading repository data"
         TurningFileIO._turningEncryption = AccountEncryption(account)
         LoadFileList()
+        LoadCourses()
         If settings IsNot Nothing Then RepositorySettingsHelper.Load(settings)
 
         If TypeOf account Is TurningUserAccount AndAlso Not UserAccount.IsOfflineLogin AndAlso Not String.IsNullOrEmpty(TTConfig.GatewayUrl) Then
@@ -55,7 +56,7 @@ Partial Public Module Repository
     Public Sub Terminate()
         If _repositoryDataDirectory Is Nothing Then Exit Sub
         SaveFileList(_repositoryFiles)
-        TerminateCloud()
+        SaveCourses()
         For Each folder In {WorkingSessionPath, WorkingQuestionListPath, WorkingQuestionListImportPath, ReportsTempDirectory, PrintingTempDirectory}
             Try
                 TTDirectory.ClearFolder(folder)
@@ -67,6 +68,8 @@ Partial Public Module Repository
 
     Partial Private Sub InitializeCloud()
     End Sub
-    Partial Private Sub TerminateCloud()
+    Partial Private Sub LoadCourses()
+    End Sub
+    Partial Private Sub SaveCourses()
     End Sub
 End Module

@@ -234,7 +234,7 @@ Partial Public Module Repository
 #End Region
 
 #Region "Account and settings"
-    Private _settings As iRepositorySettings
+    Friend _settings As iRepositorySettings
 
     ''' <summary>The signed-in account (a guest until Initialize is given one).</summary>
     Public NotInheritable Class UserAccount

@@ -5,7 +5,7 @@ Imports Newtonsoft.Json
 ''' Reading and writing of the repository's files, with their encryption: the account's
 ''' (_turningEncryption) for repository data, a password's for exported files.
 ''' </summary>
-Public Module TurningFileIO
+Partial Public Module TurningFileIO
 
     Public Enum TTEncryptionType
         NONE = 0

@@ -40,5 +40,30 @@ Namespace My.Resources
                 Return ResourceManager.GetString("SectionStandards", Culture)
             End Get
         End Property
+        Friend Shared ReadOnly Property CorruptedFile As String
+            Get
+                Return ResourceManager.GetString("CorruptedFile", Culture)
+            End Get
+        End Property
+        Friend Shared ReadOnly Property CorruptedSession As String
+            Get
+                Return ResourceManager.GetString("CorruptedSession", Culture)
+            End Get
+        End Property
+        Friend Shared ReadOnly Property DecryptionFailed As String
+            Get
+                Return ResourceManager.GetString("DecryptionFailed", Culture)
+            End Get
+        End Property
+        Friend Shared ReadOnly Property UserNotAllowed As String
+            Get
+                Return ResourceManager.GetString("UserNotAllowed", Culture)
+            End Get
+        End Property
+        Friend Shared ReadOnly Property NotSupportedInAuthorOnlyMode As String
+            Get
+                Return ResourceManager.GetString("NotSupportedInAuthorOnlyMode", Culture)
+            End Get
+        End Property
     End Class
 End Namespace
