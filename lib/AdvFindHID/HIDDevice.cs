@@ -25,11 +25,14 @@ namespace DalveRix
         private TcpClient client;
         private NetworkStream stream;
         private readonly object writeLock = new object();
+        private static readonly object openLock = new object();
+        private static HIDDevice open;
 
         /// <summary>The receivers plugged in: each answers its open with an identity report ('S', serial, product id).</summary>
         public static List<HIDDevice> Find()
         {
             var found = new List<HIDDevice>();
+            lock (openLock) if (open != null && open.client != null) return found;
             var dev = new HIDDevice();
             try
             {
@@ -42,6 +45,7 @@ namespace DalveRix
                 dev.client.ReceiveTimeout = 0;
                 dev.SerialNumber = System.Text.Encoding.ASCII.GetString(report, 3, 6);
                 dev.ProductId = report[9] * 256 + report[10];
+                lock (openLock) open = dev;
                 found.Add(dev);
             }
             catch (Exception) { dev.Close(); }
