@@ -38,6 +38,7 @@ Public Class TTResponseSource
     Private _workNeeded As Boolean
     Private _timer As Threading.Timer
     Private _lastScan As DateTime = DateTime.MinValue
+    Private _ticking As Integer
     Private _simulation As SimulationFile
 
     Public Property AcceptUserData As Boolean = True
@@ -214,7 +215,7 @@ Public Class TTResponseSource
 
     ''' <summary>Shows the receivers and channels keypads can reach (no web session is connected).</summary>
     Public Sub ShowRemotePollMonitor()
-        MessageBox.Show(String.Join(Environment.NewLine, _channelManager.RFReceivers.Select(Function(r) r.SerialNumber & ": " & r.Channel).ToArray()), "ResponseWare")
+        MessageBox.Show(String.Join(Environment.NewLine, _channelManager.RFReceivers.Select(Function(r) r.SerialNumber & ": " & r.Channel).ToArray()), "Connections")
     End Sub
 
     ''' <summary>Feeds the key presses appended to a file ("device response" a line) as if keypads sent them.</summary>
@@ -392,6 +393,15 @@ Public Class TTResponseSource
     End Sub
 
     Private Sub Tick(ByVal state As Object)
+        If Threading.Interlocked.Exchange(_ticking, 1) = 1 Then Return
+        Try
+            Scan()
+        Finally
+            _ticking = 0
+        End Try
+    End Sub
+
+    Private Sub Scan()
         If _simulation IsNot Nothing Then
             For Each sLine As String In _simulation.NewLines()
                 Dim parts() As String = sLine.Split(New Char() {" "c, ","c, ControlChars.Tab}, 2, StringSplitOptions.RemoveEmptyEntries)
