@@ -112,7 +112,7 @@ Partial Public Module Repository
         Dim id = TurningFileIO.ParseId(list.GUID)
         Dim existing = If(id = Guid.Empty, Nothing, FindCourse(id))
         If existing IsNot Nothing Then Return existing.OpenCourse
-        If id = Guid.Empty Then id = Guid.NewGuid : list.GUID = id.ToString
+        If id = Guid.Empty Then id = Guid.NewGuid : list.GUID = id
         Dim info As New TTCourseInfo With {._courseId = id, ._name = GetUniqueCourseName(If(String.IsNullOrEmpty(list.Name), "Course", list.Name), Nothing)}
         Dim course As New TTCourse(info)
         course._masterList = list
