@@ -2,10 +2,10 @@
 ' sign-in, courses and rosters, gradebook columns and transactions, results, user settings,
 ' product updates, content (CDN) and session upload. One HttpListener on 127.0.0.1 only
 ' (default port 8765; arguments: [port] [data folder]). URL roots: /account, /responseware, /api,
-' /upload, /cdn, /polling; the path after the root is matched whatever the root. It keeps what it
-' is given (courses, grades, settings, files, sessions) and answers later requests from it. The
-' licence answers always refuse: no valid licence, no seats. One account signs in:
-' instructor@example.edu / classroom.
+' /upload, /cdn, /polling; the path after the root (and an optional /roster) is matched whatever
+' the root. It keeps what it is given (courses, grades, settings, files, sessions) and answers
+' later requests from it. The licence answers always refuse: no valid licence, no seats.
+' One account signs in (POST /account/signin): instructor@example.edu / classroom.
 Imports System.IO
 Imports System.IO.Compression
 Imports System.Net
@@ -65,7 +65,11 @@ Public Class CloudServer
           Handle(ctx)
         End SyncLock
       Catch ex As Exception
-        Respond(ctx, 500, New JObject From {{"error", ex.Message}})
+        Try
+          Respond(ctx, 500, New JObject From {{"error", ex.Message}})
+        Catch gone As Exception
+          ' The caller has gone; the next request is served all the same.
+        End Try
       End Try
     End While
   End Sub
@@ -75,6 +79,8 @@ Public Class CloudServer
     Dim parts As New List(Of String)(req.Url.AbsolutePath.Split({"/"c}, StringSplitOptions.RemoveEmptyEntries))
     Dim root As String = ""
     If parts.Count > 0 AndAlso Roots.Contains(parts(0).ToLowerInvariant()) Then root = parts(0).ToLowerInvariant() : parts.RemoveAt(0)
+    ' The roster service may also be addressed as <gateway>/roster (the LMS address of a cloud course).
+    If parts.Count > 1 AndAlso parts(0).ToLowerInvariant() = "roster" Then parts.RemoveAt(0)
     Dim p As String = "/" & String.Join("/", parts)
     Dim method As String = req.HttpMethod.ToUpperInvariant()
     Dim body As Byte() = ReadBody(req)
@@ -105,11 +111,11 @@ Public Class CloudServer
       End If
     ElseIf Not SignedIn(req) Then
       Respond(ctx, 401, New JObject From {{"error", "AUTHENTICATION_EXCEPTION"}})
-    ElseIf route("POST", "/signout") Then
-      _tokens.Remove(Token(req))
-      Respond(ctx, 200, New JObject)
-    ElseIf route("GET", "/licenses?") Then
-      Respond(ctx, 200, Licence())
+    ElseIf route("GET", "/account-api/user") Then
+      Respond(ctx, 200, User())
+    ElseIf route("GET", "/account-api/keysets/([^/]+)") Then
+      Dim k = Data.keySets.Find(Function(x) String.Equals(x.id, m.Groups(1).Value, StringComparison.OrdinalIgnoreCase))
+      If k Is Nothing Then Respond(ctx, 404, Nothing) Else Respond(ctx, 200, JObject.FromObject(k))
     ElseIf route("POST", "/authenticateApi/request") Then
       Dim callback As String = CStr(ParseJson(body)("callback"))
       Respond(ctx, 200, New JObject From {{"callback", callback & If(callback.Contains("?"), "&", "?") & "token=" & Token(req)}})
@@ -188,18 +194,30 @@ Public Class CloudServer
     _tokens.Add(tokenValue)
     ctx.Response.AppendHeader("Set-Cookie", "auth=" & tokenValue & "; Path=/")
     ctx.Response.AppendHeader("Set-Cookie", "ident=" & _userId & "; Path=/")
-    Dim account = Licence()
+    Dim account = User()
     account("token") = tokenValue
-    account("id") = _userId
-    account("email") = UserName
-    account("firstName") = "Test"
-    account("lastName") = "Instructor"
     Respond(ctx, 200, account)
   End Sub
 
-  ''' <summary>The licence server always refuses: no valid licence and no seats.</summary>
-  Private Function Licence() As JObject
-    Return New JObject From {{"isLicensed", False}, {"licenseValid", False}, {"seatCount", 0}, {"expirationDate", Nothing}}
+  ''' <summary>
+  ''' The signed-in account, as TurningAccountLib reads it: no LMS, grades through the gradebook API
+  ''' (integration version 2), its encryption key set (made once and kept), and the licence answer,
+  ''' which always refuses: no valid licence, no seats, no expiry date.
+  ''' </summary>
+  Private Function User() As JObject
+    If Data.keySets.Count = 0 Then
+      Dim bytes(47) As Byte
+      Using rng As New System.Security.Cryptography.RNGCryptoServiceProvider
+        rng.GetBytes(bytes)
+      End Using
+      Data.keySets.Add(New KeySet With {.id = Guid.NewGuid().ToString(), .key = Convert.ToBase64String(bytes, 0, 32), .vector = Convert.ToBase64String(bytes, 32, 16)})
+      Data.Save()
+    End If
+    Dim keys = Data.keySets(0)
+    Return New JObject From {{"id", _userId}, {"firstName", "Test"}, {"lastName", "Instructor"}, {"email", UserName},
+      {"integrationVersion", 2}, {"allowOfflineLogin", True}, {"lms", New JArray}, {"defaultKeySet", JObject.FromObject(keys)},
+      {"originalKey", keys.key}, {"originalIV", keys.vector},
+      {"licenseValid", False}, {"seatCount", 0}, {"expirationDate", Nothing}, {"licenseCode", Nothing}}
   End Function
 
   Private Function Token(req As HttpListenerRequest) As String
