@@ -109,7 +109,7 @@ Public Class RepositoryTests
   End Sub
 
   ''' <summary>Sign-in at the stand-in, then the user store lets the same user in offline with the password only.</summary>
-  <Fact(Skip:="the server stand-in does not answer GET /api/account-api/user yet")>
+  <Fact>
   Public Sub OfflineLoginWithTheStoredPassword()
     Dim stub = StandIn.Server
       Dim store = Path.Combine(TempFolder(), "userstore.json")
