@@ -366,6 +366,12 @@ Partial Public Module Repository
             Return _settings
         End Get
     End Property
+    ''' <summary>The same settings as the program's own settings class (members beyond iRepositorySettings are reached late-bound).</summary>
+    Public ReadOnly Property g_oSettings As Object
+        Get
+            Return _settings
+        End Get
+    End Property
     Public ReadOnly Property isOfflineLogin As Boolean
         Get
             Return UserAccount.IsOfflineLogin
