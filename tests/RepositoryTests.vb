@@ -21,9 +21,7 @@ Public Class RepositoryTests
   ''' </summary>
   <Fact>
   Public Sub ConfigFromTheServerStandInPointsEveryUrlAtIt()
-    Dim server As New Server.CloudServer(8765, Nothing)
-    server.Start()
-    Try
+    Dim server = StandIn.Server
       Dim file = Path.Combine(TempFolder(), "TurningPointCloud.config")
       Dim bootstrap As New TTConfig.ConfigData With {.regionIdentifier = "127.0.0.1", .gatewayUrl = server.BaseUrl & "/api"}
       IO.File.WriteAllBytes(file, TTConfig.configEncryption.Encrypt(Encoding.UTF8.GetBytes(JsonConvert.SerializeObject(bootstrap))))
@@ -40,9 +38,6 @@ Public Class RepositoryTests
 
       Dim shipped = FindShippedConfig()
       If shipped IsNot Nothing Then IO.File.Copy(file, shipped, True)
-    Finally
-      server.Stop()
-    End Try
   End Sub
 
   Private Shared Function FindShippedConfig() As String
@@ -114,11 +109,9 @@ Public Class RepositoryTests
   End Sub
 
   ''' <summary>Sign-in at the stand-in, then the user store lets the same user in offline with the password only.</summary>
-  <Fact(Skip:="the server stand-in does not answer GET /api/account-api/user yet")>
+  <Fact>
   Public Sub OfflineLoginWithTheStoredPassword()
-    Dim stub As New Server.CloudServer(8766, Nothing)
-    stub.Start()
-    Try
+    Dim stub = StandIn.Server
       Dim store = Path.Combine(TempFolder(), "userstore.json")
       TurningAccount.Initialize(stub.BaseUrl & "/api/account-api", stub.BaseUrl & "/account", "client", store)
       Assert.Equal(TurningAccount.AuthenticationResult.NoStoreFound, TurningAccount.LoginOffline(Global.Server.CloudServer.UserName, "pw"))
@@ -138,8 +131,19 @@ Public Class RepositoryTests
       Assert.Equal(TurningAccount.AuthenticationResult.LocalSucceeded, TurningAccount.LoginOffline(Global.Server.CloudServer.UserName, "pw"))
       Assert.True(TurningAccount.IsOfflineLogin)
       Assert.Equal(Global.Server.CloudServer.UserName, TurningAccount.Email)
-    Finally
-      stub.Stop()
-    End Try
   End Sub
 End Class
+
+''' <summary>The server stand-in on 127.0.0.1:8765, started once for all tests (the shipped config names that port).</summary>
+Public Module StandIn
+  Private ReadOnly _server As New Lazy(Of Server.CloudServer)(Function()
+                                                                 Dim s As New Server.CloudServer(8765, Nothing)
+                                                                 s.Start()
+                                                                 Return s
+                                                               End Function)
+  Public ReadOnly Property Server As Server.CloudServer
+    Get
+      Return _server.Value
+    End Get
+  End Property
+End Module
