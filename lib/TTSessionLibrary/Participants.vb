@@ -275,10 +275,13 @@ Public Class TTParticipant
         End Set
     End Property
 
-    Public ReadOnly Property IsParticipantLicensed As Boolean
+    Public Property IsParticipantLicensed As Boolean
         Get
             Return IsLicensed
         End Get
+        Set(value As Boolean)
+            IsLicensed = value
+        End Set
     End Property
 
     Public ReadOnly Property Key As Integer
