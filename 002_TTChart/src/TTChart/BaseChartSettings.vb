@@ -24,10 +24,9 @@ Namespace TTChart
 
         Private _AWChartColors(9) As Color
         ''' <summary>
-        ''' This property has no Implements clause, so it is reachable only through a
-        ''' BaseChartSettings reference, not through ITTChartSettings.
+        ''' The default property of ITTChartSettings, so settings(i) reads colour i.
         ''' </summary>
-        Public Property AWChartColors(Index As Integer) As Color
+        Public Property AWChartColors(Index As Integer) As Color Implements ITTChartSettings.AWChartColors
             Get
                 ' Any index outside 0 to 9 reads as Gray instead of throwing. For example, an
                 ' eleventh bar at index 10 is drawn Gray.

@@ -20,10 +20,15 @@ Public Interface ITTChartSettings
     Property TPResponseDivisor As TTResponseDivisor
     Property TPShowResults As Boolean
     Property TPAutoFormatChart As Boolean
+    ''' <summary>Bar colour by answer index.</summary>
+    Default Property AWChartColors(Index As Integer) As Color
 
     Enum ResultsDisplayType
         AFTER
         DURING
+        UserChoices
+        AfterPolling = AFTER : eAfterPolling = AFTER
+        DuringPolling = DURING : eDuringPolling = DURING
     End Enum
 
     Enum TTChartType
@@ -36,6 +41,16 @@ Public Interface ITTChartSettings
         OFFSET
         DOUGHNUT
         RESPONSES_ONLY
+        LINE
+        TwoD = CHART_2D : Bar2D = CHART_2D
+        ThreeD = CHART_3D : Bar3D = CHART_3D
+        Column = VERTICAL : VerticalBar = VERTICAL
+        Bar = HORIZONTAL : HorizontalBar = HORIZONTAL
+        Pie3D = PIE_3D
+        PieCircle = PIE_DISTRIBUTED : Pie = PIE_DISTRIBUTED
+        PieOffestCircle = OFFSET : OffsetPie = OFFSET
+        PieRing = DOUGHNUT
+        ResponseSummary = RESPONSES_ONLY : ResponsesOnly = RESPONSES_ONLY
     End Enum
 
     Enum DataValueFormat
@@ -43,11 +58,16 @@ Public Interface ITTChartSettings
         PERCENT_1
         PERCENT_2
         COUNT
+        Percent = PERCENT_0 : ZeroP = PERCENT_0 : P0Percent = PERCENT_0 : PercentageOnly = PERCENT_0
+        PercentInDecimal1 = PERCENT_1 : OneP = PERCENT_1 : P1Percent = PERCENT_1
+        PercentInDecimal2 = PERCENT_2 : TwoP = PERCENT_2 : P2Percent = PERCENT_2
+        Counts = COUNT : ResponseCount = COUNT : CountOnly = COUNT : Number = COUNT
     End Enum
 
     Enum LabelFormat
         TEXT
         BULLETS
+        AnswerText = TEXT : raw = TEXT
     End Enum
 
     ''' <summary>
@@ -57,6 +77,9 @@ Public Interface ITTChartSettings
         DEVICES
         RESPONSES
         PARTICIPANTS
+        Device = DEVICES
+        ResponseCount = RESPONSES
+        Participant = PARTICIPANTS
     End Enum
 End Interface
 End Namespace

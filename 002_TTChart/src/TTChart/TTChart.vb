@@ -39,6 +39,7 @@ Public Class TTChart
         Per1Dec
         Per2Dec
         AbsCount
+        eNoFractionDigits = Per0Dec : eOneFractionDigit = Per1Dec : eTwoFractionDigits = Per2Dec : eAbsoluteCount = AbsCount
     End Enum
 
 

@@ -47,7 +47,7 @@ Partial Class TTM2MChart
         Me.lblBlue = New System.Windows.Forms.Label()
         Me.cboBlue = New System.Windows.Forms.ComboBox()
         Me.oM2MTimer = New System.Windows.Forms.Timer(Me.components)
-        Me.oChart = New TTChart.TTSimpleLineChart()
+        Me.oChart = New Global.TTChart.TTSimpleLineChart()
         Me.pnlM2MDetails.SuspendLayout
         Me.SuspendLayout
         '
