@@ -935,7 +935,7 @@ Partial Public Class frmResponseGrid
 #End Region
 
 #Region "Visibility"
-    Sub OnDevicesChanged() Implements TTPollingController.ITTPollingViewer.OnDevicesChanged
+    Sub OnDevicesChanged() Implements ITTParticipantListViewer.OnDevicesChanged
     End Sub
 
     Sub OnPollingStateChanged(ByVal newType As ITTPollingController.PollingType, ByVal newState As ITTPollingController.PollingState) Implements TTPollingController.ITTPollingViewer.OnPollingStateChanged
@@ -954,7 +954,7 @@ Partial Public Class frmResponseGrid
         End If
     End Sub
 
-    Sub ShowResponseGrid() Implements ITTPollingViewer.ShowResponseGrid
+    Sub ShowResponseGrid()
         Dim displayQuestion As TTQuestion = Nothing
 
         displayQuestion = ControllerObject.CurrentSession.CurrentQuestion
@@ -1015,7 +1015,7 @@ Partial Public Class frmResponseGrid
     End Sub
 #End Region
 
-    Public Sub OnFilterChanged()
+    Public Sub OnFilterChanged() Implements ITTPollingViewer.OnFilterChanged
 
     End Sub
 

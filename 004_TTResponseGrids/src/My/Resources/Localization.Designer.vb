@@ -103,7 +103,7 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Looks up a localized string similar to Font size.
+        '''  Looks up a localized string similar to Font size {1}.
         '''</summary>
         Friend Shared ReadOnly Property GridFontSize() As String
             Get
@@ -148,7 +148,7 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Looks up a localized string similar to {1} Responses.
+        '''  Looks up a localized string similar to Participant.
         '''</summary>
         Friend Shared ReadOnly Property ResponseDisplayParticipantHeader() As String
             Get

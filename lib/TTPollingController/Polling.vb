@@ -1,4 +1,5 @@
-' Interfaces and base of the polling controllers and participant-list viewers.
+' Interfaces and base of the polling controllers and of the windows that show a poll.
+Imports Turning.TTSessionLibrary
 
 Public Interface ITTPollingController
     Enum PollingState
@@ -13,6 +14,14 @@ Public Interface ITTPollingController
     End Enum
 End Interface
 
+''' <summary>A window told of the poll's state and of each response as it comes and goes.</summary>
+Public Interface ITTPollingViewer
+    Sub OnPollingStateChanged(newType As ITTPollingController.PollingType, newState As ITTPollingController.PollingState)
+    Sub OnResponseReceived(response As TTResponse)
+    Sub OnResponseCleared(response As TTResponse)
+    Sub OnFilterChanged()
+End Interface
+
 Public Interface ITTParticipantListViewer
     Sub OnParticipantInfoChanged(participant As TTParticipant)
     Sub OnParticipantInserted(newParticipant As TTParticipant)
@@ -25,7 +34,7 @@ End Interface
 ''' <summary>Holds the current session and question and the viewers attached to them.</summary>
 Public Class BaseController
     Private ReadOnly _listViewers As New List(Of ITTParticipantListViewer)
-    Private ReadOnly _pollingViewers As New List(Of Object)
+    Private ReadOnly _pollingViewers As New List(Of ITTPollingViewer)
     Public Property CurrentSession As TTSession
     Public Property CurrentQuestion As ITTQuestion
 
@@ -37,11 +46,11 @@ Public Class BaseController
         _listViewers.Remove(viewer)
     End Sub
 
-    Public Sub AttachPollingViewer(viewer As Object)
+    Public Sub AttachPollingViewer(viewer As ITTPollingViewer)
         If Not _pollingViewers.Contains(viewer) Then _pollingViewers.Add(viewer)
     End Sub
 
-    Public Sub DetachPollingViewer(viewer As Object)
+    Public Sub DetachPollingViewer(viewer As ITTPollingViewer)
         _pollingViewers.Remove(viewer)
     End Sub
 
