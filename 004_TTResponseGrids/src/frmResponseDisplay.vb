@@ -163,7 +163,8 @@ Public Class frmResponseDisplay
                 _bulletStyle = q.BulletStyle
                 For i As Integer = 0 To 9
                     _bullets(i) = q.GetBullet(i)
-                    Dim answer As TTAnswer = q.AnswerLookup(i)
+                    ' _answers(d) is the answer keypad digit d picks: 1 the first, 0 the tenth.
+                    Dim answer As TTAnswer = q.AnswerLookup((i + 9) Mod 10)
                     If answer IsNot Nothing Then
                         _answers(i) = answer.Text
                     Else

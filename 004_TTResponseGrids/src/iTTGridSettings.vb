@@ -14,6 +14,8 @@ Public Interface iTTGridSettings
         DEVICE_ID
         BOTH
         PARTICIPANT_INDEX
+        PERCENT
+        None = [NOTHING] : Number = PARTICIPANT_INDEX : DeviceID = DEVICE_ID : DeviceIdAndName = BOTH : Percentage = PERCENT
     End Enum
 
 

@@ -1,0 +1,202 @@
+Imports System.Drawing
+Imports Turning.TTSessionLibrary
+Imports TTPollingController
+Imports TTResponseGrids
+Imports Xunit
+
+' Charts and word clouds (002) and the response grid and response display (004).
+Public Class ChartsGridsTests
+    ''' <summary>Grid settings as the program's settings hold them.</summary>
+    Private Class GridSettings
+        Implements iTTGridSettings
+        Public Property AWResponseGrid As Boolean = True Implements iTTGridSettings.AWResponseGrid
+        Public Property TPAWResponseGridType As TTQuestion.TTResponseGrid = TTQuestion.TTResponseGrid.ResponseGrid Implements iTTGridSettings.TPAWResponseGridType
+        Public Property TPAWRotationTime As Integer = 5 Implements iTTGridSettings.TPAWRotationTime
+        Public Property TPAWFontSize As Integer = 12 Implements iTTGridSettings.TPAWFontSize
+        Public Property TPAWCellColor1 As Color = Color.LightBlue Implements iTTGridSettings.TPAWCellColor1
+        Public Property TPAWCellColor2 As Color = Color.Lime Implements iTTGridSettings.TPAWCellColor2
+        Public Property TPAWCellColor3 As Color = Color.Orange Implements iTTGridSettings.TPAWCellColor3
+        Public Property TPAWCellColor4 As Color = Color.Red Implements iTTGridSettings.TPAWCellColor4
+        Public Property TPAWCellText As iTTGridSettings.eCellText = iTTGridSettings.eCellText.NAME Implements iTTGridSettings.TPAWCellText
+        Public Property TPResponseGrid As Boolean Implements iTTGridSettings.TPResponseGrid
+        Public Property TPResponseGridType As TTQuestion.TTResponseGrid Implements iTTGridSettings.TPResponseGridType
+        Public Property TPRotationTime As Integer = 5 Implements iTTGridSettings.TPRotationTime
+        Public Property TPFontSize As Integer = 12 Implements iTTGridSettings.TPFontSize
+        Public Property TPCellColor1 As Color Implements iTTGridSettings.TPCellColor1
+        Public Property TPCellColor2 As Color Implements iTTGridSettings.TPCellColor2
+        Public Property TPCellColor3 As Color Implements iTTGridSettings.TPCellColor3
+        Public Property TPCellColor4 As Color Implements iTTGridSettings.TPCellColor4
+        Public Property TPCellText As iTTGridSettings.eCellText Implements iTTGridSettings.TPCellText
+        Public Property ResponseDisplayFontSize As Integer = 10 Implements iTTGridSettings.ResponseDisplayFontSize
+        Public Property ResponseDisplaySortType As frmResponseDisplay.SortType Implements iTTGridSettings.ResponseDisplaySortType
+        Public Property ResponseDisplayResponseDisplayType As frmResponseDisplay.ResponseDisplayType = frmResponseDisplay.ResponseDisplayType.TEXT Implements iTTGridSettings.ResponseDisplayResponseDisplayType
+        Public Sub SaveFormLocation(oForm As Form) Implements iTTGridSettings.SaveFormLocation
+        End Sub
+        Public Sub LoadFormLocation(oForm As Form) Implements iTTGridSettings.LoadFormLocation
+        End Sub
+    
+    <Fact>
+    Public Sub ChartImageDrawsABarPerAnswer()
+        Dim q As MultiChoiceQuestion = Nothing
+        MakeSession(q)
+        q.AddResponse("0Ann", "3", Now) : q.AddResponse("0Bob", "3", Now) : q.AddResponse("0Cid", "1", Now)
+        Dim data As New TTChart.TTChartData With {.DesiredSize = New Size(640, 480), .Colors = {Color.Red, Color.Blue, Color.Lime},
+            .DataSet = New List(Of List(Of TTResults)) From {New List(Of TTResults) From {q.GetResults()}}}
+        Using img = DirectCast(New TTChart.TTChartGenerator().GenerateImage(data), Bitmap)
+            ' One series, so every bar takes its first colour; the bars stand left to right.
+            Dim third = img.Width \ 3
+            Dim paris = CountPixels(img, Color.Red, 0, third), rome = CountPixels(img, Color.Red, third, 2 * third), oslo = CountPixels(img, Color.Red, 2 * third)
+            Assert.Equal(0, rome)
+            Assert.True(paris > 0)
+            Assert.InRange(oslo / paris, 1.6, 2.4)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WordCloudCountsTheWordsOfTextResponses()
+        TTChart.TTWordCloud.SetStopWords({"the", " A "})
+        Dim s As New TTSession()
+        Dim q = s.AddQuestion(TTQuestionType.ShortAnswer)
+        q.AddResponse("1", "The blue sky", Now) : q.AddResponse("2", "a BLUE sea", Now) : q.AddResponse("3", "sky, blue!", Now)
+        Dim texts = q.Responses.Cast(Of TTResponse).Select(Function(r) r.ReportResponse).ToList()
+        Dim counts = TTChart.TTWordCloud.GenerateWordCounts(texts)
+        Assert.Equal({"blue 3", "sea 1", "sky 2"}, counts.Select(Function(w) w.Text.ToLower() & " " & w.Count).ToArray())
+        Using img = DirectCast(New TTChart.TTWordCloud(400, 300, New List(Of Color) From {Color.Red}).GenerateWordCloud(counts), Bitmap)
+            Assert.Equal(New Size(400, 300), img.Size)
+            Assert.True(CountPixels(img, Color.Red) > 100)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ResponseGridColoursTheCellsOfThoseWhoAnswered()
+        Dim q As MultiChoiceQuestion = Nothing
+        Dim s = MakeSession(q)
+        Dim settings As New GridSettings
+        Using grid As New frmResponseGrid(settings, frmResponseGrid.TTSettingsType.TPAW) With {.ControllerObject = New BaseController With {.CurrentSession = s, .CurrentQuestion = q}}
+            grid.LoadParticipants(s.ParticipantList)
+            grid.OnResponseReceived(q.AddResponse("0Bob", "2", Now))
+            Using bmp As New Bitmap(grid.ClientSize.Width, grid.ClientSize.Height)
+                Using g = Graphics.FromImage(bmp)
+                    grid.GetType().GetMethod("OnPaint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New PaintEventArgs(g, grid.ClientRectangle)})
+                End Using
+                Assert.True(CountPixels(bmp, settings.TPAWCellColor2) > 100)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ResponseDisplayShowsTheAnswerEachParticipantChose()
+        Dim q As MultiChoiceQuestion = Nothing
+        Dim s = MakeSession(q)
+        Using display As New frmResponseDisplay(s.ParticipantList, New GridSettings, q)
+            display.OnResponseReceived(q.AddResponse("0Cid", "2", Now))
+            Dim cid = frmResponseDisplay.ParticipantData.FindParticipantDataByKey(s.ParticipantList.Participants(2).Key)
+            Assert.Equal("Rome", cid.Response)
+            Assert.Equal("No Answer", frmResponseDisplay.ParticipantData.FindParticipantDataByKey(s.ParticipantList.Participants(0).Key).Response)
+        End Using
+    End Sub
+End Class
+
+    ''' <summary>A session with three registered participants and a three-answer question, current.</summary>
+    Private Shared Function MakeSession(ByRef q As MultiChoiceQuestion) As TTSession
+        Dim s As New TTSession()
+        Dim pl As New TTParticipantList With {.Name = "Period 1"}
+        For Each n In {"Ann", "Bob", "Cid"}
+            Dim p = pl.AddParticipant() : p.FirstName = n : p.LastName = "L" : p.Register("0" & n)
+        Next
+        s.ParticipantList = pl
+        q = DirectCast(s.AddQuestion(TTQuestionType.MultipleChoice), MultiChoiceQuestion)
+        q.AddAnswer("Paris") : q.AddAnswer("Rome") : q.AddAnswer("Oslo")
+        s.CurrentQuestion = q
+        Return s
+    End Function
+
+    Private Shared Function CountPixels(bmp As Bitmap, c As Color, Optional fromX As Integer = 0, Optional toX As Integer = Integer.MaxValue) As Integer
+        Dim n = 0
+        For x = fromX To Math.Min(toX, bmp.Width) - 1
+            For y = 0 To bmp.Height - 1
+                If bmp.GetPixel(x, y).ToArgb() = c.ToArgb() Then n += 1
+            Next
+        Next
+        Return n
+    End Function
+
+    <Fact>
+    Public Sub BarChartDrawsEachAnswersCountInItsColour()
+        Dim q As MultiChoiceQuestion = Nothing
+        MakeSession(q)
+        q.AddResponse("0Ann", "1", Now) : q.AddResponse("0Bob", "1", Now) : q.AddResponse("0Cid", "2", Now)
+        Dim settings As New TTChart.BaseChartSettings With {.AWChartType = TTChart.ITTChartSettings.TTChartType.CHART_2D}
+        TTChart.Common.Initialize(settings)
+        Using chart As New TTChart.TTChart(q) With {.Size = New Size(400, 300)}, bmp As New Bitmap(400, 300)
+            Using g = Graphics.FromImage(bmp)
+                chart.DrawRect(New PaintEventArgs(g, New Rectangle(0, 0, 400, 300)))
+            End Using
+            Dim first = CountPixels(bmp, settings.AWChartColors(0)), second = CountPixels(bmp, settings.AWChartColors(1))
+            Assert.True(second > 0)
+            Assert.InRange(first / second, 1.6, 2.4)      ' two votes against one
+            Assert.InRange(CountPixels(bmp, settings.AWChartColors(2)), 1, second \ 10)   ' no votes: the base line only
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChartImageDrawsABarPerAnswer()
+        Dim q As MultiChoiceQuestion = Nothing
+        MakeSession(q)
+        q.AddResponse("0Ann", "3", Now) : q.AddResponse("0Bob", "3", Now) : q.AddResponse("0Cid", "1", Now)
+        Dim data As New TTChart.TTChartData With {.DesiredSize = New Size(640, 480), .Colors = {Color.Red, Color.Blue, Color.Lime},
+            .DataSet = New List(Of List(Of TTResults)) From {New List(Of TTResults) From {q.GetResults()}}}
+        Using img = DirectCast(New TTChart.TTChartGenerator().GenerateImage(data), Bitmap)
+            ' One series, so every bar takes its first colour; the bars stand left to right.
+            Dim third = img.Width \ 3
+            Dim paris = CountPixels(img, Color.Red, 0, third), rome = CountPixels(img, Color.Red, third, 2 * third), oslo = CountPixels(img, Color.Red, 2 * third)
+            Assert.Equal(0, rome)
+            Assert.True(paris > 0)
+            Assert.InRange(oslo / paris, 1.6, 2.4)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WordCloudCountsTheWordsOfTextResponses()
+        TTChart.TTWordCloud.SetStopWords({"the", " A "})
+        Dim s As New TTSession()
+        Dim q = s.AddQuestion(TTQuestionType.ShortAnswer)
+        q.AddResponse("1", "The blue sky", Now) : q.AddResponse("2", "a BLUE sea", Now) : q.AddResponse("3", "sky, blue!", Now)
+        Dim texts = q.Responses.Cast(Of TTResponse).Select(Function(r) r.ReportResponse).ToList()
+        Dim counts = TTChart.TTWordCloud.GenerateWordCounts(texts)
+        Assert.Equal({"blue 3", "sea 1", "sky 2"}, counts.Select(Function(w) w.Text.ToLower() & " " & w.Count).ToArray())
+        Using img = DirectCast(New TTChart.TTWordCloud(400, 300, New List(Of Color) From {Color.Red}).GenerateWordCloud(counts), Bitmap)
+            Assert.Equal(New Size(400, 300), img.Size)
+            Assert.True(CountPixels(img, Color.Red) > 100)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ResponseGridColoursTheCellsOfThoseWhoAnswered()
+        Dim q As MultiChoiceQuestion = Nothing
+        Dim s = MakeSession(q)
+        Dim settings As New GridSettings
+        Using grid As New frmResponseGrid(settings, frmResponseGrid.TTSettingsType.TPAW) With {.ControllerObject = New BaseController With {.CurrentSession = s, .CurrentQuestion = q}}
+            grid.LoadParticipants(s.ParticipantList)
+            grid.OnResponseReceived(q.AddResponse("0Bob", "2", Now))
+            Using bmp As New Bitmap(grid.ClientSize.Width, grid.ClientSize.Height)
+                Using g = Graphics.FromImage(bmp)
+                    grid.GetType().GetMethod("OnPaint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New PaintEventArgs(g, grid.ClientRectangle)})
+                End Using
+                Assert.True(CountPixels(bmp, settings.TPAWCellColor2) > 100)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ResponseDisplayShowsTheAnswerEachParticipantChose()
+        Dim q As MultiChoiceQuestion = Nothing
+        Dim s = MakeSession(q)
+        Using display As New frmResponseDisplay(s.ParticipantList, New GridSettings, q)
+            display.OnResponseReceived(q.AddResponse("0Cid", "2", Now))
+            Dim cid = frmResponseDisplay.ParticipantData.FindParticipantDataByKey(s.ParticipantList.Participants(2).Key)
+            Assert.Equal("Rome", cid.Response)
+            Assert.Equal("No Answer", frmResponseDisplay.ParticipantData.FindParticipantDataByKey(s.ParticipantList.Participants(0).Key).Response)
+        End Using
+    End Sub
+End Class
