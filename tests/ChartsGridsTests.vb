@@ -199,4 +199,70 @@ End Class
             Assert.Equal("No Answer", frmResponseDisplay.ParticipantData.FindParticipantDataByKey(s.ParticipantList.Participants(0).Key).Response)
         End Using
     End Sub
+    <Fact>
+    Public Sub PercentLabelsRoundToTheSettingsPlacesAndPad()
+        Dim settings As New TTChart.BaseChartSettings With {.AWChartValueFormat = TTChart.ITTChartSettings.DataValueFormat.OneP}
+        TTChart.Common.Initialize(settings)
+        Using chart As New TTChart.TTChart()
+            Dim labels(2) As String
+            chart.DetermineDataLabels(labels, {1, 2, 0}, 2, 3)
+            Assert.Equal({" 33.3%", " 66.7%", "    0%"}, labels)
+            chart.DetermineDataLabels(labels, {1, 2, 0}, 2, 0)       ' nobody answered
+            Assert.Equal({"    0%", "    0%", "    0%"}, labels)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WordCloudTruncatesVeryLongWords()
+        TTChart.TTWordCloud.SetStopWords({})
+        Dim counts = TTChart.TTWordCloud.GenerateWordCounts(New List(Of String) From {New String("x"c, 45) & " don't"})
+        Assert.Equal({"don", "t", New String("x"c, 38) & "..."}, counts.Select(Function(w) w.Text).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ClearedResponseReturnsTheCellToItsBaseColour()
+        Dim q As MultiChoiceQuestion = Nothing
+        Dim s = MakeSession(q)
+        Dim settings As New GridSettings
+        Using grid As New frmResponseGrid(settings, frmResponseGrid.TTSettingsType.TPAW)
+            grid.LoadParticipants(s.ParticipantList)
+            Dim r = q.AddResponse("0Ann", "1", Now)
+            grid.OnResponseReceived(r)
+            grid.OnResponseCleared(r)
+            Using bmp As New Bitmap(grid.ClientSize.Width, grid.ClientSize.Height)
+                Using g = Graphics.FromImage(bmp)
+                    grid.GetType().GetMethod("OnPaint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New PaintEventArgs(g, grid.ClientRectangle)})
+                End Using
+                Assert.Equal(0, CountPixels(bmp, settings.TPAWCellColor2))
+                Assert.True(CountPixels(bmp, Color.LightBlue) > 100)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GridOpensWhenPollingStartsButNotForAnAnonymousQuestion()
+        Dim q As MultiChoiceQuestion = Nothing
+        Dim s = MakeSession(q)
+        Using grid As New frmResponseGrid(New GridSettings, frmResponseGrid.TTSettingsType.TPAW) With {.ControllerObject = New BaseController With {.CurrentSession = s, .CurrentQuestion = q}}
+            q.Anonymous = True
+            grid.OnPollingStateChanged(ITTPollingController.PollingType.ActivePolling, ITTPollingController.PollingState.Active)
+            Assert.False(grid.Visible)
+            q.Anonymous = False
+            grid.OnPollingStateChanged(ITTPollingController.PollingType.ActivePolling, ITTPollingController.PollingState.Active)
+            Assert.True(grid.Visible)
+            grid.OnPollingStateChanged(ITTPollingController.PollingType.ActivePolling, ITTPollingController.PollingState.Inactive)
+            Assert.False(grid.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ResponseDisplayForgetsResponsesWhenPollingGoesIdle()
+        Dim q As MultiChoiceQuestion = Nothing
+        Dim s = MakeSession(q)
+        Using display As New frmResponseDisplay(s.ParticipantList, New GridSettings, q)
+            display.OnResponseReceived(q.AddResponse("0Ann", "1", Now))
+            display.OnPollingStateChanged(ITTPollingController.PollingType.None, ITTPollingController.PollingState.Idle)
+            Assert.Equal("No Answer", frmResponseDisplay.ParticipantData.FindParticipantDataByKey(s.ParticipantList.Participants(0).Key).Response)
+        End Using
+    End Sub
 End Class
