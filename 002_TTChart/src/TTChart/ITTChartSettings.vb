@@ -58,9 +58,9 @@ Public Interface ITTChartSettings
         PERCENT_1
         PERCENT_2
         COUNT
-        Percent = PERCENT_0 : ZeroP = PERCENT_0 : P0Percent = PERCENT_0 : PercentageOnly = PERCENT_0
-        PercentInDecimal1 = PERCENT_1 : OneP = PERCENT_1 : P1Percent = PERCENT_1
-        PercentInDecimal2 = PERCENT_2 : TwoP = PERCENT_2 : P2Percent = PERCENT_2
+        Percent = PERCENT_0 : ZeroP = PERCENT_0 : P0Percent = PERCENT_0 : PercentageOnly = PERCENT_0 : Whole = PERCENT_0
+        PercentInDecimal1 = PERCENT_1 : OneP = PERCENT_1 : P1Percent = PERCENT_1 : Rounded = PERCENT_1
+        PercentInDecimal2 = PERCENT_2 : TwoP = PERCENT_2 : P2Percent = PERCENT_2 : Precise = PERCENT_2
         Counts = COUNT : ResponseCount = COUNT : CountOnly = COUNT : Number = COUNT
     End Enum
 
@@ -68,6 +68,7 @@ Public Interface ITTChartSettings
         TEXT
         BULLETS
         AnswerText = TEXT : raw = TEXT
+        Value = BULLETS
     End Enum
 
     ''' <summary>
