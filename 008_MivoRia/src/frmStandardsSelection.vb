@@ -3,7 +3,7 @@ Imports System.IO
 Public Class frmStandardsSelection
 
 #Region "Standard Definitions"
-    Private m_sStandardsURL As String = "http://content.example/standardsdownload.asmx"
+    Private m_sStandardsURL As String = My.Settings.MivoRia_WSStandards_StandardsDownload
     Private dStandardUpdateDates As New Dictionary(Of String, Date)
 #End Region
 
