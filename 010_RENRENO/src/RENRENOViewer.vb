@@ -38,7 +38,7 @@ Public Class RENRENOViewer
         ' Therefore, we should prevent the javascript execution which need backupWebBrowser
         ' to navigate "about:blank" first and load an empty webpage. The content here isn't important.
         Me.backupWebBrowser.Navigate("about:blank")
-        Me.backupWebBrowser.Document.Write(String.Empty)
+        Me.backupWebBrowser.Document?.Write(String.Empty)
     End Sub
 
     Public Sub InitializePDFViewer()
