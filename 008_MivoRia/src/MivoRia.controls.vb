@@ -152,7 +152,7 @@ Public Class MivoRia
                 ' A file belongs to the state when the first two characters of its file name match
                 ' the first two of the state item. For example, a file named "XYmath.xml" matches
                 ' the item "XY - ...".
-                If cboState.SelectedItem.ToString().Substring(0, 2) = colStandardsFiles(i).Substring(colStandardsFiles(i).LastIndexOf("\") + 1, 2) Then
+                If cboState.SelectedItem.ToString().Substring(0, 2) = colStandardsFiles(i).Substring(colStandardsFiles(i).LastIndexOfAny("\/".ToCharArray) + 1, 2) Then
                     Try
                         oDoc.Load(colStandardsFiles(i))
                         Dim sC As String = ExtractType(oDoc.DocumentElement)
@@ -652,8 +652,8 @@ Public Class MivoRia
             Dim sFileName As String = dlg.FileName
             ' The path is split into its folder, ending in "\", and its name. For example,
             ' "C:\Docs\Unit.tps" gives "C:\Docs\" and "Unit.tps".
-            Dim sNewPath As String = sFileName.Substring(0, sFileName.LastIndexOf("\") + 1)
-            sFileName = sFileName.Substring(sFileName.LastIndexOf("\") + 1)
+            Dim sNewPath As String = sFileName.Substring(0, sFileName.LastIndexOfAny("\/".ToCharArray) + 1)
+            sFileName = sFileName.Substring(sFileName.LastIndexOfAny("\/".ToCharArray) + 1)
 
             If Not sNewPath.Equals(g_CustomStandardsPath) And sFileName.IndexOf(".tps") >= 0 Then
                 If File.Exists(g_CustomStandardsPath & "\" & sFileName) Then
@@ -1137,7 +1137,7 @@ Public Class MivoRia
                     ' The state code is the first two characters of each .xml file name.
                     ' Duplicates are dropped and the list is sorted, so the items read "XY -
                     ' <state name>".
-                    sCurS = oFiles(i).Substring(oFiles(i).LastIndexOf("\") + 1, 2)
+                    sCurS = oFiles(i).Substring(oFiles(i).LastIndexOfAny("\/".ToCharArray) + 1, 2)
                     If Not ArS.Contains(sCurS) Then ArS.Add(sCurS)
                 End If
             Next

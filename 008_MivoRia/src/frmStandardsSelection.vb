@@ -639,7 +639,7 @@ Public Class frmStandardsSelection
             sStandards = Directory.GetFiles(sStandardsFilePath)
 
             For i = 0 To sStandards.Length - 1
-                If sStandards(i).Substring(sStandards(i).LastIndexOf("\") + 1, 2).ToUpper = sAbbrev Then
+                If sStandards(i).Substring(sStandards(i).LastIndexOfAny("\/".ToCharArray) + 1, 2).ToUpper = sAbbrev Then
                     Try
                         File.Delete(sStandards(i))
                     Catch ex As Exception
