@@ -90,6 +90,7 @@ Public Class StandardsPdfTests
         server.Start()
         Try
             MivoRia.My.MySettings.Default("MivoRia_WSStandards_StandardsDownload") = server.BaseUrl & "/StandardsDownload.asmx"
+            MivoRia.Standards.g_DownloadedStandards.Clear()
             Dim offered As String = Nothing
             Drive(Sub(f)
                       Dim dialog = TryCast(f, MivoRia.frmStandardsSelection)
@@ -110,6 +111,36 @@ Public Class StandardsPdfTests
             Assert.Equal(New Date(2024, 6, 1), texas.UpdateDate)
         Finally
             server.Stop()
+        End Try
+    End Sub
+    ''' <summary>A downloaded state that the service has since updated is downloaded again when updates are automatic.</summary>
+    <Fact>
+    Public Sub AnOutdatedStateIsUpdatedAutomatically()
+        Dim root = TempFolder()
+        Repository.SetPaths(Path.Combine(root, "Documents"), Path.Combine(root, "Data"))
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim port = DirectCast(listener.LocalEndpoint, IPEndPoint).Port
+        listener.Stop()
+        Dim server As New StandardsServer.StandardsService(port)
+        server.Start()
+        Try
+            MivoRia.My.MySettings.Default("MivoRia_WSStandards_StandardsDownload") = server.BaseUrl & "/StandardsDownload.asmx"
+            MivoRia.Standards.g_DownloadedStandards = New List(Of MivoRia.Standards.Standard) From {New MivoRia.Standards.Standard With {.StateCode = "CC", .UpdateDate = New Date(2020, 1, 1)}}
+            MivoRia.Standards.g_PromptForStandardUpdate = False
+            MivoRia.Standards.g_AutomaticallyUpdateStandards = True
+            MivoRia.Standards.WriteStandardsXML()
+
+            Drive(Sub(f) f.Close(), Sub() Call New MivoRia.frmStandardsSelection().Dispose())
+
+            Assert.True(File.Exists(Path.Combine(MivoRia.g_StandardsPath, "CCmath.xml")))
+            MivoRia.Standards.LoadStandardsXML()
+            Assert.Equal(New Date(2024, 3, 1), MivoRia.Standards.g_DownloadedStandards.Single().UpdateDate)
+            Assert.True(MivoRia.Standards.g_AutomaticallyUpdateStandards)
+        Finally
+            server.Stop()
+            MivoRia.Standards.g_PromptForStandardUpdate = True
+            MivoRia.Standards.g_AutomaticallyUpdateStandards = False
         End Try
     End Sub
 End Class
