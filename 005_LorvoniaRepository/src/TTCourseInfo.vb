@@ -220,7 +220,7 @@ Partial Public Class TTCourseInfo
         End Get
     End Property
 
-    Public Function TotalColumnRequiresUpload(column As GradebookServer.TotalColumnEnum) As Boolean
+    Public Function TotalColumnRequiresUpload(column As Object) As Boolean
         Return _updateCount > 0
     End Function
 
