@@ -5,7 +5,7 @@ Imports Turning.TTResponseSources
 ''' State shared by the self-paced window's forms: the session, the settings of the program that
 ''' opened it, the response source, the timer values and the choices made in the poll menu.
 ''' </summary>
-Public Module ControlModule
+Friend Module ControlModule
     Public Const AKNAME As String = "TurningPoint Self-Paced"
 
     Public m_oSession As TTSession
@@ -56,12 +56,8 @@ Public Module ControlModule
         IO.Directory.CreateDirectory(m_WorkingSessionPath)
     End Sub
 
-    ''' <summary>Stops the devices' test mode and removes the working folder.</summary>
+    ''' <summary>Removes the working folder.</summary>
     Public Sub TerminateControlModule()
-        Try
-            If ResponseDevices.IsPolling Then ResponseDevices.EndPolling()
-        Catch ex As Exception
-        End Try
         Try
             If m_WorkingSessionPath <> "" AndAlso IO.Directory.Exists(m_WorkingSessionPath) Then IO.Directory.Delete(m_WorkingSessionPath, True)
         Catch ex As Exception
@@ -91,6 +87,19 @@ Public Module ControlModule
         End Select
         bTimerSet = True
     End Sub
+
+    ''' <summary>Fills "{1}", "{2}", ... of a localized message with the values, in order.</summary>
+    Public Function DisplayString(ByVal message As String, ByVal ParamArray values() As Object) As String
+        For i As Integer = 0 To values.Length - 1
+            message = message.Replace("{" & (i + 1) & "}", CStr(values(i)))
+        Next
+        Return message
+    End Function
+
+    ''' <summary>A grid cell's text: "" for Nothing.</summary>
+    Public Function ValidateString(ByVal value As String) As String
+        Return If(value, "")
+    End Function
 
     ''' <summary>The device a participant answers from: the assigned one, else the first.</summary>
     Public Function GetParticipantDeviceID(ByVal oParticipant As TTParticipant) As String

@@ -1232,7 +1232,7 @@ Module ResponseDevices
     End Function
 
     Dim m_qParticipants As Queue(Of TTParticipant)
-    Dim m_oUserIDBuffer As List(Of String)
+    Friend m_oUserIDBuffer As List(Of String)
 
     ''' <summary>
     ''' Settings stored here travel with every reply to every device until the next call. A non-zero
