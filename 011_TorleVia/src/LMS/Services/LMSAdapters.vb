@@ -77,13 +77,14 @@ Namespace LMS.Services.Brirera
 
         ''' <summary>Sends one Responses document: a Student element a student, an Answer a question.</summary>
         Protected Overrides Function SendResponses() As Integer
+            Dim oAnswers = StudentAnswers()
+            If oAnswers.Count = 0 Then Return 0
             Dim oDoc As New XmlDocument
             Dim oRoot As XmlElement = oDoc.AppendChild(oDoc.CreateElement("Responses"))
             oRoot.SetAttribute("batchid", WebService.GetBatchID())
             oRoot.SetAttribute("assessmentid", Session.QuestionListSource("assessmentid"))
             oRoot.SetAttribute("districtcode", Session.QuestionListSource("districtcode"))
-            Dim iCount As Integer = 0
-            For Each oEntry In StudentAnswers()
+            For Each oEntry In oAnswers
                 Dim oStudent As XmlElement = oRoot.AppendChild(oDoc.CreateElement("Student"))
                 oStudent.SetAttribute("id", oEntry.Key.Userinfo)
                 For i As Integer = 0 To oEntry.Value.Length - 1
@@ -91,10 +92,9 @@ Namespace LMS.Services.Brirera
                     oAnswer.SetAttribute("question", CStr(i + 1))
                     oAnswer.InnerText = oEntry.Value(i)
                 Next
-                iCount += 1
             Next
-            If iCount > 0 Then WebService.InsertResponses(oDoc.OuterXml)
-            Return iCount
+            WebService.InsertResponses(oDoc.OuterXml)
+            Return oAnswers.Count
         End Function
     End Class
 
