@@ -71,13 +71,15 @@ Public Class SelfPacedTests
     Public Sub TimerDialogSetsAnEndTimeAndClearsTheDuration()
         ControlModule.g_oSettings = New Settings()
         ControlModule.oTestDuration = New TimeSpan(0, 30, 0)
-        ControlModule.oTestEndTime = Nothing
+        Dim endTime As Date = Today.AddHours(23).AddMinutes(59)
+        ControlModule.oTestEndTime = endTime
         Using f As New frmTimer()
+            f.Show()
             f.rdoEndTime.Checked = True
-            f.dtTime.Value = f.dtTime.MaxDate
+            f.dtTime.Value = endTime
             f.btnSet.PerformClick()
             Assert.True(f.UserCommitted)
-            Assert.Equal(f.dtTime.MaxDate, ControlModule.oTestEndTime)
+            Assert.Equal(endTime, ControlModule.oTestEndTime)
         End Using
         Assert.Equal(TimeSpan.Zero, ControlModule.oTestDuration)
         Assert.Equal(CInt(ITTTKSettings.TimeLimit.SetEndTime), ControlModule.m_LocalSettings.TimeLimit)
@@ -110,6 +112,7 @@ Public Class SelfPacedTests
 
             Using import As New ucBrireraImport()
                 import.Setup(adapter)
+                import.cboTerm.SelectedIndex = 1
                 Assert.True(import.CreateTest())
                 Dim test As TTSession = import.Test
                 Assert.Equal(3, test.QuestionCount)
@@ -157,6 +160,7 @@ Public Class SelfPacedTests
                 Dim test As TTSession = import.Test
                 Assert.Equal(3, test.QuestionCount)
                 Assert.Equal(2, import.PartList.Count)
+                Assert.Equal("T-MATH-1", test.QuestionListSource("testid"))
 
                 test.ApplyParticipantList(import.PartList, Nothing, False)
                 Dim part As TTParticipant = test.ParticipantList.Participants(0)

@@ -9,6 +9,8 @@ Partial Public Class frmTimer
 
     Private Sub rdoEndTime_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
         If rdoEndTime.Checked Then
+            ' With no end time yet (or one already past) the earliest allowed one is offered.
+            If oTempEndTime < dtTime.MinDate Then oTempEndTime = dtTime.MinDate
             ToggleDurationEnabled(False)
             ToggleEndTimeEnabled(True)
         End If

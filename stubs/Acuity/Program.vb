@@ -102,7 +102,7 @@ Public Class AcuityServer
         Assignments.TryGetValue(arg("testId"), found)
         result = If(found, {}).Select(Function(a) New XElement("assignmentList", New XElement("assignmentId", a.Item1), New XElement("availForClicker", "Y"), New XElement("endDate", ""), New XElement("name", a.Item2), New XElement("startDate", ""))).ToArray()
       Case "generateClassRosterForAssignments"
-        Dim assigned = op.Elements().Where(Function(e) e.Name.LocalName = "assignmentIds").Select(Function(e) e.Value).ToList()
+        Dim assigned = op.Elements().Where(Function(e) e.Name.LocalName = "assignmentIds").Elements().Select(Function(e) e.Value).ToList()
         Dim testId = Assignments.Where(Function(p) p.Value.Any(Function(a) assigned.Contains(a.Item1))).Select(Function(p) p.Key).FirstOrDefault()
         If testId Is Nothing Then
           result = {}
@@ -119,9 +119,10 @@ Public Class AcuityServer
         End If
       Case "submitStudentResponses"
         SyncLock Responses
-          For Each r In op.Elements().Where(Function(e) e.Name.LocalName = "responses")
+          For Each r In op.Elements().Where(Function(e) e.Name.LocalName = "responses").Elements()
             Dim v = Function(n As String) r.Elements().Where(Function(e) e.Name.LocalName = n)
-            Responses.Add((v("studentId").First().Value, v("testId").First().Value, CLng(v("queueKey").First().Value), v("answers").Select(Function(e) e.Value).ToArray()))
+            Dim one = Function(n As String) If(v(n).FirstOrDefault()?.Value, "")
+            Responses.Add((one("studentId"), one("testId"), CLng(Val(one("queueKey"))), v("answers").Select(Function(e) e.Value).ToArray()))
           Next
         End SyncLock
         Return Envelope(New XElement(X + (name & "Response")))
