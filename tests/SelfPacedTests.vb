@@ -194,6 +194,20 @@ Public Class SelfPacedTests
     End Sub
 
     <Fact>
+    Public Sub InvalidVersionListShowsEachKeypadOnce()
+        Dim part As TTParticipant = New TTParticipantList().AddParticipant()
+        part.FirstName = "Ana" : part.LastName = "Lopez"
+        frmInvalidVersion.AddInvalid("1A2B3C", part)
+        frmInvalidVersion.AddInvalid("1A2B3C", part)
+        Dim shown As frmInvalidVersion = Application.OpenForms.OfType(Of frmInvalidVersion)().Single()
+        Assert.Equal(1, shown.lstvUsers.Items.Count)
+        Assert.Equal("Ana Lopez", shown.lstvUsers.Items(0).SubItems(1).Text)
+        frmInvalidVersion.RemoveInvalid("1A2B3C")
+        Assert.Equal(0, shown.lstvUsers.Items.Count)
+        frmInvalidVersion.Clear()
+    End Sub
+
+    <Fact>
     Public Sub ExportOfASessionWithoutAnswersSendsNothing()
         Dim adapter As New BrireraServiceAdapter With {.URL = "http://127.0.0.1:1/DataWarehouse.asmx"}
         Dim session As TTSession = NewSession()
