@@ -13,7 +13,7 @@ Namespace LMS.Services.Accuity
         Public Property UserID As Long
 
         Public Sub New()
-            URL = "" : Username = "" : Password = ""
+            URL = "http://127.0.0.1:8741/clicker/" : Username = "" : Password = ""
         End Sub
 
         Public Overrides ReadOnly Property Name As String = "Acuity"
