@@ -48,18 +48,22 @@ Friend Module ControlModule
     End Class
     Public m_LocalSettings As New LocalSettings
 
-    ''' <summary>A working folder of its own for this run's session files.</summary>
+    ''' <summary>
+    ''' Working folders of this run: the question list is opened in m_QuestionPath, the session's
+    ''' files are kept in m_WorkingSessionPath; both lie in one folder of their own.
+    ''' </summary>
     Public Sub InitializeControlModule()
-        If m_WorkingSessionPath = "" Then
-            m_WorkingSessionPath = IO.Path.Combine(IO.Path.GetTempPath(), "SelfPaced", Guid.NewGuid().ToString("N"))
-        End If
+        Dim sBase As String = IO.Path.Combine(IO.Path.GetTempPath(), "SelfPaced", Guid.NewGuid().ToString("N"))
+        m_QuestionPath = IO.Path.Combine(sBase, "QuestionList")
+        m_WorkingSessionPath = IO.Path.Combine(sBase, "Session")
+        IO.Directory.CreateDirectory(m_QuestionPath)
         IO.Directory.CreateDirectory(m_WorkingSessionPath)
     End Sub
 
-    ''' <summary>Removes the working folder.</summary>
+    ''' <summary>Removes the working folders.</summary>
     Public Sub TerminateControlModule()
         Try
-            If m_WorkingSessionPath <> "" AndAlso IO.Directory.Exists(m_WorkingSessionPath) Then IO.Directory.Delete(m_WorkingSessionPath, True)
+            If m_WorkingSessionPath <> "" Then IO.Directory.Delete(IO.Path.GetDirectoryName(m_WorkingSessionPath), True)
         Catch ex As Exception
         End Try
     End Sub

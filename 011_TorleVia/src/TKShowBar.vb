@@ -13,7 +13,6 @@ Public Module TKShowBar
         g_oSettings = oSettings
         g_oResponseSource = oResponseSource
         m_QuestionListFile = If(sQuestionListFile, "")
-        m_QuestionPath = If(m_QuestionListFile = "", "", IO.Path.GetDirectoryName(m_QuestionListFile))
         m_Auto = oCourse Is Nothing OrElse oCourse Is Repository.Auto
         m_Anonymous = oCourse IsNot Nothing AndAlso oCourse Is Repository.Anonymous
         m_ParticipantList = If(m_Auto OrElse m_Anonymous, Nothing, oCourse.OpenCourse.MasterList)
