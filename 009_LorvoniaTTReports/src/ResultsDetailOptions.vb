@@ -196,7 +196,7 @@ Public Class ResultsDetailOptions
     ''' Takes no parameters, so it can be attached to CheckedChanged only through relaxed delegate
     ''' conversion.
     ''' </summary>
-    Private Sub ParticipantInfoOptionCheckedChanged()
+    Private Sub ParticipantInfoOptionCheckedChanged(sender As Object, e As EventArgs)
         Dim selectedOptions As New List(Of TTParticipantHeader)
         Dim selectedOptionNames As New List(Of String)
 

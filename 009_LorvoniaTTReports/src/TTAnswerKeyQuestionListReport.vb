@@ -1,5 +1,5 @@
 Imports Lorvonia.Repository
-Imports TTJavaLibrary
+Imports Turning.TTJavaLibrary
 Imports Turning.TTSessionLibrary
 ''' <summary>
 ''' Answer key report: one row per question showing its correct answer, under a title row and a

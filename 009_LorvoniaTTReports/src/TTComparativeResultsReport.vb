@@ -4,7 +4,7 @@ Imports System.Web.HttpUtility
 Imports Lorvonia.Repository
 Imports Turning.TTSessionLibrary
 Imports Lorvonia.TTReports.Common
-Imports Lorvonia.TTReports.My.Resources
+Imports Lorvonia.TTReports.My.Resources.Localization
 Imports ChartFonts = System.Drawing.Font
 
 ''' <summary>

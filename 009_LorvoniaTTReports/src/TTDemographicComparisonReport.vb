@@ -6,7 +6,7 @@ Imports TTChart
 Imports TTChartEngine
 Imports TTUI
 Imports Lorvonia.Repository
-Imports TTJavaLibrary
+Imports Turning.TTJavaLibrary
 
 #End Region
 

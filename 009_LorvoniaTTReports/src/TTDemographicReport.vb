@@ -1,5 +1,5 @@
 Imports Turning.TTSessionLibrary
-Imports TTJavaLibrary
+Imports Turning.TTJavaLibrary
 
 Public Class TTDemographicReport
     Inherits TTResultsByQuestionReport

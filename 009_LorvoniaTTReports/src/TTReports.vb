@@ -7,7 +7,7 @@ Imports System.Web
 Imports System.Security.Permissions
 Imports System.Runtime.InteropServices
 Imports System.Runtime.CompilerServices
-Imports Lorvonia.TTJavaLibrary
+Imports Turning.TTJavaLibrary
 Imports Lorvonia.TTReports.Common
 Imports Microsoft.Win32
 
@@ -153,7 +153,7 @@ Public Class TTReports
             Exit Sub
         End If
 
-        Dim warningMessage As String = DisplayString(My.Resources.Localization.WarningMoreSeatsNeeded, Repository.Repository.LorvoniaPhoneNumber)
+        Dim warningMessage As String = DisplayString(My.Resources.Localization.WarningMoreSeatsNeeded, Repository.Repository.TurningPhoneNumber)
         Dim showAgain As Boolean
         TTUI.TTMsgBox.ShowFormWithSuppression(showAgain, warningMessage, MsgBoxStyle.OkOnly, My.Resources.Localization.Warning, Nothing, "OK")
         ' A False showAgain means the user asked not to see the warning again, so the current

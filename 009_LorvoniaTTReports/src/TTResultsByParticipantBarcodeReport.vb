@@ -1,7 +1,7 @@
 Imports Turning.TTSessionLibrary
 Imports Turning.TTSessionLibrary.PublicMethods
 Imports System.Text
-Imports TTJavaLibrary
+Imports Turning.TTJavaLibrary
 
 ''' <summary>
 ''' This builds the per-participant barcode report as HTML into _htmlString. In parallel it

@@ -1,5 +1,5 @@
 Imports System.Text
-Imports TTJavaLibrary
+Imports Turning.TTJavaLibrary
 Imports Turning.TTSessionLibrary
 
 Public Class TTResultsByParticipantReport

@@ -1,7 +1,7 @@
 Imports System.Collections.Generic
 Imports System.Web
 Imports System.Windows.Forms
-Imports TTJavaLibrary
+Imports Turning.TTJavaLibrary
 Imports Lorvonia.Repository
 Imports Turning.TTSessionLibrary
 Imports Lorvonia.TTReports.My.Resources

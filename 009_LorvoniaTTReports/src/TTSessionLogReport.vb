@@ -1,5 +1,5 @@
 Imports System.Windows.Forms
-Imports TTJavaLibrary
+Imports Turning.TTJavaLibrary
 Imports Turning.TTSessionLibrary
 ''' <summary>
 ''' Session log report: gathers messages, session events and participant events into one

@@ -1,7 +1,7 @@
 Imports System.Collections.Generic
 Imports System.Net
 Imports System.Windows.Forms
-Imports TTJavaLibrary
+Imports Turning.TTJavaLibrary
 Imports Turning.TTSessionLibrary
 
 ''' <summary>Team Points Report.</summary>

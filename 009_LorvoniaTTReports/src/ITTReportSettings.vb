@@ -1,4 +1,4 @@
-' The report settings the reports read and write (the program's settings implement it).
+' The report settings the reports read and write (the program's settings implement it; 003 imports it from here).
 
 Public Interface ITTReportSettings
     Property AnswersExpanded As Boolean
