@@ -95,9 +95,9 @@ Public Class TTSessionLogReport
 	End Sub
 
 	Private Sub GetMessagingEvents()
-		For Each message As TTMessage In _session.BaseSession.UserFeedBack
+		For Each message As TTUserFeedback In _session.BaseSession.UserFeedBack
 			' Messages whose type is not a defined MessageType value are left out of the log.
-			If [Enum].IsDefined(GetType(TTMessage.MessageType), message.Type) Then
+			If [Enum].IsDefined(GetType(TTUserFeedback.MessageType), message.Type) Then
 				Dim logEvent As LogEventStruct
 				logEvent._time = message.TimeStamp
 				logEvent._text = message.GetDescription(_session.BaseSession.ParticipantList)

@@ -40,6 +40,7 @@ Public Interface ITTMultiChoiceQuestion
     ReadOnly Property Answers As List(Of TTAnswer)
     Function AnswerCount() As Integer
     Function GetBullet(index As Integer) As String
+    Function GetBullet(answer As TTAnswer) As String
     Function GetResults(Optional participants As Object = Nothing) As TTResults
     Sub MoveAnswer(fromIndex As Integer, toIndex As Integer)
 End Interface
