@@ -651,7 +651,7 @@ Public Class TTSession
         Get
             Dim active = ActiveParticipants
             If active.Count = 0 OrElse TotalPoints = 0 Then Return 0
-            Return active.Average(Function(p) p.PerformancePoints) * 100 / TotalPoints
+            Return active.Average(Function(p) p.PerformancePoints) / TotalPoints
         End Get
     End Property
 

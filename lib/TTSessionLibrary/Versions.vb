@@ -441,7 +441,7 @@ Public Class TTVersion
             Dim total = _questions.Sum(Function(q) q.Base.MaxPoints)
             Dim active = ActiveParticipants
             If total = 0 OrElse active.Count = 0 Then Return 0
-            Return active.Average(Function(p) p.PerformancePoints) * 100 / total
+            Return active.Average(Function(p) p.PerformancePoints) / total
         End Get
     End Property
 

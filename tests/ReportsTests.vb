@@ -1,0 +1,175 @@
+' The reports of part 009 on a session made with the session library: each one's figures, and the
+' workbook export of their export data.
+Imports Lorvonia.TTReports
+Imports Turning.TTSessionLibrary
+Imports Xunit
+Imports Lorvonia.Repository
+Imports TurningAccountLib
+
+<Collection("Repository")>
+Public Class ReportsTests
+    Private Class Settings
+        Implements ITTReportSettings
+        Public Property AnswersExpanded As Boolean = True Implements ITTReportSettings.AnswersExpanded
+        Public Property OpenReportExportChecked As Boolean = True Implements ITTReportSettings.OpenReportExportChecked
+        Public Property OpenReportExportValue As Boolean Implements ITTReportSettings.OpenReportExportValue
+        Public Property ShowMessaging As Boolean = True Implements ITTReportSettings.ShowMessaging
+        Public Property ShowParticipantEvents As Boolean = True Implements ITTReportSettings.ShowParticipantEvents
+        Public Property ShowSessionEvents As Boolean = True Implements ITTReportSettings.ShowSessionEvents
+        Public Property ActiveParticipantsOnly As Boolean Implements ITTReportSettings.ActiveParticipantsOnly
+        Public Property Demographic_ShowOverallStandards As Boolean Implements ITTReportSettings.Demographic_ShowOverallStandards
+        Public Property Demographic_ShowQuestionStats As Boolean Implements ITTReportSettings.Demographic_ShowQuestionStats
+        Public Property Demographic_ShowScreenshots As Boolean Implements ITTReportSettings.Demographic_ShowScreenshots
+        Public Property DisplayCharts As Boolean Implements ITTReportSettings.DisplayCharts
+        Public Property DisplayTotals As Boolean = True Implements ITTReportSettings.DisplayTotals
+        Public Property FlipNameDisplay As Boolean Implements ITTReportSettings.FlipNameDisplay
+        Public Property ResultsByParticipant_ShowOverallStandards As Boolean Implements ITTReportSettings.ResultsByParticipant_ShowOverallStandards
+        Public Property ResultsByQuestion_ShowOverallStandards As Boolean Implements ITTReportSettings.ResultsByQuestion_ShowOverallStandards
+        Public Property ShowActiveParticipantsOnly As Boolean Implements ITTReportSettings.ShowActiveParticipantsOnly
+        Public Property ShowAnswerChoices As Boolean = True Implements ITTReportSettings.ShowAnswerChoices
+        Public Property ShowCorrectAnswers As Boolean = True Implements ITTReportSettings.ShowCorrectAnswers
+        Public Property ShowDifficultyIndex As Boolean Implements ITTReportSettings.ShowDifficultyIndex
+        Public Property ShowEssayResponses As Boolean = True Implements ITTReportSettings.ShowEssayResponses
+        Public Property ShowFirstQuestion As Boolean = True Implements ITTReportSettings.ShowFirstQuestion
+        Public Property ShowQuestionStats As Boolean Implements ITTReportSettings.ShowQuestionStats
+        Public Property ShowResponseHistory As Boolean Implements ITTReportSettings.ShowResponseHistory
+        Public Property ShowResponseTimes As Boolean Implements ITTReportSettings.ShowResponseTimes
+        Public Property ShowScore As Boolean = True Implements ITTReportSettings.ShowScore
+        Public Property ShowScreenshots As Boolean Implements ITTReportSettings.ShowScreenshots
+        Public Property ShowSecondQuestion As Boolean = True Implements ITTReportSettings.ShowSecondQuestion
+        Public Property ShowTotalPoints As Boolean = True Implements ITTReportSettings.ShowTotalPoints
+        Public Property ShowUnassignedDevices As Boolean = True Implements ITTReportSettings.ShowUnassignedDevices
+        Public Property ShowWordClouds As Boolean Implements ITTReportSettings.ShowWordClouds
+        Public Property TeamHighlightTop As Boolean Implements ITTReportSettings.TeamHighlightTop
+        Public Property TeamShowNonResponders As Boolean Implements ITTReportSettings.TeamShowNonResponders
+        Public Property AttendanceCalculationType As Integer Implements ITTReportSettings.AttendanceCalculationType
+        Public Property AttendanceDisplayType As Integer = 1 Implements ITTReportSettings.AttendanceDisplayType
+        Public Property AttendanceParticipantType As Integer Implements ITTReportSettings.AttendanceParticipantType
+        Public Property Demographic_ShortAnswerNumericResponseAmount As Integer Implements ITTReportSettings.Demographic_ShortAnswerNumericResponseAmount
+        Public Property QuestionResultType As Integer = 2 Implements ITTReportSettings.QuestionResultType
+        Public Property ResponseDisplayType As Integer Implements ITTReportSettings.ResponseDisplayType
+        Public Property ResultsByQuestion_ShortAnswerNumericResponseAmount As Integer = 1 Implements ITTReportSettings.ResultsByQuestion_ShortAnswerNumericResponseAmount
+        Public Property TeamSortType As Integer = 1 Implements ITTReportSettings.TeamSortType
+        Public Property TeamPointSummary As Integer = 1 Implements ITTReportSettings.TeamPointSummary
+        Public Property ParticipantInfo As New List(Of String) From {"firstname", "lastname"} Implements ITTReportSettings.ParticipantInfo
+        Public Property AttendanceParticipantInfo As New List(Of String) From {"firstname", "lastname"} Implements ITTReportSettings.AttendanceParticipantInfo
+        Public Property UserState As String Implements ITTReportSettings.UserState
+        Default Public ReadOnly Property Item(index As Integer) As System.Drawing.Color Implements ITTReportSettings.Item
+            Get
+                Return System.Drawing.Color.FromArgb(40 * index, 90, 160)
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>Ann answers both questions right, Bob both wrong, Cid only the first (right);
+    ''' Ann and Bob are team Red, Cid is Blue.</summary>
+    Private Shared Function MakeSession() As TTSession
+        Dim root = IO.Path.Combine(IO.Path.GetTempPath(), "reports-" & Guid.NewGuid().ToString("N"))
+        Repository.SetPaths(IO.Path.Combine(root, "Documents"), IO.Path.Combine(root, "Data"))
+        Repository.Initialize(Nothing, Nothing, New GuestUserAccount)
+        TTReports.SetSettings(New Settings())
+        Dim s As New TTSession(TTSessionType.Session) With {.Name = "Quiz 1"}
+        Dim pl As New TTParticipantList With {.Name = "Period 2"}
+        pl.AddGroupHeader("team", True)
+        Dim names = {"Ann", "Bob", "Cid"}
+        For i As Integer = 0 To 2
+            Dim p = pl.AddParticipant()
+            p.FirstName = names(i) : p.LastName = "L" & i
+            p.Register("00A" & i)
+            p.Header("team") = If(i = 2, "Blue", "Red")
+        Next
+        s.ParticipantList = pl
+        Dim mc = DirectCast(s.AddQuestion(TTQuestionType.MultipleChoice), MultiChoiceQuestion)
+        mc.Text = "Capital of France?"
+        mc.AddAnswer("Paris", TTValueType.Correct) : mc.AddAnswer("Rome", TTValueType.Incorrect) : mc.AddAnswer("Oslo", TTValueType.Incorrect)
+        Dim tf = DirectCast(s.AddQuestion(TTQuestionType.TrueFalse), MultiChoiceQuestion)
+        tf.Text = "The sky is blue"
+        tf.Answers(0).IsCorrect = True : tf.Answers(1).IsCorrect = False
+        mc.AddResponse("A0", "1", Now) : mc.AddResponse("A1", "2", Now) : mc.AddResponse("A2", "1", Now)
+        tf.AddResponse("A0", "1", Now) : tf.AddResponse("A1", "2", Now)
+        Return s
+    End Function
+
+    Private Shared Function Text(html As String) As String
+        Dim body = System.Text.RegularExpressions.Regex.Replace(If(html, ""), "<style[\s\S]*?</style>|<head[\s\S]*?</head>", "")
+        body = System.Text.RegularExpressions.Regex.Replace(body, "<[^>]*>|&nbsp;", " ")
+        Return System.Text.RegularExpressions.Regex.Replace(body, "\s+", " ")
+    End Function
+
+    Private Shared Function Run(r As TTBaseSessionReport, s As TTSession) As String
+        Dim html As String = ""
+        r.SetSession(s)
+        r.InitiateReport(html, True, False)
+        Return Text(html)
+    End Function
+
+    <Fact>
+    Public Sub ResultsByQuestionCountsEachAnswer()
+        Dim t = Run(New TTResultsByQuestionReport, MakeSession())
+        Assert.Contains("1. Capital of France? (Multiple choice) Responses Percent Count Paris * 66.67% 2 Rome 33.33% 1 Oslo 0% 0 Totals 100% 3", t)
+    End Sub
+
+    <Fact>
+    Public Sub ResultsByParticipantScoresEachParticipant()
+        Dim t = Run(New TTResultsByParticipantReport, MakeSession())
+        Assert.Contains("Name: Ann L0 User id: - Total points: 2.00 Responding device: A0 Score: 100.00%", t)
+        Assert.Contains("Name: Bob L1 User id: - Total points: 0.00 Responding device: A1 Score: 0.00%", t)
+        Assert.Contains("Name: Cid L2 User id: - Total points: 1.00 Responding device: A2 Score: 50.00%", t)
+    End Sub
+
+    <Fact>
+    Public Sub TeamPointsAverageTheMembers()
+        Dim t = Run(New TTTeamPointsReport, MakeSession())
+        ' Red: Ann 2 and Bob 0 points; Blue: Cid 1 point.
+        Assert.Contains("Team name points Blue 1.00 Red 1.00", t)
+    End Sub
+
+    <Fact>
+    Public Sub SessionInfoShowsCountsAndAverage()
+        Dim t = Run(New TTSessionInfoReport, MakeSession())
+        Assert.Contains("Session name: Quiz 1", t)
+        Assert.Contains("Active participants: 3 - 3", t)
+        Assert.Contains("Average score: 50.00%", t)
+        Assert.Contains("Question count: 2", t)
+    End Sub
+
+    <Fact>
+    Public Sub SessionLogListsMessagesAndEvents()
+        Dim s = MakeSession()
+        s.UserFeedBack.Add(New TTUserFeedback With {.ID = "00A1", .Message = "Too fast", .Time = New Date(2026, 1, 2, 10, 0, 0)})
+        s.TTSessionEvents.Add(New TTEvents.TTSessionEvent With {.EventType = TTEvents.TTSessionEvent.SessionEventType.PollOpened, .TimeStamp = New Date(2026, 1, 2, 9, 0, 0)})
+        Dim t = Run(New TTSessionLogReport, s)
+        Assert.Matches("Poll Opened .*Bob L1: Too fast", t)
+    End Sub
+
+    <Fact>
+    Public Sub AttendanceMarksWhoResponded()
+        Dim t = Run(New TTAttendanceReport, MakeSession())
+        Assert.Equal(3, System.Text.RegularExpressions.Regex.Matches(t, "&#x2713;").Count)
+    End Sub
+
+    <Fact>
+    Public Sub ExcelExportWritesOneSheetAReport()
+        Dim s = MakeSession()
+        Dim sheets As New List(Of Turning.TTJavaLibrary.ExcelSheetExportData)
+        For Each r As TTBaseSessionReport In {New TTResultsByParticipantReport, New TTTeamPointsReport}
+            Dim html As String = ""
+            r.SetSession(s)
+            r.InitiateReport(html, True, True)
+            sheets.Add(New Turning.TTJavaLibrary.ExcelSheetExportData With {.sheetName = r.Title, .reportType = r.ExportData.Type, .report = Turning.TTJavaLibrary.JavaLibrary.Base64EncodeDataObject(r.ExportData), .Session = s})
+        Next
+        Dim response As Turning.TTJavaLibrary.ExportResponseData = Nothing
+        Assert.True(Turning.TTJavaLibrary.JavaLibrary.ExportReport(sheets, Turning.TTJavaLibrary.JavaLibrary.OutputFormat.Excel, response))
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xlsx")
+        IO.File.WriteAllBytes(file, Convert.FromBase64String(response.fileData))
+        Using doc = DocumentFormat.OpenXml.Packaging.SpreadsheetDocument.Open(file, False)
+            Dim wb = doc.WorkbookPart
+            Dim names = wb.Workbook.Descendants(Of DocumentFormat.OpenXml.Spreadsheet.Sheet)().Select(Function(x) x.Name.Value).ToList()
+            Assert.Equal({"Results by participant", "Team points"}, names)
+            Dim byName = wb.Workbook.Descendants(Of DocumentFormat.OpenXml.Spreadsheet.Sheet)().ToDictionary(Function(x) x.Name.Value, Function(x) CType(wb.GetPartById(x.Id), DocumentFormat.OpenXml.Packaging.WorksheetPart).Worksheet.InnerText)
+            Assert.Contains("A0AnnL0", byName("Results by participant"))
+            Assert.Contains("teamsNamepointstopScore", byName("Team points"))
+            Assert.Contains("Session nameQuiz 1", byName("Team points"))
+        End Using
+    End Sub
+End Class
