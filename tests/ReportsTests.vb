@@ -172,4 +172,19 @@ Public Class ReportsTests
             Assert.Contains("Session nameQuiz 1", byName("Team points"))
         End Using
     End Sub
+    <Fact>
+    Public Sub BarcodeReportDrawsTheUserInfoAsBars()
+        Dim s = MakeSession()
+        s.Participants("A0").Userinfo = "S123"
+        Dim html As String = ""
+        Dim r As New TTResultsByParticipantBarcodeReport
+        r.SetSession(s)
+        r.InitiateReport(html, True, False)
+        Dim m = System.Text.RegularExpressions.Regex.Match(html, "<img alt='S123' src=""data:image/png;base64,([^""]+)""")
+        Assert.True(m.Success)
+        Using bars As New System.Drawing.Bitmap(New IO.MemoryStream(Convert.FromBase64String(m.Groups(1).Value)))
+            Dim reader As New ZXing.BarcodeReader With {.Options = New ZXing.Common.DecodingOptions With {.PossibleFormats = {ZXing.BarcodeFormat.CODE_39}}}
+            Assert.Equal("S123", reader.Decode(bars).Text)
+        End Using
+    End Sub
 End Class

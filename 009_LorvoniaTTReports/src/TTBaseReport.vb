@@ -655,15 +655,15 @@ Public MustInherit Class TTBaseReport
 
 #Region "Encoding Functions"
     Protected Function BarcodeEncode(html As String) As String
-        Dim preHtml As String = "<span style='font-size: 30px; font-family: ""3 of 9 Barcode"";'>"
-        Dim postHtml As String = "</span>"
-
         If String.IsNullOrEmpty(html) Then html = "0"
 
-        ' The asterisks are the Code 39 start and stop characters that scanners need around
-        ' the data. An empty value becomes "0" so a scannable barcode is still produced.
-        html = preHtml & "*" & html & "*" & postHtml
-        Return html
+        ' The Code 39 bars (start and stop characters included) drawn as a PNG in a data URI. An
+        ' empty value becomes "0" so a scannable barcode is still produced.
+        Dim writer As New ZXing.BarcodeWriter With {.Format = ZXing.BarcodeFormat.CODE_39, .Options = New ZXing.Common.EncodingOptions With {.Height = 40, .Margin = 4, .PureBarcode = True}}
+        Using bars As Bitmap = writer.Write(html), memStream As New MemoryStream()
+            bars.Save(memStream, System.Drawing.Imaging.ImageFormat.Png)
+            Return "<img alt='" & html & "' src=""data:image/png;base64," & Convert.ToBase64String(memStream.ToArray()) & """/>"
+        End Using
     End Function
 
     ''' <summary>
