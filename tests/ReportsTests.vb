@@ -187,4 +187,50 @@ Public Class ReportsTests
             Assert.Equal("S123", reader.Decode(bars).Text)
         End Using
     End Sub
+    Private Class HtmlExport
+        Inherits TTResultsByQuestionReport
+        Public Function Save(file As String, html As String) As Boolean
+            Return ExportHtmlFile(file, html)
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub DemographicReportCountsTheChosenGroupOnly()
+        Dim s = MakeSession()
+        Dim demo = s.BuildDemographics()
+        demo.First(Function(d) d.Name = "team").DemographicGroupOptions(0).IsSelected = True
+        Dim r As New TTDemographicReport
+        r.SetSession(s) : r.Demographics = demo
+        Dim t = Run(r, s)
+        ' Team Red is Ann (Paris) and Bob (Rome).
+        Assert.Contains("Demographics: Red 1. Capital of France? (Multiple choice) Responses Percent Count Paris * 50% 1 Rome 50% 1 Oslo 0% 0 Totals 100% 2", t)
+    End Sub
+
+    <Fact>
+    Public Sub DemographicComparisonSplitsAnswersByGroup()
+        Dim s = MakeSession()
+        Dim demo = s.BuildDemographics()
+        Dim r As New TTDemographicComparisonReport
+        r.SetSession(s) : r.Demographics = demo : r.SelectedDemographics = demo : r.SliceByDemographic = demo(0)
+        Dim t = Run(r, s)
+        Assert.Contains("A. Paris * 1 0 0 1 B. Rome 1 0 0 0 C. Oslo 0 0 0 0", t)
+    End Sub
+
+    <Fact>
+    Public Sub HtmlExportWritesTheReportAndItsCharts()
+        Dim s = MakeSession()
+        Dim r As New HtmlExport
+        Dim html As String = ""
+        r.SetSession(s)
+        r.InitiateReport(html, True, False)
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".html")
+        Assert.True(r.Save(file, html))
+        Dim written = IO.File.ReadAllText(file)
+        Assert.Contains("Capital of France?", written)
+        Dim charts = System.Text.RegularExpressions.Regex.Matches(written, "<img src=""(file:///[^""]+)"">")
+        Assert.Equal(s.QuestionCount, charts.Count)
+        For Each m As System.Text.RegularExpressions.Match In charts
+            Assert.True(IO.File.Exists(New Uri(m.Groups(1).Value).LocalPath))
+        Next
+    End Sub
 End Class

@@ -636,7 +636,7 @@ Public MustInherit Class TTBaseReport
                 Directory.CreateDirectory(Repository.Repository.ReportsTempDirectory)
             End If
 
-            chartImage.Save(chartFileName, System.Drawing.Imaging.ImageFormat.Png)
+            Dim pngStream As New IO.MemoryStream : chartImage.Save(pngStream, System.Drawing.Imaging.ImageFormat.Png) : IO.File.WriteAllBytes(chartFileName, pngStream.ToArray())
             ' A file URI lets the HTML page reference the image from disk in an img src.
             uriString = New Uri(chartFileName).AbsoluteUri
         Catch ex As Exception

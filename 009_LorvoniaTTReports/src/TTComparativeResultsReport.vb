@@ -463,7 +463,7 @@ Public Class TTComparativeResultsReport
             If (Not System.IO.Directory.Exists(Repository.Repository.ReportsTempDirectory)) Then
                 System.IO.Directory.CreateDirectory(Repository.Repository.ReportsTempDirectory)
             End If
-            chartBitmap.Save(imagePath, ImageFormat.Png)
+            Dim pngStream As New IO.MemoryStream : chartBitmap.Save(pngStream, ImageFormat.Png) : IO.File.WriteAllBytes(imagePath, pngStream.ToArray())
         Catch ex As Exception
         End Try
 

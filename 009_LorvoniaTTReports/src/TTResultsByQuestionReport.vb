@@ -912,7 +912,7 @@ Public Class TTResultsByQuestionReport
         ' questionImage is replaced by the drawn result image. Both the saved file and the
         ' export bytes below use the result image, not the original.
         questionImage = TTBaseReport.GenerateHotSpotResultImage(questionImage, question, _participants)
-        questionImage.Save(imagePath, System.Drawing.Imaging.ImageFormat.Png)
+        Dim pngStream As New IO.MemoryStream : questionImage.Save(pngStream, System.Drawing.Imaging.ImageFormat.Png) : IO.File.WriteAllBytes(imagePath, pngStream.ToArray())
 
         If Not IsNothing(_currentQuestionData) Then
             If _currentQuestionData.images Is Nothing Then
@@ -1083,7 +1083,7 @@ Public Class TTResultsByQuestionReport
                     If Not System.IO.Directory.Exists(Lorvonia.Repository.Repository.ReportsTempDirectory) Then
                         System.IO.Directory.CreateDirectory(Lorvonia.Repository.Repository.ReportsTempDirectory)
                     End If
-                    bmp.Save(chartPath, System.Drawing.Imaging.ImageFormat.Png)
+                    Dim pngStream As New IO.MemoryStream : bmp.Save(pngStream, System.Drawing.Imaging.ImageFormat.Png) : IO.File.WriteAllBytes(chartPath, pngStream.ToArray())
 
                 Catch ex As System.Exception
                 End Try
