@@ -40,6 +40,7 @@ Public Interface ITTMultiChoiceQuestion
     ReadOnly Property Answers As List(Of TTAnswer)
     Function AnswerCount() As Integer
     Function GetBullet(index As Integer) As String
+    Function GetBullet(answer As TTAnswer) As String
     Function GetResults(Optional participants As Object = Nothing) As TTResults
     Sub MoveAnswer(fromIndex As Integer, toIndex As Integer)
 End Interface
@@ -258,7 +259,7 @@ Public Class TTQuestion
     Public Property Anonymous As Boolean
     Public Property FirstResponseOnly As Boolean
     Public Property Group As HotSpotGroup
-    Public Property GroupAssignment As String
+    Public Property GroupAssignment As Boolean
     Public Property SourceID As String
     Public Property StartTime As DateTime
     Public Property EndTime As DateTime
