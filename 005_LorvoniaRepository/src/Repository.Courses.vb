@@ -310,8 +310,22 @@ Partial Public Module Repository
 
     ''' <summary>A copy of the session in the backup folder (dated), kept until DeleteBackupData removes it.</summary>
     Public Function SaveBackupSessionFile(session As TTSession) As Boolean
+        Return SaveBackupSessionFile(session, Nothing)
+    End Function
+
+    Public Function SaveBackupSessionFile(session As TTSession, metadata As TTSessionMetaData) As Boolean
         Directory.CreateDirectory(RepositoryBackupDirectory)
-        Return TurningFileIO.ExportSessionFile(session, session.MetaData, Nothing, RepositoryBackupDirectory & Format(Now, "yyyyMMddHHmmss") & " " & Path.GetFileName(session.FileName), False)
+        Return TurningFileIO.ExportSessionFile(session, If(metadata, session.MetaData), Nothing, RepositoryBackupDirectory & Format(Now, "yyyyMMddHHmmss") & " " & Path.GetFileName(session.FileName), False)
+    End Function
+
+    ''' <summary>A copy of a saved session file in the repository's session folder (unless it is there already).</summary>
+    Public Function SecondarySave(fileName As String) As Boolean
+        If Not File.Exists(fileName) Then Return False
+        Dim target = SessionDirectory & Path.GetFileName(fileName)
+        If String.Equals(Path.GetFullPath(fileName), Path.GetFullPath(target), StringComparison.OrdinalIgnoreCase) Then Return True
+        Directory.CreateDirectory(SessionDirectory)
+        File.Copy(fileName, target, True)
+        Return True
     End Function
 
     ''' <summary>A second copy of the session in folder (a secondary save location).</summary>

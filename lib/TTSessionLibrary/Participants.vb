@@ -229,6 +229,10 @@ Public Class TTParticipant
         Return True
     End Function
 
+    Public Sub Unregister(deviceID As String)
+        UnregisterDevice(PublicMethods.NormalizeDevice(deviceID))
+    End Sub
+
     Friend Sub UnregisterDevice(deviceID As String)
         _devices.Remove(deviceID)
     End Sub
@@ -457,6 +461,8 @@ Public Class TTParticipantList
     Public Property LmsUrl As String = ""
     Public Property LMSSource As String = ""
     Public Property IsLocked As Boolean
+    ''' <summary>Only listed participants may join polling (not saved with the list).</summary>
+    Public Property EnforceParticipantList As Boolean
     Friend Property Session As TTSession
 
     Public ReadOnly Property Participants As TTParticipantCollection
@@ -563,6 +569,15 @@ Public Class TTParticipantList
 
     Public Function FindByDevice(deviceID As String) As TTParticipant
         Return _participants(deviceID)
+    End Function
+
+    ''' <summary>A new participant may take the device: it is not registered and the list is not enforced.</summary>
+    Public Function CanAddParticipant(deviceID As String) As Boolean
+        Return Not String.IsNullOrEmpty(deviceID) AndAlso FindByDevice(deviceID) Is Nothing AndAlso Not EnforceParticipantList
+    End Function
+
+    Public Function FindParticipantByUserID(userID As String) As TTParticipant
+        Return _participants.FirstOrDefault(Function(p) String.Equals(Trim(p.Userinfo), Trim(userID), StringComparison.OrdinalIgnoreCase))
     End Function
 
     Public Function FindParticipantByID(id As String) As TTParticipant

@@ -15,7 +15,6 @@ Public Class MultiChoiceQuestion
     Public Property AllOrNothingScoring As Boolean
     Public Property AllowDuplicates As Boolean
     Public Property GroupName As String
-    Public Property IncludeinParticipantList As Boolean
     Private ReadOnly _answers As New List(Of TTAnswer)
 
     Public Sub New(Optional parent As TTSession = Nothing)
@@ -103,7 +102,7 @@ Public Class MultiChoiceQuestion
 
     ''' <summary>Records each responder's chosen answer as its value in the list's group header
     ''' named after the question (added when missing).</summary>
-    Public Sub AddToParticipantList()
+    Public Overrides Sub AddToParticipantList()
         If Parent Is Nothing Then Return
         Dim name As String = If(String.IsNullOrEmpty(GroupName), Text, GroupName)
         Dim header = Parent.ParticipantList.Header(name)

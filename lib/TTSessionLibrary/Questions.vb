@@ -311,6 +311,12 @@ Public Class TTQuestion
         End Get
     End Property
 
+    ''' <summary>Whether saving records the chosen answers in the participant list (multiple choice only).</summary>
+    Public Property IncludeinParticipantList As Boolean
+
+    Public Overridable Sub AddToParticipantList()
+    End Sub
+
     Public Property QuestionText As String
         Get
             Return Text

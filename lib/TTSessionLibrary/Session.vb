@@ -160,17 +160,9 @@ Public Class TTSession
         Return Text
     End Function
 
-    ''' <summary>The tags of the session (own and those of its questions' standards) as one list.</summary>
-    Public Function AllTags(Optional includeStandards As Boolean = False) As List(Of String)
-        Dim result As New List(Of String)(Tags)
-        If includeStandards Then
-            For Each q In _questions
-                For Each s In q.Standards
-                    If Not result.Contains(s.Text) Then result.Add(s.Text)
-                Next
-            Next
-        End If
-        Return result
+    ''' <summary>The tags of the session joined by the separator.</summary>
+    Public Function AllTags(separator As String) As String
+        Return String.Join(separator, Tags)
     End Function
 
     Public Shared Sub SetQuestionSchemes(schemes As Object)
@@ -536,6 +528,11 @@ Public Class TTSession
         Dim p = _participantList.FindByDevice(responder.DeviceID)
         If p IsNot Nothing AndAlso String.IsNullOrEmpty(p.ID) Then p.Remove()
         MakeDirty()
+    End Sub
+
+    Public Sub RemoveResponder(deviceID As String)
+        Dim r = Responder(deviceID)
+        If r IsNot Nothing Then RemoveResponder(r)
     End Sub
 
     Public Sub ClearResponders()
