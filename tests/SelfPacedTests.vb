@@ -11,7 +11,7 @@ Imports Xunit
 Public Class SelfPacedTests
 
     ''' <summary>Settings of the program that opens the self-paced window, kept in memory.</summary>
-    Private Class Settings
+    Friend Class Settings
         Implements ITTTKSettings
         Public Property UserIDLogin As Integer Implements ITTTKSettings.UserIDLogin
         Public Property TKTimeLimit As Integer Implements ITTTKSettings.TKTimeLimit

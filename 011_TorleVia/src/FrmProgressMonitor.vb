@@ -175,6 +175,7 @@ Public Class frmProgressMonitor
         Me.ParticipantStatus.Clear()
         Me.IndividualData.Columns.Clear()
         Me.dgvIndividual.DataBindings.Clear()
+        Me.dgvIndividual.DataSource = Nothing
         Me.dgvIndividual.Columns.Clear()
         Me.CreateParticipantColumns()
         Me.CreateQuestionColumns()
@@ -232,7 +233,7 @@ Public Class frmProgressMonitor
         Me.dgvIndividual.Columns(8).MinimumWidth = Me.dgvIndividual.Columns(8).Width
         Me.dgvIndividual.Columns(8).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
-        Me.dgvIndividual.Columns(9).Width = 0
+        Me.dgvIndividual.Columns(9).Width = Me.dgvIndividual.Columns(9).MinimumWidth
         Me.dgvIndividual.Columns(9).Frozen = True
         Me.dgvIndividual.Columns(9).Visible = False
 

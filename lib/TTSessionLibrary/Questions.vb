@@ -258,7 +258,7 @@ Public Class TTQuestion
     Public Property Anonymous As Boolean
     Public Property FirstResponseOnly As Boolean
     Public Property Group As HotSpotGroup
-    Public Property GroupAssignment As String
+    Public Property GroupAssignment As Boolean
     Public Property SourceID As String
     Public Property StartTime As DateTime
     Public Property EndTime As DateTime

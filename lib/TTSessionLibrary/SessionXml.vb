@@ -195,7 +195,7 @@ Friend Module SessionXml
         q.CountdownTime = AI(e, "countdown", 30) : q.CountdownTimer = AB(e, "timer")
         q.ResponseGrid = CType(AI(e, "grid"), TTQuestion.TTResponseGrid) : q.ShowResults = AB(e, "showresults", True)
         q.UseCorrectAnswerIndicator = AB(e, "indicator") : q.Anonymous = AB(e, "anonymous") : q.FirstResponseOnly = AB(e, "firstonly")
-        q.GroupAssignment = A(e, "groupassignment", Nothing)
+        q.GroupAssignment = AB(e, "groupassignment")
         q.NarrativeGUID = AG(e, "narrative") : q.RepollGUID = AG(e, "repoll")
         q.StartTime = ADate(e, "start") : q.EndTime = ADate(e, "end")
         q.ScoringInfo.Correct = AD(e, "correct", 1) : q.ScoringInfo.Incorrect = AD(e, "incorrect")

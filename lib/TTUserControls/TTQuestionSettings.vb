@@ -228,7 +228,7 @@ Public Class TTQuestionSettings
         ShowRow(nudResponseLimit, isMC)
         ShowRow(chkAllowDuplicates, isMC)
         For Each c As Control In {txtGroupName, chkTeam, chkInList}
-            ShowRow(c, mc IsNot Nothing AndAlso CBool(If(mc.GroupAssignment, False)))
+            ShowRow(c, mc IsNot Nothing AndAlso mc.GroupAssignment)
         Next
         For Each c As Control In _panes(1).Controls
             If TypeOf c IsNot Label Then c.Enabled = Not _isInSessionEditor

@@ -1,0 +1,163 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports DalveRix
+Imports Lorvonia.Repository
+Imports Receiver
+Imports TorleVia
+Imports Turning.TTResponseSources
+Imports Turning.TTSessionLibrary
+Imports Xunit
+
+''' <summary>The self-paced window (011) with the receiver and keypads of stubs/Receiver.</summary>
+<Collection("Repository")>
+Public Class SelfPacedWindowTests
+
+    ''' <summary>Runs the window's message loop until the condition holds (10 s at most).</summary>
+    Private Shared Sub Pump(cond As Func(Of Boolean), Optional ms As Integer = 10000)
+        Dim until As DateTime = Now.AddMilliseconds(ms)
+        While Not cond() AndAlso Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    ''' <summary>A keypad's step runs beside the window, which keeps handling its messages.</summary>
+    Private Shared Function Run(Of T)(f As Func(Of T)) As T
+        Dim task = Threading.Tasks.Task.Run(f)
+        Pump(Function() task.IsCompleted)
+        Return task.Result
+    End Function
+
+    Private Shared Sub Click(c As Control)
+        Pump(Function() False, 600) ' the poll button ignores a second click within 500 ms
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Answers an open file dialog (Mono's dialog form) with the file name.</summary>
+    Private Shared Sub AnswerFileDialog(fileName As String)
+        For Each f As Form In Application.OpenForms
+            If f.GetType().Name <> "DialogForm" Then Continue For
+            Dim owner = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+            Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(owner), ComboBox).Text = fileName
+            GetType(FileDialog).GetMethod("OnClickOpenSaveButton", flags).Invoke(owner, {Nothing, EventArgs.Empty})
+            Return
+        Next
+    End Sub
+
+    ''' <summary>A cell of the progress monitor's row of the device ("" while there is none).</summary>
+    Private Shared Function Mark(ByVal deviceID As String, ByVal column As Integer) As String
+        If ControlModule.m_ofrmProgress Is Nothing Then Return ""
+        Dim table = CType(GetType(frmProgressMonitor).GetField("IndividualData", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(ControlModule.m_ofrmProgress), DataTable)
+        Dim row = table.Rows.Cast(Of DataRow)().FirstOrDefault(Function(r) r(2).ToString() = deviceID)
+        Return If(row Is Nothing, "", row(column).ToString())
+    End Function
+
+    <Fact>
+    Public Sub TwoKeypadsTakeTheTimedTestAndTheSavedSessionIsContinued()
+        Dim root = Path.Combine(Path.GetTempPath(), "selfpaced-" & Guid.NewGuid().ToString("N"))
+        Repository.SetPaths(Path.Combine(root, "Documents"), Path.Combine(root, "Data"))
+        Repository.Initialize(Nothing, Nothing, New GuestUserAccount)
+        Dim list As New TTSession(TTSessionType.AnswerKey)
+        For Each correct In {0, 1}
+            Dim q = DirectCast(list.AddQuestion(TTQuestionType.MultipleChoice), MultiChoiceQuestion)
+            q.Text = "Question " & correct
+            For i As Integer = 0 To 2
+                q.AddAnswer("Answer " & i, If(i = correct, TTValueType.Correct, TTValueType.Incorrect))
+            Next
+        Next
+        Dim listFile = Path.Combine(root, "Quiz.tpqx")
+        Assert.True(Repository.SaveQuestionListFile(list, listFile))
+        Dim course = Repository.CreateCourse(New TTParticipantList With {.Name = "Period 1"}, False)
+
+        Dim l As New TcpListener(IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+        l.Stop()
+        Dim receiver As New ReceiverStandIn("123456", port)
+        HIDDevice.Port = port
+        Dim source As TTResponseSource = TTResponseSource.Create("", Nothing, Nothing, Nothing)
+        Dim settings As New SelfPacedTests.Settings With {.ShowLoginWindow = False, .TKTimeLimit = 1, .TKMinutes = 30, .TestComplete = 1, .AutoSaveSessions = True}
+        Dim savedFile = Path.Combine(root, "Saved", "Quiz Period 1.tpzx")
+        Directory.CreateDirectory(Path.GetDirectoryName(savedFile))
+        Dim failure As Exception = Nothing
+        Dim dialogs As New Timer With {.Interval = 100}
+        AddHandler dialogs.Tick, Sub() AnswerFileDialog(savedFile)
+        Dim script As New Timer With {.Interval = 100}
+        AddHandler script.Tick,
+            Sub()
+                script.Stop()
+                Dim frm = ControlModule.m_ofrmMain
+                Try
+                    Pump(Function() source.ChannelManager.RFReceivers.Count > 0 AndAlso ResponseDevices.Channels <> "")
+                    Click(frm.btnPoll)
+                    Assert.Equal(TTPollingState.AcceptingLogins, ResponseDevices.PollingState)
+
+                    ' Logins from two keypads: new devices are welcome and join the grid.
+                    Dim k1 As New Keypad(receiver, "100001"), k2 As New Keypad(receiver, "100002")
+                    For Each k In {k1, k2}
+                        Dim reply = Run(Function() k.DoCheckIn())
+                        Assert.Equal(CInt(HIDDevice.TestStartMode.UserVerify), reply.StartMode)
+                        Assert.Equal(1, reply.Value)
+                    Next
+                    Pump(Function() frm.dgvParticipants.Rows.Count = 2)
+                    Assert.Equal(2, frm.dgvParticipants.Rows.Count)
+                    Assert.Equal(TTSubmitStatus.LoggedIn, ControlModule.m_oSession.ParticipantList.Participants("100002").TestSubmitStatus)
+
+                    ' The test starts, timed by the poll menu's 30 minutes.
+                    Click(frm.btnPoll)
+                    Assert.Equal(TTPollingState.PollingOpen, ResponseDevices.PollingState)
+                    Pump(Function() ControlModule.oTestDuration < New TimeSpan(0, 30, 0), 3000)
+                    Assert.InRange(ControlModule.oTestDuration, New TimeSpan(0, 29, 50), New TimeSpan(0, 29, 59))
+                    frm.mnuProgressMonitor.PerformClick()
+
+                    ' Answers one by one from the first keypad, the whole test from the second.
+                    For Each k In {k1, k2}
+                        k.Start()
+                    Next
+                    Pump(Function() ControlModule.m_oSession.Responder("100002") IsNot Nothing AndAlso ControlModule.m_oSession.Responder("100001") IsNot Nothing)
+                    k1.Answer(1, "1")
+                    k1.Answer(2, "2")
+                    Assert.True(Run(Function() k2.SendTest({"2", "2"})))
+                    Pump(Function() Mark("100001", 11) = ChrW(&H2713) AndAlso Mark("100002", 11) = ChrW(&H2713))
+                    Assert.Equal({ChrW(&H2713).ToString(), ChrW(&H2713).ToString()}, {Mark("100001", 10), Mark("100001", 11)})
+                    Assert.Equal({ChrW(&H2717).ToString(), ChrW(&H2713).ToString()}, {Mark("100002", 10), Mark("100002", 11)})
+                    Assert.Equal(2, ControlModule.m_oSession.ParticipantList.Participants("100001").TotalCorrect)
+                    Assert.Equal(1, ControlModule.m_oSession.ParticipantList.Participants("100002").TotalCorrect)
+
+                    ' Polling stops; the next click saves (a copy goes to the repository's sessions).
+                    Click(frm.btnPoll)
+                    Assert.Equal(TTPollingState.PollingClosed, ResponseDevices.PollingState)
+                    Assert.False(source.IsPolling)
+                    ControlModule.m_oSession.FileName = savedFile
+                    Click(frm.btnPoll)
+                    Assert.True(File.Exists(savedFile))
+                    Assert.True(File.Exists(Path.Combine(Repository.SessionDirectory, "Quiz Period 1.tpzx")))
+
+                    ' Continued later: the saved session comes back with its answers and logins reopen.
+                    Dim before = ControlModule.m_oSession
+                    dialogs.Start()
+                    frm.mnuContinuePriorSession.PerformClick()
+                    dialogs.Stop()
+                    Dim continued = ControlModule.m_oSession
+                    Assert.NotSame(before, continued)
+                    Assert.Equal(2, continued.ResponderCount)
+                    Assert.Equal(2, continued.ParticipantList.Participants("100001").TotalCorrect)
+                    Assert.Equal(1, continued.ParticipantList.Participants("100002").TotalCorrect)
+                    Assert.Equal(TTPollingState.AcceptingLogins, ResponseDevices.PollingState)
+                    frm.Close()
+                Catch ex As Exception
+                    failure = ex
+                    frm.Dispose()
+                End Try
+            End Sub
+        script.Start()
+        TKShowBar.Show(listFile, course.Info, settings, source)
+        script.Dispose() : dialogs.Dispose()
+        source.Dispose()
+        receiver.Dispose()
+        Repository.Terminate()
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+End Class
