@@ -160,4 +160,32 @@ Public Class SelfPacedWindowTests
         Repository.Terminate()
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
+    <Fact>
+    Public Sub AnEnforcedListLetsInOnlyTheUserIDsOfItsParticipants()
+        Dim l As New TcpListener(IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+        l.Stop()
+        Dim receiver As New ReceiverStandIn("123456", port)
+        HIDDevice.Port = port
+        Dim test As New TTSession(TTSessionType.SelfPacedSession)
+        test.AddQuestion(TTQuestionType.MultipleChoice)
+        Dim ada = test.ParticipantList.AddParticipant()
+        ada.Userinfo = "S1"
+        Dim bob = test.ParticipantList.AddParticipant()
+        bob.Userinfo = "S2" : bob.AssignDeviceID("100009")
+        test.ParticipantList.EnforceParticipantList = True
+        Using source As TTResponseSource = TTResponseSource.Create("", Nothing, Nothing, Nothing)
+            ResponseDevices.Initialize(source)
+            ResponseDevices.StartTestPolling(New Queue(Of TTParticipant), test, HIDDevice.UserIDInput.Text, HIDDevice.StudentIDMode.Optional, 0, False, "", New List(Of String), False)
+            Dim k As New Keypad(receiver, "100001")
+            Assert.NotNull(k.DoCheckIn())
+            Assert.False(k.SendStudentID("S9").Verified) ' not on the list
+            Assert.False(k.SendStudentID("S2").Verified) ' on the list with another keypad
+            Assert.True(k.SendStudentID("s1").Verified)
+            Assert.Equal(TTSubmitStatus.LoggedIn, test.ParticipantList.Participants("100001").TestSubmitStatus)
+            ResponseDevices.ClearTestInfo()
+        End Using
+        receiver.Dispose()
+    End Sub
 End Class
