@@ -8,6 +8,7 @@ Imports TorleVia.LMS.Services.Brirera
 Imports Xunit
 
 ''' <summary>Self-paced polling (011): poll menu and timer, LMS imports and exports through the stand-ins.</summary>
+<Collection("Repository")>
 Public Class SelfPacedTests
 
     ''' <summary>Settings of the program that opens the self-paced window, kept in memory.</summary>

@@ -155,6 +155,7 @@ Public Class SelfPacedWindowTests
         script.Start()
         TKShowBar.Show(listFile, course.Info, settings, source)
         script.Dispose() : dialogs.Dispose()
+        ControlModule.bTimerSet = False
         source.Dispose()
         receiver.Dispose()
         Repository.Terminate()
