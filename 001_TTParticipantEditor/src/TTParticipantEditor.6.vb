@@ -6,12 +6,6 @@ Imports CefSharp.WinForms
 Partial Public Class TTParticipantEditor
     Inherits System.Windows.Forms.UserControl
 
-    ''' <summary>
-    ''' When False, group headers load as plain text columns instead of combo boxes.
-    ''' </summary>
-    Public Property DisplayControls As Boolean
-
-    Public Property ParticipantListName As String
 
 #Region "Participant List methods"
 

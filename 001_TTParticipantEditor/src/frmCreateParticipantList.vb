@@ -18,11 +18,11 @@ Public Class frmCreateParticipantList
     <Flags()> _
     Public Enum CreateParticipantListMethods As Integer
         None = 0
-        Editor = 1
-        LMSDownload = 2
-        FileImport = 4
-        PListImport = 8
-        Web = 16
+        Editor = 1 : Create = 1
+        LMSDownload = 2 : LmsApi2 = 2
+        FileImport = 4 : ImportScheme = 4
+        PListImport = 8 : ImportTTP = 8
+        Web = 16 : LmsApi1 = 16
         ALL = 255
         OFFLINE = Editor Or FileImport Or PListImport   'Hide LMS
         WITHOUT_WEB = Editor Or FileImport Or PListImport Or LMSDownload 'Hide WEB
