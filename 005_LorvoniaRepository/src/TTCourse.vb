@@ -69,7 +69,7 @@ Public Class TTCourse
 
     Friend Sub New(info As TTCourseInfo)
         _info = info
-        _masterList.GUID = info.CourseID.ToString
+        _masterList.GUID = info.CourseID
         _masterList.Name = info.Name
     End Sub
 
