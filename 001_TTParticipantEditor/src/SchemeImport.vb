@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Web
 
-Imports Turning
+Imports Lorvonia
 Imports Turning.TTCore.TTImport
 Imports Turning.TTSessionLibrary
 Imports TTUI

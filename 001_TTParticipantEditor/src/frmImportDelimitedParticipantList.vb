@@ -1,4 +1,5 @@
 Imports TTUI
+Imports TTParticipantEditor.TTParticipantEditor
 
 Class frmImportDelimitedParticipantList
     Inherits TTForm

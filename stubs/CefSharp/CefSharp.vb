@@ -31,7 +31,10 @@ Namespace CefSharp
     Public Interface IWindowInfo : End Interface
     Public Interface IBrowserSettings : End Interface
     Public Interface IMenuModel
+        ReadOnly Property Count As Integer
+        Function GetCommandIdAt(index As Integer) As CefMenuCommand
         Function Remove(commandId As CefMenuCommand) As Boolean
+        Function Clear() As Boolean
     End Interface
 
     Public Interface IContextMenuHandler
