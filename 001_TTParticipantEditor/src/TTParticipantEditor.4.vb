@@ -438,7 +438,7 @@ Partial Public Class TTParticipantEditor
             sOldValue = UCase(Trim(CStr(TtDataGridView1.Item(iColumnIndex, pRowIndex).Value)))
             sOldValue = Replace(sOldValue, Space(1), "")
             'Replace Cell Value
-            TtDataGridView1.Item(iColumnIndex, pRowIndex).Value = sOldValue
+            If Not sOldValue.Equals(TtDataGridView1.Item(iColumnIndex, pRowIndex).Value) Then TtDataGridView1.Item(iColumnIndex, pRowIndex).Value = sOldValue
             If (TtDataGridView1.Rows(pRowIndex).Cells(iColumnIndex).Value IsNot Nothing) Then
                 ' Several IDs can share a cell, separated by ";". Empty entries and repeats are
                 ' dropped and the rest are rejoined in their first-seen order. For example, " ab;
@@ -462,7 +462,7 @@ Partial Public Class TTParticipantEditor
                     If (sNewValue.EndsWith(";")) Then
                         sNewValue = sNewValue.Substring(0, sNewValue.Length - 1)
                     End If
-                    TtDataGridView1.Rows(pRowIndex).Cells(iColumnIndex).Value = sNewValue
+                    If Not sNewValue.Equals(TtDataGridView1.Rows(pRowIndex).Cells(iColumnIndex).Value) Then TtDataGridView1.Rows(pRowIndex).Cells(iColumnIndex).Value = sNewValue
                 End If
             End If
         End If

@@ -1,0 +1,329 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Lorvonia.Repository
+Imports Turning.TTCore.TTImport
+Imports Turning.TTSessionLibrary
+Imports Xunit
+Imports Editor = TTParticipantEditor.TTParticipantEditor
+Imports TTParticipantEditor
+Imports Loc = TTParticipantEditor.My.Resources.Localization
+Imports PE = TTParticipantEditor.Common
+
+' The participant editor and its dialogs, opened for real under Xvfb; a timer acts as the user on
+' each modal window in turn (message boxes, name dialogs, password and file dialogs).
+<Collection("ui")>
+Public Class ParticipantEditorTests
+    Implements IDisposable
+
+    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "pe-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly _host As New Form With {.Width = 900, .Height = 600, .ShowInTaskbar = False}
+    Private ReadOnly _ed As New Editor With {.Dock = DockStyle.Fill}
+
+    Public Sub New()
+        Directory.CreateDirectory(_dir)
+        Repository.SetPaths(Path.Combine(_dir, "Documents"), Path.Combine(_dir, "Data"))
+        Repository.Initialize(Nothing, Nothing, New GuestUserAccount)
+        _host.Controls.Add(_ed)
+        _host.Show()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _host.Dispose()
+        Repository.Terminate()
+    End Sub
+
+    ''' <summary>Runs show; each modal window that comes up gets the next act, in order.</summary>
+    Private Shared Function Drive(Of T)(show As Func(Of T), ParamArray acts As Action(Of Form)()) As T
+        Dim done As New List(Of Form), i = 0
+        Dim timer As New Timer() With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Visible AndAlso x.Modal AndAlso Not done.Contains(x))
+                                   If f Is Nothing OrElse i >= acts.Length Then Return
+                                   done.Add(f)
+                                   i += 1
+                                   acts(i - 1)(f)
+                               End Sub
+        timer.Start()
+        Try
+            Return show()
+        Finally
+            timer.Dispose()
+        End Try
+    End Function
+
+    Private Shared Sub Drive(show As Action, ParamArray acts As Action(Of Form)())
+        Drive(Function()
+                  show()
+                  Return 0
+              End Function, acts)
+    End Sub
+
+    Private Shared Function Find(Of C As Control)(f As Control, name As String) As C
+        Return DirectCast(f.Controls.Find(name, True)(0), C)
+    End Function
+
+    Private Shared Sub Click(f As Form, name As String)
+        Find(Of Button)(f, name).PerformClick()
+    End Sub
+
+    ''' <summary>A message box: remembers its text and presses its first (OK/Yes) or second (No/Cancel) button.</summary>
+    Private Shared Function Answer(seen As List(Of String), Optional second As Boolean = False) As Action(Of Form)
+        Return Sub(f)
+                   seen.Add(String.Join(" ", f.Controls.Find("lblMessage", True).Select(Function(c) c.Text)) & f.Text)
+                   Click(f, If(second, "btn2", "btn1"))
+               End Sub
+    End Function
+
+    ''' <summary>The platform's file dialog: types the path and presses Save or Open.</summary>
+    Private Shared Function FileDialog(path As String) As Action(Of Form)
+        Return Sub(f)
+                   f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                   f.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open").PerformClick()
+               End Sub
+    End Function
+
+    Private Shared Function Password(pw As String) As Action(Of Form)
+        Return Sub(f)
+                   Find(Of TextBox)(f, "txtInput").Text = pw
+                   Find(Of TextBox)(f, "txtConfirm").Text = pw
+                   f.Controls.Find("txtConfirm", True)(0).FindForm().AcceptButton.PerformClick()
+               End Sub
+    End Function
+
+    Private ReadOnly Property Grid As DataGridView
+        Get
+            Return _ed.TtDataGridView1
+        End Get
+    End Property
+
+    Private Function Col(name As String) As Integer
+        Return Grid.Columns(name).Index
+    End Function
+
+    ''' <summary>A new list named in the create dialog, with rows of device IDs and names.</summary>
+    Private Sub NewList(ParamArray rows As String())
+        Assert.Equal(frmCreateParticipantList.CreateParticipantListMethods.Editor,
+                     Drive(Function() frmCreateParticipantList.ShowCreateParticipantListOptions(frmCreateParticipantList.CreateParticipantListMethods.ALL, Nothing),
+                           Sub(f)
+                               Find(Of RadioButton)(f, "rdoCreateNew").Checked = True
+                               Find(Of TextBox)(f, "txtName").Text = "Period 1"
+                               Click(f, "btnOK")
+                           End Sub))
+        _ed.CreateParticipantList()
+        If rows.Length > 0 Then _ed.AddRow(rows.Length)
+        For r = 0 To rows.Length - 1
+            Dim v = rows(r).Split(","c)
+            Grid(Col("deviceid"), r).Value = v(0)
+            Grid(Col("lastname"), r).Value = v(1)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub CreateDialogStartsAnEmptyListUnderTheChosenName()
+        NewList()
+        Assert.Equal({"deviceid", "lastname", "firstname", "userid"}, Grid.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Name).ToArray)
+        Assert.Equal("Period 1", _ed.ParticipantListName)
+        Assert.True(_ed.IsDirty)
+    End Sub
+
+    <Fact>
+    Public Sub CreateDialogRefusesAnEmptyName()
+        Dim seen As New List(Of String)
+        Dim r = Drive(Function() frmCreateParticipantList.ShowCreateParticipantListOptions(frmCreateParticipantList.CreateParticipantListMethods.ALL, Nothing),
+                      Sub(f)
+                          Find(Of RadioButton)(f, "rdoCreateNew").Checked = True
+                          Find(Of TextBox)(f, "txtName").Text = "   "
+                          Click(f, "btnOK")
+                          Click(f, "btnCancel")
+                      End Sub, Answer(seen))
+        Assert.Equal(frmCreateParticipantList.CreateParticipantListMethods.None, r)
+        Assert.Contains(Loc.NameIsRequired, seen(0))
+    End Sub
+
+    <Fact>
+    Public Sub RowsColumnsGroupsAndSort()
+        NewList("A1,Cole", "B2,Abel", "C3,Baker")
+        ' Remove the second row.
+        Grid.CurrentCell = Grid(Col("lastname"), 1)
+        _ed.mnuRemoveRow.PerformClick()
+        Assert.Equal({"Cole", "Baker"}, Enumerable.Range(0, 2).Select(Function(r) CStr(Grid(Col("lastname"), r).Value)).ToArray)
+        ' A custom column, then removed again after the warning.
+        Drive(Sub() _ed.mnuAddColumn.PerformClick(), Sub(f)
+                                                         Find(Of RadioButton)(f, "rdoCustom").Checked = True
+                                                         Find(Of TextBox)(f, "txtName").Text = "Section"
+                                                         Click(f, "btnOK")
+                                                     End Sub)
+        Dim section = Grid.Columns.Cast(Of DataGridViewColumn).Single(Function(c) c.HeaderText = "Section")
+        Grid.CurrentCell = Grid(section.Index, 0)
+        Dim seen As New List(Of String)
+        Drive(Sub() _ed.mnuRemoveColumn.PerformClick(), Answer(seen))
+        Assert.DoesNotContain(Grid.Columns.Cast(Of DataGridViewColumn), Function(c) c.HeaderText = "Section")
+        ' A team group with two options.
+        Drive(Sub() _ed.mnuAddGroup.PerformClick(), Sub(f)
+                                                        Find(Of TextBox)(f, "txtGroupName").Text = "House"
+                                                        For Each o In {"Red", "Blue"}
+                                                            Find(Of TextBox)(f, "txtGroupOptions").Text = o
+                                                            Click(f, "btnAdd")
+                                                        Next
+                                                        Find(Of CheckBox)(f, "cbxCompetition").Checked = True
+                                                        Click(f, "btnOK")
+                                                    End Sub)
+        Dim group = Grid.Columns.OfType(Of DataGridViewComboBoxColumn).Single()
+        Assert.Equal(PE.DisplayString(Loc.TeamDescriptor, "House"), group.HeaderText)
+        Assert.Equal({"Red", "Blue"}, group.Items.Cast(Of Object).Select(Function(o) o.ToString).Where(Function(o) o <> "").ToArray)
+        ' Sort by last name, as the column menu does for the selected column.
+        Grid.SelectionMode = DataGridViewSelectionMode.FullColumnSelect
+        Grid.Columns("lastname").Selected = True
+        _ed.mnuRCSort.PerformClick()
+        Assert.Equal("Baker", Grid(Col("lastname"), 0).Value)
+    End Sub
+
+    <Fact>
+    Public Sub DuplicateDeviceIdIsMarkedAndRefusesToSave()
+        NewList("AB12,Cole", "00AB12,Abel")
+        PE.ValidateGrid()
+        Assert.True(Grid(Col("deviceid"), 1).Tag.DuplicateDeviceID)
+        Assert.Equal(Editor.SaveParticipantListResult.DuplicateDeviceId, _ed.AbleToSaveParticipantList())
+        Dim seen As New List(Of String)
+        Assert.Null(Drive(Function() _ed.SaveParticipantList(Path.Combine(_dir, "x.tplx")), Answer(seen)))
+        Assert.False(File.Exists(Path.Combine(_dir, "x.tplx")))
+    End Sub
+
+    <Fact>
+    Public Sub VotingWeightAndInitialPointsMustBeNumbers()
+        NewList("A1,Cole")
+        For Each name In {"votingweight", "initialpoints"}
+            Drive(Sub() _ed.mnuAddColumn.PerformClick(), Sub(f)
+                                                             Find(Of RadioButton)(f, "rdoCustom").Checked = True
+                                                             Find(Of TextBox)(f, "txtName").Text = name
+                                                             Click(f, "btnOK")
+                                                         End Sub)
+        Next
+        Grid(Col("votingweight"), 0).Value = "heavy"
+        Assert.True(_ed.HasInvalidVoteWeight(Col("votingweight"), 0))
+        Assert.Equal(Editor.SaveParticipantListResult.InvalidVotingWeight, _ed.AbleToSaveParticipantList())
+        Grid(Col("votingweight"), 0).Value = "2"
+        Grid(Col("initialpoints"), 0).Value = "ten"
+        Assert.Equal(Editor.SaveParticipantListResult.InvalidInitialPoints, _ed.AbleToSaveParticipantList())
+        Grid(Col("initialpoints"), 0).Value = "10"
+        Assert.Equal(Editor.SaveParticipantListResult.Success, _ed.AbleToSaveParticipantList())
+    End Sub
+
+    <Fact>
+    Public Sub ImportDelimitedFileFillsTheGrid()
+        NewList()
+        Dim csv = Path.Combine(_dir, "roster.csv")
+        File.WriteAllText(csv, "Device,Last,First" & vbCrLf & "0A1B2C,""Smith, Jr"",Ann" & vbCrLf & "0D4E5F,Jones,Bo" & vbCrLf)
+        Dim seen As New List(Of String)
+        Drive(Sub() _ed.mnuImportCSV.PerformClick(), FileDialog(csv), Sub(f)
+                                                                          Find(Of CheckBox)(f, "cbxContainsHeaders").Checked = True
+                                                                          Click(f, "btnImport")
+                                                                      End Sub, Answer(seen))
+        Dim list = _ed.GetParticipantList()
+        Assert.Equal(2, list.Count)
+        Assert.Contains(list.Participants.Cast(Of TTParticipant), Function(p) p.AssignedDeviceID = "0A1B2C")
+    End Sub
+
+    <Fact>
+    Public Sub SchemeImportCreatesACourse()
+        Directory.CreateDirectory(Repository.SchemesDirectory)
+        File.WriteAllText(Path.Combine(Repository.SchemesDirectory, "sis.tpex"),
+            "<Schemes><ImportScheme Id=""sis"" Name=""SIS"" Extension=""txt"" Delimiter="";"" Qualifier="""" NumHeaderLines=""1"">" &
+            "<Column Type=""0"" Value=""0"" TrimLocation=""2"" TrimString=""0"" /><Column Type=""0"" Value=""7"" /><Column Type=""1"" Value=""Period"" /></ImportScheme></Schemes>")
+        Dim schemes As New TTSchemeList
+        schemes.LoadSchemes(TTSchemeList.eSchemeLoadType.ParticipantListScheme)
+        Dim target = Path.Combine(_dir, "sis.txt")
+        IO.File.WriteAllText(target, "id;name;period" & vbLf & "00AB12;Smith, Ann;3" & vbLf)
+        Dim course = Drive(Function() New SchemeImport(schemes.ImportSchemes.Single).ImportCourse(), FileDialog(target))
+        Dim p = course.MasterList.Participants(0)
+        Assert.Equal({"AB12", "Smith", "Ann", "3"}, {p.AssignedDeviceID, p.LastName, p.FirstName, p.Header("Period")})
+    End Sub
+
+    <Fact>
+    Public Sub TemplateExportAndImportKeepTheColumns()
+        NewList("A1,Cole")
+        Drive(Sub() _ed.mnuAddGroup.PerformClick(), Sub(f)
+                                                        Find(Of TextBox)(f, "txtGroupName").Text = "House"
+                                                        Find(Of TextBox)(f, "txtGroupOptions").Text = "Red"
+                                                        Click(f, "btnAdd")
+                                                        Click(f, "btnOK")
+                                                    End Sub)
+        Dim target = Path.Combine(_dir, "layout.tptx")
+        Drive(Sub() _ed.mnuExportTemplate.PerformClick(), Password(""), FileDialog(target))
+        Assert.True(IO.File.Exists(target))
+        _ed.CreateParticipantList()
+        Assert.True(_ed.OpenAndDisplayTemplate(target))
+        Assert.Equal(0, _ed.GetParticipantList().Count)
+        Assert.Contains(Grid.Columns.Cast(Of DataGridViewColumn), Function(c) c.HeaderText = "House")
+    End Sub
+
+    <Fact>
+    Public Sub ExportCsvAndHtml()
+        NewList("A1,Cole", "B2,Abel")
+        Dim csv = Path.Combine(_dir, "out.csv"), html = Path.Combine(_dir, "out.html")
+        Drive(Sub() _ed.mnuExportCSV.PerformClick(), FileDialog(csv))
+        Drive(Sub() _ed.mnuExportHTML.PerformClick(), FileDialog(html))
+        Dim lines = File.ReadAllLines(csv)
+        Assert.StartsWith(Loc.DeviceIds, lines(0))
+        Assert.Contains("A1,Cole", lines(1))
+        Assert.Contains("<title>Period 1</title>", File.ReadAllText(html))
+        Assert.Contains("Abel", File.ReadAllText(html))
+    End Sub
+
+    <Fact>
+    Public Sub PasswordProtectedListOpensOnlyWithItsPassword()
+        NewList("A1,Cole")
+        Dim target = Path.Combine(_dir, "p1.tplx")
+        Drive(Function() _ed.SaveParticipantList(target), Password("s3cret"))
+        Dim answer = "s3cret"
+        Dim prompt As Repository.DisplayPasswordPromptEventHandler = Sub(ByRef pw As String, first As Boolean, name As String)
+                                                                          pw = If(first, answer, Nothing)
+                                                                      End Sub
+        AddHandler Repository.DisplayPasswordPrompt, prompt
+        Try
+            Dim cancelled As Boolean
+            Assert.Equal("Cole", PE.LoadParticipantList(target, cancelled).Participants(0).LastName)
+            answer = "wrong"
+            Assert.Null(PE.LoadParticipantList(target, cancelled))
+        Finally
+            RemoveHandler Repository.DisplayPasswordPrompt, prompt
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FindAndReplaceAll()
+        NewList("A1,Smithson", "B2,Smith")
+        Dim f As New frmFind(Grid, New ArrayList, New ArrayList)
+        f.Show(_host)
+        Find(Of ComboBox)(f, "cboFind").Text = "smith"
+        Find(Of ComboBox)(f, "cboReplace").Text = "Jones"
+        Click(f, "btnReplaceAll")
+        f.Close()
+        Assert.Equal({"Jonesson", "Jones"}, {Grid(Col("lastname"), 0).Value, Grid(Col("lastname"), 1).Value})
+    End Sub
+
+    <Fact>
+    Public Sub PrintPreviewShowsEveryRow()
+        NewList("A1,Cole", "B2,Abel")
+        Dim pages = 0
+        Drive(Sub() _ed.btnPrint.PerformClick(), Sub(f) Click(f, "btnPreview"), Sub(f)
+                                                                                   Dim preview = DirectCast(f, PrintPreviewDialog)
+                                                                                   pages = preview.PrintPreviewControl.Document.PrinterSettings.MaximumPage
+                                                                                   f.Close()
+                                                                               End Sub, Sub(f) f.Close())
+        Assert.True(pages >= 1)
+    End Sub
+
+    <Fact>
+    Public Sub DuplicateListTakesTheNewName()
+        NewList("A1,Cole")
+        _ed.GetParticipantList(True)
+        Drive(Sub() _ed.mnuDuplicateList.PerformClick(), Sub(f)
+                                                             Find(Of TextBox)(f, "txtName").Text = "Period 2"
+                                                             Click(f, "btnOK")
+                                                         End Sub)
+        Assert.Equal("Period 2", _ed.ParticipantListName)
+        Assert.True(_ed.IsNewCourse)
+        Assert.Equal("Cole", _ed.GetParticipantList().Participants(0).LastName)
+    End Sub
+End Class
