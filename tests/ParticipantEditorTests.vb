@@ -131,14 +131,17 @@ Public Class ParticipantEditorTests
 
     <Fact>
     Public Sub CreateDialogRefusesAnEmptyName()
-        Dim seen As New List(Of String)
+        Dim seen As New List(Of String), create As Form = Nothing
         Dim r = Drive(Function() frmCreateParticipantList.ShowCreateParticipantListOptions(frmCreateParticipantList.CreateParticipantListMethods.ALL, Nothing),
                       Sub(f)
+                          create = f
                           Find(Of RadioButton)(f, "rdoCreateNew").Checked = True
                           Find(Of TextBox)(f, "txtName").Text = "   "
                           Click(f, "btnOK")
-                          Click(f, "btnCancel")
-                      End Sub, Answer(seen))
+                      End Sub, Sub(f)
+                                   Answer(seen)(f)
+                                   Click(create, "btnCancel")
+                               End Sub)
         Assert.Equal(frmCreateParticipantList.CreateParticipantListMethods.None, r)
         Assert.Contains(Loc.NameIsRequired, seen(0))
     End Sub
@@ -166,7 +169,7 @@ Public Class ParticipantEditorTests
                                                         Find(Of TextBox)(f, "txtGroupName").Text = "House"
                                                         For Each o In {"Red", "Blue"}
                                                             Find(Of TextBox)(f, "txtGroupOptions").Text = o
-                                                            Click(f, "btnAdd")
+                                                            Find(Of Button)(f, "btnAdd").PerformClick()
                                                         Next
                                                         Find(Of CheckBox)(f, "cbxCompetition").Checked = True
                                                         Click(f, "btnOK")
@@ -211,7 +214,7 @@ Public Class ParticipantEditorTests
     Public Sub ImportDelimitedFileFillsTheGrid()
         NewList()
         Dim csv = Path.Combine(_dir, "roster.csv")
-        File.WriteAllText(csv, "Device,Last,First" & vbCrLf & "0A1B2C,""Smith, Jr"",Ann" & vbCrLf & "0D4E5F,Jones,Bo" & vbCrLf)
+        File.WriteAllText(csv, "Device ID,Last Name,First Name" & vbCrLf & "0A1B2C,""Smith, Jr"",Ann" & vbCrLf & "0D4E5F,Jones,Bo" & vbCrLf)
         Dim seen As New List(Of String)
         Drive(Sub() _ed.mnuImportCSV.PerformClick(), FileDialog(csv), Sub(f)
                                                                           Find(Of CheckBox)(f, "cbxContainsHeaders").Checked = True
@@ -219,7 +222,7 @@ Public Class ParticipantEditorTests
                                                                       End Sub, Answer(seen))
         Dim list = _ed.GetParticipantList()
         Assert.Equal(2, list.Count)
-        Assert.Contains(list.Participants.Cast(Of TTParticipant), Function(p) p.AssignedDeviceID = "0A1B2C")
+        Assert.Equal("A1B2C Smith, Jr|D4E5F Jones", String.Join("|", list.Participants.Cast(Of TTParticipant).Select(Function(p) p.AssignedDeviceID & " " & p.LastName)))
     End Sub
 
     <Fact>
