@@ -302,24 +302,32 @@ Public Class ParticipantEditorTests
         NewList("A1,Smithson", "B2,Smith")
         Dim f As New frmFind(Grid, New ArrayList, New ArrayList)
         f.Show(_host)
-        Click(f, "btnTabReplace")
+        Find(Of Button)(f, "btnTabReplace").PerformClick()
         Find(Of ComboBox)(f, "cboFind").Text = "smith"
         Find(Of ComboBox)(f, "cboReplace").Text = "Jones"
-        Click(f, "btnReplaceAll")
+        Find(Of Button)(f, "btnReplaceAll").PerformClick()
         f.Close()
         Assert.Equal({"Jonesson", "Jones"}, {Grid(Col("lastname"), 0).Value, Grid(Col("lastname"), 1).Value})
     End Sub
 
+    ' The preview needs an installed printer; without one the list dialog says so instead.
     <Fact>
-    Public Sub PrintPreviewShowsEveryRow()
+    Public Sub PrintPreviewOrNoPrinterMessage()
         NewList("A1,Cole", "B2,Abel")
-        Dim pages = 0
-        Drive(Sub() _ed.btnPrint.PerformClick(), Sub(f) Click(f, "btnPreview"), Sub(f)
-                                                                                   Dim preview = DirectCast(f, PrintPreviewDialog)
-                                                                                   pages = preview.PrintPreviewControl.Document.PrinterSettings.MaximumPage
-                                                                                   f.Close()
-                                                                               End Sub, Sub(f) f.Close())
-        Assert.True(pages >= 1)
+        Dim shown As String = Nothing, list As Form = Nothing
+        Drive(Sub() _ed.btnPrint.PerformClick(), Sub(f)
+                                                     list = f
+                                                     Click(f, "btnPreview")
+                                                 End Sub, Sub(f)
+                                                              shown = f.GetType().Name & ":" & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text))
+                                                              f.Close()
+                                                              list.BeginInvoke(New Action(AddressOf list.Close))
+                                                          End Sub)
+        If Drawing.Printing.PrinterSettings.InstalledPrinters.Count = 0 Then
+            Assert.StartsWith("MessageBoxForm", shown)
+        Else
+            Assert.StartsWith(NameOf(PrintPreviewDialog), shown)
+        End If
     End Sub
 
     <Fact>
