@@ -6,6 +6,7 @@ Imports TurningControls
 ''' </summary>
 Public Class frmPollingTest
     Inherits TTUI.TTForm
+    Implements Turning.TTResponseSources.iTTPollingObject
 
     Friend WithEvents lblInfo As New Label
     Friend WithEvents lvResponses As New ListView
@@ -30,7 +31,7 @@ Public Class frmPollingTest
     End Sub
 
     ''' <summary>Lists a response from a device; callable from the receiver's thread.</summary>
-    Public Sub AddResponse(deviceID As String, response As String)
+    Public Sub AddResponse(deviceID As String, response As String) Implements Turning.TTResponseSources.iTTPollingObject.AddResponse
         If InvokeRequired Then BeginInvoke(New Action(Of String, String)(AddressOf AddResponse), deviceID, response) : Return
         Dim item As ListViewItem = lvResponses.Items.Insert(0, deviceID)
         item.SubItems.Add(response)
