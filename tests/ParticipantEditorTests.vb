@@ -18,8 +18,12 @@ Public Class ParticipantEditorTests
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "pe-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly _host As New Form With {.Width = 900, .Height = 600, .ShowInTaskbar = False}
     Private ReadOnly _ed As New Editor With {.Dock = DockStyle.Fill}
+    Private ReadOnly _faults As New List(Of Exception)
 
     Public Sub New()
+        ' Mono's grid now and then paints a cell of a column it has just dropped ("Invalid
+        ' ColumnIndex"); left unhandled, that ends the modal loop and the test hangs.
+        AddHandler Application.ThreadException, AddressOf OnFault
         Directory.CreateDirectory(_dir)
         Repository.SetPaths(Path.Combine(_dir, "Documents"), Path.Combine(_dir, "Data"))
         Repository.Initialize(Nothing, Nothing, New GuestUserAccount)
@@ -27,9 +31,15 @@ Public Class ParticipantEditorTests
         _host.Show()
     End Sub
 
+    Private Sub OnFault(sender As Object, e As Threading.ThreadExceptionEventArgs)
+        If Not e.Exception.StackTrace.Contains("DataGridView.OnPaint") Then _faults.Add(e.Exception)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
+        RemoveHandler Application.ThreadException, AddressOf OnFault
         _host.Dispose()
         Repository.Terminate()
+        Assert.Empty(_faults)
     End Sub
 
     ''' <summary>Runs show; each modal window that comes up gets the next act, in order.</summary>
