@@ -143,6 +143,14 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub ComparativeResultsSetQuestionsOfUnequalAnswerCountsSideBySide()
+        Dim s = MakeSession()
+        Dim r As New TTComparativeResultsReport With {.Question1 = s.Questions(0), .Question2 = s.Questions(1), .ShowQuestion1 = True, .ShowQuestion2 = True}
+        ' The third row has no answer of the true/false question: its cells stay empty.
+        Assert.Contains("True * 66.67% 2 50% 1 False 33.33% 1 50% 1 0% 0 - - Totals 100% 3 100% 2", Run(r, s))
+    End Sub
+
+    <Fact>
     Public Sub AttendanceMarksWhoResponded()
         Dim t = Run(New TTAttendanceReport, MakeSession())
         Assert.Equal(3, System.Text.RegularExpressions.Regex.Matches(t, "&#x2713;").Count)

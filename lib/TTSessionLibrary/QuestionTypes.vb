@@ -15,7 +15,7 @@ Public Class MultiChoiceQuestion
     Public Property AllOrNothingScoring As Boolean
     Public Property AllowDuplicates As Boolean
     Public Property GroupName As String
-    Private ReadOnly _answers As New List(Of TTAnswer)
+    Private ReadOnly _answers As New TTAnswerList
 
     Public Sub New(Optional parent As TTSession = Nothing)
         MyBase.New(parent)
@@ -31,7 +31,7 @@ Public Class MultiChoiceQuestion
         End Get
     End Property
 
-    Public ReadOnly Property Answers As List(Of TTAnswer) Implements ITTMultiChoiceQuestion.Answers
+    Public ReadOnly Property Answers As TTAnswerList Implements ITTMultiChoiceQuestion.Answers
         Get
             Return _answers
         End Get
@@ -709,4 +709,23 @@ Public Class HotSpotQuestion
         Dim scale As Double = Math.Min(1.0, MAX_HOTSPOT_IMAGE_SIZE / Math.Max(img.Width, img.Height))
         Return New Bitmap(img, Math.Max(1, CInt(img.Width * scale)), Math.Max(1, CInt(img.Height * scale)))
     End Function
+End Class
+
+''' <summary>The answers of a question. An index past the end gives Nothing, since the reports
+''' read two questions' answers side by side up to the longer list.</summary>
+Public Class TTAnswerList
+    Inherits List(Of TTAnswer)
+    Public Sub New()
+    End Sub
+    Public Sub New(items As IEnumerable(Of TTAnswer))
+        MyBase.New(items)
+    End Sub
+    Default Public Shadows Property Item(index As Integer) As TTAnswer
+        Get
+            Return If(index >= 0 AndAlso index < Count, MyBase.Item(index), Nothing)
+        End Get
+        Set(value As TTAnswer)
+            MyBase.Item(index) = value
+        End Set
+    End Property
 End Class

@@ -37,7 +37,7 @@ Public Interface ITTMultiChoiceQuestion
     ReadOnly Property MCBase As MultiChoiceQuestion
     ReadOnly Property IsGraded As Boolean
     ReadOnly Property Parent As ITTQuestionList
-    ReadOnly Property Answers As List(Of TTAnswer)
+    ReadOnly Property Answers As TTAnswerList
     Function AnswerCount() As Integer
     Function GetBullet(index As Integer) As String
     Function GetBullet(answer As TTAnswer) As String

@@ -196,10 +196,10 @@ Public Class TTVersionedMultiChoiceQuestion
     End Property
 
     ''' <summary>The base answers in this version's order.</summary>
-    Public ReadOnly Property Answers As List(Of TTAnswer) Implements ITTMultiChoiceQuestion.Answers
+    Public ReadOnly Property Answers As TTAnswerList Implements ITTMultiChoiceQuestion.Answers
         Get
             SyncMap()
-            Return AnswerMap.Select(Function(i) MultichoiceBase.Answers(i)).ToList()
+            Return New TTAnswerList(AnswerMap.Select(Function(i) MultichoiceBase.Answers(i)))
         End Get
     End Property
 
