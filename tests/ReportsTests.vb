@@ -151,6 +151,18 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub QuestionListReportsPrintTheQuestionsAndTheKey()
+        Dim s = MakeSession()
+        s.FileName = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".tpqx")
+        s.SaveFile(s.FileName)
+        Dim key = Run(New TTAnswerKeyQuestionListReport, s)
+        Assert.Contains("Question count: 2 Date modified:", key)
+        Assert.Contains("1. A 2.", key)
+        Assert.EndsWith("1. Capital of France? A. Paris B. Rome C. Oslo 2. The sky is blue A. True B. False ", Run(New TTStudentQuestionListReport, s))
+        Assert.EndsWith("1. Capital of France? &#x2713; A. Paris B. Rome C. Oslo 2. The sky is blue &#x2713; A. True B. False ", Run(New TTTeacherQuestionListReport, s))
+    End Sub
+
+    <Fact>
     Public Sub AttendanceMarksWhoResponded()
         Dim t = Run(New TTAttendanceReport, MakeSession())
         Assert.Equal(3, System.Text.RegularExpressions.Regex.Matches(t, "&#x2713;").Count)
