@@ -976,6 +976,7 @@ Public Class frmResponseDisplay
     Public Enum SortType
         PARTICIPANT
         RESPONSE
+        BySubmission = RESPONSE
     End Enum
 
     ''' <summary>
@@ -984,6 +985,7 @@ Public Class frmResponseDisplay
     Public Enum ResponseDisplayType
         BULLETS
         TEXT
+        MissedQuestions = BULLETS
     End Enum
 
 #End Region

@@ -25,17 +25,20 @@ Public Class TTAttendanceReport : Inherits TTBaseSessionReport
         ALL
         PRESENT
         ABSENT
+        active = PRESENT
     End Enum
 
     Public Enum AttendanceDisplayType
         ICONS
         NUMERIC
+        none = ICONS
     End Enum
 
     Public Enum AttendanceCalculationType
         ACTIVE_INACTIVE
         ANY_ATTENDANCE
         ALL_ATTENDANCE
+        duration = ACTIVE_INACTIVE
     End Enum
 
     'Member Variables

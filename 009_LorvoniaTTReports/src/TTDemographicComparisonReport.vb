@@ -20,6 +20,7 @@ Public Class TTDemographicComparisonReport
 	Public Enum ResponseDisplayType
 		COUNT
 		PERCENT
+		highLow = COUNT
 	End Enum
 
 	''' <summary>

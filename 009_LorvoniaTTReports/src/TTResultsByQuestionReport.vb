@@ -56,6 +56,7 @@ Public Class TTResultsByQuestionReport
     Public Enum ResponseAmount As Integer
         TOP = 0
         ALL = 1
+        highLow = TOP
     End Enum
 
     ''' <summary>

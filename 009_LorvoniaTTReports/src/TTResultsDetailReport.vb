@@ -23,6 +23,7 @@ Public Class TTResultsDetailReport
 		ANSWERS 'The letter answers
 		SCORES 'The actual questions scores
 		ANSWERS_TEXT 'The answer text
+		number = SCORES
 	End Enum
 
 	Private Const DEVICE_ID_HEADER_NAME As String = "deviceid"

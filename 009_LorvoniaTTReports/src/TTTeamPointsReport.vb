@@ -65,12 +65,14 @@ Public Class TTTeamPointsReport
     Public Enum SortType
         NAME = 0
         POINTS = 1
+        Descending = POINTS
     End Enum
 
     Public Enum SummaryType
         NONE = 0
         QUESTION = 1
         PARTICIPANT = 2
+        total = NONE
     End Enum
 
 

@@ -165,7 +165,7 @@ Partial Friend Class TTTPAWSettings
         chkAcceptFirstResponseOnly.Checked = settings.AcceptFirstResponseOnly
 
         'countdown timer
-        chkCountdownTimer.Checked = settings.CountdownTimer
+        chkCountdownTimer.Checked = settings.AWCountdownTimer
         txtCountdownTime.Text = settings.DefaultCountdownTime
         ' Setting Text does not save these boxes, because they save only on LostFocus, so the
         ' value is also written to g_oSettings here. On the first load this copies g_oSettings
@@ -618,7 +618,7 @@ Partial Friend Class TTTPAWSettings
     End Sub
 
     Private Sub chkCountdownTimer_CheckedChanged(sender As Object, e As EventArgs) Handles chkCountdownTimer.CheckedChanged
-        g_oSettings.CountdownTimer = chkCountdownTimer.Checked
+        g_oSettings.AWCountdownTimer = chkCountdownTimer.Checked
     End Sub
 
     Private Sub txtCountdownTime_LostFocus(sender As Object, e As EventArgs) Handles txtCountdownTime.LostFocus
