@@ -1,4 +1,4 @@
-Imports TTChart.ITTChartSettings
+Imports DataValueFormat = TTChart.ITTChartSettings.DataValueFormat, LabelFormat = TTChart.ITTChartSettings.LabelFormat, TTChartType = TTChart.ITTChartSettings.TTChartType, TTResponseDivisor = TTChart.ITTChartSettings.TTResponseDivisor
 Imports Turning
 Imports TurningPoint_Anywhere
 

@@ -2,6 +2,7 @@ Imports TTUI
 Imports Lorvonia.Repository
 Imports Turning.TTResponseSources
 Imports Turning.TTResponseSources.CommonMessages
+Imports Turning
 
 Namespace TurningPoint
 ''' <summary>

@@ -1,5 +1,5 @@
 Imports Turning.TTSessionLibrary
-Imports PPTAddInShowbar.iTTTPSettings
+Imports TPCountdownType = PPTAddInShowbar.iTTTPSettings.TPCountdownType, ResponseWareRendering = PPTAddInShowbar.iTTTPSettings.ResponseWareRendering
 Imports TurningPoint
 Imports TTUI
 
