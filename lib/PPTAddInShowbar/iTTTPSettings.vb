@@ -12,15 +12,15 @@ Public Interface iTTTPSettings
         Zoom = 5
     End Enum
 
-    ''' <summary>The countdown in seconds; Manual leaves it to the time set by hand.</summary>
+    ''' <summary>The countdown shown while polling: none, 5 to 30 seconds, or the time set by hand.</summary>
     Enum TPCountdownType
-        None = 0
-        _5Secs = 5
-        _10Secs = 10
-        _15Secs = 15
-        _20Secs = 20
-        _30Secs = 30
-        Manual = -1
+        None = -1
+        _5Secs = 0
+        _10Secs = 1
+        _15Secs = 2
+        _20Secs = 3
+        _30Secs = 4
+        Manual = 5
     End Enum
 
     Enum ResponseWareRendering
