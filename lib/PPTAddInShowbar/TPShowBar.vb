@@ -19,11 +19,18 @@ Public Module TPShowBar
         _course = course
     End Sub
 
-    ''' <summary>A small window with Text that stays up until Show opens the bar.</summary>
+    ''' <summary>A small window with Text that stays up until Show opens the bar, or 30 seconds if PowerPoint never connects.</summary>
     Public Sub DisplayProgressForm(text As String)
         CloseProgress()
         _progress = New Form With {.FormBorderStyle = FormBorderStyle.FixedToolWindow, .StartPosition = FormStartPosition.CenterScreen, .Size = New Size(360, 90), .TopMost = True, .ShowInTaskbar = False, .ControlBox = False}
         _progress.Controls.Add(New Label With {.Text = text, .Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleCenter})
+        Dim shown = _progress
+        Dim timeout As New Timer With {.Interval = 30000}
+        AddHandler timeout.Tick, Sub()
+                                     timeout.Dispose()
+                                     If _progress Is shown Then CloseProgress()
+                                 End Sub
+        timeout.Start()
         _progress.Show()
     End Sub
 
