@@ -118,7 +118,7 @@ Public Class TCSettings
         "ShortcutKey_ShowHideChart=T.shortcutKeyShowHideChart_PC", "ShortcutKey_ShowHidePresentationWindow=T.shortcutKeyShowHidePresentationWindow_PC",
         "ShortcutKey_ShowHideShowbar=T.shortcutKeyShowHideShowbar_PC", "ShortcutKey_StartStopPolling=T.shortcutKeyStartStopPolling_PC",
         "ShortcutKey_ToggleResponses=T.shortcutKeyToggleResponses_PC", "ShortcutKey_ToggleAttendance=T.shortcutKeyStartStopAttendance_PC",
-        "DefaultImportAction=X.defaultImportAction", "AcceptedEULA=XS.acceptedEULA", "AddInAlwaysLoaded=S.addinAlwaysLoaded",
+        "DefaultImportAction=X.defaultImportAction", "AcceptedEULA=XS.acceptedEULA", "SkipVersion=XS.skipVersion", "AddInAlwaysLoaded=S.addinAlwaysLoaded",
         "AnalyticsEnabled=S.analyticsEnabled", "AutoUpdate=S.autoUpdate", "BackupSessionPurge=S.backupSessionPurge", "BackupSessions=S.backupSessions",
         "ClearAddinDisabledOnLaunch=S.clearAddinDisabled", "DefaultSaveLocation=S.defaultSaveLocation", "DisplaySecondarySaveLocation=S.displaySecondarySaveLocation",
         "SecondarySaveLocation=S.secondarySaveLocation", "EnableRemotePoll=S.enableRemotePoll", "RemotePollPort=S.remotePollPort",
@@ -333,6 +333,8 @@ Public Class TCSettings
     Public Property ShortcutKey_ToggleAttendance As String
     Public Property DefaultImportAction As ImportAction
     Public Property AcceptedEULA As Boolean
+    ''' <summary>The update version the user chose to skip.</summary>
+    Public Property SkipVersion As String
     Public Property AddInAlwaysLoaded As Boolean
     Public Property AnalyticsEnabled As Boolean
     Public Property AutoUpdate As Boolean
