@@ -17,21 +17,6 @@ Friend Partial Class TTQuestionListWizard
 
     Friend WithEvents pnlSelectQuestionList As System.Windows.Forms.Panel
     Friend WithEvents btnAddRandom As TTUI.TTButton
-    Friend WithEvents pnlAddWhileView As System.Windows.Forms.Panel
-    Friend WithEvents dgvAddWhileView As System.Windows.Forms.DataGridView
-    Friend WithEvents btnAddWhileViewBack As TTUI.TTButton
-    Friend WithEvents cmbAddViewFilter As System.Windows.Forms.ComboBox
-    Friend WithEvents pnlAddRandom As System.Windows.Forms.Panel
-    Friend WithEvents dgvAddRandom As System.Windows.Forms.DataGridView
-    Friend WithEvents lblAddRandomTotalQuestionNumber As System.Windows.Forms.Label
-    Friend WithEvents QuestionTypeRandom As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents AvaliableRandom As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents AddedRandom As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents pnlAddQuestionInformation As System.Windows.Forms.Panel
-    Friend WithEvents btnQuestionInformationAddRandom As TTUI.TTButton
-    Friend WithEvents btnQuestionInformationBack As TTUI.TTButton
-    Friend WithEvents cmbQuestionInformationQuestionType As System.Windows.Forms.ComboBox
-    Friend WithEvents dtgVGUID As System.Windows.Forms.DataGridViewTextBoxColumn
 #End Region
 
 #Region "*** Main Events ***"
@@ -129,7 +114,7 @@ Friend Partial Class TTQuestionListWizard
         End If
     End Sub
 
-    Private Sub btnAddRandom_Click(sender As System.Object, e As System.EventArgs) Handles btnQuestionInformationAddRandom.Click
+    Private Sub btnAddRandom_Click(sender As System.Object, e As System.EventArgs) Handles btnQuestionInformationAddRandom.Click, btnAddRandom.Click
         ' Folders are created before either random panel loads.
         createDirectoriesToQuestionList(CStr(_workingQuestionListPathTempToImages))
 
@@ -360,7 +345,7 @@ Friend Partial Class TTQuestionListWizard
 
     End Sub
 
-    Private Sub btnAddQuestionInformation_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnAddQuestionInformation_Click(sender As System.Object, e As System.EventArgs) Handles btnAddQuestionInformation.Click
         pnlAddQuestionInformation.Visible = True
         pnlSelectQuestionList.Visible = False
         getMedatadaAndTypesToQuestionInformation()

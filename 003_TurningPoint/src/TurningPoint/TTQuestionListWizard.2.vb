@@ -122,7 +122,7 @@ Namespace TurningPoint
 
         End Sub
 
-        Private Sub btnNewList_Click(sender As Object, e As EventArgs)
+        Private Sub btnNewList_Click(sender As Object, e As EventArgs) Handles btnNewList.Click
 
             Dim listName As String
             listName = Trim(tbName.Text)
@@ -151,7 +151,7 @@ Namespace TurningPoint
 
         End Sub
 
-        Private Sub btnBackNewList_Click(sender As Object, e As EventArgs)
+        Private Sub btnBackNewList_Click(sender As Object, e As EventArgs) Handles btnBackNewList.Click, btnBackSelectQuestionList.Click
 
             If pnlNewList.Visible Then
                 pnlNewList.Visible = False
@@ -169,7 +169,7 @@ Namespace TurningPoint
 
         End Sub
 
-        Private Sub btnCreateListFromExisting_Click(sender As Object, e As EventArgs)
+        Private Sub btnCreateListFromExisting_Click(sender As Object, e As EventArgs) Handles btnCreateListFromExisting.Click
 
             Dim listName As String
             listName = Trim(tbName.Text)

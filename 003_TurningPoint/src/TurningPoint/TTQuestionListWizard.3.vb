@@ -6,15 +6,9 @@ Namespace TurningPoint
 Partial Class TTQuestionListWizard
     Inherits System.Windows.Forms.UserControl
 
-    Private _questionFiltered As List(Of TTQuestion)
-    Private quantities As List(Of KeyValuePair(Of TTQuestionType, Integer))
-    Private comeFromStandards As Boolean
 
-    Private listOfStandarsToFilter As List(Of TTStandard)
 
     Private Obj As Object
-    Private partialQuestions As Integer
-    Private totalQuestions As Integer
 
     ''' <summary>
     ''' Counts the filtered questions by type into dgvAddRandom and shows the total on the label.

@@ -1830,5 +1830,63 @@ Partial Class TTQuestionListWizard
         Me.ResumeLayout(False)
 
     End Sub
+    Friend WithEvents pnlStepOne As System.Windows.Forms.Panel
+    Friend WithEvents lblStepOneHowBuildQuestion As System.Windows.Forms.Label
+    Friend WithEvents lblStepOneFromExistingQuestion As System.Windows.Forms.Label
+    Friend WithEvents lblStepOneNewList As System.Windows.Forms.Label
+    Friend WithEvents btnNewList As TTUI.TTButton
+    Friend WithEvents tbName As System.Windows.Forms.TextBox
+    Friend WithEvents lblName As System.Windows.Forms.Label
+    Friend WithEvents lblDescription As System.Windows.Forms.Label
+    Friend WithEvents tbDescription As System.Windows.Forms.TextBox
+    Friend WithEvents btnCreateListFromExisting As TTUI.TTButton
+    Friend WithEvents btnCancel As TTUI.TTButton
+    Friend WithEvents pnlNewList As System.Windows.Forms.Panel
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents btnBackNewList As TTUI.TTButton
+    Friend WithEvents btnSaveAsFavorite As TTUI.TTButton
+    Friend WithEvents btnCreateList As TTUI.TTButton
+    Friend WithEvents btnCancelNewList As TTUI.TTButton
+    Friend WithEvents lblDateField As System.Windows.Forms.Label
+    Friend WithEvents cboFavorites As System.Windows.Forms.ComboBox
+    Friend WithEvents lblDate As System.Windows.Forms.Label
+    Friend WithEvents lblFavorites As System.Windows.Forms.Label
+    Friend WithEvents gbContent As TTUI.TTGroupBox
+    Friend WithEvents tbCorrectPtVal As TTUI.TTNumericBox
+    Friend WithEvents tbNumQuestions As TTUI.TTNumericBox
+    Friend WithEvents tbIncorrectPtVal As TTUI.TTNumericBox
+    Friend WithEvents cboNumAnswers As System.Windows.Forms.ComboBox
+    Friend WithEvents cboBulletFormat As System.Windows.Forms.ComboBox
+    Friend WithEvents cboQuestionType As System.Windows.Forms.ComboBox
+    Friend WithEvents cboQuestionFont As System.Windows.Forms.ComboBox
+    Friend WithEvents cboQuestionFontSize As System.Windows.Forms.ComboBox
+    Friend WithEvents cboAnswerFont As System.Windows.Forms.ComboBox
+    Friend WithEvents cboAnswerFontSize As System.Windows.Forms.ComboBox
+    Friend WithEvents lblAnswerFontFamily As System.Windows.Forms.Label
+    Friend WithEvents lblAnswerFontSize As System.Windows.Forms.Label
+    Friend WithEvents lblQuestionFontFamily As System.Windows.Forms.Label
+    Friend WithEvents lblQuestionFontSize As System.Windows.Forms.Label
+    Friend WithEvents lblIncorrectPtVal As System.Windows.Forms.Label
+    Friend WithEvents lblCorrectPtVal As System.Windows.Forms.Label
+    Friend WithEvents lblBulletFormat As System.Windows.Forms.Label
+    Friend WithEvents lblQuestionType As System.Windows.Forms.Label
+    Friend WithEvents lblNumQuestions As System.Windows.Forms.Label
+    Friend WithEvents lblNumAnswers As System.Windows.Forms.Label
+    Friend WithEvents gbPolling As TTUI.TTGroupBox
+    Friend WithEvents tbCountdownSeconds As TTUI.TTNumericBox
+    Friend WithEvents chkUseCorrectAnswerIndicators As System.Windows.Forms.CheckBox
+    Friend WithEvents cboResponseGrid As System.Windows.Forms.ComboBox
+    Friend WithEvents chkShowResults As System.Windows.Forms.CheckBox
+    Friend WithEvents chkShowResponseGrid As System.Windows.Forms.CheckBox
+    Friend WithEvents chkUseCountdownTimers As System.Windows.Forms.CheckBox
+    Friend WithEvents lblCountdownSeconds As System.Windows.Forms.Label
+    Friend WithEvents btnBackSelectQuestionList As TTUI.TTButton
+    Friend WithEvents btnCancelSelectQuestionList As TTUI.TTButton
+    Friend WithEvents btnAddWhileView As TTUI.TTButton
+    Friend WithEvents btnAddQuestionInformation As TTUI.TTButton
+    Friend WithEvents lbltextSelectInstruction As System.Windows.Forms.Label
+    Friend WithEvents lblAvaliableContent As System.Windows.Forms.Label
+    Friend WithEvents lblContentTop As System.Windows.Forms.Label
+    Friend WithEvents tvTestList As System.Windows.Forms.TreeView
 End Class
 End Namespace

@@ -8,15 +8,9 @@ Partial Friend Class TTQuestionListWizard
 
 #Region "Variables"
 
-    Private _questionListToCount As List(Of Turning.TTSessionLibrary.TTSession)
-    Private _questionListToCountStandardsAndType As List(Of Turning.TTSessionLibrary.TTQuestion)
-    Private _questionsFromFiles As List(Of Turning.TTSessionLibrary.TTQuestion)
-    Private _workingQuestionListPathTempToImages
-
-    Private ReadOnly categorydDictionary
 
 
-    Private listOfStandars As List(Of TTStandard)
+
 
 
 #End Region

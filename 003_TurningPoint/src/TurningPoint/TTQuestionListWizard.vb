@@ -282,7 +282,7 @@ Partial Friend Class TTQuestionListWizard
 
 #Region "Favorites"
 
-    Private Sub cboFavorites_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboFavorites_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboFavorites.SelectedIndexChanged
         Dim currentTemplate As TTQuestionListTemplate = Nothing
         ' Any index above 0 is a saved template; index 0 resets the form to a new default
         ' template.
@@ -298,7 +298,7 @@ Partial Friend Class TTQuestionListWizard
 
 #Region "Response Grid"
 
-    Private Sub chkShowResponseGrid_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkShowResponseGrid_CheckedChanged(sender As Object, e As EventArgs) Handles chkShowResponseGrid.CheckedChanged
         ' The response grid type can only be chosen while the grid is shown.
         If chkShowResponseGrid.Checked Then
             cboResponseGrid.Enabled = True
@@ -312,12 +312,12 @@ Partial Friend Class TTQuestionListWizard
 
 #Region "CreateButton"
 
-    Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnQuestionInformationCancel.Click, btnAddWhileViewCancel.Click, btnAddRandomCancel.Click
-        ' All three cancel buttons close the hosting form without saving.
+    Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnQuestionInformationCancel.Click, btnAddWhileViewCancel.Click, btnAddRandomCancel.Click, btnCancel.Click, btnCancelNewList.Click, btnCancelSelectQuestionList.Click
+        ' Every cancel button closes the hosting form without saving.
         Me.ParentForm.Close()
     End Sub
 
-    Private Sub btnSaveAsFavorite_Click(sender As Object, e As EventArgs)
+    Private Sub btnSaveAsFavorite_Click(sender As Object, e As EventArgs) Handles btnSaveAsFavorite.Click
         Dim favoritesForm As New frmQuestionListFavorites()
         favoritesForm.QuestionListTemplate = CreateTemplateFromForm()
         ' The current favorite is passed only when an actual template is selected, not the index 0
@@ -351,7 +351,7 @@ Partial Friend Class TTQuestionListWizard
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub btnCreateList_Click(sender As Object, e As EventArgs)
+    Private Sub btnCreateList_Click(sender As Object, e As EventArgs) Handles btnCreateList.Click
 
         ' Trim description
         tbDescription.Text = Replace(tbDescription.Text, vbCr, "")
@@ -384,7 +384,7 @@ Partial Friend Class TTQuestionListWizard
 
 #Region "Select Question List"
 
-    Private Sub tvTestList_CheckedBox(sender As Object, e As TreeViewEventArgs)
+    Private Sub tvTestList_CheckedBox(sender As Object, e As TreeViewEventArgs) Handles tvTestList.AfterCheck
         ' This walks up to the root and prepends each ancestor, so a node "Quiz" under "Math"
         ' under "Grade5" gives "Grade5\Math\". The full path is then the repository directory +
         ' "Grade5\Math\Quiz".
@@ -405,7 +405,7 @@ Partial Friend Class TTQuestionListWizard
         ' A "folder" tag marks directory nodes; any other node is treated as a question list file.
         If (e.Node.Tag = "folder") Then
             For Each list As String In Directory.GetDirectories(questionListNameBuilt)
-                addOrRemoveFolderQuestionList(questionListNameBuilt, e.Node.Checked)
+                addOrRemoveFolderQuestionList(list, e.Node.Checked)
             Next
             ' Only the files directly in the folder are added or removed. When checking, a failed
             ' add clears the node's check.
@@ -440,7 +440,7 @@ Partial Friend Class TTQuestionListWizard
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub btnAddWhileView_Click(sender As Object, e As EventArgs) Handles btnQuestionInformationAddWhileViewing.Click
+    Private Sub btnAddWhileView_Click(sender As Object, e As EventArgs) Handles btnQuestionInformationAddWhileViewing.Click, btnAddWhileView.Click
 
         Dim clickedButton As TTUI.TTButton = CType(sender, TTUI.TTButton)
         ' The branch is chosen by the button's Name, so renaming either button in the designer

@@ -1,4 +1,4 @@
-Imports Turning
+Imports Lorvonia
 Imports Turning.TTSessionLibrary
 
 Namespace TurningPoint
