@@ -1,5 +1,5 @@
 Imports Lorvonia.Repository
-Imports Lorvonia.Repository.ITurningTask
+Imports TaskState = Lorvonia.Repository.ITurningTask.TaskState
 
 Namespace TurningPoint
 Public Class frmTaskStatus

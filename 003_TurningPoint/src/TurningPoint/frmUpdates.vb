@@ -1,6 +1,6 @@
 Imports wyDay.Controls
 
-Namespace ValraRo
+Namespace TurningPoint
 Public Class frmUpdates
 
     ''' <summary>
@@ -194,12 +194,12 @@ Public Class frmUpdates
     End Sub
 
     Private Sub AutomaticUpdater1_UpdateAvailable(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AutomaticUpdater1.UpdateAvailable
-        ' A silent check never shows the dialog. It only enables the main window's update timer,
-        ' and only for a version the user has not skipped.
+        ' A silent check hides this form; for a version the user has not skipped it opens the
+        ' update dialog.
         If bSilent Then
             If Not AutomaticUpdater1.Version Is Nothing Then
                 If AutomaticUpdater1.Version <> Common.g_oSettings.SkipVersion Then 'notify user of an update
-                    Common.g_frmMainNew.tmrUpdate.Enabled = True
+                    Common.g_frmMain.BeginInvoke(New MethodInvoker(AddressOf CheckForUpdates))
                 End If
             End If
             oForm.Hide()
