@@ -35,6 +35,9 @@ Public Class GradebookServer
         Performance
         Participation
         Overall = 10
+        TotalPerformance = 0 : ParticipantPerformance = 0 : colPerformance = 0 : Percentage = 0
+        ParticipantParticipants = 1 : colParticipation = 1 : ParticipationPercentage = 1
+        Points = 10 : Total = 10 : ParticipantTotals = 10 : colTotal = 10
     End Enum
 
     ' Storage for current transactions, keyed by transaction ID

@@ -136,6 +136,15 @@ Public Class TTCourse
         End Set
     End Property
 
+    ''' <summary>The gradebook column a session's grades went to (Nothing before the first upload).</summary>
+    Public Function SessionColumnId(session As TTSessionMetaData) As String
+        Return CStr(LMSProperty("column_" & session.RepositoryGUID.ToString))
+    End Function
+
+    Public Sub SetSessionColumnId(session As TTSessionMetaData, columnId As String)
+        LMSProperty("column_" & session.RepositoryGUID.ToString) = columnId
+    End Sub
+
     Friend Sub UpdateLMSInfo(source As String, id As String, url As String)
         _masterList.LMSSource = source
         _masterList.LmsUrl = url

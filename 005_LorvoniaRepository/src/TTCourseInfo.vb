@@ -220,12 +220,21 @@ Partial Public Class TTCourseInfo
         End Get
     End Property
 
-    Public Function TotalColumnRequiresUpload(column As Object) As Boolean
-        Return _updateCount > 0
-    End Function
+    ''' <summary>The total column (a GradebookServer.TotalColumnEnum) needs an upload: the totals
+    ''' changed and it was not uploaded since; set False after its upload.</summary>
+    Public Property TotalColumnRequiresUpload(column As Object) As Boolean
+        Get
+            Return _updateCount > 0 AndAlso Not _uploadedTotals.Contains(CInt(column))
+        End Get
+        Set(value As Boolean)
+            If value Then _uploadedTotals.Remove(CInt(column)) Else _uploadedTotals.Add(CInt(column))
+        End Set
+    End Property
+    Private ReadOnly _uploadedTotals As New HashSet(Of Integer)
 
     ''' <summary>The course totals changed: their uploaded columns need an update.</summary>
     Public Sub DirtyTotalUploads()
+        _uploadedTotals.Clear()
         _updateCount = UploadsRequireUpdate + 1
         CountTotalUpdateCount()
     End Sub
