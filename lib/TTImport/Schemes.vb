@@ -97,10 +97,11 @@ Public Class TTSchemeList
     End Enum
 
     Public ReadOnly Property ImportSchemes As New List(Of TTImportScheme)
+    Public ReadOnly Property ExportSchemes As New List(Of TTExportScheme)
 
     ''' <summary>Loads the schemes of every scheme file in the repository's schemes folder; unreadable files are skipped.</summary>
     Public Sub LoadSchemes(loadType As eSchemeLoadType)
-        ImportSchemes.Clear()
+        ImportSchemes.Clear() : ExportSchemes.Clear()
         Dim dir = Lorvonia.Repository.Repository.SchemesDirectory
         If Not Directory.Exists(dir) Then Exit Sub
         For Each f In Directory.GetFiles(dir)
@@ -114,12 +115,16 @@ Public Class TTSchemeList
                 Dim s As New TTImportScheme
                 If s.LoadFromXml(doc) AndAlso Not String.IsNullOrEmpty(s.Id) Then ImportSchemes.Add(s)
             End If
+            If loadType <> eSchemeLoadType.ParticipantListScheme Then
+                Dim x As New TTExportScheme
+                If x.LoadFromXml(doc) AndAlso Not String.IsNullOrEmpty(x.Id) Then ExportSchemes.Add(x)
+            End If
         Next
     End Sub
 End Class
 
 ''' <summary>Reads the older plain-XML participant list (.tpl).</summary>
-Public Class TTImportTPZ
+Partial Public Class TTImportTPZ
     Public Function LoadParticipantList(doc As XmlDocument) As Turning.TTSessionLibrary.TTParticipantList
         If doc.DocumentElement Is Nothing Then Return Nothing
         Dim list As New Turning.TTSessionLibrary.TTParticipantList

@@ -3,7 +3,7 @@ Imports Lorvonia.Repository
 Imports TTUI
 Imports System.IO
 
-Namespace ValraRo
+Namespace TurningPoint
 Friend Class frmMergeSessions
 
   Private oSelected As Lorvonia.Repository.TTSessionInfo = Nothing
