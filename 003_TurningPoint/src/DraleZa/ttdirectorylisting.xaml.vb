@@ -10,7 +10,7 @@ Imports System.Windows.Controls
 
 
 Namespace TurningPoint
-Partial Public Class v
+Partial Public Class TTDirectoryListing
     Inherits UserControl
     ''' <summary>
     ''' The same list instance is kept for the life of the control. Refreshes change it in place,

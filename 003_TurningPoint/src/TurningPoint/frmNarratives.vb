@@ -8,7 +8,7 @@ Namespace TurningPoint
 Public Class frmNarratives
     Implements TTUI.iTTPhoenixChild
 
-    Dim _questionEditor As w
+    Dim _questionEditor As frmQuestionListEditorBase
     Dim _questionList As Turning.TTSessionLibrary.ITTQuestionList
     Dim _questionSettings As TTUserControls.TTQuestionSettings
     Dim _session As TTSession
@@ -64,7 +64,7 @@ Public Class frmNarratives
         End If
     End Sub
 
-    Public Sub InitializeForm(ByRef qList As w, ByRef questionList As ITTQuestionList, ByRef questionSettings As TTUserControls.TTQuestionSettings)
+    Public Sub InitializeForm(ByRef qList As frmQuestionListEditorBase, ByRef questionList As ITTQuestionList, ByRef questionSettings As TTUserControls.TTQuestionSettings)
         _session = questionList.BaseSession
         _questionEditor = qList
         _questionList = questionList

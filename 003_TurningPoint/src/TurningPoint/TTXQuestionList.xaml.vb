@@ -16,8 +16,8 @@ Imports System.Runtime.InteropServices
 Imports Microsoft.Win32.SafeHandles
 
 
-Namespace ValraRo
-Partial Public Class TTXQuestionList
+Namespace TurningPoint
+Partial Public Class QuestionListControl
     Inherits UserControl
     Implements INotifyPropertyChanged
 
@@ -27,7 +27,6 @@ Partial Public Class TTXQuestionList
         InitializeComponent()
 
         QuestionBlade.SetQuestionWidth(oQList.ActualWidth - 20)
-        AddHandler QuestionBlade.SelectedChanged, AddressOf QuestionBlade_SelectionChanged
 
 
     End Sub
@@ -182,7 +181,7 @@ Dim oCopiedBlade As QuestionBlade = Nothing
         RaiseEvent ListChanged(oQuestionList)
     End Sub
 
-    Public Sub ShowQuestionList(ByVal oList As ITTQuestionList)
+    Public Sub ShowQuestionList(ByVal oList As ITTQuestionList, Optional ByVal forceRefresh As Boolean = False) Implements frmQuestionListEditorBase.ShowQuestionList
         ' Remember the one we have selected before updating
         Dim oSelected As QuestionBlade = Nothing
 
@@ -823,7 +822,7 @@ Dim oCopiedBlade As QuestionBlade = Nothing
 
                 Dim RtbDrawingVisual As New DrawingVisual()
                 Dim drawingContext As DrawingContext = RtbDrawingVisual.RenderOpen()
-                drawingContext.DrawRectangle(New VisualBrush(item), Nothing, New Rect(New Point(0, 0), item.RenderSize))
+                drawingContext.DrawRectangle(New VisualBrush(item), Nothing, New Rect(New System.Windows.Point(0, 0), item.RenderSize))
                 drawingContext.Close()
                 RtbDrawingVisual.Opacity = 0.5
                 ' The entry is drawn at half opacity into a 96-dpi bitmap of its own size. It then

@@ -5,10 +5,10 @@ Imports System.ComponentModel
 Imports com.wiris.editor.services
 Imports Turning.TTSessionLibrary
 
-Namespace ValraRo
+Namespace TurningPoint
 <ComVisible(True), Security.Permissions.PermissionSetAttribute(Security.Permissions.SecurityAction.Demand, Name:="FullTrust")> _
 Public Class TTHTMLEditor
-    Inherits System.Windows.Forms.UserControl
+    Inherits WebEditor
     Implements IServiceProvider
     Implements iOLEClientSite
     Implements IInternetSecurityManager
@@ -25,14 +25,9 @@ Public Class TTHTMLEditor
 
     End Sub
 
-    Public Event AnswersChanged()
-    Public Event QuestionTextChanged()
-    Public Event QuestionLoaded()
-    Public Event CloseMe()
 
     Private m_Question As ITTQuestion
     Private m_QuestionIsLoaded = False
-    Private m_IsSessionEditor As Boolean = False
 
     Private kDefaultAnswerText As String = "Enter answer text..."
     Private kDefaultMatchText As String = "Enter match text..."
@@ -45,16 +40,8 @@ Public Class TTHTMLEditor
     Private MAX_SIZE_SECURITY_ID As Integer = 512
     Private iSecurityIDSize As Integer = 0
 
-    Public Property IsSessionEditor() As Boolean
-        Get
-            Return m_IsSessionEditor
-        End Get
-        Set(ByVal value As Boolean)
-            m_IsSessionEditor = value
-        End Set
-    End Property
 
-    Public Sub SetQuestion(ByVal question As ITTQuestion)
+    Public Overrides Sub SetQuestion(ByVal question As ITTQuestion)
         timerEventChecker.Enabled = False
         m_QuestionIsLoaded = False
         m_Question = question
@@ -81,14 +68,14 @@ Public Class TTHTMLEditor
         If Not m_QuestionIsLoaded AndAlso Path.GetFileName(e.Url.ToString()) = "htmlEditor.html" Then
             Try
                 SetDefaultText()
-                SetFonts()
-                WriteQuestion()
+                If _narrative Is Nothing Then SetFonts() Else LoadNarrative()
+                If _narrative Is Nothing Then WriteQuestion()
                 m_QuestionIsLoaded = True
             Catch ex As Exception
 
             End Try
             timerEventChecker.Enabled = True
-            RaiseEvent QuestionLoaded()
+            RaiseContentLoaded()
         End If
     End Sub
 
@@ -178,7 +165,7 @@ Public Class TTHTMLEditor
         If Not mcq.TrueFalse Then
             Dim args(3) As Object
             oBrowser.Document.InvokeScript("setBulletStyle", {CType(mcq.BulletStyle, Object)})
-            oBrowser.Document.InvokeScript("toggleDragDrop", {Not m_IsSessionEditor})
+            oBrowser.Document.InvokeScript("toggleDragDrop", {Not _isSessionEditor})
             Dim highestResponse As Integer = mcq.HighestResponse
             If mcq.BulletStyle = eBulletStyle.Numeric Then
                 highestResponse = highestResponse - 1
@@ -197,13 +184,13 @@ Public Class TTHTMLEditor
                     args(2) = True
                 End If
 
-                partOfWorkingAnswers = ((If((m_IsSessionEditor AndAlso (CType(question, ITTQuestion).Parent.BaseSession.HasVersions OrElse i <= highestResponse)), 0, 1))) <> 0
+                partOfWorkingAnswers = ((If((_isSessionEditor AndAlso (CType(question, ITTQuestion).Parent.BaseSession.HasVersions OrElse i <= highestResponse)), 0, 1))) <> 0
                 args(3) = partOfWorkingAnswers
 
                 oBrowser.Document.InvokeScript("myLoadAnswer", args)
             Next
 
-            If Not m_IsSessionEditor OrElse Not CType(question, ITTQuestion).Parent.BaseSession.HasVersions Then
+            If Not _isSessionEditor OrElse Not CType(question, ITTQuestion).Parent.BaseSession.HasVersions Then
                 oBrowser.Document.InvokeScript("myAddAnswerTemplate")
             End If
         End If
@@ -231,12 +218,12 @@ Public Class TTHTMLEditor
                 args(1) = match.Text
                 args(2) = True
             End If
-            args(3) = Not m_IsSessionEditor
+            args(3) = Not _isSessionEditor
 
             oBrowser.Document.InvokeScript("myLoadMatch", args)
         Next
 
-        If Not m_IsSessionEditor Then
+        If Not _isSessionEditor Then
             oBrowser.Document.InvokeScript("myAddMatchTemplate")
         End If
     End Sub
@@ -252,7 +239,7 @@ Public Class TTHTMLEditor
         Return bs
     End Function
 
-    Public Sub UpdateBulletStyle()
+    Public Overrides Sub UpdateBulletStyle()
         If m_Question.TPQuestionType = eQuestionType.MultipleChoice OrElse _
             m_Question.TPQuestionType = eQuestionType.MultiSelect OrElse _
             m_Question.TPQuestionType = eQuestionType.TrueFalse OrElse _
@@ -275,7 +262,7 @@ Public Class TTHTMLEditor
 
         oBrowser.Document.InvokeScript("mySetNewAnswerId", {answer.ID.ToString()})
 
-        RaiseEvent AnswersChanged()
+        RaiseAnswersChanged()
     End Sub
 
     Private Sub DeleteAnswer(ByVal answerId As String)
@@ -288,7 +275,7 @@ Public Class TTHTMLEditor
                 Exit For
             End If
         Next
-        RaiseEvent AnswersChanged()
+        RaiseAnswersChanged()
     End Sub
 
     Private Sub MoveAnswer(ByVal answerId As String, ByVal newIndex As Integer)
@@ -301,21 +288,21 @@ Public Class TTHTMLEditor
                 Exit Sub
             End If
         Next
-        RaiseEvent AnswersChanged()
+        RaiseAnswersChanged()
     End Sub
 
     Private Sub AddMatch()
         Dim matching As MatchingQuestion = CType(m_Question.Base, MatchingQuestion)
         matching.ResponseLimit += 1
         matching.SetMatch(matching.MatchCount - 1, kDefaultMatchText, "", CType(matching, MultiChoiceQuestion).Answers(0))
-        RaiseEvent AnswersChanged()
+        RaiseAnswersChanged()
     End Sub
 
     Private Sub DeleteMatch(ByVal matchIndex As Integer)
         Dim matching As MatchingQuestion = CType(m_Question.Base, MatchingQuestion)
         If matchIndex <= matching.MatchCount - 1 Then
             matching.DeleteMatch(matchIndex)
-            RaiseEvent AnswersChanged()
+            RaiseAnswersChanged()
         End If
     End Sub
 
@@ -394,7 +381,7 @@ Public Class TTHTMLEditor
     End Function
 
     'Finds an equation <iframe>  and replaces it with an <img>
-    Private Function ConvertEquationsToImages(ByVal sHTML As String, ByVal obj As Object) As String
+    Friend Overrides Function ConvertEquationsToImages(ByVal sHTML As String, ByVal obj As Object) As String
         Dim iframeIndex As Integer = sHTML.IndexOf("<IFRAME")
         Dim iframeEndIndex As Integer = -1
         Dim renderError As Boolean = False
@@ -471,7 +458,7 @@ Public Class TTHTMLEditor
         Return Trim(sData)
     End Function
 
-    Public Sub SaveQuestionChanges()
+    Public Overrides Sub SaveQuestionChanges()
         If Not IsNothing(m_Question) Then
             Dim questionModified As Boolean = False
             If UpdateQuestion() Then
@@ -494,7 +481,7 @@ Public Class TTHTMLEditor
 
             If questionModified Then
                 oBrowser.Document.InvokeScript("applyHTMLChanges")
-                RaiseEvent QuestionTextChanged()
+                RaiseQuestionTextChanged()
             End If
         End If
     End Sub
@@ -606,21 +593,21 @@ Public Class TTHTMLEditor
         Next
     End Sub
 
-    Public Sub Close()
+    Public Overrides Sub Close()
         oBrowser.Navigate("about:blank")
     End Sub
 
     'handle Back key to hide the HTML editor.
     Private Sub oBrowser_PreviewKeyDown(ByVal sender As Object, ByVal e As PreviewKeyDownEventArgs) Handles oBrowser.PreviewKeyDown
         If e.KeyCode = Keys.F5 Then
-            RaiseEvent CloseMe()
+            RaiseCloseMe()
         ElseIf e.KeyCode = Keys.Back Then
             If Not oBrowser.Document.InvokeScript("editorHasFocus") Then
-                RaiseEvent CloseMe()
+                RaiseCloseMe()
             End If
         ElseIf e.KeyCode = Keys.L AndAlso (e.Modifiers = Keys.Control) Then
             'close editor windonw
-            RaiseEvent CloseMe()
+            RaiseCloseMe()
         End If
     End Sub
 

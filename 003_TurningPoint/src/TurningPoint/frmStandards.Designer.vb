@@ -1,4 +1,4 @@
-Namespace ValraRo
+Namespace TurningPoint
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmStandards
     Inherits System.Windows.Forms.Form

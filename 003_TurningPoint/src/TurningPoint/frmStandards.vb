@@ -9,7 +9,7 @@ Imports TTUI
 Imports MivoRia
 
 
-Namespace ValraRo
+Namespace TurningPoint
     ''' <summary>
     ''' Lets teachers assign standards to questions. Row N of lstvQuestions always stands for
     ''' question N of mQuestionListSession, so every handler turns a row index straight into a
@@ -20,13 +20,13 @@ Namespace ValraRo
 
 #Region " Events "
         Public Event CloseMe() Implements iTTPhoenixChild.CloseMe
-        Public Event ShowAltForm(ByVal oAltForm As iTTPhoenixChild) Implements TTUI.iTTPhoenixChild.ShowAltForm
-        Public Event ShowSubForm(ByVal oSubForm As iTTPhoenixChild) Implements TTUI.iTTPhoenixChild.ShowSubForm
-        Public Event StatusChange(ByVal Status As TTUI.iTTPhoenixChild.eTTStateType) Implements TTUI.iTTPhoenixChild.StatusChange
+        Public Event ShowAltForm(ByVal oAltForm As Form) Implements TTUI.iTTPhoenixChild.ShowAltForm
+        Public Event ShowSubForm(ByVal oSubForm As Form) Implements TTUI.iTTPhoenixChild.ShowSubForm
+        Public Event StatusChange(ByVal Status As TTUI.iTTPhoenixChild.eTTStateType, ByVal text As String) Implements TTUI.iTTPhoenixChild.StatusChange
 #End Region
 
 #Region " Attributes "
-        Private mQList As QuestionList
+        Private mQList As frmQuestionListEditorBase
         Private mQuestionListSession As ITTQuestionList
         Private mQuestionList As ITTQuestionList
 
@@ -43,7 +43,7 @@ Namespace ValraRo
         ''' attaches the ucStandards handlers again, so a second call would make every event run
         ''' twice.
         ''' </summary>
-        Public Sub InitializeForm(ByRef oQList As QuestionList, ByRef oQuestionList As ITTQuestionList)
+        Public Sub InitializeForm(ByRef oQList As frmQuestionListEditorBase, ByRef oQuestionList As ITTQuestionList)
             oImageList = New ImageList
 
             Dim img As Image = My.Resources.standard_16
@@ -198,7 +198,7 @@ Namespace ValraRo
             Return True
         End Function
 
-        Sub StateChange(ByVal StateChange As eTTStateType) Implements iTTPhoenixChild.StateChange
+        Sub StateChange(ByVal StateChange As iTTPhoenixChild.eTTStateType) Implements iTTPhoenixChild.StateChange
 
         End Sub
 

@@ -1,7 +1,7 @@
-Namespace ValraRo
+Namespace TurningPoint
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class TTHTMLEditor
-    Inherits System.Windows.Forms.UserControl
+    Inherits WebEditor
 
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
