@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports Turning
+Imports Lorvonia
 Imports TurningControls
 
 Namespace TurningPoint
