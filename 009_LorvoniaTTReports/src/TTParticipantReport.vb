@@ -24,17 +24,17 @@ Public Class TTParticipantReport
     ''' demographics.
     ''' </summary>
     Public Enum ParticipantInfoType
-        NAME_ONLY = 1
-        INCLUDE_ALL = 2
+        NAME_ONLY = 1 : DisplayNameOnly = 1
+        INCLUDE_ALL = 2 : AllNonEmptyFields = 2 : Full = 2
     End Enum
 
     ''' <summary>
     ''' Chooses which identifying columns each session row shows: date, name, or both.
     ''' </summary>
     Public Enum SessionDetailsType
-        NAME_ONLY = 1
-        DATE_ONLY = 2
-        INCLUDE_ALL = 3
+        NAME_ONLY = 1 : SessionNameOnly = 1 : None = 1
+        DATE_ONLY = 2 : DateOnly = 2 : QuestionsWithResponse = 2
+        INCLUDE_ALL = 3 : Both = 3 : AllRelevantQuestions = 3
     End Enum
 
     Public Property SelectedParticipant() As TTParticipant

@@ -47,9 +47,9 @@ Friend Class frmRemovedParticipantInfo
             If Not grade.Parent.IsExcluded Then
                 ' Offline sessions add points but are never counted as answered sessions, and a
                 ' session counts only when it has a score.
-                If grade.HasScore AndAlso grade.Parent.SessionType <> TTSessionTypes.offline Then sessionCount += 1
+                If grade.HasScore AndAlso grade.Parent.SessionType <> TTSessionType.offline Then sessionCount += 1
 
-                If grade.Parent.SessionType = TTSessionTypes.offline Then
+                If grade.Parent.SessionType = TTSessionType.offline Then
                     offlinePoints += grade.Score
                     offlinePossible += grade.Parent.Points
                 Else

@@ -66,7 +66,7 @@ Friend Class frmSessionInfo
 
         ' Manual sessions hide the question, responder, merge and device controls. Only manual
         ' sessions offer removal.
-        If newSession.SessionType = TTSessionInfoType.Manual Then
+        If newSession.SessionType = TTSessionType.Manual Then
             btnRemoveSession.Visible = True
             lblQuestions.Visible = False
             lblResponders.Visible = False

@@ -73,7 +73,7 @@ Friend Class frmUnassignedInfo
                 End If
                 ' Roster sessions feed the performance totals and all others the participation
                 ' totals. Both score totals are shown together on the performance label.
-                If gradeEntry.Parent.SessionType = TTSessionTypeEnum.Roster Then
+                If gradeEntry.Parent.SessionType = TTSessionType.Roster Then
                     totalPeformancePoints += gradeEntry.Score
                     totalPeformancePossible += gradeEntry.Parent.Points
                 Else
