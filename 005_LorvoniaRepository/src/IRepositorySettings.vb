@@ -6,12 +6,12 @@ Public Enum TTReminderWindow
     ''' These are not day counts: ONE_WEEK is 10 and ONE_MONTH is 100. Only their ordering
     ''' follows window length. NEVER is 0, the value of an unset field.
     ''' </summary>
-    ONE_DAY = 1
-    TWO_DAY = 2
-    ONE_WEEK = 10
-    TWO_WEEK = 20
-    ONE_MONTH = 100
-    NEVER = 0
+    ONE_DAY = 1 : OneDay = 1
+    TWO_DAY = 2 : TwoDays = 2
+    ONE_WEEK = 10 : OneWeek = 10
+    TWO_WEEK = 20 : TwoWeeks = 20
+    ONE_MONTH = 100 : ThirtyDays = 100
+    NEVER = 0 : [Default] = 0
 End Enum
 
 ''' <summary>

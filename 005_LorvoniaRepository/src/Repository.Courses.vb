@@ -151,7 +151,8 @@ Partial Public Module Repository
     End Function
 
     ''' <summary>Removes the course; deleteFiles also deletes its session files, keepSessions moves them to Auto.</summary>
-    Public Sub RemoveCourse(course As TTCourseInfo, deleteFiles As Boolean, keepSessions As Boolean)
+    ''' <summary>Takes the course out of the repository (its sessions to the Auto list, deleted with their files, or only dropped); True when done.</summary>
+    Public Function RemoveCourse(course As TTCourseInfo, keepSessions As Boolean, deleteFiles As Boolean) As Boolean
         For Each s In course.Sessions.ToList
             If keepSessions Then
                 Auto._sessions.Add(New TTSessionInfo(Auto, s.RepositoryID, s.FilePath, s.Metadata))
@@ -167,7 +168,8 @@ Partial Public Module Repository
         SaveCourseList()
         CreateActiveSet()
         RaiseActiveSetChanged()
-    End Sub
+        Return True
+    End Function
 
     Public Function FindSessionInfoByRepositoryID(id As Guid) As TTSessionInfo
         For Each c In _allCoursesList

@@ -84,10 +84,13 @@ Public Class TTCourse
             Return _info.CourseID
         End Get
     End Property
-    Public ReadOnly Property Name As String
+    Public Property Name As String
         Get
             Return _info.Name
         End Get
+        Set(value As String)
+            _info.Name = value
+        End Set
     End Property
     Public ReadOnly Property DateCreated As Date
         Get

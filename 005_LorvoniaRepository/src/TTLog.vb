@@ -116,7 +116,7 @@ Public Module TTLog
         Write(LogEventType.Normal, name, data, location, LogEventDetail.Minimal)
     End Sub
 
-    Public Sub LogTrace(eventType As LogEventType, Optional name As String = Nothing, Optional data As String = Nothing, <CallerMemberName> Optional location As String = Nothing)
+    Public Sub LogTrace(Optional eventType As LogEventType = LogEventType.Normal, Optional name As String = Nothing, Optional data As String = Nothing, <CallerMemberName> Optional location As String = Nothing)
         If _level >= LogEventDetail.MsgBox Then Write(eventType, name, data, location, LogEventDetail.MsgBox)
     End Sub
 

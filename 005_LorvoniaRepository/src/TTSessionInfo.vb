@@ -63,11 +63,20 @@ Public Class TTSessionInfo
             Return _metadata
         End Get
     End Property
-    Public ReadOnly Property Name As String
+    ''' <summary>A new name is written into the session's file and the course.</summary>
+    Public Property Name As String
         Get
             If _metadata IsNot Nothing AndAlso Not String.IsNullOrEmpty(_metadata.Name) Then Return _metadata.Name
             Return IO.Path.GetFileNameWithoutExtension(_filePath)
         End Get
+        Set(value As String)
+            Dim s = Session
+            If s Is Nothing Then Exit Property
+            s.Name = value
+            Dim m = s.UpdateMetaData()
+            m.Name = value
+            If TurningFileIO.SaveSessionFile(s, m, _filePath, False) Then Update(m, True)
+        End Set
     End Property
     Public ReadOnly Property DateCreated As Date
         Get

@@ -88,7 +88,7 @@ Public Enum TTSessionType
     LckImport = 10
     PocketPoint = 11
     REVIEW = 12
-    TurningToolsQuizSession = 13
+    TurningToolsQuizSession = 13 : Quiz = 13
     AnswerKey = 14
 End Enum
 

@@ -1,4 +1,5 @@
 Imports Turning
+Imports Lorvonia
 Imports Turning.TTSessionLibrary
 Imports Lorvonia.Repository
 Imports TTUI

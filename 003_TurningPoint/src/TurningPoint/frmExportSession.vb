@@ -41,7 +41,7 @@ Public Class frmExportSession
                 End If
                 For Each s As TTSessionInfo In course.ActiveSessions
                     ' Quiz sessions are never offered for export.
-                    If s.SessionType <> SessionType.Quiz Then
+                    If s.Metadata.SessionType <> Turning.TTSessionLibrary.TTSessionType.Quiz Then
                         lvi = New ListViewItem(s.Name)
                         lvi.Tag = s
                         If Not course.IsSpecialCourse Then

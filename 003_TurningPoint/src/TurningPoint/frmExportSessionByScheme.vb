@@ -1,4 +1,5 @@
 Imports Turning
+Imports Lorvonia
 Imports Turning.TTCore
 Imports Turning.TTCore.TTImport
 

@@ -1,5 +1,6 @@
 Imports System.IO
 Imports Turning
+Imports Lorvonia
 Imports System.Windows.Forms
 
 Namespace TurningPoint

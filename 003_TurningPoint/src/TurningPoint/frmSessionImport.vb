@@ -14,7 +14,7 @@ Friend Class frmSessionImport
 
     <Flags()>
     Public Enum ImportOptions
-        Cancel = 0
+        Cancel = 0 : Abort = 0
         Ignore = 1
         ConvertReplace = 2
         ConvertKeepOriginal = 3

@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports Turning
+Imports Lorvonia
 Imports Turning.TTSessionLibrary
 Imports My.Resources
 
