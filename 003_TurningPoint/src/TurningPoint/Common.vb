@@ -12,6 +12,7 @@ Imports System.Globalization
 Imports System.Runtime.CompilerServices
 Imports Lorvonia.TTNamedPipe
 Imports Repository = Lorvonia.Repository
+Imports OpenFileDialog = System.Windows.Forms.OpenFileDialog
 
 Namespace TurningPoint
 Module Common
@@ -433,7 +434,7 @@ Module Common
                             If oDuplicates.Count > 0 Then
                                 ResponseDevices.HandleRemovedDuplicates(oDuplicates)
                             End If
-                            oCourseInfo = Repository.Repository.CreateCourse(oNewPList)
+                            oCourseInfo = Repository.Repository.CreateCourse(oNewPList, False)
 
                         Catch ex As Exception
                             oNewPList = Nothing
@@ -1472,7 +1473,7 @@ Module Common
             If Workspace.CourseType = TTCourseInfo.TTCourseType.Course AndAlso Workspace.UploadsRequireUpdate Then
                 Dim Course = Workspace.OpenCourse
                 If Course.IsActionSupported(TTCourse.Actions.PostGradesApi) Then
-                    For Each Session In Course.Sessions
+                    For Each Session As TTSessionMetaData In Course.Sessions
                         If Session.UpdateableScores > 0 Then
                             TTLMS.TurningGradeUpload.SilentGradeUpload(Course, Session)
                         End If
