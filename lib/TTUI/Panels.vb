@@ -11,9 +11,12 @@ Public Class TTDoubleBufferedPanel
     End Sub
 End Class
 
-''' <summary>A Panel that takes the focus when clicked and draws a focus rectangle while it has it.</summary>
+''' <summary>
+''' A panel (a UserControl, as the main window's tabs and the polling choices are held) that takes
+''' the focus when clicked and draws a focus rectangle while it has it.
+''' </summary>
 Public Class SelectablePanel
-    Inherits Panel
+    Inherits UserControl
     Public Sub New()
         SetStyle(ControlStyles.Selectable, True)
         TabStop = True

@@ -1255,7 +1255,7 @@ Public Class frmMain
 
     Private Sub pnlSeats_Click(sender As Object, e As EventArgs) Handles pnlSeats.Click, lblSeats.Click, lblSeatCount.Click
         ' File-based accounts have no web account page, so the click does nothing for them.
-        If Not TypeOf (Repository.UserAccount) Is IRFileAccount Then
+        If Not TypeOf (Repository.UserAccount.Account) Is IRFileAccount Then
             System.Diagnostics.Process.Start(AccountServer.RequestUrl(TTConfig.AccountServerUrl & "/user/manage#licensePanel"))
         End If
     End Sub
@@ -1319,7 +1319,7 @@ Public Class frmMain
     End Sub
 
     Private Sub pnlOfflineReceiver_Click(sender As Object, e As EventArgs) Handles pnlOfflineReceiver.Click, lblOfflineReceiver.Click, picOfflineReceiver.Click
-        If TypeOf (Repository.UserAccount) Is IRFileAccount Then
+        If TypeOf (Repository.UserAccount.Account) Is IRFileAccount Then
             If Repository.UserAccount.LicenseExpiration > DateTime.Now Then
                 TTMsgBox.ShowForm(Common.DisplayString(My.Resources.Localization.OfflineReceiverExpirationWarning, Repository.UserAccount.LicenseExpiration), MsgBoxStyle.OkOnly, "", Nothing, "OK")
             Else

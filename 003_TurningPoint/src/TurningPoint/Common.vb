@@ -449,7 +449,7 @@ Module Common
                                     Repository.Repository.DisplayCorruptedFileMessage(sFile)
                                 End If
 
-                                g_frmMain.ShowDataManagerTab(Nothing)
+                                g_frmMain.ShowDataManagerTab()
                             End If
                         End If
                     End If
@@ -467,7 +467,7 @@ Module Common
                     sName = TTUI.TTInputBox.ShowForm(My.Application.Info.ProductName, DisplayString(My.Resources.Localization.TurningPointOpenTemplate, My.Application.Info.ProductName), DisplayString(My.Resources.Localization.DefaultPListName, Now.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "-")), False,, , My.Resources.Localization.CreateList)
                     ' An empty name skips the editor.
                     If sName <> "" Then
-                        g_frmMain.ShowDataManagerTab(Nothing)
+                        g_frmMain.ShowDataManagerTab()
 
                         g_frmMain.ShowParticipantEditor(sFile, sName)
                     End If
@@ -550,7 +550,7 @@ Module Common
                         ' when a scheme loaded with an Id.
                         File.Move(sFile, Repository.Repository.SchemesDirectory & sFile.Substring(sFile.LastIndexOf("\") + 1))
                         TTUI.TTMsgBox.ShowForm(My.Resources.Localization.SchemeImportSuccess, MsgBoxStyle.OkOnly, My.Application.Info.ProductName)
-                        g_frmMain.ShowDataManagerTab(Nothing)
+                        g_frmMain.ShowDataManagerTab()
 
                     Catch ex As Exception
                         bCorruptedFile = True

@@ -34,7 +34,7 @@ Public Class frmUpdateOfflineReceiver
             TTUI.TTMsgBox.ShowForm(My.Resources.Localization.OfflineReceiverUpdateError_InvalidCode, MsgBoxStyle.OkOnly, Text)
             Return
         End If
-        Dim oldLicense As String = ResponseDevices.m_oChannelManager.ReceiverLicense
+        Dim oldLicense As Byte() = ResponseDevices.m_oChannelManager.ReceiverLicense
         ResponseDevices.m_oChannelManager.UpgradeLicense(code)
         If ResponseDevices.m_oChannelManager.HasReceiverLicense AndAlso Not ResponseDevices.m_oChannelManager.ReceiverLicense.SequenceEqual(oldLicense) Then
             TTUI.TTMsgBox.ShowForm(My.Resources.Localization.OfflineReceiverUpdate_Success, MsgBoxStyle.OkOnly, Text)
