@@ -89,15 +89,20 @@ Public Class HSCanvas
             Case Keys.Down : dy = d
             Case Else : Return False
         End Select
-        If ctrl Then
+        MoveSelected(r, dx, dy, ctrl)
+        Return True
+    End Function
+
+    ' Moves the selected rectangle from r, or (resize) moves its lower right corner.
+    Private Sub MoveSelected(r As Rectangle, dx As Integer, dy As Integer, resize As Boolean)
+        If resize Then
             r.Width = Math.Max(1, r.Width + dx) : r.Height = Math.Max(1, r.Height + dy)
         Else
             r.Offset(dx, dy)
         End If
         _selected.rectangle = r
         Invalidate()
-        Return True
-    End Function
+    End Sub
 
     ' Picture placement: scaled to fit the client area, centred.
     Private Function ImageBounds() As RectangleF
@@ -154,15 +159,7 @@ Public Class HSCanvas
         If _image Is Nothing Then Return
         Dim p = ToImage(e.Location)
         If e.Button = MouseButtons.Left AndAlso _selected IsNot Nothing Then
-            Dim dx = CInt(p.X) - _dragStart.X, dy = CInt(p.Y) - _dragStart.Y
-            Dim r = _dragRect
-            If _resizing Then
-                r.Width = Math.Max(1, r.Width + dx) : r.Height = Math.Max(1, r.Height + dy)
-            Else
-                r.Offset(dx, dy)
-            End If
-            _selected.rectangle = r
-            Invalidate()
+            MoveSelected(_dragRect, CInt(p.X) - _dragStart.X, CInt(p.Y) - _dragStart.Y, _resizing)
         End If
         RaiseEvent Hover(Me, New HoverEventArgs(p))
     End Sub

@@ -31,10 +31,7 @@ Public Class frmLMS
         _action = action
         _course = course
         Text = If(course Is Nothing, "LMS", course.Name)
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False : MinimizeBox = False : ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(460, 360)
+        DialogLayout.MakeDialog(Me, New Size(460, 360))
         lblStatus.SetBounds(12, 12, 436, 40)
         lstItems.SetBounds(12, 56, 436, 240)
         Dim x = 12

@@ -10,10 +10,7 @@ Public Class frmManualAccountUpdate
 
     Public Sub New(course As Lorvonia.Repository.TTCourse)
         Text = course.Name
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False : MinimizeBox = False : ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(420, 130)
+        DialogLayout.MakeDialog(Me, New Size(420, 130))
         lblPrompt.SetBounds(12, 12, 396, 20)
         lblPrompt.Text = "Address where the participants' devices are looked up:"
         txtUrl.SetBounds(12, 36, 396, 24)

@@ -10,10 +10,7 @@ Public Class frmUnlicensedParticipantsNotification
     ''' <param name="gradeUpload">The notice comes before a grade upload.</param>
     Public Sub New(participants As List(Of Turning.TTSessionLibrary.TTParticipant), message As String, gradeUpload As Boolean)
         Text = "Unlicensed participants"
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False : MinimizeBox = False : ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(420, 320)
+        DialogLayout.MakeDialog(Me, New Size(420, 320))
         lblMessage.SetBounds(12, 12, 396, 48)
         lblMessage.Text = If(message, participants.Count & " participants have no licence.") &
             If(gradeUpload, " Their grades are not uploaded.", "")
