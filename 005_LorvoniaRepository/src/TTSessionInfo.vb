@@ -167,11 +167,8 @@ Public Class TTSessionInfo
         End Set
     End Property
 
-    ''' <summary>This session alone is selected.</summary>
+    ''' <summary>This session joins the selection; the others stay selected.</summary>
     Public Sub MultiSelect()
-        For Each s In _selected.ToArray
-            If s IsNot Me Then s.IsSelected = False
-        Next
         IsSelected = True
     End Sub
 
@@ -191,11 +188,12 @@ Public Class TTSessionInfo
         Next
     End Sub
 
-    ''' <summary>Keeps only the first selected session selected.</summary>
-    Public Shared Sub ClearToFirstSelected()
+    ''' <summary>Keeps only the first selected session selected and returns it (Nothing when none is).</summary>
+    Public Shared Function ClearToFirstSelected() As TTSessionInfo
         For Each s In _selected.Skip(1).ToArray
             s.IsSelected = False
         Next
-    End Sub
+        Return _selected.FirstOrDefault()
+    End Function
 #End Region
 End Class
