@@ -336,7 +336,7 @@ Partial Public Class TTDirectoryListing
                     e.Effects = DragDropEffects.None
                     e.Handled = True
                 End If
-            ElseIf e.Data.GetDataPresent("DraleZa.SelectionInfo") Then
+            ElseIf e.Data.GetDataPresent("TurningPoint.SelectionInfo") Then
                 e.Effects = DragDropEffects.Move
             Else
                 e.Effects = DragDropEffects.None
@@ -391,8 +391,8 @@ Partial Public Class TTDirectoryListing
                         End If
                     End If
                 End If
-            ElseIf e.Data.GetDataPresent("DraleZa.SelectionInfo") Then
-                oSourceItem = CType(e.Data.GetData("DraleZa.SelectionInfo"), SelectionInfo)
+            ElseIf e.Data.GetDataPresent("TurningPoint.SelectionInfo") Then
+                oSourceItem = CType(e.Data.GetData("TurningPoint.SelectionInfo"), SelectionInfo)
 
                 If Not oSourceItem Is Nothing Then
                     treeViewItem = FindAchestor(Of TreeViewItem)(e.OriginalSource)
