@@ -42,7 +42,7 @@ Public Class RepositoryGradebookTests
       list.LMSSource = CStr(cloudCourse("id"))
       list.Participants(0).TurningId = accountId
       Dim course = Repository.CreateCourse(list, False)
-      Dim meta As New Turning.TTSessionLibrary.TTSessionMetaData With {.Name = "Lab 1", .RepositoryGUID = Guid.NewGuid.ToString}
+      Dim meta As New Turning.TTSessionLibrary.TTSessionMetaData With {.Name = "Lab 1", .RepositoryGUID = Guid.NewGuid}
       Dim grade = meta.AddGradeEntry(list.Participants(0))
       grade.ResponseCount = 4 : grade.CalculatedScore = 8
 

@@ -239,8 +239,8 @@ Public Class TTCourse
     End Sub
 
     ''' <summary>Puts the sessions in the given order (sessions not named keep their place after them).</summary>
-    Public Sub ReorderSessions(order As IEnumerable(Of TTSessionMetaData))
-        Dim ordered = order.Select(Function(m) _sessions.First(Function(s) s.Value Is m)).ToList
+    Public Sub ReorderSessions(order As IEnumerable(Of Guid))
+        Dim ordered = order.Select(Function(id) _sessions.First(Function(s) s.Key = id)).ToList
         _sessions.RemoveAll(Function(s) ordered.Contains(s))
         _sessions.InsertRange(0, ordered)
     End Sub

@@ -176,7 +176,7 @@ Partial Public Class TTCourseInfo
         Dim existing = Me.Session(id)
         If existing IsNot Nothing Then _sessions.Remove(existing)
         If session.MetaData Is Nothing Then session.MetaData = session.UpdateMetaData()
-        session.MetaData.RepositoryGUID = id.ToString
+        session.MetaData.RepositoryGUID = id
         Dim info As New TTSessionInfo(Me, id, session.FileName, session.MetaData)
         _sessions.Add(info)
         OpenCourse.ReplaceMetadata(id, session.MetaData)

@@ -14,7 +14,7 @@ Public Class TTSessionMetaData
     Public Property Name As String = ""
     Public Property Description As String = ""
     Public Property IsExcluded As Boolean
-    Public Property RepositoryGUID As String = ""
+    Public Property RepositoryGUID As Guid
     Public Property DateCreated As DateTime = DateTime.Now
     Public Property SessionType As TTSessionType = TTSessionType.Session
     Public Property ParticipationPoints As Double

@@ -465,7 +465,7 @@ Friend Module SessionXml
     End Function
 
     Friend Sub ReadMetaData(m As TTSessionMetaData, e As XElement)
-        m.Name = A(e, "name") : m.Description = A(e, "description") : m.IsExcluded = AB(e, "excluded") : m.RepositoryGUID = A(e, "repositoryguid")
+        m.Name = A(e, "name") : m.Description = A(e, "description") : m.IsExcluded = AB(e, "excluded") : m.RepositoryGUID = PublicMethods.ParseGUID(A(e, "repositoryguid"))
         m.DateCreated = ADate(e, "created") : m.SessionType = CType(AI(e, "type", TTSessionType.Session), TTSessionType) : m.SetManual(AB(e, "manual"))
         m.ParticipationPoints = AD(e, "participationpoints") : m.ParticipationThreshold = AD(e, "participationthreshold")
         m.AttendancePoints = AD(e, "attendancepoints") : m.AttendanceThreshold = AD(e, "attendancethreshold")

@@ -272,7 +272,7 @@ Partial Friend Class ResultsManagerPane
                     Exit Sub
                 ElseIf Result = TTUI.TTPrompt.ePromptResults.Button1 Then
                     bRemoveGradeEntries = False
-                ElseIf Result = TTUI.TTPrompt.ePromptResults.Button2 Then
+                ElseIf Result = TTUI.TTPrompt.ePromptResults.Button3 Then
                     bRemoveGradeEntries = True
                 End If
             End If

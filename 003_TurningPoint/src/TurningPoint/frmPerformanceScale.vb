@@ -1,5 +1,6 @@
 Imports Turning
 Imports Lorvonia.Repository
+Imports Repository = Lorvonia.Repository
 
 Namespace TurningPoint
 Public Class frmPerformanceScale

@@ -2,6 +2,8 @@
 
 Imports System.Drawing.Drawing2D
 Imports Turning
+Imports Lorvonia.Repository
+Imports Repository = Lorvonia.Repository
 
 
 #End Region
