@@ -14,9 +14,9 @@ Public Interface ITurningTask
     ''' </summary>
     Enum TaskState
         Pending = 0
-        Inprogress = 1
+        Inprogress = 1 : Uploading = 1 : GradeSync = 1
         Failed = 2 << 2
-        Succeeded = 2 << 3
+        Succeeded = 2 << 3 : Completed = 2 << 3 : ShowResultsManager = 2 << 3
         PartialSuccess = 2 << 4
         Clear = 2 << 9
     End Enum

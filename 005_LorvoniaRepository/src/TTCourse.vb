@@ -257,10 +257,11 @@ Public Class TTCourse
         _sessions.InsertRange(0, ordered)
     End Sub
 
-    ''' <summary>Takes the grades of a session that was saved with new metadata.</summary>
-    Public Sub UpdateSessionFromMetadata(metadata As TTSessionMetaData, save As Boolean)
+    ''' <summary>Writes the metadata's grades into the session's file (when a session is given) and takes them into this course.</summary>
+    Public Sub UpdateSessionFromMetadata(metadata As TTSessionMetaData, session As TTSession)
+        If session IsNot Nothing Then session.MetaData = metadata : TurningFileIO.SilentSaveSessionFile(session, metadata, session.FileName)
         ReplaceMetadata(TurningFileIO.ParseId(metadata.RepositoryGUID), metadata)
-        If save Then SaveFile()
+        SaveFile()
     End Sub
 
     Public Sub RefreshSession(metadata As TTSessionMetaData)
@@ -269,7 +270,7 @@ Public Class TTCourse
     End Sub
 
     ''' <summary>Reloads every session's grades from its file (save: write the course file afterwards).</summary>
-    Public Sub Refresh(save As Boolean)
+    Public Sub Refresh(Optional save As Boolean = True)
         For Each si In _info.Sessions
             si.ClearSession()
             Dim s = si.Session
@@ -291,17 +292,21 @@ Public Class TTCourse
     End Function
 
     ''' <summary>The device's answers count for the participant from now on: its unassigned grades become the participant's.</summary>
-    Public Sub AssignDevice(participant As TTParticipant, deviceId As String)
-        participant.Register(deviceId)
+    Public Function AssignDevice(participant As TTParticipant, deviceId As String) As Boolean
+        If Not participant.Register(deviceId) Then Return False
         For Each g In GradeEntriesByUnassignedDevice(deviceId)
             g.ParticipantID = participant.ID
         Next
         Dim stray = _unassigned.Participants.FirstOrDefault(Function(p) p.Devices.Contains(deviceId))
         If stray IsNot Nothing Then stray.Remove()
-    End Sub
+        Return True
+    End Function
 
     ''' <summary>Reverses AssignDevice: the device's grades go back to the unassigned devices.</summary>
-    Public Sub UnassignDevice(participant As TTParticipant, deviceId As String)
+    Public Function UnassignDevice(participant As TTParticipant, deviceId As String) As Boolean
+        Dim had = participant.Devices.Count
+        participant.Unregister(deviceId)
+        If participant.Devices.Count = had Then Return False
         For Each m In Sessions
             Dim g = m.GradeEntry(participant.ID)
             If g IsNot Nothing AndAlso g.AssignedDevice = deviceId Then g.ParticipantID = Nothing
@@ -309,18 +314,20 @@ Public Class TTCourse
         Dim p = _unassigned.AddParticipant()
         p.ID = Guid.NewGuid.ToString
         p.Register(deviceId)
-    End Sub
+        Return True
+    End Function
 
     ''' <summary>The device assignments made in the results manager are written into the session files.</summary>
-    Public Sub MakeAssignmentsPermanent(sessions As IEnumerable(Of TTSessionInfo))
-        For Each si In sessions
-            Dim s = si.Session
-            If s Is Nothing Then Continue For
-            s.ApplyParticipantList(_masterList, si.Metadata, True)
-            TurningFileIO.SilentSaveSessionFile(s, si.Metadata, si.FilePath)
-        Next
+    ''' <summary>session: its TTSessionInfo or TTSessionMetaData. False when its file cannot be read or saved.</summary>
+    Public Function MakeAssignmentsPermanent(session As Object) As Boolean
+        Dim si = If(TypeOf session Is TTSessionInfo, DirectCast(session, TTSessionInfo), _info.Session(CType(session, TTSessionMetaData).RepositoryGUID))
+        Dim s = If(si Is Nothing, Nothing, si.Session)
+        If s Is Nothing Then Return False
+        s.ApplyParticipantList(_masterList, si.Metadata, True)
+        If Not TurningFileIO.SilentSaveSessionFile(s, si.Metadata, si.FilePath) Then Return False
         SaveFile()
-    End Sub
+        Return True
+    End Function
 
     Public ReadOnly Property MaxPerformancePoints As Double
         Get
