@@ -63,11 +63,20 @@ Public Class TTSessionInfo
             Return _metadata
         End Get
     End Property
-    Public ReadOnly Property Name As String
+    ''' <summary>A new name is written into the session's file and the course.</summary>
+    Public Property Name As String
         Get
             If _metadata IsNot Nothing AndAlso Not String.IsNullOrEmpty(_metadata.Name) Then Return _metadata.Name
             Return IO.Path.GetFileNameWithoutExtension(_filePath)
         End Get
+        Set(value As String)
+            Dim s = Session
+            If s Is Nothing Then Exit Property
+            s.Name = value
+            Dim m = s.UpdateMetaData()
+            m.Name = value
+            If TurningFileIO.SaveSessionFile(s, m, _filePath, False) Then Update(m, True)
+        End Set
     End Property
     Public ReadOnly Property DateCreated As Date
         Get
@@ -167,11 +176,8 @@ Public Class TTSessionInfo
         End Set
     End Property
 
-    ''' <summary>This session alone is selected.</summary>
+    ''' <summary>This session joins the selection; the others stay selected.</summary>
     Public Sub MultiSelect()
-        For Each s In _selected.ToArray
-            If s IsNot Me Then s.IsSelected = False
-        Next
         IsSelected = True
     End Sub
 
@@ -191,11 +197,12 @@ Public Class TTSessionInfo
         Next
     End Sub
 
-    ''' <summary>Keeps only the first selected session selected.</summary>
-    Public Shared Sub ClearToFirstSelected()
+    ''' <summary>Keeps only the first selected session selected and returns it (Nothing when none is).</summary>
+    Public Shared Function ClearToFirstSelected() As TTSessionInfo
         For Each s In _selected.Skip(1).ToArray
             s.IsSelected = False
         Next
-    End Sub
+        Return _selected.FirstOrDefault()
+    End Function
 #End Region
 End Class

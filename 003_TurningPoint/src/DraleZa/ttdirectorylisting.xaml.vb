@@ -10,7 +10,7 @@ Imports System.Windows.Controls
 
 
 Namespace TurningPoint
-Partial Public Class v
+Partial Public Class TTDirectoryListing
     Inherits UserControl
     ''' <summary>
     ''' The same list instance is kept for the life of the control. Refreshes change it in place,
@@ -336,7 +336,7 @@ Partial Public Class v
                     e.Effects = DragDropEffects.None
                     e.Handled = True
                 End If
-            ElseIf e.Data.GetDataPresent("DraleZa.SelectionInfo") Then
+            ElseIf e.Data.GetDataPresent("TurningPoint.SelectionInfo") Then
                 e.Effects = DragDropEffects.Move
             Else
                 e.Effects = DragDropEffects.None
@@ -391,8 +391,8 @@ Partial Public Class v
                         End If
                     End If
                 End If
-            ElseIf e.Data.GetDataPresent("DraleZa.SelectionInfo") Then
-                oSourceItem = CType(e.Data.GetData("DraleZa.SelectionInfo"), SelectionInfo)
+            ElseIf e.Data.GetDataPresent("TurningPoint.SelectionInfo") Then
+                oSourceItem = CType(e.Data.GetData("TurningPoint.SelectionInfo"), SelectionInfo)
 
                 If Not oSourceItem Is Nothing Then
                     treeViewItem = FindAchestor(Of TreeViewItem)(e.OriginalSource)
