@@ -26,6 +26,7 @@ Public Interface ITTQuestion
     Function ResponseHistoryEntries(deviceID As String) As List(Of ResponseEntry)
     Function GetQuestionHTML(Optional fullImagePaths As Boolean = False) As String
     Sub Score()
+    Sub Remove()
     Function TotalCorrect() As Integer
     Event PropertyChanged As PropertyChangedEventHandler
 End Interface

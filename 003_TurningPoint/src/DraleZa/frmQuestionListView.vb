@@ -13,6 +13,7 @@ Imports TurningPoint.Interfaces
 Imports TurningPoint.UserControls
 Imports Lorvonia.Repository
 Imports My.Resources
+Imports My.Resources.Localization
 Imports CefSharp
 Imports CefSharp.WinForms
 Imports TTUserControls

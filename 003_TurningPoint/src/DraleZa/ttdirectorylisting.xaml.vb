@@ -3,7 +3,7 @@ Imports System
 Imports System.IO
 Imports Lorvonia.Repository
 Imports TurningPoint.Common
-Imports TTRegisterAddIn
+Imports TTRegisterAddIn.RegisterAddIn
 Imports System.Windows.Input
 Imports System.Windows.Media
 Imports System.Windows.Controls

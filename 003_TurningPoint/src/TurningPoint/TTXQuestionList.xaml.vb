@@ -822,7 +822,7 @@ Dim oCopiedBlade As QuestionBlade = Nothing
 
                 Dim RtbDrawingVisual As New DrawingVisual()
                 Dim drawingContext As DrawingContext = RtbDrawingVisual.RenderOpen()
-                drawingContext.DrawRectangle(New VisualBrush(item), Nothing, New Rect(New System.Windows.Point(0, 0), item.RenderSize))
+                drawingContext.DrawRectangle(New VisualBrush(item), Nothing, New System.Windows.Rect(New Point(0, 0), item.RenderSize))
                 drawingContext.Close()
                 RtbDrawingVisual.Opacity = 0.5
                 ' The entry is drawn at half opacity into a 96-dpi bitmap of its own size. It then
