@@ -13,7 +13,7 @@ Public Class TTChannelManager
     Private ReadOnly _channels As New SortedList(Of Integer, String)
     Private ReadOnly _lock As New Object
     Private _licensedReceiver As String = ""
-    Private _license As String = ""
+    Private _license As Byte()
     Friend Source As TTResponseSource
 
     Public Property ForceChannelChange As Boolean = False
@@ -63,7 +63,7 @@ Public Class TTChannelManager
         End Get
     End Property
 
-    Public ReadOnly Property ReceiverLicense As String
+    Public ReadOnly Property ReceiverLicense As Byte()
         Get
             Return _license
         End Get
@@ -71,7 +71,7 @@ Public Class TTChannelManager
 
     Public ReadOnly Property HasReceiverLicense As Boolean
         Get
-            Return _licensedReceiver <> "" AndAlso _license <> ""
+            Return _licensedReceiver <> "" AndAlso _license IsNot Nothing
         End Get
     End Property
 
@@ -87,7 +87,7 @@ Public Class TTChannelManager
     Public Sub DowngradeLicense(ByVal serialNumber As String)
         If serialNumber = _licensedReceiver Then
             _licensedReceiver = ""
-            _license = ""
+            _license = Nothing
         End If
     End Sub
 

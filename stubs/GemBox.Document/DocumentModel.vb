@@ -162,7 +162,7 @@ Namespace GemBox.Document
             If bold Then sb.Append("\b")
             If italic Then sb.Append("\i")
             If underline Then sb.Append("\ul")
-            sb.Append(" ")
+            If sb.Length > 1 Then sb.Append(" ")
             For Each c In text
                 Select Case c
                     Case "\"c, "{"c, "}"c : sb.Append("\"c).Append(c)

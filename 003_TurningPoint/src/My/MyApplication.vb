@@ -1,6 +1,6 @@
 Imports System.IO
 Imports CefSharp
-Imports TurningPoint
+Imports Common = TurningPoint.Common
 Imports TurningPoint.Common
 Imports Lorvonia.Repository
 Imports TTUI
