@@ -14,7 +14,7 @@ Public Interface ITurningTask
     ''' </summary>
     Enum TaskState
         Pending = 0
-        Inprogress = 1
+        Inprogress = 1 : Uploading = 1 : GradeSync = 1
         Failed = 2 << 2
         Succeeded = 2 << 3
         PartialSuccess = 2 << 4

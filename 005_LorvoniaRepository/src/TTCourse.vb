@@ -366,12 +366,12 @@ Public Class TTCourse
     End Function
 
     ''' <summary>Device id -> licensed, for the roster.</summary>
-    Public Function CreateLicensedList() As SortedList(Of String, Boolean)
-        Dim result As New SortedList(Of String, Boolean)
-        For Each p In _masterList.Participants
-            For Each d In p.Devices
-                If Not result.ContainsKey(d) Then result.Add(d, p.IsParticipantLicensed)
-            Next
+    ''' <summary>The participants holding a licence seat (course, removed and unassigned lists), keyed by their ID, or by their device ID when they have none.</summary>
+    Public Function CreateLicensedList() As SortedList(Of String, TTParticipant)
+        Dim result As New SortedList(Of String, TTParticipant)
+        For Each p In _masterList.Participants.Concat(_removedList.Participants).Concat(_unassigned.Participants)
+            Dim key = If(String.IsNullOrEmpty(p.ID), p.AssignedDeviceID, p.ID)
+            If p.IsParticipantLicensed AndAlso Not String.IsNullOrEmpty(key) AndAlso Not result.ContainsKey(key) Then result.Add(key, p)
         Next
         Return result
     End Function

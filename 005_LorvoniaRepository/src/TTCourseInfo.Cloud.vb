@@ -2,13 +2,13 @@ Imports Turning.TTSessionLibrary
 
 Partial Public Class TTCourseInfo
     ''' <summary>Takes the course's roster from the roster server for the first time.</summary>
-    Public Function Download(suppressAuthentication As Boolean, assignIds As Boolean) As Boolean
+    Public Function Download(Optional suppressAuthentication As Boolean = False, Optional assignIds As Boolean = False) As Boolean
         Dim seq = 0
         Return Update(seq, suppressAuthentication, assignIds)
     End Function
 
     ''' <summary>Brings the roster up to date: new participants are added, known ones (by account id) keep their id and grades.</summary>
-    Public Function Update(ByRef sequence As Integer, suppressAuthentication As Boolean, assignIds As Boolean) As Boolean
+    Public Function Update(Optional ByRef sequence As Integer = 0, Optional suppressAuthentication As Boolean = False, Optional assignIds As Boolean = False) As Boolean
         If RosterServer.Instance Is Nothing Then Return False
         Dim roster = RosterServer.Instance.BuildRosterParticipantList(_courseId.ToString, _name, assignIds, suppressAuthentication)
         If roster Is Nothing OrElse roster.downloadError Then Return False

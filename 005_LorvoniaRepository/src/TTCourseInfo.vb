@@ -187,13 +187,16 @@ Partial Public Class TTCourseInfo
         Return info
     End Function
 
-    Public Sub RemoveSession(info As TTSessionInfo)
+    ''' <summary>Takes the session out of the course; returns the session itself (Nothing when its file cannot be read), e.g. to add it to another course.</summary>
+    Public Function RemoveSession(info As TTSessionInfo) As TTSession
+        Dim session = info.Session
         _sessions.Remove(info)
         OpenCourse.RemoveMetadata(info.RepositoryID)
         OpenCourse.SaveFile()
         Save()
         Changed("Sessions")
-    End Sub
+        Return session
+    End Function
 
     Friend Sub Save()
         Repository.SaveCourseList()

@@ -8,13 +8,10 @@ Imports Turning.TTSessionLibrary
 Public Class TTSessionInfo
     Implements INotifyPropertyChanged
 
-    Public Enum SessionType
-        Normal
-        Manual
-    End Enum
+    ''' <summary>Compared with SessionType; this repository keeps no forwarded sessions, so no session is Forwarded.</summary>
     Public Enum SessionTypes
-        Normal
-        Forwarded
+        Normal = TTSessionType.Session
+        Forwarded = -1
     End Enum
     Public Enum eSessionType
         SESSION
@@ -64,6 +61,12 @@ Public Class TTSessionInfo
         End Get
     End Property
     ''' <summary>A new name is written into the session's file and the course.</summary>
+    ''' <summary>The kind of session, as its metadata says.</summary>
+    Public ReadOnly Property SessionType As TTSessionType
+        Get
+            Return If(_metadata Is Nothing, TTSessionType.Session, _metadata.SessionType)
+        End Get
+    End Property
     Public Property Name As String
         Get
             If _metadata IsNot Nothing AndAlso Not String.IsNullOrEmpty(_metadata.Name) Then Return _metadata.Name
@@ -201,10 +204,12 @@ Public Class TTSessionInfo
     End Sub
 
     ''' <summary>Keeps only the first selected session selected.</summary>
-    Public Shared Sub ClearToFirstSelected()
+    ''' <summary>Leaves only the first selected session selected and returns it (the anchor of a range; Nothing when none is selected).</summary>
+    Public Shared Function ClearToFirstSelected() As TTSessionInfo
         For Each s In _selected.Skip(1).ToArray
             s.IsSelected = False
         Next
-    End Sub
+        Return _selected.FirstOrDefault()
+    End Function
 #End Region
 End Class

@@ -11,6 +11,9 @@ End Class
 Public Class LmsInfo
     Public name As String
     Public url As String
+    ''' <summary>The account's user on that LMS (empty while the LMS is not linked).</summary>
+    Public userId As String
+    Public username As String
 End Class
 
 ''' <summary>Integration levels of the account server's RPC interface.</summary>

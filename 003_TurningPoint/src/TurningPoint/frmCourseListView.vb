@@ -839,7 +839,7 @@ Partial Friend Class frmCourseListView
         lblCourseName.AutoEllipsis = True 'Don't need to do this every size change, but for the life of me I can't find where else to do the necessary.
         ' The label's width is capped so the edit button still fits after it. With a client width
         ' of 600, a left offset of 12 and a 24-pixel button: 600 - 24 - 24 = 552.
-        lblCourseName.MaximumSize = New Size(Me.gbxCourseOverview.ClientRectangle.Width - lblCourseName.Left * 2 - btnEditCourseName.Width, lblCourseName.MaximumSize.Height)
+        lblCourseName.MaximumSize = New Drawing.Size(Me.gbxCourseOverview.ClientRectangle.Width - lblCourseName.Left * 2 - btnEditCourseName.Width, lblCourseName.MaximumSize.Height)
     End Sub
 
     Private Sub lblCourseName_SizeChanged(sender As Object, e As EventArgs) Handles lblCourseName.SizeChanged
@@ -850,7 +850,7 @@ Partial Friend Class frmCourseListView
     Private Sub gbxSessionOverview_SizeChanged(sender As Object, e As EventArgs) Handles gbxSessionOverview.SizeChanged
         lblSessionName.AutoEllipsis = True
         ' Same cap as for the course name; room is left for the session-name edit button.
-        lblSessionName.MaximumSize = New Size(gbxSessionOverview.ClientRectangle.Width - lblSessionName.Left * 2 - btnEditSessionName.Width, Me.lblSessionName.MaximumSize.Height)
+        lblSessionName.MaximumSize = New Drawing.Size(gbxSessionOverview.ClientRectangle.Width - lblSessionName.Left * 2 - btnEditSessionName.Width, Me.lblSessionName.MaximumSize.Height)
     End Sub
 
     Private Sub lblSessionName_SizeChanged(sender As Object, e As EventArgs) Handles lblSessionName.SizeChanged

@@ -244,7 +244,7 @@ Friend Class frmResultsManager
         lblDateCreated.Text = Common.DisplayString(My.Resources.Localization.DateCreatedX, oSession.DateCreated.ToShortDateString)
         lblMaxPoints.Text = Common.DisplayString(My.Resources.Localization.MaxiumumPointsX, oSession.TotalPoints)
         ' Manual sessions hide the question count.
-        If oSession.SessionType = Repository.TTSessionInfo.SessionType.Manual Then
+        If oSession.SessionType = Turning.TTSessionLibrary.TTSessionType.Manual Then
             lblMainCount.Visible = False
         Else
             lblMainCount.Visible = True
@@ -1046,10 +1046,10 @@ Friend Class frmResultsManager
                     If oCell.OwningColumn.Name.StartsWith("sa") Then
                         ' Manual sessions never show the override marker, because every score in
                         ' them is entered by hand.
-                        If oGradeEntry.IsParticipationOverriden And _meta.SessionType <> Repository.TTSessionInfo.SessionType.Manual Then
+                        If oGradeEntry.IsParticipationOverriden And _meta.SessionType <> Turning.TTSessionLibrary.TTSessionType.Manual Then
                             bIsOverridePoints = True
                         End If
-                    ElseIf oGradeEntry.IsOverriden And _meta.SessionType <> Repository.TTSessionInfo.SessionType.Manual Then
+                    ElseIf oGradeEntry.IsOverriden And _meta.SessionType <> Turning.TTSessionLibrary.TTSessionType.Manual Then
                         bIsOverridePoints = True
                     End If
                 End If
