@@ -89,7 +89,7 @@ Public Class SessionSchemeExporter
         If people.Count = 0 Then Return ExportResult.NoParticipants
 
         Dim sb As New StringBuilder()
-        If _scheme.HeaderColumns.Count > 0 Then sb.AppendLine(JoinFields(_scheme.HeaderColumns.Select(Function(c) c.Value)))
+        If _scheme.HeaderColumns.Count > 0 Then sb.Append(JoinFields(_scheme.HeaderColumns.Select(Function(c) c.Value))).Append(vbCrLf)
         For Each p In people
             Dim fields As New List(Of String)
             Dim skip = False
@@ -102,7 +102,7 @@ Public Class SessionSchemeExporter
             If skip Then
                 ParticipantsSkipped = True
             Else
-                sb.AppendLine(JoinFields(fields))
+                sb.Append(JoinFields(fields)).Append(vbCrLf)
             End If
         Next
         ExportString = sb.ToString()
