@@ -200,12 +200,7 @@ Public Class TTSessionInfo
         Next
     End Sub
 
-<<<<<<< HEAD
-    ''' <summary>Keeps only the first selected session selected and returns it (Nothing when none is).</summary>
-=======
-    ''' <summary>Keeps only the first selected session selected.</summary>
     ''' <summary>Leaves only the first selected session selected and returns it (the anchor of a range; Nothing when none is selected).</summary>
->>>>>>> manager
     Public Shared Function ClearToFirstSelected() As TTSessionInfo
         For Each s In _selected.Skip(1).ToArray
             s.IsSelected = False

@@ -13,11 +13,7 @@ Public Class TTChannelManager
     Private ReadOnly _channels As New SortedList(Of Integer, String)
     Private ReadOnly _lock As New Object
     Private _licensedReceiver As String = ""
-<<<<<<< HEAD
     Private _license As Byte() = {}
-=======
-    Private _license As Byte()
->>>>>>> web
     Friend Source As TTResponseSource
 
     Public Property ForceChannelChange As Boolean = False
@@ -67,10 +63,7 @@ Public Class TTChannelManager
         End Get
     End Property
 
-<<<<<<< HEAD
     ''' <summary>The licence block the receiver carries (ReceiverUserAccount reads it); empty without one.</summary>
-=======
->>>>>>> web
     Public ReadOnly Property ReceiverLicense As Byte()
         Get
             Return _license
@@ -79,11 +72,7 @@ Public Class TTChannelManager
 
     Public ReadOnly Property HasReceiverLicense As Boolean
         Get
-<<<<<<< HEAD
             Return _licensedReceiver <> "" AndAlso _license.Length > 0
-=======
-            Return _licensedReceiver <> "" AndAlso _license IsNot Nothing
->>>>>>> web
         End Get
     End Property
 
@@ -99,11 +88,7 @@ Public Class TTChannelManager
     Public Sub DowngradeLicense(ByVal serialNumber As String)
         If serialNumber = _licensedReceiver Then
             _licensedReceiver = ""
-<<<<<<< HEAD
             _license = {}
-=======
-            _license = Nothing
->>>>>>> web
         End If
     End Sub
 
