@@ -15,7 +15,6 @@ Public Class frmLMS
         CreateNew2LMSParticipantList = 3
     End Enum
 
-    Private ReadOnly _action As LMSActionType
     Private ReadOnly _course As TTCourse
     Private _lastParticipantListId As Guid = Guid.Empty
 
@@ -26,9 +25,8 @@ Public Class frmLMS
     Friend WithEvents btnCreate As New StandardButton With {.Text = "Create List"}
     Friend WithEvents btnClose As New StandardButton With {.Text = "Close", .DialogResult = DialogResult.Cancel}
 
-    ''' <param name="settings">The program's settings (kept for the LMS pages that read them).</param>
+    ''' <param name="settings">The program's settings (the dialog reads none of them).</param>
     Public Sub New(action As LMSActionType, course As TTCourse, settings As Object)
-        _action = action
         _course = course
         Text = If(course Is Nothing, "LMS", course.Name)
         DialogLayout.MakeDialog(Me, New Size(460, 360))
