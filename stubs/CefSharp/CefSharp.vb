@@ -320,13 +320,12 @@ Namespace CefSharp.WinForms
             _view.Stop()
         End Sub
 
-        ''' <summary>Runs a script (no args) or calls the named script function with args in the page.</summary>
+        ''' <summary>Runs a script (no args) or calls the named script function with args in the page; nothing while no page is loaded.</summary>
         Public Sub ExecuteScriptAsync(methodName As String, ParamArray args() As Object)
-            If InvokeRequired Then
-                BeginInvoke(New Action(Sub() RunScript(methodName, args)))
-            Else
-                RunScript(methodName, args)
-            End If
+            Dim run As Action = Sub()
+                                    If _view.Document IsNot Nothing Then RunScript(methodName, args)
+                                End Sub
+            If InvokeRequired Then BeginInvoke(run) Else run()
         End Sub
 
         ''' <summary>Evaluates the script in the page; a result not had within the timeout fails.</summary>
