@@ -179,11 +179,8 @@ Public Class TTSessionInfo
         End Set
     End Property
 
-    ''' <summary>This session alone is selected.</summary>
+    ''' <summary>This session joins the selection; the others stay selected.</summary>
     Public Sub MultiSelect()
-        For Each s In _selected.ToArray
-            If s IsNot Me Then s.IsSelected = False
-        Next
         IsSelected = True
     End Sub
 
@@ -203,7 +200,6 @@ Public Class TTSessionInfo
         Next
     End Sub
 
-    ''' <summary>Keeps only the first selected session selected.</summary>
     ''' <summary>Leaves only the first selected session selected and returns it (the anchor of a range; Nothing when none is selected).</summary>
     Public Shared Function ClearToFirstSelected() As TTSessionInfo
         For Each s In _selected.Skip(1).ToArray
