@@ -36,7 +36,7 @@ Public Class frmUpdateOfflineReceiver
         End If
         Dim oldLicense As Byte() = ResponseDevices.m_oChannelManager.ReceiverLicense
         ResponseDevices.m_oChannelManager.UpgradeLicense(code)
-        If ResponseDevices.m_oChannelManager.HasReceiverLicense AndAlso Not ResponseDevices.m_oChannelManager.ReceiverLicense.SequenceEqual(oldLicense) Then
+        If ResponseDevices.m_oChannelManager.HasReceiverLicense AndAlso ResponseDevices.m_oChannelManager.ReceiverLicense IsNot oldLicense Then
             TTUI.TTMsgBox.ShowForm(My.Resources.Localization.OfflineReceiverUpdate_Success, MsgBoxStyle.OkOnly, Text)
             DialogResult = DialogResult.OK
         Else
