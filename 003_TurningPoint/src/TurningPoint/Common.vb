@@ -12,6 +12,7 @@ Imports System.Globalization
 Imports System.Runtime.CompilerServices
 Imports Lorvonia.TTNamedPipe
 Imports Repository = Lorvonia.Repository
+Imports OpenFileDialog = System.Windows.Forms.OpenFileDialog
 
 Namespace TurningPoint
 Module Common
@@ -433,7 +434,7 @@ Module Common
                             If oDuplicates.Count > 0 Then
                                 ResponseDevices.HandleRemovedDuplicates(oDuplicates)
                             End If
-                            oCourseInfo = Repository.Repository.CreateCourse(oNewPList)
+                            oCourseInfo = Repository.Repository.CreateCourse(oNewPList, False)
 
                         Catch ex As Exception
                             oNewPList = Nothing
@@ -448,7 +449,7 @@ Module Common
                                     Repository.Repository.DisplayCorruptedFileMessage(sFile)
                                 End If
 
-                                g_frmMain.ShowDataManagerTab(Nothing)
+                                g_frmMain.ShowDataManagerTab()
                             End If
                         End If
                     End If
@@ -466,7 +467,7 @@ Module Common
                     sName = TTUI.TTInputBox.ShowForm(My.Application.Info.ProductName, DisplayString(My.Resources.Localization.TurningPointOpenTemplate, My.Application.Info.ProductName), DisplayString(My.Resources.Localization.DefaultPListName, Now.ToShortDateString.Replace("/", "-") & " " & Now.ToShortTimeString.Replace(":", "-")), False,, , My.Resources.Localization.CreateList)
                     ' An empty name skips the editor.
                     If sName <> "" Then
-                        g_frmMain.ShowDataManagerTab(Nothing)
+                        g_frmMain.ShowDataManagerTab()
 
                         g_frmMain.ShowParticipantEditor(sFile, sName)
                     End If
@@ -549,7 +550,7 @@ Module Common
                         ' when a scheme loaded with an Id.
                         File.Move(sFile, Repository.Repository.SchemesDirectory & sFile.Substring(sFile.LastIndexOf("\") + 1))
                         TTUI.TTMsgBox.ShowForm(My.Resources.Localization.SchemeImportSuccess, MsgBoxStyle.OkOnly, My.Application.Info.ProductName)
-                        g_frmMain.ShowDataManagerTab(Nothing)
+                        g_frmMain.ShowDataManagerTab()
 
                     Catch ex As Exception
                         bCorruptedFile = True
@@ -1472,7 +1473,7 @@ Module Common
             If Workspace.CourseType = TTCourseInfo.TTCourseType.Course AndAlso Workspace.UploadsRequireUpdate Then
                 Dim Course = Workspace.OpenCourse
                 If Course.IsActionSupported(TTCourse.Actions.PostGradesApi) Then
-                    For Each Session In Course.Sessions
+                    For Each Session As TTSessionMetaData In Course.Sessions
                         If Session.UpdateableScores > 0 Then
                             TTLMS.TurningGradeUpload.SilentGradeUpload(Course, Session)
                         End If
