@@ -134,9 +134,11 @@ Public Class TTImportRTF
             End If
             Dim opts = Regex.Matches(line, "(?:^|\t)\s*([a-h])\.\s+([^\t]*)")
             If opts.Count > 0 AndAlso line.StartsWith(opts(0).Groups(1).Value & ".") Then
+                ' Answers laid out in columns ("a. x  c. y" over "b. z  d. w") are kept by their letter.
                 For Each o As Match In opts
-                    cur.Answers.Add(o.Groups(2).Value.Trim())
+                    cur.Answers.Add(o.Groups(1).Value & vbTab & o.Groups(2).Value.Trim())
                 Next
+                cur.Answers.Sort(StringComparer.Ordinal)
             ElseIf cur.Answers.Count = 0 AndAlso cur.Key = "" AndAlso Not line.Contains(":") Then
                 items(items.Count - 1) = (cur.Text & " " & line, cur.Answers, cur.Key)
             End If
@@ -156,7 +158,7 @@ Public Class TTImportRTF
                 Dim mc = DirectCast(s.AddQuestion(If(letters.Count > 1, TTQuestionType.MultipleResponse, TTQuestionType.MultipleChoice)), MultiChoiceQuestion)
                 mc.Text = it.Text
                 For i = 0 To it.Answers.Count - 1
-                    mc.AddAnswer(it.Answers(i), If(letters.Contains(i), TTValueType.Correct, TTValueType.Incorrect))
+                    mc.AddAnswer(it.Answers(i).Substring(2), If(letters.Contains(i), TTValueType.Correct, TTValueType.Incorrect))
                 Next
             Else
                 s.AddQuestion(TTQuestionType.ShortAnswer).Text = it.Text
