@@ -253,4 +253,48 @@ Public Class ReportsTests
             Assert.True(IO.File.Exists(New Uri(m.Groups(1).Value).LocalPath))
         Next
     End Sub
+
+    <Fact>
+    Public Sub ResultsDetailShowsEachParticipantsScores()
+        ' Set up as ResultsDetailOptions does: question results from the settings (2, scores),
+        ' totals and score, the ticked headers of the list (named as the list importer adds them)
+        ' and the paging control's page.
+        Dim s = MakeSession()
+        s.ParticipantList.AddHeader("firstname") : s.ParticipantList.AddHeader("lastname")
+        Dim r As New TTResultsDetailReport With {.DisplayQuestionResults = CType(2, TTResultsDetailReport.QuestionResultType), .DisplayTotalPoints = True, .DisplayScore = True}
+        r.ParticipantInfo = s.ParticipantList.Headers.Where(Function(h) {"firstname", "lastname"}.Contains(h.Name)).ToList()
+        r.PagedParticipants = s.Participants.ToList()
+        Dim t = Run(r, s)
+        Assert.Contains("First Name Last Name Q1 Q2 Total points Score Max points 1 1 2 100.00% Ann L0 1 1 2 100.00% Bob L1 0 0 0 0.00% Cid L2 1 - 1 50.00%", t)
+    End Sub
+
+    <Fact>
+    Public Sub ParticipantReportTotalsTheCourseSessions()
+        Dim s = MakeSession()
+        s.FileName = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".tpqx")
+        Dim course = Repository.CreateCourse(s.ParticipantList, True)
+        course.Info.AddSession(s)
+        Dim html As String = ""
+        Dim r As New TTParticipantReport With {.Course = course, .ShowPerformancePoints = True, .SessionDetails = TTParticipantReport.SessionDetailsType.NAME_ONLY}
+        r.InitiateReport(html, True, False)
+        Dim t = Text(html)
+        Assert.Contains("Name: Cid L2 Devices: A2 User ID: - Demographics: Blue Session Count: 1 of 1 Total Points: 1.00 of 2.00 Percentage: 50.00%", t)
+        Assert.Contains("Quiz 1 1.00 2.00 50.00% Totals 1.00 2.00 50.00%", t)
+    End Sub
+
+    <Fact>
+    Public Sub CsvExportWritesTheReportTables()
+        Dim s = MakeSession()
+        Dim html As String = ""
+        Dim r As New TTResultsByQuestionReport
+        r.SetSession(s)
+        r.InitiateReport(html, True, False)
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"), "ResultsByQuestion.html")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
+        IO.File.WriteAllText(file, html)
+        Dim csv = Turning.TTJavaLibrary.JavaLibrary.IntegrateCSV(Turning.TTJavaLibrary.JavaLibrary.IntegrateGraph(file))
+        Dim lines = IO.File.ReadAllLines(csv)
+        Assert.Contains("Paris *,66.67%,2", lines)
+        Assert.Contains("Rome,33.33%,1", lines)
+    End Sub
 End Class

@@ -501,8 +501,7 @@ Public Class TTReports
                 Case TTBaseReport.ReportTypes.ATTENDANCE : reportType = Repository.Analytics.ReportType.Attendance
             End Select
 
-            ' The button is disabled for the whole export, because the DoEvents loops below
-            ' let other clicks run meanwhile. Finally re-enables it.
+            ' The button is disabled for the whole export. Finally re-enables it.
             btnData.Enabled = False
 
 
@@ -575,39 +574,18 @@ Public Class TTReports
                     htmlwriter.Close()
                 End If
                 ' Run the Integrate Program to add all the pretty stuff.
-                Dim jarFilePath As String = System.AppDomain.CurrentDomain.BaseDirectory + "Integratorgraph.jar"
-                Dim startInfo As New ProcessStartInfo
-                startInfo.FileName = jarFilePath
-                startInfo.Arguments = """" & htmlDirectoryPath & """"
-                startInfo.WindowStyle = ProcessWindowStyle.Maximized
                 Dim frmProgress As TTUI.frmProgress
                 Dim intFrmProgress As Integer
                 frmProgress = TTUI.frmProgress.GetForm()
 
                 intFrmProgress = frmProgress.StartProgress(My.Resources.Localization.XlsxExportProgressTitle, False, False, False)
                 'Run xlsx exporter
-                Dim Integratefile As Process = Process.Start(startInfo)
-                Dim endDateXlsx As Date = Now.AddSeconds(120)
-                ' Polls every 100 ms and pumps messages so the UI keeps painting. There is no
-                ' timeout, so this waits until the tool exits.
-                While (Not Integratefile.HasExited)
-                    System.Threading.Thread.Sleep(100)
-                    Application.DoEvents()
-                End While
+                JavaLibrary.IntegrateGraph(htmlDirectoryPath)
 
                 'If we are exporting CSV and not XLS
                 If Not statusFromjava AndAlso filterType = ".csv" Then
                     'Run CSV exporter
-                    jarFilePath = System.AppDomain.CurrentDomain.BaseDirectory & "IntegrateCSV.jar"
-                    startInfo.FileName = jarFilePath
-                    startInfo.Arguments = """" & htmlFilePath & """"
-                    startInfo.WindowStyle = ProcessWindowStyle.Maximized
-                    Integratefile = Process.Start(startInfo)
-                    System.Threading.Thread.Sleep(2000)
-                    While (Not Integratefile.HasExited)
-                        Application.DoEvents()
-                        System.Threading.Thread.Sleep(100)
-                    End While
+                    JavaLibrary.IntegrateCSV(htmlFilePath)
                 End If
 
                 frmProgress.StopProgress(intFrmProgress)
