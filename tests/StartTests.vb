@@ -1,0 +1,55 @@
+Imports System.Collections.ObjectModel
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Lorvonia.Repository
+Imports Xunit
+
+''' <summary>
+''' The start as My/MyApplication.vb joins it, through the program's own (Friend) members:
+''' Common.PreInitialize, then the guest login that frmLogin's btnGuestMode_Click leaves
+''' (frmLogin's constructor calls user32's SetWindowText, which Mono lacks, so the form is not
+''' built), Common's initialization worker, then frmMain with the Content and Manager tabs' views.
+''' frmMain's Load is not run: it opens the Polling tab, whose form hosts WPF.
+''' </summary>
+<Collection("Repository")>
+Public Class StartTests
+  Private Shared ReadOnly App As Assembly = GetType(TurningPoint.frmMain).Assembly
+  Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static Or BindingFlags.Instance
+
+  Private Shared Function Member(target As Object, type As Type, name As String, ParamArray args As Object()) As Object
+    Dim f = type.GetField(name, Flags)
+    If f IsNot Nothing Then Return f.GetValue(target)
+    Dim p = type.GetProperty(name, Flags)
+    If p IsNot Nothing Then Return p.GetValue(target)
+    Return type.GetMethod(name, Flags).Invoke(target, args)
+  End Function
+
+  <Fact>
+  Public Sub GuestStartReachesTheMainWindowWithItsLists()
+    Dim server = StandIn.Server
+    Dim common = App.GetType("TurningPoint.Common")
+    common.GetField("ExecutionCommandLine", Flags).SetValue(Nothing, New ReadOnlyCollection(Of String)(New String() {}))
+    Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
+    Assert.True(CBool(Member(Nothing, common, "PreInitialize")))
+
+    App.GetType("TurningPoint.frmLogin").GetProperty("UserAccount", Flags).SetValue(Nothing, New GuestUserAccount())
+    Member(Nothing, common, "InitializationWorker_DoWork", Nothing, Nothing)
+    Assert.Equal("Success", Member(Nothing, common, "initializationResult").ToString())
+    Assert.True(Repository.UserAccount.AuthorOnly)
+
+    Using main As New TurningPoint.frmMain()
+      Member(main, main.GetType(), "ShowCourseView")
+      ' ShowQuestionListView's new-look branch, step by step: Mono cannot compile the method
+      ' itself, as its other branch names the WPF-hosting frmQuestionListView.
+      Dim lists As New TurningPoint.frmQuestionListView2() With {.Name = "frmQuestionListView2"}
+      main.GetType().GetField("_questionListView", Flags).SetValue(main, lists)
+      lists.UpdateQuestionList(Nothing)
+      Assert.True(main.ShowFormOnTab(lists, CType(Member(main, main.GetType(), "tpContentManager"), TabPage), True))
+      Dim courses = CType(Member(main, main.GetType(), "_courseViewer"), Form)
+      Dim tree = CType(Member(lists, lists.GetType(), "tvContent"), TreeView)
+      Assert.NotEmpty(tree.Nodes)
+      Assert.NotNull(courses)
+    End Using
+  End Sub
+End Class
