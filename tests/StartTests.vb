@@ -33,6 +33,9 @@ Public Class StartTests
     Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
     Assert.True(CBool(Member(Nothing, common, "PreInitialize")))
 
+    ' The new look, as the software settings choose it (the old look's question list view hosts WPF).
+    Dim settings = Member(Nothing, common, "g_oSettings")
+    settings.GetType().GetProperty("UseNewUI").SetValue(settings, True)
     App.GetType("TurningPoint.frmLogin").GetProperty("UserAccount", Flags).SetValue(Nothing, New GuestUserAccount())
     Member(Nothing, common, "InitializationWorker_DoWork", Nothing, Nothing)
     Assert.Equal("Success", Member(Nothing, common, "initializationResult").ToString())
@@ -47,9 +50,15 @@ Public Class StartTests
       lists.UpdateQuestionList(Nothing)
       Assert.True(main.ShowFormOnTab(lists, CType(Member(main, main.GetType(), "tpContentManager"), TabPage), True))
       Dim courses = CType(Member(main, main.GetType(), "_courseViewer"), Form)
+      Assert.Equal("frmCourseListView2", courses.Name)
       Dim tree = CType(Member(lists, lists.GetType(), "tvContent"), TreeView)
       Assert.NotEmpty(tree.Nodes)
-      Assert.NotNull(courses)
+      main.ShowDataManagerTab()
+      ' A course made now reaches the Manager tab's list through the repository's ActiveSetChanged.
+      Dim name = "Period " & Guid.NewGuid().ToString("N").Substring(0, 6)
+      Repository.CreateCourse(New Turning.TTSessionLibrary.TTParticipantList With {.Name = name}, False)
+      Dim courseList = CType(Member(courses, courses.GetType(), "lstCourses"), ListBox)
+      Assert.Contains(name, courseList.Items.Cast(Of TTCourseInfo)().Select(Function(c) c.Name))
     End Using
   End Sub
 End Class
