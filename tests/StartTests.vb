@@ -32,6 +32,7 @@ Public Class StartTests
     common.GetField("ExecutionCommandLine", Flags).SetValue(Nothing, New ReadOnlyCollection(Of String)(New String() {}))
     Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
     Assert.True(CBool(Member(Nothing, common, "PreInitialize")))
+    Assert.StartsWith(server.BaseUrl, TTConfig.GatewayUrl)
 
     ' The new look, as the software settings choose it (the old look's question list view hosts WPF).
     Dim settings = Member(Nothing, common, "g_oSettings")
@@ -47,12 +48,14 @@ Public Class StartTests
       ' itself, as its other branch names the WPF-hosting frmQuestionListView.
       Dim lists As New TurningPoint.frmQuestionListView2() With {.Name = "frmQuestionListView2"}
       main.GetType().GetField("_questionListView", Flags).SetValue(main, lists)
+      Dim folder = "Unit " & Guid.NewGuid().ToString("N").Substring(0, 6)
+      Directory.CreateDirectory(Path.Combine(Repository.QuestionListDirectory, folder))
       lists.UpdateQuestionList(Nothing)
       Assert.True(main.ShowFormOnTab(lists, CType(Member(main, main.GetType(), "tpContentManager"), TabPage), True))
       Dim courses = CType(Member(main, main.GetType(), "_courseViewer"), Form)
       Assert.Equal("frmCourseListView2", courses.Name)
       Dim tree = CType(Member(lists, lists.GetType(), "tvContent"), TreeView)
-      Assert.NotEmpty(tree.Nodes)
+      Assert.Contains(folder, tree.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
       main.ShowDataManagerTab()
       ' A course made now reaches the Manager tab's list through the repository's ActiveSetChanged.
       Dim name = "Period " & Guid.NewGuid().ToString("N").Substring(0, 6)
