@@ -25,8 +25,31 @@ Public Class StartTests
     Return type.GetMethod(name, Flags).Invoke(target, args)
   End Function
 
+  ''' <summary>Unhooks what the program hooked into the libraries' shared events (its message and
+  ''' password prompts, its views), so later tests meet no modal dialog of the program.</summary>
+  Private Shared Sub UnhookProgram()
+    Dim types = GetType(Repository).Assembly.GetTypes().Concat({GetType(Turning.TTCore.TTImport.TTImportTPZ)})
+    For Each f In types.SelectMany(Function(t) t.GetFields(BindingFlags.NonPublic Or BindingFlags.Static))
+      If Not GetType([Delegate]).IsAssignableFrom(f.FieldType) OrElse f.FieldType.ContainsGenericParameters Then Continue For
+      Dim d = CType(f.GetValue(Nothing), [Delegate])
+      If d Is Nothing Then Continue For
+      For Each h In d.GetInvocationList().Where(Function(x) x.Method.DeclaringType.Assembly Is App)
+        d = [Delegate].Remove(d, h)
+      Next
+      f.SetValue(Nothing, d)
+    Next
+  End Sub
+
   <Fact>
   Public Sub GuestStartReachesTheMainWindowWithItsLists()
+    Try
+      StartAsGuest()
+    Finally
+      UnhookProgram()
+    End Try
+  End Sub
+
+  Private Sub StartAsGuest()
     Dim server = StandIn.Server
     Dim common = App.GetType("TurningPoint.Common")
     common.GetField("ExecutionCommandLine", Flags).SetValue(Nothing, New ReadOnlyCollection(Of String)(New String() {}))
