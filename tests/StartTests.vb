@@ -42,10 +42,12 @@ Public Class StartTests
 
   <Fact>
   Public Sub GuestStartReachesTheMainWindowWithItsLists()
+    Dim newUI = TTUI.TTStyle.IsNewUI, branding = TurningControls.Branding.UseNewUI
     Try
       StartAsGuest()
     Finally
       UnhookProgram()
+      TTUI.TTStyle.IsNewUI = newUI : TurningControls.Branding.UseNewUI = branding
     End Try
   End Sub
 
