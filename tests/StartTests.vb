@@ -43,11 +43,15 @@ Public Class StartTests
   <Fact>
   Public Sub GuestStartReachesTheMainWindowWithItsLists()
     Dim newUI = TTUI.TTStyle.IsNewUI, branding = TurningControls.Branding.UseNewUI
+    Dim openForms = Application.OpenForms.Cast(Of Form)().ToList()
     Try
       StartAsGuest()
     Finally
       UnhookProgram()
       TTUI.TTStyle.IsNewUI = newUI : TurningControls.Branding.UseNewUI = branding
+      For Each f In Application.OpenForms.Cast(Of Form)().Except(openForms).ToList()
+        f.Dispose()
+      Next
     End Try
   End Sub
 
