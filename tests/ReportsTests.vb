@@ -96,11 +96,15 @@ Public Class ReportsTests
         Return System.Text.RegularExpressions.Regex.Replace(body, "\s+", " ")
     End Function
 
-    Private Shared Function Run(r As TTBaseSessionReport, s As TTSession) As String
-        Dim html As String = ""
+    Private Shared Function Html(r As TTBaseSessionReport, s As TTSession) As String
+        Dim result As String = ""
         r.SetSession(s)
-        r.InitiateReport(html, True, False)
-        Return Text(html)
+        r.InitiateReport(result, True, False)
+        Return result
+    End Function
+
+    Private Shared Function Run(r As TTBaseSessionReport, s As TTSession) As String
+        Return Text(Html(r, s))
     End Function
 
     <Fact>
@@ -240,9 +244,7 @@ Public Class ReportsTests
     Public Sub HtmlExportWritesTheReportAndItsCharts()
         Dim s = MakeSession()
         Dim r As New HtmlExport
-        Dim html As String = ""
-        r.SetSession(s)
-        r.InitiateReport(html, True, False)
+        Dim html = ReportsTests.Html(r, s)
         Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".html")
         Assert.True(r.Save(file, html))
         Dim written = IO.File.ReadAllText(file)
@@ -285,13 +287,9 @@ Public Class ReportsTests
     <Fact>
     Public Sub CsvExportWritesTheReportTables()
         Dim s = MakeSession()
-        Dim html As String = ""
-        Dim r As New TTResultsByQuestionReport
-        r.SetSession(s)
-        r.InitiateReport(html, True, False)
         Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"), "ResultsByQuestion.html")
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
-        IO.File.WriteAllText(file, html)
+        IO.File.WriteAllText(file, Html(New TTResultsByQuestionReport, s))
         Dim csv = Turning.TTJavaLibrary.JavaLibrary.IntegrateCSV(Turning.TTJavaLibrary.JavaLibrary.IntegrateGraph(file))
         Dim lines = IO.File.ReadAllLines(csv)
         Assert.Contains("Paris *,66.67%,2", lines)
