@@ -320,24 +320,30 @@ Public Class ParticipantEditorTests
         Assert.Equal({"Jonesson", "Jones"}, {Grid(Col("lastname"), 0).Value, Grid(Col("lastname"), 1).Value})
     End Sub
 
-    ' The preview needs an installed printer; without one the list dialog says so instead.
+    ' The preview (an installed printer is needed: CI defines a PDF printer) holds the list over
+    ' two pages, and its Print button prints them with the header and every row.
     <Fact>
-    Public Sub PrintPreviewOrNoPrinterMessage()
-        NewList("A1,Cole", "B2,Abel")
-        Dim shown As String = Nothing, list As Form = Nothing
+    Public Sub PrintPreviewHoldsTheListOverPages()
+        NewList(Enumerable.Range(1, 60).Select(Function(i) "A" & i & ",Name" & i).ToArray)
+        Dim pages As Integer, list As Form = Nothing, printed = StandardsPdfTests.PrintedFiles()
         Drive(Sub() _ed.btnPrint.PerformClick(), Sub(f)
                                                      list = f
                                                      Click(f, "btnPreview")
                                                  End Sub, Sub(f)
-                                                              shown = f.GetType().Name & ":" & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text))
+                                                              Dim doc = DirectCast(f, PrintPreviewDialog).Document, printer = doc.PrintController
+                                                              Dim preview As New Drawing.Printing.PreviewPrintController
+                                                              doc.PrintController = preview
+                                                              doc.Print()
+                                                              pages = preview.GetPreviewPageInfo().Length
+                                                              doc.PrintController = printer
+                                                              doc.Print()
                                                               f.Close()
                                                               list.BeginInvoke(New Action(AddressOf list.Close))
                                                           End Sub)
-        If Drawing.Printing.PrinterSettings.InstalledPrinters.Count = 0 Then
-            Assert.StartsWith("MessageBoxForm", shown)
-        Else
-            Assert.StartsWith(NameOf(PrintPreviewDialog), shown)
-        End If
+        Assert.Equal(2, pages)
+        Dim text = StandardsPdfTests.PdfText(StandardsPdfTests.NewPrintedFile(printed))
+        Assert.Equal(pages, text.Count(Function(c) c = ChrW(12)))
+        Assert.Matches("Period 1, Printed .*\(1\)[\s\S]*Name1\b[\s\S]*Period 1, Printed .*\(2\)[\s\S]*Name60\b", text)
     End Sub
 
     <Fact>

@@ -107,6 +107,27 @@ Public Class ReportsTests
         Return Text(Html(r, s))
     End Function
 
+    ''' <summary>The report window's print preview (009's frmReportPrinter through 010) shows the
+    ''' report as a PDF that holds its figures under the day's date.</summary>
+    <Fact>
+    Public Sub PrintPreviewShowsTheReportAsAPdf()
+        Dim report = Html(New TTResultsByQuestionReport, MakeSession())
+        Dim shown As Boolean
+        Using preview As New frmReportPrinter(), timer As New Windows.Forms.Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       shown = preview.Controls.Find("pdfViewer", True).Single().Controls.OfType(Of PdfViewer4WinNet.PdfViewer)().Single().Visible
+                                       preview.Close()
+                                   End Sub
+            preview.LoadReport(report)
+            timer.Start()
+            preview.ShowDialog()
+        End Using
+        Dim t = StandardsPdfTests.PdfText(IO.Path.Combine(Repository.PrintingTempDirectory, "Report.pdf").Replace("\"c, "/"c))
+        Assert.Contains(Date.Today.ToShortDateString, t)
+        Assert.Matches("Paris\s+\*\s+66\.67%\s+2\s", t)
+        Assert.True(shown)
+    End Sub
+
     <Fact>
     Public Sub ResultsByQuestionCountsEachAnswer()
         Dim t = Run(New TTResultsByQuestionReport, MakeSession())

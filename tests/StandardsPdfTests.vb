@@ -31,12 +31,28 @@ Public Class StandardsPdfTests
         Return folder
     End Function
 
-    Private Shared Function PdfText(file As String) As String
+    Friend Shared Function PdfText(file As String) As String
         Using p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Dim text = p.StandardOutput.ReadToEnd()
             p.WaitForExit()
             Return text
         End Using
+    End Function
+
+    ''' <summary>The files the PDF printer (CI's default printer, cups-pdf) has written so far.</summary>
+    Friend Shared Function PrintedFiles() As String()
+        Dim folder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Return If(Directory.Exists(folder), Directory.GetFiles(folder, "*.pdf"), {})
+    End Function
+
+    ''' <summary>Waits for the PDF printer to write a file that is not among before.</summary>
+    Friend Shared Function NewPrintedFile(before As String()) As String
+        For i = 1 To 60
+            Dim added = PrintedFiles().Except(before).FirstOrDefault()
+            If added IsNot Nothing AndAlso PdfText(added).Contains(ChrW(12)) Then Return added
+            Threading.Thread.Sleep(500)
+        Next
+        Throw New TimeoutException("The printer wrote no file.")
     End Function
 
     ''' <summary>The report printer's converter and viewer: HTML to a PDF with header and footer, shown, then printed.</summary>
@@ -59,12 +75,9 @@ Public Class StandardsPdfTests
             Assert.Contains("Page 2 of 2", text)
             Assert.True(viewer.Controls.OfType(Of PdfViewer4WinNet.PdfViewer)().Single().Visible)
 
-            Dim printed As String = Nothing
-            Drive(Sub(f)
-                      If TypeOf f Is PrintPreviewDialog Then printed = DirectCast(f, PrintPreviewDialog).Document.DocumentName
-                      f.Close()
-                  End Sub, Sub() viewer.Print(False))
-            Assert.Equal("document.pdf", printed)
+            Dim printed = PrintedFiles()
+            viewer.Print(False)
+            Assert.Equal(2, PdfText(NewPrintedFile(printed)).Count(Function(c) c = ChrW(12)))
         End Using
     End Sub
 

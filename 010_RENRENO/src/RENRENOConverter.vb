@@ -40,6 +40,8 @@ Public Class RENRENOConverter
     ''' <summary>False when the tool is missing, fails or runs past the timeout; pdfPath then holds no new PDF.</summary>
     Public Function GeneratePDF(html As String, pdfPath As String) As Boolean
         Dim htmlPath As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".html")
+        ' The tool is no Mono program: a path with "\" (the repository's, under MONO_IOMAP) goes to it in the platform's form.
+        pdfPath = pdfPath.Replace("\"c, Path.DirectorySeparatorChar)
         Try
             Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(pdfPath)))
             If File.Exists(pdfPath) Then File.Delete(pdfPath)
