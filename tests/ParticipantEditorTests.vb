@@ -320,22 +320,23 @@ Public Class ParticipantEditorTests
         Assert.Equal({"Jonesson", "Jones"}, {Grid(Col("lastname"), 0).Value, Grid(Col("lastname"), 1).Value})
     End Sub
 
-    ' The preview (an installed printer is needed: CI defines a PDF printer) holds the list over
-    ' two pages, and its Print button prints them with the header and every row.
+    ' The preview (it needs an installed printer: CI makes a PDF printer the default) holds the
+    ' list over two pages; its document, printed, holds the header on each page and every row.
     <Fact>
     Public Sub PrintPreviewHoldsTheListOverPages()
+        Assert.NotEqual(0, Drawing.Printing.PrinterSettings.InstalledPrinters.Count)
         NewList(Enumerable.Range(1, 60).Select(Function(i) "A" & i & ",Name" & i).ToArray)
         Dim pages As Integer, list As Form = Nothing, printed = StandardsPdfTests.PrintedFiles()
         Drive(Sub() _ed.btnPrint.PerformClick(), Sub(f)
                                                      list = f
                                                      Click(f, "btnPreview")
                                                  End Sub, Sub(f)
-                                                              Dim doc = DirectCast(f, PrintPreviewDialog).Document, printer = doc.PrintController
+                                                              Dim doc = DirectCast(f, PrintPreviewDialog).Document
                                                               Dim preview As New Drawing.Printing.PreviewPrintController
                                                               doc.PrintController = preview
                                                               doc.Print()
                                                               pages = preview.GetPreviewPageInfo().Length
-                                                              doc.PrintController = printer
+                                                              doc.PrintController = New Drawing.Printing.StandardPrintController
                                                               doc.Print()
                                                               f.Close()
                                                               list.BeginInvoke(New Action(AddressOf list.Close))
