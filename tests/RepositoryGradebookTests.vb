@@ -33,7 +33,13 @@ Public Class RepositoryGradebookTests
       Dim accountId = Guid.NewGuid.ToString
       Dim cloudCourse = Newtonsoft.Json.Linq.JObject.Parse(client.UploadString(stub.BaseUrl & "/api/courses", "POST", "{""name"":""Physics"",""enrolled"":[{""id"":""" & accountId & """,""firstName"":""Ada"",""lastName"":""Lovelace""}]}"))
       LorvoniaApi.Initialize(cookies(0), cookies(1), stub.BaseUrl & "/api")
+      ' The gradebook's polling worker (a BackgroundWorker that runs while the gradebook is on)
+      ' would count as an open operation of xunit's test context, which a test waits for: start it
+      ' outside that context, as the program does on its UI thread.
+      Dim context = Threading.SynchronizationContext.Current
+      Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
       GradebookServer.Initialize(stub.BaseUrl & "/api", LorvoniaApi.Instance)
+      Threading.SynchronizationContext.SetSynchronizationContext(context)
 
       Dim root = TempFolder()
       Repository.SetPaths(Path.Combine(root, "Documents"), Path.Combine(root, "Data"))
