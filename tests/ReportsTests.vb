@@ -114,6 +114,15 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub TrueFalseQuestionIsReportedAsAChoiceQuestion()
+        Dim s = MakeSession()
+        Assert.Contains("2. The sky is blue (True/False) Responses Percent Count True * 50% 1 False 50% 1 Totals 100% 2", Run(New TTResultsByQuestionReport, s))
+        s.FileName = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".tpqx")
+        s.SaveFile(s.FileName)
+        Assert.Contains("1. A 2. A ", Run(New TTAnswerKeyQuestionListReport, s))
+    End Sub
+
+    <Fact>
     Public Sub ResultsByParticipantScoresEachParticipant()
         Dim t = Run(New TTResultsByParticipantReport, MakeSession())
         Assert.Contains("Name: Ann L0 User id: - Total points: 2.00 Responding device: A0 Score: 100.00%", t)

@@ -25,7 +25,6 @@ Public Class MultiChoiceQuestion
 
     Public Overrides ReadOnly Property TPQuestionType As TTQuestionType Implements ITTMultiChoiceQuestion.TPQuestionType
         Get
-            If TrueFalse Then Return TTQuestionType.TrueFalse
             If _type = TTQuestionType.MultipleChoice AndAlso ResponseLimit > 1 Then Return TTQuestionType.MultipleResponse
             Return _type
         End Get

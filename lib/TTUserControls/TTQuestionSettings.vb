@@ -209,7 +209,7 @@ Public Class TTQuestionSettings
         _narratives = If(narratives, New List(Of TTNarrative))
         _loading = True
         Dim q As TTQuestion = question.Base
-        Dim kind As TTQuestionType = question.TPQuestionType
+        Dim kind As TTQuestionType = If(TypeOf q Is MultiChoiceQuestion AndAlso DirectCast(q, MultiChoiceQuestion).TrueFalse, TTQuestionType.TrueFalse, question.TPQuestionType)
         Dim mc As MultiChoiceQuestion = TryCast(q, MultiChoiceQuestion)
         Dim isMC As Boolean = mc IsNot Nothing AndAlso kind <> TTQuestionType.TrueFalse
         For Each pane As TableLayoutPanel In _panes
