@@ -1,8 +1,12 @@
 Imports System.Collections.ObjectModel
 Imports System.IO
 Imports System.Reflection
+Imports System.Runtime.InteropServices
+Imports System.Text
 Imports System.Windows.Forms
 Imports Lorvonia.Repository
+Imports Newtonsoft.Json
+Imports Turning.TTResponseSources
 Imports Xunit
 
 ''' <summary>
@@ -15,6 +19,7 @@ Imports Xunit
 <Collection("Repository")>
 Public Class StartTests
   Private Shared ReadOnly App As Assembly = GetType(TurningPoint.frmMain).Assembly
+  Private Shared ReadOnly Common As Type = App.GetType("TurningPoint.Common")
   Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static Or BindingFlags.Instance
 
   Private Shared Function Member(target As Object, type As Type, name As String, ParamArray args As Object()) As Object
@@ -40,35 +45,57 @@ Public Class StartTests
     Next
   End Sub
 
-  <Fact>
-  Public Sub GuestStartReachesTheMainWindowWithItsLists()
-    Dim newUI = TTUI.TTStyle.IsNewUI, branding = TurningControls.Branding.UseNewUI
+  ''' <summary>Runs start, then puts back what the start leaves in this process. My.Application's
+  ''' UnhandledException handler hooks Application.ThreadException: a later fault on the UI thread
+  ''' would show the program's error box and end every form (Application.Exit), leaving a later
+  ''' dialog test in a modal loop for good. The device scan, its error timer and the pipe server
+  ''' run until the program ends; so do the look settings and the receiver-only switch.</summary>
+  Private Shared Sub RunStart(start As Action)
+    Dim style = TTUI.TTStyle.GetInstance(), looks = {"FormBackColor", "ButtonBackColor", "FlatStyle", "ControlForeColor", "DefaultFontFamily"}
+    Dim saved = looks.Select(Function(n) style.GetType().GetProperty(n).GetValue(style)).ToArray()
+    Dim newUI = TTUI.TTStyle.IsNewUI, branding = TurningControls.Branding.UseNewUI, culture = Threading.Thread.CurrentThread.CurrentUICulture
     Dim openForms = Application.OpenForms.Cast(Of Form)().ToList()
+    Common.GetField("ExecutionCommandLine", Flags).SetValue(Nothing, New ReadOnlyCollection(Of String)(New String() {}))
     Try
-      StartAsGuest()
+      start()
     Finally
+      Dim myApp = Member(Nothing, App.GetType("My.MyProject"), "Application")
+      Dim unhandled = myApp.GetType().GetEvent("UnhandledException")
+      unhandled.RemoveEventHandler(myApp, [Delegate].CreateDelegate(unhandled.EventHandlerType, myApp, myApp.GetType().GetMethod("MyApplication_UnhandledException", Flags)))
+      Dim devices = App.GetType("TurningPoint.ResponseDevices")
+      CType(Member(Nothing, devices, "ResponseSourceTimer"), Timers.Timer).Stop()
+      Member(Nothing, devices, "Terminate")
+      Member(Nothing, Common, "g_oPipeServer")?.Disconnect()
+      Repository.Terminate()
       UnhookProgram()
-      TTUI.TTStyle.IsNewUI = newUI : TurningControls.Branding.UseNewUI = branding
+      For i = 0 To looks.Length - 1
+        style.GetType().GetProperty(looks(i)).SetValue(style, saved(i))
+      Next
+      TTUI.TTStyle.IsNewUI = newUI : TurningControls.Branding.UseNewUI = branding : TTChannelManager.IROnly = False
+      Threading.Thread.CurrentThread.CurrentUICulture = culture
       For Each f In Application.OpenForms.Cast(Of Form)().Except(openForms).ToList()
         f.Dispose()
       Next
     End Try
   End Sub
 
+  <Fact>
+  Public Sub GuestStartReachesTheMainWindowWithItsLists()
+    RunStart(AddressOf StartAsGuest)
+  End Sub
+
   Private Sub StartAsGuest()
     Dim server = StandIn.Server
-    Dim common = App.GetType("TurningPoint.Common")
-    common.GetField("ExecutionCommandLine", Flags).SetValue(Nothing, New ReadOnlyCollection(Of String)(New String() {}))
     Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
-    Assert.True(CBool(Member(Nothing, common, "PreInitialize")))
+    Assert.True(CBool(Member(Nothing, Common, "PreInitialize")))
     Assert.StartsWith(server.BaseUrl, TTConfig.GatewayUrl)
 
     ' The new look, as the software settings choose it (the old look's question list view hosts WPF).
-    Dim settings = Member(Nothing, common, "g_oSettings")
+    Dim settings = Member(Nothing, Common, "g_oSettings")
     settings.GetType().GetProperty("UseNewUI").SetValue(settings, True)
     App.GetType("TurningPoint.frmLogin").GetProperty("UserAccount", Flags).SetValue(Nothing, New GuestUserAccount())
-    Member(Nothing, common, "InitializationWorker_DoWork", Nothing, Nothing)
-    Assert.Equal("Success", Member(Nothing, common, "initializationResult").ToString())
+    Member(Nothing, Common, "InitializationWorker_DoWork", Nothing, Nothing)
+    Assert.Equal("Success", Member(Nothing, Common, "initializationResult").ToString())
     Assert.True(Repository.UserAccount.AuthorOnly)
 
     Using main As New TurningPoint.frmMain()
@@ -91,6 +118,104 @@ Public Class StartTests
       Repository.CreateCourse(New Turning.TTSessionLibrary.TTParticipantList With {.Name = name}, False)
       Dim courseList = CType(Member(courses, courses.GetType(), "lstCourses"), ListBox)
       Assert.Contains(name, courseList.Items.Cast(Of TTCourseInfo)().Select(Function(c) c.Name))
+    End Using
+  End Sub
+
+  ''' <summary>A receiver licence past its date in license.dat beside the program (the folder that
+  ''' My.Application.Info names): the start says that it has expired and signs in with it receiver
+  ''' only, and the licence rules give nobody a seat from it.</summary>
+  <Fact>
+  Public Sub AnExpiredReceiverLicenceIsReportedAndGivesNoSeats()
+    Dim licence = Path.Combine(Path.GetDirectoryName(App.Location), "license.dat")
+    Dim expired = JsonConvert.SerializeObject(New With {.organizationId = Guid.NewGuid, .expirationDaysFrom2016Jan1 = 10, .capacity = 40})
+    File.WriteAllBytes(licence, TurningFileIO.EncryptData(Encoding.UTF8.GetBytes(expired), TTConfig.configEncryption))
+    Dim seen As New List(Of String)
+    Dim timer As New Timer() With {.Interval = 100}
+    AddHandler timer.Tick, Sub()
+                             Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+                             If box Is Nothing Then Return
+                             seen.Add(box.Controls.Find("lblMessage", True)(0).Text)
+                             CType(box.Controls.Find("btn1", True)(0), Button).PerformClick()
+                           End Sub
+    timer.Start()
+    Try
+      RunStart(Sub()
+                 Assert.True(CBool(Member(Nothing, Common, "PreInitialize")))
+                 Dim text = CStr(Member(Nothing, App.GetType("My.Resources.Localization"), "OfflineLicenseExpired"))
+                 Assert.Equal({text.Replace("{1}", Repository.TurningPhoneNumber)}, seen.ToArray())
+                 Assert.True(TTChannelManager.IROnly)
+                 Member(Nothing, Common, "InitializationWorker_DoWork", Nothing, Nothing)
+                 Assert.True(Repository.UserAccount.IsReceiverLicense)
+                 Assert.False(Repository.UserAccount.HasValidLicense)
+                 Dim list As New Turning.TTSessionLibrary.TTParticipantList
+                 Dim p = list.AddParticipant()
+                 Assert.False(Licensing.MakeLicensedList(list, Nothing)(p.ID))
+               End Sub)
+    Finally
+      timer.Dispose()
+      File.Delete(licence)
+    End Try
+  End Sub
+
+  Private Declare Function XOpenDisplay Lib "libX11" (name As IntPtr) As IntPtr
+  Private Declare Function XCloseDisplay Lib "libX11" (display As IntPtr) As Integer
+  Private Declare Function XDefaultRootWindow Lib "libX11" (display As IntPtr) As IntPtr
+  Private Declare Function XQueryTree Lib "libX11" (display As IntPtr, w As IntPtr, ByRef root As IntPtr, ByRef parent As IntPtr, ByRef children As IntPtr, ByRef count As Integer) As Integer
+  Private Declare Function XFetchName Lib "libX11" (display As IntPtr, w As IntPtr, ByRef name As IntPtr) As Integer
+  Private Declare Function XInternAtom Lib "libX11" (display As IntPtr, name As String, onlyIfExists As Boolean) As IntPtr
+  Private Declare Function XSendEvent Lib "libX11" (display As IntPtr, w As IntPtr, propagate As Boolean, mask As IntPtr, ev As Byte()) As Integer
+  Private Declare Function XFlush Lib "libX11" (display As IntPtr) As Integer
+
+  ''' <summary>The top-level windows of the X display (this test's Xvfb) titled title.</summary>
+  Private Shared Function Windows(display As IntPtr, title As String) As List(Of IntPtr)
+    Dim root, parent, children As IntPtr, count As Integer, found As New List(Of IntPtr)
+    XQueryTree(display, XDefaultRootWindow(display), root, parent, children, count)
+    For i = 0 To count - 1
+      Dim w = Marshal.ReadIntPtr(children, i * IntPtr.Size), name As IntPtr
+      If XFetchName(display, w, name) <> 0 AndAlso Marshal.PtrToStringAnsi(name) = title Then found.Add(w)
+    Next
+    Return found
+  End Function
+
+  ''' <summary>An expired beta ends the start (Environment.Exit, so in a child process: the
+  ''' program's exe copied into a folder of its own with TurningPointCloud.config beside it). Its
+  ''' message box comes up; closed as the window manager closes a window, the program exits with
+  ''' 0, before its settings and data folder are made.</summary>
+  <Fact>
+  Public Sub AnExpiredBetaEndsTheStart()
+    Dim folder = Path.Combine(Path.GetTempPath(), "beta-" & Guid.NewGuid().ToString("N"))
+    Directory.CreateDirectory(folder)
+    Dim exe = Path.Combine(folder, Path.GetFileName(App.Location))
+    File.Copy(App.Location, exe)
+    Dim config = JsonConvert.SerializeObject(New With {.betaExpiration = Date.UtcNow.AddDays(-1)})
+    File.WriteAllBytes(Path.Combine(folder, "TurningPointCloud.config"), TTConfig.configEncryption.Encrypt(Encoding.UTF8.GetBytes(config)))
+    Dim start As New ProcessStartInfo(Process.GetCurrentProcess().MainModule.FileName, """" & exe & """") With {.UseShellExecute = False}
+    start.EnvironmentVariables("MONO_PATH") = AppDomain.CurrentDomain.BaseDirectory
+    Dim title = App.GetCustomAttribute(Of AssemblyProductAttribute)().Product
+    Dim display = XOpenDisplay(IntPtr.Zero)
+    Using program = Process.Start(start)
+      Try
+        Dim box As New List(Of IntPtr), waited = Stopwatch.StartNew()
+        While box.Count = 0 AndAlso Not program.HasExited AndAlso waited.Elapsed.TotalSeconds < 60
+          Threading.Thread.Sleep(200)
+          box = Windows(display, title)
+        End While
+        Assert.Single(box)
+        Dim ev(191) As Byte, protocols = XInternAtom(display, "WM_PROTOCOLS", False)
+        BitConverter.GetBytes(33).CopyTo(ev, 0) ' ClientMessage
+        BitConverter.GetBytes(box(0).ToInt64()).CopyTo(ev, 32)
+        BitConverter.GetBytes(protocols.ToInt64()).CopyTo(ev, 40)
+        BitConverter.GetBytes(32).CopyTo(ev, 48)
+        BitConverter.GetBytes(XInternAtom(display, "WM_DELETE_WINDOW", False).ToInt64()).CopyTo(ev, 56)
+        XSendEvent(display, box(0), False, IntPtr.Zero, ev)
+        XFlush(display)
+        Assert.True(program.WaitForExit(30000))
+        Assert.Equal(0, program.ExitCode)
+        Assert.False(Directory.Exists(Path.Combine(folder, "Data")))
+      Finally
+        If Not program.HasExited Then program.Kill()
+        XCloseDisplay(display)
+      End Try
     End Using
   End Sub
 End Class
