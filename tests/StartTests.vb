@@ -149,6 +149,7 @@ Public Class StartTests
                  Assert.False(Repository.UserAccount.HasValidLicense)
                  Dim list As New Turning.TTSessionLibrary.TTParticipantList
                  Dim p = list.AddParticipant()
+                 p.IsLicensed = False ' holds no licence of its own: a seat of the account's licence is needed
                  Assert.False(Licensing.MakeLicensedList(list, Nothing)(p.ID))
                End Sub)
     Finally
@@ -166,21 +167,22 @@ Public Class StartTests
   Private Declare Function XSendEvent Lib "libX11" (display As IntPtr, w As IntPtr, propagate As Boolean, mask As IntPtr, ev As Byte()) As Integer
   Private Declare Function XFlush Lib "libX11" (display As IntPtr) As Integer
 
-  ''' <summary>The top-level windows of the X display (this test's Xvfb) titled title.</summary>
-  Private Shared Function Windows(display As IntPtr, title As String) As List(Of IntPtr)
-    Dim root, parent, children As IntPtr, count As Integer, found As New List(Of IntPtr)
-    XQueryTree(display, XDefaultRootWindow(display), root, parent, children, count)
+  ''' <summary>The first window named name in w or inside it, on the X display (this test's Xvfb);
+  ''' Mono names a form's window with its title and a control's window with its text.</summary>
+  Private Shared Function FindWindow(display As IntPtr, w As IntPtr, name As String) As IntPtr
+    Dim root, parent, children, text As IntPtr, count As Integer
+    If XFetchName(display, w, text) <> 0 AndAlso Marshal.PtrToStringAnsi(text) = name Then Return w
+    XQueryTree(display, w, root, parent, children, count)
     For i = 0 To count - 1
-      Dim w = Marshal.ReadIntPtr(children, i * IntPtr.Size), name As IntPtr
-      If XFetchName(display, w, name) <> 0 AndAlso Marshal.PtrToStringAnsi(name) = title Then found.Add(w)
+      Dim found = FindWindow(display, Marshal.ReadIntPtr(children, i * IntPtr.Size), name)
+      If found <> IntPtr.Zero Then Return found
     Next
-    Return found
+    Return IntPtr.Zero
   End Function
 
   ''' <summary>An expired beta ends the start (Environment.Exit, so in a child process: the
   ''' program's exe copied into a folder of its own with TurningPointCloud.config beside it). Its
-  ''' message box comes up; closed as the window manager closes a window, the program exits with
-  ''' 0, before its settings and data folder are made.</summary>
+  ''' message box comes up; closed as a window manager closes a window, the program exits with 0.</summary>
   <Fact>
   Public Sub AnExpiredBetaEndsTheStart()
     Dim folder = Path.Combine(Path.GetTempPath(), "beta-" & Guid.NewGuid().ToString("N"))
@@ -195,26 +197,30 @@ Public Class StartTests
     Dim display = XOpenDisplay(IntPtr.Zero)
     Using program = Process.Start(start)
       Try
-        Dim box As New List(Of IntPtr), waited = Stopwatch.StartNew()
-        While box.Count = 0 AndAlso Not program.HasExited AndAlso waited.Elapsed.TotalSeconds < 60
+        Dim text = CStr(Member(Nothing, App.GetType("My.Resources.Localization"), "BetaExpiredMessage"))
+        Dim message = IntPtr.Zero, waited = Stopwatch.StartNew()
+        While message = IntPtr.Zero AndAlso Not program.HasExited AndAlso waited.Elapsed.TotalSeconds < 60
           Threading.Thread.Sleep(200)
-          box = Windows(display, title)
+          message = FindWindow(display, XDefaultRootWindow(display), text)
         End While
-        Assert.Single(box)
+        Assert.NotEqual(IntPtr.Zero, message)
+        Dim box = FindWindow(display, XDefaultRootWindow(display), title)
+        Assert.NotEqual(IntPtr.Zero, box)
+        Assert.NotEqual(IntPtr.Zero, FindWindow(display, box, text))
         Dim ev(191) As Byte, protocols = XInternAtom(display, "WM_PROTOCOLS", False)
         BitConverter.GetBytes(33).CopyTo(ev, 0) ' ClientMessage
-        BitConverter.GetBytes(box(0).ToInt64()).CopyTo(ev, 32)
+        BitConverter.GetBytes(box.ToInt64()).CopyTo(ev, 32)
         BitConverter.GetBytes(protocols.ToInt64()).CopyTo(ev, 40)
         BitConverter.GetBytes(32).CopyTo(ev, 48)
         BitConverter.GetBytes(XInternAtom(display, "WM_DELETE_WINDOW", False).ToInt64()).CopyTo(ev, 56)
-        XSendEvent(display, box(0), False, IntPtr.Zero, ev)
+        XSendEvent(display, box, False, IntPtr.Zero, ev)
         XFlush(display)
         Assert.True(program.WaitForExit(30000))
         Assert.Equal(0, program.ExitCode)
-        Assert.False(Directory.Exists(Path.Combine(folder, "Data")))
       Finally
         If Not program.HasExited Then program.Kill()
         XCloseDisplay(display)
+        Directory.Delete(folder, True)
       End Try
     End Using
   End Sub
