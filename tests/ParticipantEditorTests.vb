@@ -352,4 +352,139 @@ Public Class ParticipantEditorTests
         Assert.True(_ed.IsNewCourse)
         Assert.Equal("Cole", _ed.GetParticipantList().Participants(0).LastName)
     End Sub
+
+#Region "Sorting, and the LMS and sync dialogs against the server stand-in"
+    ''' <summary>A left click on a column header, as the platform delivers it (down, up, click).</summary>
+    Private Sub ClickHeader(column As String)
+        Dim r = Grid.GetCellDisplayRectangle(Col(column), -1, False)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
+        For Each name In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            GetType(DataGridView).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(MouseEventArgs)}, Nothing).Invoke(Grid, {e})
+        Next
+    End Sub
+
+    ' The column menu's Sort (right click on a header) is not tested: Mono's grid raises
+    ' CellMouseDown for data cells only, so the editor never selects the clicked column there.
+    <Fact>
+    Public Sub HeaderClickSortsTheRowsByThatColumn()
+        NewList("A1,Cole", "B2,Abel", "C3,Baker")
+        Dim names = Function() Enumerable.Range(0, 3).Select(Function(i) CStr(Grid(Col("lastname"), i).Value)).ToArray
+        ClickHeader("lastname")
+        Assert.Equal({"Abel", "Baker", "Cole"}, names())
+        ClickHeader("lastname")
+        Assert.Equal({"Cole", "Baker", "Abel"}, names())
+    End Sub
+
+    ''' <summary>
+    ''' An LMS on the stand-in with a course of two students per name, then the sign-in as the
+    ''' program does it and the repository of that account.
+    ''' </summary>
+    Private Function SignInWithLms(linked As Boolean, authorized As Boolean, ParamArray courses As String()) As Global.Server.Lms
+        Dim stub = StandIn.Server
+        Dim lms As New Global.Server.Lms With {.id = Guid.NewGuid.ToString, .name = "LMS " & courses(0), .type = "CANVAS", .authorized = authorized}
+        For Each name In courses
+            lms.courses.Add(New Global.Server.LmsCourse With {.id = Guid.NewGuid.ToString, .name = name, .sectionCode = "01", .students = New List(Of Global.Server.Person) From {
+                New Global.Server.Person With {.firstName = "Ann", .lastName = "Lee " & name, .lmsUserId = "s1"}, New Global.Server.Person With {.firstName = "Bo", .lastName = "Ng " & name, .lmsUserId = "s2"}}})
+        Next
+        Dim config = Path.Combine(_dir, "TurningPointCloud.config")
+        Dim bootstrap As New TTConfig.ConfigData With {.regionIdentifier = "127.0.0.1", .gatewayUrl = stub.BaseUrl & "/api"}
+        File.WriteAllBytes(config, TTConfig.configEncryption.Encrypt(Text.Encoding.UTF8.GetBytes(Newtonsoft.Json.JsonConvert.SerializeObject(bootstrap))))
+        TTConfig.LoadConfig(config)
+        TTConfig.UpdateConfig()
+        TTConfig.LoadConfig(config)
+        Dim cookies As New Net.CookieContainer
+        Dim request = DirectCast(Net.WebRequest.Create(stub.BaseUrl & "/account/signin"), Net.HttpWebRequest)
+        request.Method = "POST" : request.CookieContainer = cookies
+        Dim body = Text.Encoding.UTF8.GetBytes("{""username"":""" & Global.Server.CloudServer.UserName & """,""password"":""classroom""}")
+        request.GetRequestStream.Write(body, 0, body.Length)
+        request.GetResponse.Close()
+        TurningAccountLib.TurningAccount.Initialize(stub.BaseUrl & "/api/account-api", stub.BaseUrl & "/account", "client", Path.Combine(_dir, "users.json"))
+        SyncLock stub.Data
+            stub.Data.lmses.Add(lms)
+        End SyncLock
+        Assert.Equal(TurningAccountLib.TurningAccount.AuthenticationResult.Succeeded, TurningAccountLib.TurningAccount.LoginWithCookie(cookies.GetCookies(New Uri(stub.BaseUrl)).Cast(Of Net.Cookie).ToList))
+        SyncLock stub.Data
+            If linked Then lms.linkedUserId = TurningAccountLib.TurningAccount.TurningId
+        End SyncLock
+        Repository.Terminate()
+        Dim settings As New TurningPoint.TCSettings
+        ' The signed-in repository starts the gradebook's status worker, which runs until sign-out;
+        ' started under xunit's context it would count as an open async operation and hold the test.
+        Dim context = Threading.SynchronizationContext.Current
+        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
+        Try
+            Repository.Initialize(settings, Nothing, New TurningUserAccount)
+        Finally
+            Threading.SynchronizationContext.SetSynchronizationContext(context)
+        End Try
+        settings.AutoSyncCourses = False
+        Return lms
+    End Function
+
+    ''' <summary>The sync dialog: notes the courses it lists, filters them, checks all it shows, then OK (or Cancel). Other windows are left alone.</summary>
+    Private Shared Function SyncCourses(listed As List(Of String), filter As String, ok As Boolean) As Action(Of Form)
+        Return Sub(f)
+                   If Not TypeOf f Is frmSyncCourses Then Return
+                   listed.AddRange(Find(Of CheckedListBox)(f, "lstCourses").Items.Cast(Of RosterServer.UnmanagedCourse).Select(Function(c) c.name))
+                   Find(Of TextBox)(f, "txtSearch").Text = filter
+                   Find(Of Button)(f, "btnSelectAll").PerformClick()
+                   Find(Of TextBox)(f, "txtSearch").Text = ""
+                   Click(f, If(ok, "btnOK", "btnCancel"))
+               End Sub
+    End Function
+
+    Private Shared Function CourseNames() As String()
+        Return Repository.Courses.Select(Function(c) c.Name).ToArray
+    End Function
+
+    ''' <summary>
+    ''' As the new-course dialog's LMS choice opens it with no LMS linked: one button per LMS; the
+    ''' LMS sign-in links it (the sign-in window closes by itself on the account's cookie), then
+    ''' the chosen course comes down with its students.
+    ''' </summary>
+    <Fact>
+    Public Sub LtiLinkSignsInToTheLmsAndSyncsTheChosenCourse()
+        Dim tag = Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim lms = SignInWithLms(False, False, "Biology " & tag, "Chemistry " & tag)
+        Dim listed As New List(Of String)
+        Dim result = Drive(Function() frmLTILink.Display(),
+                           Sub(f)
+                               Dim b = f.Controls.Find("TableLayoutPanel1", True)(0).Controls.OfType(Of Button).Single(Function(x) x.Text = lms.name)
+                               f.BeginInvoke(New Action(AddressOf b.PerformClick))
+                           End Sub, SyncCourses(listed, "bio " & tag, True), SyncCourses(listed, "bio " & tag, True))
+        Assert.Equal(MsgBoxResult.Ok, result)
+        Assert.Equal(TurningAccountLib.TurningAccount.TurningId, lms.linkedUserId)
+        Assert.Contains("Chemistry " & tag, listed)
+        Assert.DoesNotContain(CourseNames(), Function(n) n.StartsWith("Chemistry " & tag))
+        Dim course = Repository.Courses.Single(Function(c) c.Name.StartsWith("Biology " & tag))
+        Assert.Equal({"Lee Biology " & tag, "Ng Biology " & tag}, course.OpenCourse.MasterList.Participants.Cast(Of TTParticipant).Select(Function(p) p.LastName).OrderBy(Function(n) n).ToArray)
+    End Sub
+
+    ''' <summary>With an LMS linked: a filter narrows the list, Select All checks what it shows, only those are synced.</summary>
+    <Fact>
+    Public Sub SyncDialogSyncsOnlyTheCoursesChecked()
+        Dim tag = Guid.NewGuid.ToString("N").Substring(0, 6)
+        SignInWithLms(True, True, "Algebra " & tag, "Geometry " & tag)
+        Dim listed As New List(Of String)
+        Assert.Equal(DialogResult.OK, Drive(Function() frmSyncCourses.TrySyncCourses(False), SyncCourses(listed, "geo " & tag, True)))
+        Assert.Contains("Algebra " & tag, listed)
+        Assert.Contains(CourseNames(), Function(n) n.StartsWith("Geometry " & tag))
+        Assert.DoesNotContain(CourseNames(), Function(n) n.StartsWith("Algebra " & tag))
+    End Sub
+
+    ''' <summary>
+    ''' The LMS sign-in has lapsed: the sync asks, the sign-in window goes to the LMS through the
+    ''' account server and closes on its success page, and the sync then lists the LMS's courses.
+    ''' </summary>
+    <Fact>
+    Public Sub LapsedLmsSignInIsAskedAgainBeforeTheSync()
+        Dim tag = Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim lms = SignInWithLms(True, False, "Physics " & tag)
+        Dim seen As New List(Of String), listed As New List(Of String)
+        Assert.Equal(DialogResult.Cancel, Drive(Function() frmSyncCourses.TrySyncCourses(False), Answer(seen), SyncCourses(listed, "", False), SyncCourses(listed, "", False)))
+        Assert.Contains(Loc.Authenticate, seen(0))
+        Assert.True(lms.authorized)
+        Assert.Contains("Physics " & tag, listed)
+    End Sub
+#End Region
 End Class

@@ -4,6 +4,9 @@
 ' redirects), pop-ups to the life-span handler, keys to the keyboard handler, page loads to the
 ' load handler and the events, script errors to ConsoleMessage, and the cookies of each loaded
 ' page are kept for the cookie manager. Scripts run in the page through the WebBrowser.
+' Under Mono the WebBrowser has no engine here and loads nothing: the pages are then fetched over
+' HTTP (redirects one by one, each told to the request handler as the browser does; cookies kept
+' for the cookie manager) and the load events raised, without rendering.
 Imports System.Collections.Specialized
 Imports System.Security.Cryptography.X509Certificates
 
@@ -259,6 +262,8 @@ Namespace CefSharp.WinForms
         Private _requested As String
         Private _current As String
         Private ReadOnly _main As Frame
+        Private Shared ReadOnly NoEngine As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
+        Private _pending As String
 
         Public Property MenuHandler As IContextMenuHandler
         Public Property LifeSpanHandler As ILifeSpanHandler
@@ -297,6 +302,12 @@ Namespace CefSharp.WinForms
         ''' <summary>Loads the url with the headers the request handler's resource handler sets.</summary>
         Public Sub Load(url As String) Implements IWebBrowser.Load
             _requested = url
+            If NoEngine Then
+                ' As the browser does, the load starts once the control is up and its handlers set.
+                _pending = url
+                If IsHandleCreated Then BeginInvoke(New Action(AddressOf Fetch))
+                Return
+            End If
             Dim resources = ResourceHandler(url, True)
             Dim request As New Request(url)
             If resources IsNot Nothing AndAlso resources.OnBeforeResourceLoad(Me, Me, _main, request, Nothing) = CefReturnValue.Cancel Then Return
@@ -362,6 +373,47 @@ Namespace CefSharp.WinForms
             _IsBrowserInitialized = True
             LifeSpanHandler?.OnAfterCreated(Me, Me)
             RaiseEvent IsBrowserInitializedChanged(Me, EventArgs.Empty)
+            If _pending IsNot Nothing Then BeginInvoke(New Action(AddressOf Fetch))
+        End Sub
+
+        ''' <summary>Loads the pending url without an engine: follows its redirects, keeps its cookies, raises the load events.</summary>
+        Private Sub Fetch()
+            Dim url = _pending
+            _pending = Nothing
+            If url Is Nothing Then Return
+            Dim loading As New LoadingStateChangedEventArgs(True)
+            LoadHandler?.OnLoadingStateChange(Me, loading)
+            RaiseEvent LoadingStateChanged(Me, loading)
+            Dim status = 0
+            Do
+                _current = url
+                Dim request = DirectCast(Net.WebRequest.Create(url), Net.HttpWebRequest)
+                request.AllowAutoRedirect = False
+                request.CookieContainer = Cef.GetGlobalCookieManager().Jar
+                Dim response As Net.HttpWebResponse
+                Try
+                    response = DirectCast(request.GetResponse(), Net.HttpWebResponse)
+                Catch ex As Net.WebException When ex.Response IsNot Nothing
+                    response = DirectCast(ex.Response, Net.HttpWebResponse)
+                Catch ex As Net.WebException
+                    Dim args As New LoadErrorEventArgs With {.Frame = _main, .ErrorCode = CefErrorCode.Failed, .ErrorText = ex.Message, .FailedUrl = url}
+                    LoadHandler?.OnLoadError(Me, args)
+                    RaiseEvent LoadError(Me, args)
+                    Exit Do
+                End Try
+                status = CInt(response.StatusCode)
+                Dim location = response.Headers("Location")
+                response.Close()
+                If status \ 100 <> 3 OrElse location Is Nothing Then Exit Do
+                url = New Uri(New Uri(url), location).ToString()
+                If RequestHandler IsNot Nothing AndAlso RequestHandler.OnBeforeBrowse(Me, Me, _main, New Request(url), False, True) Then Exit Do
+            Loop
+            Dim ended As New FrameLoadEndEventArgs With {.Frame = _main, .Url = _current, .HttpStatusCode = status}
+            LoadHandler?.OnFrameLoadEnd(Me, ended)
+            RaiseEvent FrameLoadEnd(Me, ended)
+            Dim loaded As New LoadingStateChangedEventArgs(False)
+            LoadHandler?.OnLoadingStateChange(Me, loaded)
+            RaiseEvent LoadingStateChanged(Me, loaded)
         End Sub
 
         Private Sub _view_Navigating(sender As Object, e As WebBrowserNavigatingEventArgs) Handles _view.Navigating

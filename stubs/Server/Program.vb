@@ -6,6 +6,9 @@
 ' the root. It keeps what it is given (courses, grades, settings, files, sessions) and answers
 ' later requests from it. The licence answers always refuse: no valid licence, no seats.
 ' One account signs in (POST /account/signin): instructor@example.edu / classroom.
+' The LMSes of the data (Store.lmses) stand in for the learning management systems: the account's
+' LMS address (lms/<id>/launch) links the LMS to the account as an LMS sign-in and launch would;
+' the courses of a linked LMS are then offered as unmanaged courses and synced into courses.
 Imports System.IO
 Imports System.IO.Compression
 Imports System.Net
@@ -109,6 +112,12 @@ Public Class CloudServer
       Else
         Respond(ctx, 404, Nothing)
       End If
+    ElseIf route("GET", "/lms/([^/]+)/launch") Then
+      LinkLms(ctx, m.Groups(1).Value, req.QueryString("account"), Nothing)
+    ElseIf route("GET", "/lms/([^/]+)/authenticate") Then
+      LinkLms(ctx, m.Groups(1).Value, If(_tokens.Contains(req.QueryString("token")), _userId, Nothing), req.QueryString("callback"))
+    ElseIf route("GET", "/lms/[^/]+") OrElse route("GET", "/authenticate/success") Then
+      Respond(ctx, 200, Encoding.UTF8.GetBytes("<html><body>" & WebUtility.HtmlEncode(p) & "</body></html>"), "text/html")
     ElseIf Not SignedIn(req) Then
       Respond(ctx, 401, New JObject From {{"error", "AUTHENTICATION_EXCEPTION"}})
     ElseIf route("GET", "/account-api/user") Then
@@ -135,12 +144,22 @@ Public Class CloudServer
       Data.sessions.Add(s)
       Save(ctx, New JObject From {{"id", s.id}})
     ElseIf route("GET", "/courses/unmanaged") Then
-      ' No LMS is linked to this stand-in: no unmanaged courses, no syncs.
-      Respond(ctx, 200, New JObject From {{"unmanagedCourses", New JArray}, {"paginginfo", New JObject From {{"maxResults", 0}}}})
+      ' The courses of the linked, signed-in LMSes that are no course here yet.
+      Dim found As New List(Of JObject)
+      For Each l In Linked().FindAll(Function(x) x.authorized)
+        found.AddRange(l.courses.FindAll(Function(lc) Not Data.courses.Exists(Function(c) c.source = l.id & "/" & lc.id)).ConvertAll(Function(lc) New JObject From {
+          {"name", lc.name}, {"sectionCode", lc.sectionCode}, {"lmsName", l.name}, {"lmsCourseId", lc.id}, {"lmsId", l.id}}))
+      Next
+      Respond(ctx, 200, Paged("unmanagedCourses", found, offset))
     ElseIf route("GET", "/courses/unmanaged/sync") Then
-      Respond(ctx, 200, New JArray)
-    ElseIf route("POST", "/courses/unmanaged/sync") OrElse route("POST", "/courses/unmanaged/[^/]+/[^/]+/sync") Then
-      Respond(ctx, 404, New JObject From {{"error", "no LMS"}})
+      ' A linked LMS whose sign-in has lapsed fails with the address that signs in again.
+      Respond(ctx, 200, New JArray(Linked().ConvertAll(Function(l) New JObject From {{"status", If(l.authorized, "SUCCESS", "ERROR")}, {"lmsId", l.id},
+        {"lmsName", l.name}, {"lmsType", l.type}, {"error", If(l.authorized, Nothing, "AUTHENTICATION_EXCEPTION")},
+        {"lmsAuthenticationUrl", BaseUrl & "/account/lms/" & l.id & "/authenticate?lms=" & l.id}})))
+    ElseIf route("POST", "/courses/unmanaged/sync") Then
+      If Linked().Count = 0 Then Respond(ctx, 404, New JObject From {{"error", "no LMS"}}) Else Respond(ctx, 200, New JObject)
+    ElseIf route("POST", "/courses/unmanaged/([^/]+)/([^/]+)/sync") Then
+      SyncLmsCourse(ctx, m.Groups(1).Value, m.Groups(2).Value)
     ElseIf route("GET", "/courses") Then
       Respond(ctx, 200, Paged("courses", Data.courses.ConvertAll(Function(c) c.info), offset))
     ElseIf route("POST", "/courses") Then
@@ -215,7 +234,8 @@ Public Class CloudServer
     End If
     Dim keys = Data.keySets(0)
     Return New JObject From {{"id", _userId}, {"firstName", "Test"}, {"lastName", "Instructor"}, {"email", UserName},
-      {"integrationVersion", 2}, {"allowOfflineLogin", True}, {"lms", New JArray}, {"defaultKeySet", JObject.FromObject(keys)},
+      {"integrationVersion", 2}, {"allowOfflineLogin", True}, {"defaultKeySet", JObject.FromObject(keys)},
+      {"lms", New JArray(Data.lmses.ConvertAll(Function(l) New JObject From {{"name", l.name}, {"url", BaseUrl & "/account/lms/" & l.id & "/launch?account=" & _userId}, {"userId", l.linkedUserId}}))},
       {"originalKey", keys.key}, {"originalIV", keys.vector},
       {"licenseValid", False}, {"seatCount", 0}, {"expirationDate", Nothing}, {"licenseCode", Nothing}}
   End Function
@@ -264,6 +284,39 @@ Public Class CloudServer
     Data.courses.Add(c)
     Return c.info
   End Function
+
+  Private Function Linked() As List(Of Lms)
+    Return Data.lmses.FindAll(Function(l) l.linkedUserId = _userId)
+  End Function
+
+  ''' <summary>
+  ''' The LMS sign-in: links the LMS to the account (named by the launch address, or by the token
+  ''' of the sign-in-again address), sets the account's identity cookie I_T and goes on to the
+  ''' callback, else to the LMS's page.
+  ''' </summary>
+  Private Sub LinkLms(ctx As HttpListenerContext, id As String, account As String, callback As String)
+    Dim l = Data.lmses.Find(Function(x) x.id = id)
+    If l Is Nothing OrElse account <> _userId Then Respond(ctx, 404, New JObject From {{"error", "no such LMS or account"}}) : Return
+    l.linkedUserId = account
+    l.authorized = True
+    Data.Save()
+    ctx.Response.AppendHeader("Set-Cookie", "I_T=" & account & "; Path=/")
+    ctx.Response.AppendHeader("Location", If(callback, BaseUrl & "/account/lms/" & id))
+    Respond(ctx, 302, Nothing)
+  End Sub
+
+  ''' <summary>Makes a course of a linked LMS's course (once), its students pending; answers its id.</summary>
+  Private Sub SyncLmsCourse(ctx As HttpListenerContext, lmsId As String, courseId As String)
+    Dim l = Linked().Find(Function(x) x.id = lmsId AndAlso x.authorized)
+    Dim lc = l?.courses.Find(Function(x) x.id = courseId)
+    If lc Is Nothing Then Respond(ctx, 404, New JObject From {{"error", "no such LMS course"}}) : Return
+    Dim c = Data.courses.Find(Function(x) x.source = lmsId & "/" & courseId)
+    If c Is Nothing Then
+      c = Data.FindCourse(AddCourse(New JObject From {{"name", lc.name}, {"sectionCode", lc.sectionCode}, {"lmsType", l.type}, {"pending", JArray.FromObject(lc.students)}}).id)
+      c.source = lmsId & "/" & courseId
+    End If
+    Save(ctx, New JObject From {{"id", c.info.id}})
+  End Sub
 
   ''' <summary>Counts who a reminder reaches: pending people (account), enrolled ones without a device (device) or licence (license).</summary>
   Private Sub EmailReminders(ctx As HttpListenerContext, c As Course, body As JObject)
@@ -351,6 +404,7 @@ Public Class CloudServer
 
   Private Sub Respond(ctx As HttpListenerContext, status As Integer, bytes As Byte(), Optional contentType As String = Nothing)
     ctx.Response.StatusCode = status
+    If bytes Is Nothing Then bytes = New Byte() {} ' Respond(ctx, status, Nothing) lands here: no body
     If contentType IsNot Nothing Then ctx.Response.ContentType = contentType
     ctx.Response.ContentLength64 = bytes.Length
     ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)

@@ -1,6 +1,7 @@
 ' Stand-in for the cloud servers (data part): what the server keeps — courses with their rosters,
 ' grade columns, gradebook transactions, user settings, uploaded files and sessions, product
-' updates, the account's encryption key set — in memory, and in store.json when a data folder is given.
+' updates, the account's encryption key set, the learning management systems (LMS) the account
+' can link with their courses — in memory, and in store.json when a data folder is given.
 Imports System.IO
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
@@ -42,6 +43,26 @@ Public Class Course
   Public info As New CourseInfo
   Public enrolled As New List(Of Account)
   Public pending As New List(Of Person)
+  ''' <summary>"lmsId/lmsCourseId" of the LMS course it was synced from (Nothing for a manual course).</summary>
+  Public source As String
+End Class
+
+''' <summary>An LMS course: its students are pending people (no account yet) once synced.</summary>
+Public Class LmsCourse
+  Public id As String
+  Public name As String
+  Public sectionCode As String
+  Public students As New List(Of Person)
+End Class
+
+''' <summary>An LMS the account can link; authorized turns False when the LMS sign-in has lapsed.</summary>
+Public Class Lms
+  Public id As String
+  Public name As String
+  Public type As String
+  Public linkedUserId As String
+  Public authorized As Boolean
+  Public courses As New List(Of LmsCourse)
 End Class
 
 Public Class Score
@@ -106,6 +127,7 @@ Public Class Store
   Public files As New Dictionary(Of String, StoredFile)
   Public sessions As New List(Of UploadedSession)
   Public keySets As New List(Of KeySet)
+  Public lmses As New List(Of Lms)
   ''' <summary>Product updates on offer (GetUpdatesResponse.ProductUpdate); none unless the data file lists some.</summary>
   Public products As New JArray
 
