@@ -316,8 +316,7 @@ Namespace CefSharp.WinForms
                 _view.Navigate(url, Nothing, Nothing, headers)
             Catch ex As Exception
                 Dim args As New LoadErrorEventArgs With {.Frame = _main, .ErrorCode = CefErrorCode.Failed, .ErrorText = ex.Message, .FailedUrl = url}
-                LoadHandler?.OnLoadError(Me, args)
-                RaiseEvent LoadError(Me, args)
+                LoadFailed(args)
             End Try
         End Sub
 
@@ -376,14 +375,29 @@ Namespace CefSharp.WinForms
             If _pending IsNot Nothing Then BeginInvoke(New Action(AddressOf Fetch))
         End Sub
 
+        ''' <summary>Tells the load handler and the event listeners that loading starts or stops.</summary>
+        Private Sub LoadingState(isLoading As Boolean)
+            Dim args As New LoadingStateChangedEventArgs(isLoading)
+            LoadHandler?.OnLoadingStateChange(Me, args)
+            RaiseEvent LoadingStateChanged(Me, args)
+        End Sub
+
+        Private Sub LoadFailed(args As LoadErrorEventArgs)
+            LoadHandler?.OnLoadError(Me, args)
+            RaiseEvent LoadError(Me, args)
+        End Sub
+
+        Private Sub LoadEnded(args As FrameLoadEndEventArgs)
+            LoadHandler?.OnFrameLoadEnd(Me, args)
+            RaiseEvent FrameLoadEnd(Me, args)
+        End Sub
+
         ''' <summary>Loads the pending url without an engine: follows its redirects, keeps its cookies, raises the load events.</summary>
         Private Sub Fetch()
             Dim url = _pending
             _pending = Nothing
             If url Is Nothing Then Return
-            Dim loading As New LoadingStateChangedEventArgs(True)
-            LoadHandler?.OnLoadingStateChange(Me, loading)
-            RaiseEvent LoadingStateChanged(Me, loading)
+            LoadingState(True)
             Dim status = 0
             Do
                 _current = url
@@ -397,8 +411,7 @@ Namespace CefSharp.WinForms
                     response = DirectCast(ex.Response, Net.HttpWebResponse)
                 Catch ex As Net.WebException
                     Dim args As New LoadErrorEventArgs With {.Frame = _main, .ErrorCode = CefErrorCode.Failed, .ErrorText = ex.Message, .FailedUrl = url}
-                    LoadHandler?.OnLoadError(Me, args)
-                    RaiseEvent LoadError(Me, args)
+                    LoadFailed(args)
                     Exit Do
                 End Try
                 status = CInt(response.StatusCode)
@@ -409,11 +422,8 @@ Namespace CefSharp.WinForms
                 If RequestHandler IsNot Nothing AndAlso RequestHandler.OnBeforeBrowse(Me, Me, _main, New Request(url), False, True) Then Exit Do
             Loop
             Dim ended As New FrameLoadEndEventArgs With {.Frame = _main, .Url = _current, .HttpStatusCode = status}
-            LoadHandler?.OnFrameLoadEnd(Me, ended)
-            RaiseEvent FrameLoadEnd(Me, ended)
-            Dim loaded As New LoadingStateChangedEventArgs(False)
-            LoadHandler?.OnLoadingStateChange(Me, loaded)
-            RaiseEvent LoadingStateChanged(Me, loaded)
+            LoadEnded(ended)
+            LoadingState(False)
         End Sub
 
         Private Sub _view_Navigating(sender As Object, e As WebBrowserNavigatingEventArgs) Handles _view.Navigating
@@ -428,9 +438,7 @@ Namespace CefSharp.WinForms
             If isMain Then
                 _current = url
                 _requested = url
-                Dim loading As New LoadingStateChangedEventArgs(True)
-                LoadHandler?.OnLoadingStateChange(Me, loading)
-                RaiseEvent LoadingStateChanged(Me, loading)
+                LoadingState(True)
             End If
             Dim start As New FrameLoadStartEventArgs With {.Frame = New Frame(Me, isMain), .Url = url}
             LoadHandler?.OnFrameLoadStart(Me, start)
@@ -467,12 +475,9 @@ Namespace CefSharp.WinForms
                 If(_view.Document IsNot Nothing, UrlRequestStatus.Success, UrlRequestStatus.Failed), If(_view.DocumentText, "").Length)
             If isMain Then RequestHandler?.OnDocumentAvailableInMainFrame(Me, Me)
             Dim ended As New FrameLoadEndEventArgs With {.Frame = New Frame(Me, isMain), .Url = url, .HttpStatusCode = If(_view.Document IsNot Nothing, 200, 0)}
-            LoadHandler?.OnFrameLoadEnd(Me, ended)
-            RaiseEvent FrameLoadEnd(Me, ended)
+            LoadEnded(ended)
             If isMain Then
-                Dim loaded As New LoadingStateChangedEventArgs(False)
-                LoadHandler?.OnLoadingStateChange(Me, loaded)
-                RaiseEvent LoadingStateChanged(Me, loaded)
+                LoadingState(False)
             End If
         End Sub
 
