@@ -399,31 +399,19 @@ Public Class ParticipantEditorTests
         TTConfig.LoadConfig(config)
         TTConfig.UpdateConfig()
         TTConfig.LoadConfig(config)
-        Dim cookies As New Net.CookieContainer
-        Dim request = DirectCast(Net.WebRequest.Create(stub.BaseUrl & "/account/signin"), Net.HttpWebRequest)
-        request.Method = "POST" : request.CookieContainer = cookies
-        Dim body = Text.Encoding.UTF8.GetBytes("{""username"":""" & Global.Server.CloudServer.UserName & """,""password"":""classroom""}")
-        request.GetRequestStream.Write(body, 0, body.Length)
-        request.GetResponse.Close()
+        Dim cookies = SignIn(stub)
         TurningAccountLib.TurningAccount.Initialize(stub.BaseUrl & "/api/account-api", stub.BaseUrl & "/account", "client", Path.Combine(_dir, "users.json"))
         SyncLock stub.Data
             stub.Data.lmses.Add(lms)
         End SyncLock
-        Assert.Equal(TurningAccountLib.TurningAccount.AuthenticationResult.Succeeded, TurningAccountLib.TurningAccount.LoginWithCookie(cookies.GetCookies(New Uri(stub.BaseUrl)).Cast(Of Net.Cookie).ToList))
+        Assert.Equal(TurningAccountLib.TurningAccount.AuthenticationResult.Succeeded, TurningAccountLib.TurningAccount.LoginWithCookie(cookies))
         SyncLock stub.Data
             If linked Then lms.linkedUserId = TurningAccountLib.TurningAccount.TurningId
         End SyncLock
         Repository.Terminate()
         Dim settings As New TurningPoint.TCSettings
-        ' The signed-in repository starts the gradebook's status worker, which runs until sign-out;
-        ' started under xunit's context it would count as an open async operation and hold the test.
-        Dim context = Threading.SynchronizationContext.Current
-        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
-        Try
-            Repository.Initialize(settings, Nothing, New TurningUserAccount)
-        Finally
-            Threading.SynchronizationContext.SetSynchronizationContext(context)
-        End Try
+        ' The signed-in repository starts the gradebook's status worker, which runs until sign-out.
+        StartOutsideTestContext(Sub() Repository.Initialize(settings, Nothing, New TurningUserAccount))
         settings.AutoSyncCourses = False
         Return lms
     End Function

@@ -142,13 +142,7 @@ Public Class PipeServerGradeTests
     Dim server As New Server.CloudServer(FreePort(), Nothing)
     server.Start()
     Try
-      Dim cookies As New CookieContainer
-      Dim signIn = DirectCast(WebRequest.Create(server.BaseUrl & "/account/signin"), HttpWebRequest)
-      signIn.Method = "POST" : signIn.CookieContainer = cookies
-      Dim body = Encoding.UTF8.GetBytes("{""username"":""instructor@example.edu"",""password"":""classroom""}")
-      signIn.GetRequestStream.Write(body, 0, body.Length)
-      signIn.GetResponse.Close()
-      Dim jar = cookies.GetCookies(New Uri(server.BaseUrl))
+      Dim jar = SignIn(server).ToDictionary(Function(c) c.Name)
       Dim gateway = server.BaseUrl & "/api"
       Dim api = LorvoniaApi.NewInstance(jar("auth"), jar("ident"), gateway)
 

@@ -33,13 +33,7 @@ Public Class RepositoryGradebookTests
       Dim accountId = Guid.NewGuid.ToString
       Dim cloudCourse = Newtonsoft.Json.Linq.JObject.Parse(client.UploadString(stub.BaseUrl & "/api/courses", "POST", "{""name"":""Physics"",""enrolled"":[{""id"":""" & accountId & """,""firstName"":""Ada"",""lastName"":""Lovelace""}]}"))
       LorvoniaApi.Initialize(cookies(0), cookies(1), stub.BaseUrl & "/api")
-      ' The gradebook's polling worker (a BackgroundWorker that runs while the gradebook is on)
-      ' would count as an open operation of xunit's test context, which a test waits for: start it
-      ' outside that context, as the program does on its UI thread.
-      Dim context = Threading.SynchronizationContext.Current
-      Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
-      GradebookServer.Initialize(stub.BaseUrl & "/api", LorvoniaApi.Instance)
-      Threading.SynchronizationContext.SetSynchronizationContext(context)
+      StartOutsideTestContext(Sub() GradebookServer.Initialize(stub.BaseUrl & "/api", LorvoniaApi.Instance))
 
       Dim root = TempFolder()
       Repository.SetPaths(Path.Combine(root, "Documents"), Path.Combine(root, "Data"))
@@ -58,14 +52,4 @@ Public Class RepositoryGradebookTests
       Assert.Equal(8, column.scores.Single(Function(s) s.userId = accountId).grade)
       Assert.Equal(8, grade.UploadedScore)
   End Sub
-
-  Private Shared Function SignIn(stub As Server.CloudServer) As List(Of Cookie)
-    Dim cookies As New CookieContainer
-    Dim request = DirectCast(WebRequest.Create(stub.BaseUrl & "/account/signin"), HttpWebRequest)
-    request.Method = "POST" : request.CookieContainer = cookies : request.ContentType = "application/json"
-    Dim body = Encoding.UTF8.GetBytes("{""username"":""" & Global.Server.CloudServer.UserName & """,""password"":""classroom""}")
-    request.GetRequestStream.Write(body, 0, body.Length)
-    request.GetResponse.Close()
-    Return cookies.GetCookies(New Uri(stub.BaseUrl)).Cast(Of Cookie).ToList
-  End Function
 End Class

@@ -115,14 +115,7 @@ Public Class RepositoryTests
       Dim store = Path.Combine(TempFolder(), "userstore.json")
       TurningAccount.Initialize(stub.BaseUrl & "/api/account-api", stub.BaseUrl & "/account", "client", store)
       Assert.Equal(TurningAccount.AuthenticationResult.NoStoreFound, TurningAccount.LoginOffline(Global.Server.CloudServer.UserName, "pw"))
-      Dim cookies As New CookieContainer
-      Dim request = DirectCast(WebRequest.Create(stub.BaseUrl & "/account/signin"), HttpWebRequest)
-      request.Method = "POST" : request.CookieContainer = cookies : request.ContentType = "application/json"
-      Dim body = Encoding.UTF8.GetBytes("{""username"":""" & Global.Server.CloudServer.UserName & """,""password"":""classroom""}")
-      request.GetRequestStream.Write(body, 0, body.Length)
-      request.GetResponse.Close()
-      Dim list = cookies.GetCookies(New Uri(stub.BaseUrl)).Cast(Of Cookie).ToList
-      Assert.Equal(TurningAccount.AuthenticationResult.Succeeded, TurningAccount.LoginWithCookie(list))
+      Assert.Equal(TurningAccount.AuthenticationResult.Succeeded, TurningAccount.LoginWithCookie(SignIn(stub)))
       Assert.False(TurningAccount.HasValidLicense("TURNING_ACCOUNT", "INSTRUCTOR"))
       TurningAccount.WriteUserDataToStore("pw")
 
@@ -146,4 +139,30 @@ Public Module StandIn
       Return _server.Value
     End Get
   End Property
+
+  ''' <summary>Signs in at a server stand-in as its one account; the cookies it sets.</summary>
+  Public Function SignIn(stub As Server.CloudServer) As List(Of Cookie)
+    Dim cookies As New CookieContainer
+    Dim request = DirectCast(WebRequest.Create(stub.BaseUrl & "/account/signin"), HttpWebRequest)
+    request.Method = "POST" : request.CookieContainer = cookies : request.ContentType = "application/json"
+    Dim body = Encoding.UTF8.GetBytes("{""username"":""" & Global.Server.CloudServer.UserName & """,""password"":""classroom""}")
+    request.GetRequestStream.Write(body, 0, body.Length)
+    request.GetResponse.Close()
+    Return cookies.GetCookies(New Uri(stub.BaseUrl)).Cast(Of Cookie).ToList
+  End Function
+
+  ''' <summary>
+  ''' Runs start with no synchronization context, as on the program's UI thread: the gradebook's
+  ''' status worker (a BackgroundWorker that runs while the gradebook is on) would otherwise count
+  ''' as an open operation of xunit's test context, which a test waits for.
+  ''' </summary>
+  Public Sub StartOutsideTestContext(start As Action)
+    Dim context = Threading.SynchronizationContext.Current
+    Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
+    Try
+      start()
+    Finally
+      Threading.SynchronizationContext.SetSynchronizationContext(context)
+    End Try
+  End Sub
 End Module

@@ -10,7 +10,7 @@ Imports Xunit
 <Collection("ui")>
 Public Class StandardsPdfTests
 
-    Private Shared Sub Drive(act As Action(Of Form), show As Action)
+    Friend Shared Sub Drive(act As Action(Of Form), show As Action)
         Dim timer As New Timer() With {.Interval = 50}
         AddHandler timer.Tick, Sub()
                                    Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Visible AndAlso x.Modal)

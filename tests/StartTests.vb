@@ -130,16 +130,12 @@ Public Class StartTests
     Dim expired = JsonConvert.SerializeObject(New With {.organizationId = Guid.NewGuid, .expirationDaysFrom2016Jan1 = 10, .capacity = 40})
     File.WriteAllBytes(licence, TurningFileIO.EncryptData(Encoding.UTF8.GetBytes(expired), TTConfig.configEncryption))
     Dim seen As New List(Of String)
-    Dim timer As New Timer() With {.Interval = 100}
-    AddHandler timer.Tick, Sub()
-                             Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
-                             If box Is Nothing Then Return
-                             seen.Add(box.Controls.Find("lblMessage", True)(0).Text)
-                             CType(box.Controls.Find("btn1", True)(0), Button).PerformClick()
-                           End Sub
-    timer.Start()
+    Dim answer = Sub(box As Form)
+                   seen.Add(box.Controls.Find("lblMessage", True)(0).Text)
+                   CType(box.Controls.Find("btn1", True)(0), Button).PerformClick()
+                 End Sub
     Try
-      RunStart(Sub()
+      StandardsPdfTests.Drive(answer, Sub() RunStart(Sub()
                  Assert.True(CBool(Member(Nothing, Common, "PreInitialize")))
                  Dim text = CStr(Member(Nothing, App.GetType("My.Resources.Localization"), "OfflineLicenseExpired"))
                  Assert.Equal({text.Replace("{1}", Repository.TurningPhoneNumber)}, seen.ToArray())
@@ -151,9 +147,8 @@ Public Class StartTests
                  Dim p = list.AddParticipant()
                  p.IsLicensed = False ' holds no licence of its own: a seat of the account's licence is needed
                  Assert.False(Licensing.MakeLicensedList(list, Nothing)(p.ID))
-               End Sub)
+               End Sub))
     Finally
-      timer.Dispose()
       File.Delete(licence)
     End Try
   End Sub
