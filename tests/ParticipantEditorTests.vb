@@ -326,7 +326,7 @@ Public Class ParticipantEditorTests
     Public Sub PrintPreviewHoldsTheListOverPages()
         Assert.NotEqual(0, Drawing.Printing.PrinterSettings.InstalledPrinters.Count)
         NewList(Enumerable.Range(1, 60).Select(Function(i) "A" & i & ",Name" & i).ToArray)
-        Dim pages As Integer, list As Form = Nothing, printed = StandardsPdfTests.PrintedFiles()
+        Dim pages As Integer, list As Form = Nothing, printed = Date.UtcNow
         Drive(Sub() _ed.btnPrint.PerformClick(), Sub(f)
                                                      list = f
                                                      Click(f, "btnPreview")

@@ -39,16 +39,13 @@ Public Class StandardsPdfTests
         End Using
     End Function
 
-    ''' <summary>The files the PDF printer (CI's default printer, cups-pdf) has written so far.</summary>
-    Friend Shared Function PrintedFiles() As String()
+    ''' <summary>Waits for the PDF printer (CI's default printer, cups-pdf, writing to ~/PDF) to write
+    ''' a file since the given time. By time, not by name: cups-pdf names a file by the job's title and
+    ''' number, and a job number that comes again after cupsd restarts overwrites an older file.</summary>
+    Friend Shared Function NewPrintedFile(since As Date) As String
         Dim folder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
-        Return If(Directory.Exists(folder), Directory.GetFiles(folder, "*.pdf"), {})
-    End Function
-
-    ''' <summary>Waits for the PDF printer to write a file that is not among before.</summary>
-    Friend Shared Function NewPrintedFile(before As String()) As String
         For i = 1 To 60
-            Dim added = PrintedFiles().Except(before).FirstOrDefault()
+            Dim added = If(Directory.Exists(folder), Directory.GetFiles(folder, "*.pdf"), {}).FirstOrDefault(Function(f) File.GetLastWriteTimeUtc(f) >= since)
             If added IsNot Nothing AndAlso PdfText(added).Contains(ChrW(12)) Then Return added
             Threading.Thread.Sleep(500)
         Next
@@ -75,7 +72,7 @@ Public Class StandardsPdfTests
             Assert.Contains("Page 2 of 2", text)
             Assert.True(viewer.Controls.OfType(Of PdfViewer4WinNet.PdfViewer)().Single().Visible)
 
-            Dim printed = PrintedFiles()
+            Dim printed = Date.UtcNow
             viewer.Print(False)
             Assert.Equal(2, PdfText(NewPrintedFile(printed)).Count(Function(c) c = ChrW(12)))
         End Using
