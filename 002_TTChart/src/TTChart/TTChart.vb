@@ -122,10 +122,17 @@ Public Class TTChart
     ''' instead of the chart and disable the context menu.
     ''' </summary>
     Public Sub New(oQuestion As TTQuestion)
-        m_oQuestion = oQuestion
-        Dim m_oResults As TTResults = oQuestion.GetResults()
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
+        UpdateData(oQuestion)
+    End Sub
+
+    ''' <summary>
+    ''' Shows another question's results in the same chart, as the constructor loads them.
+    ''' </summary>
+    Public Sub UpdateData(oQuestion As TTQuestion)
+        m_oQuestion = oQuestion
+        Dim m_oResults As TTResults = oQuestion.GetResults()
         Me.m_oAxisLabels = m_oResults.GetAnswers()
         Me.m_oElements = m_oResults.GetCounts()
         m_oDivisor = m_oResults.Responders
@@ -144,7 +151,7 @@ Public Class TTChart
             TableLayoutPanel1.Visible = False
             pnlChartDisplay.Visible = True
         End If
-
+        Invalidate(True)
     End Sub
 
     ''' <summary>

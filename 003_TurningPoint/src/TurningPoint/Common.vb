@@ -1272,6 +1272,10 @@ Module Common
         Return Message.Replace("{1}", Param1).Replace("{2}", Param2).Replace("{3}", Param3)
     End Function
 
+    Public Function DisplayText(ByVal sKey As String) As String
+        Return sKey
+    End Function
+
     ''' <summary>
     ''' Replaces each control character, including tab, CR and LF, with a space, so the length stays
     ''' the same. "a" &amp; vbTab &amp; "b" gives "a b".

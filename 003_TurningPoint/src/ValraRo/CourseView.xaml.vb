@@ -328,7 +328,7 @@ Partial Public Class CourseView
         'send messages for reset checked
         For Each oCourse In Repository.Courses
             For Each oSess In oCourse.Sessions
-                oSess.IsChecked = False
+                oSess.IsSelected = False
             Next
         Next
 

@@ -1,4 +1,4 @@
-Namespace ValraRo
+Namespace TurningPoint.ValraRo
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmChart
     Inherits System.Windows.Forms.Form

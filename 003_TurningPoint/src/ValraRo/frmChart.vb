@@ -2,7 +2,7 @@ Imports TTChart
 Imports TTUI
 Imports Turning.TTSessionLibrary
 
-Namespace ValraRo
+Namespace TurningPoint.ValraRo
 Partial Public Class frmChart
 
     ''' <summary>

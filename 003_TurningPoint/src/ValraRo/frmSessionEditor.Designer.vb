@@ -1,4 +1,4 @@
-Namespace ValraRo
+Namespace TurningPoint.ValraRo
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmSessionEditor
     Inherits System.Windows.Forms.Form
@@ -30,8 +30,8 @@ Partial Class frmSessionEditor
         Me.cboVersions = New System.Windows.Forms.ComboBox
         Me.pnlQuestionListBottom = New System.Windows.Forms.Panel
         Me.btnDelete = New System.Windows.Forms.Button
-        Me.tqvQuestion = New TTEditor.TTQuestionViewer
-        Me.tqsQuestions = New TTEditor.TTQuestionSettings
+        Me.tqvQuestion = New TurningPoint.TTHTMLEditor
+        Me.tqsQuestions = New TTUserControls.TTQuestionSettings
         Me.btnDone = New System.Windows.Forms.Button
         Me.pnlMenu = New System.Windows.Forms.Panel
         Me.spltMain.Panel1.SuspendLayout()
@@ -200,8 +200,8 @@ Partial Class frmSessionEditor
     Friend WithEvents cboVersions As System.Windows.Forms.ComboBox
     Friend WithEvents tqlQuestionList As TTEditor.TTQuestionList
     Friend WithEvents lblVersions As System.Windows.Forms.Label
-    Friend WithEvents tqvQuestion As TTEditor.TTQuestionViewer
-    Friend WithEvents tqsQuestions As TTEditor.TTQuestionSettings
+    Friend WithEvents tqvQuestion As TurningPoint.TTHTMLEditor
+    Friend WithEvents tqsQuestions As TTUserControls.TTQuestionSettings
     Friend WithEvents pnlQuestionListBottom As System.Windows.Forms.Panel
     Friend WithEvents btnDelete As System.Windows.Forms.Button
     Friend WithEvents btnDone As System.Windows.Forms.Button

@@ -1,4 +1,4 @@
-Namespace ValraRo
+Namespace TurningPoint.ValraRo
 Public Class frmSessionEditor
     Implements TTUI.iTTPhoenixChild
 
@@ -9,8 +9,8 @@ Public Class frmSessionEditor
 #Region "Events"
 
     Public Event CloseMe() Implements TTUI.iTTPhoenixChild.CloseMe
-    Public Event ShowAltForm(ByVal intScreenType As TTUI.iTTPhoenixChild.eScreenTypes) Implements TTUI.iTTPhoenixChild.ShowAltForm
-    Public Event ShowSubForm(ByVal obj As TTUI.iTTPhoenixChild) Implements TTUI.iTTPhoenixChild.ShowSubForm
+    Public Event ShowAltForm(ByVal newForm As Form) Implements TTUI.iTTPhoenixChild.ShowAltForm
+    Public Event ShowSubForm(ByVal newForm As Form) Implements TTUI.iTTPhoenixChild.ShowSubForm
     Public Event StatusChange(ByVal intStateType As TTUI.iTTPhoenixChild.eTTStateType, ByVal strMessage As String) Implements TTUI.iTTPhoenixChild.StatusChange
 
 #End Region
@@ -81,7 +81,8 @@ Public Class frmSessionEditor
         QuestionChanged(oQuestion)
     End Sub
 
-    Private Sub tqvQuestion_DataChanged(ByVal oQuestion As Turning.TTSessionLibrary.ITTQuestion) Handles tqvQuestion.DataChanged
+    Private Sub tqvQuestion_DataChanged() Handles tqvQuestion.AnswersChanged, tqvQuestion.QuestionTextChanged
+        Dim oQuestion As Turning.TTSessionLibrary.ITTQuestion = CurrentQuestion
         ' The question is re-scored before its list entry is refreshed, so the entry is updated
         ' after scoring.
         oQuestion.Score()
@@ -101,7 +102,7 @@ Public Class frmSessionEditor
         ' Whenever the list changes, the viewer is cleared. A question shows again only when the
         ' list next selects one.
         Me.tqvQuestion.SetQuestion(Nothing)
-        Me.tqsQuestions.SetQuestions(oList)
+        Me.tqsQuestions.Clear()
         ' Delete stays disabled while the session has one question, so the button can never empty
         ' the session.
         If oSession.QuestionCount = 1 Then Me.btnDelete.Enabled = False
@@ -110,11 +111,11 @@ Public Class frmSessionEditor
     Public Sub QuestionChanged(ByVal NewQuestion As Turning.TTSessionLibrary.ITTQuestion)
         Me.tqvQuestion.SetQuestion(NewQuestion)
         If (Not NewQuestion Is Nothing) Then
-            Me.tqsQuestions.SetQuestion(NewQuestion)
+            Me.tqsQuestions.SetQuestion(NewQuestion, oSession.Narratives)
             Me.btnDelete.Enabled = True
             CurrentQuestion = NewQuestion
         Else
-            Me.tqsQuestions.SetQuestion(Nothing)
+            Me.tqsQuestions.Clear()
             CurrentQuestion = Nothing
             Me.btnDelete.Enabled = False
         End If
@@ -130,7 +131,8 @@ Public Class frmSessionEditor
     End Sub
 
 #Region "Can be moved to tools and add customization to dock as method"
-    Private Sub tqsQuestions_DataChanged(ByVal oQuestion As Turning.TTSessionLibrary.ITTQuestion) Handles tqsQuestions.DataChanged
+    Private Sub tqsQuestions_DataChanged() Handles tqsQuestions.SettingsPaneChanged
+        Dim oQuestion As Turning.TTSessionLibrary.ITTQuestion = CurrentQuestion
         oQuestion.Score()
         Me.tqlQuestionList.UpdateQuestion(oQuestion)
         ' Settings edits are pushed back to the viewer so both panes show the same question state.
@@ -145,6 +147,8 @@ Public Class frmSessionEditor
 
         ' Double buffering reduces flicker when the split panels repaint.
         Me.DoubleBuffered = True
+        Me.tqvQuestion.IsSessionEditor = True
+        Me.tqsQuestions.IsInSessionEditor = True
         ' Add any initialization after the InitializeComponent() call.
 
     End Sub
@@ -190,5 +194,23 @@ Public Class frmSessionEditor
     Public Sub DisplayHelp() Implements TTUI.iTTPhoenixChild.DisplayHelp
         TTUserControls.frmHelp.DisplayHelp(TTUserControls.frmHelp.eHelpType.eTab)
     End Sub
+
+    Public ReadOnly Property HasHelpLink As Boolean Implements TTUI.iTTPhoenixChild.HasHelpLink
+        Get
+            Return False
+        End Get
+    End Property
+
+    Public ReadOnly Property HelpLink As String Implements TTUI.iTTPhoenixChild.HelpLink
+        Get
+            Return String.Empty
+        End Get
+    End Property
+
+    Public ReadOnly Property HelpLinkText As String Implements TTUI.iTTPhoenixChild.HelpLinkText
+        Get
+            Return String.Empty
+        End Get
+    End Property
 End Class
 End Namespace

@@ -667,6 +667,16 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
+        Public ReadOnly Property set_correct_graph() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("set_correct_graph", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Drawing.Bitmap.
+        '''</summary>
         Public ReadOnly Property SelfPaced_Video() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("SelfPaced_Video", resourceCulture)
