@@ -28,6 +28,23 @@ Public Interface iTTTPSettings
     End Enum
 
     Property CollapseShowbar As Boolean
+    Property CountdownTimer As TPCountdownType
+    Property DefaultCountdownTime As Integer
+    Property PromptType As PromptTypes
+    Property AcceptFirstResponseOnly As Boolean
+    Property ShortcutKey_ShowHideResponseGrid As String
+    Property ShortcutKey_ShowHideConnectionInfo As String
+
+    ''' <summary>What the fastest-responder, leader and team fetches count, show and how they score.</summary>
+    Property IncludeNonResponders As Boolean
+    Property DisplayCorrectRespondersOnly As Boolean
+    Property ParticipantCount_FastestResponders As Integer
+    Property ParticipantCount_ParticipantScores As Integer
+    Property TeamDisplayCount As Integer
+    Property ParticipantInfo_FastestResponders As TurningPoint_Anywhere.iTTTPAWSettings.TTParticipantInfo
+    Property ParticipantInfo_ParticipantScores As TurningPoint_Anywhere.iTTTPAWSettings.TTParticipantInfo
+    Property ScoreCalculation_ParticipantScores As TurningPoint_Anywhere.iTTTPAWSettings.TTScoreCalculation
+    Property ScoreCalculation_TeamScores As TurningPoint_Anywhere.iTTTPAWSettings.TTScoreCalculation
 
     ''' <summary>One setting (Message names it, Data holds its value) to put on every slide.</summary>
     Event ApplyAll(Message As String, Data As String)

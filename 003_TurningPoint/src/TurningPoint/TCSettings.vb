@@ -261,7 +261,7 @@ Public Class TCSettings
 #End Region
 
 #Region "Polling settings"
-    Public Property AcceptFirstResponseOnly As Boolean
+    Public Property AcceptFirstResponseOnly As Boolean Implements PPTAddInShowbar.iTTTPSettings.AcceptFirstResponseOnly
     Public Property AllOrNothingScoring As Boolean
     Public Property AllowDuplicates As Boolean
     Public Property AnimatedImage As String
@@ -276,7 +276,7 @@ Public Class TCSettings
     Public Property MultipleResponses As Boolean
     Public Property OpenConnectionInfoOnPresentationStart As Boolean
     Public Property PromptMessage As String
-    Public Property PromptType As PPTAddInShowbar.iTTTPSettings.PromptTypes
+    Public Property PromptType As PPTAddInShowbar.iTTTPSettings.PromptTypes Implements PPTAddInShowbar.iTTTPSettings.PromptType
     Public Property RacingWinnerBoard As Boolean
     Public Property Threshhold As Integer
     Public Property ResponseLimit As Integer
@@ -284,21 +284,21 @@ Public Class TCSettings
     Public Property SelectTurningPointTab As Boolean
     Public Property SendNonPollingSlides As Boolean
     Public Property UseSecondaryMonitor As Boolean
-    Public Property CountdownTimer As PPTAddInShowbar.iTTTPSettings.TPCountdownType
+    Public Property CountdownTimer As PPTAddInShowbar.iTTTPSettings.TPCountdownType Implements PPTAddInShowbar.iTTTPSettings.CountdownTimer
     Public Property AWCountdownTimer As Boolean
     Public Property DefaultBulletStyle As Turning.TTSessionLibrary.TTBulletStyle
     Public Property DefaultCorrectPointValue As Double
     Public Property DefaultIncorrectPointValue As Double
-    Public Property DefaultCountdownTime As Integer
-    Public Property DisplayCorrectRespondersOnly As Boolean
-    Public Property IncludeNonResponders As Boolean
-    Public Property ParticipantCount_FastestResponders As Integer
-    Public Property ParticipantCount_ParticipantScores As Integer
-    Public Property ParticipantInfo_FastestResponders As TurningPoint_Anywhere.iTTTPAWSettings.TTParticipantInfo
-    Public Property ParticipantInfo_ParticipantScores As TurningPoint_Anywhere.iTTTPAWSettings.TTParticipantInfo
-    Public Property ScoreCalculation_ParticipantScores As TurningPoint_Anywhere.iTTTPAWSettings.TTScoreCalculation
-    Public Property ScoreCalculation_TeamScores As TurningPoint_Anywhere.iTTTPAWSettings.TTScoreCalculation
-    Public Property TeamDisplayCount As Integer
+    Public Property DefaultCountdownTime As Integer Implements PPTAddInShowbar.iTTTPSettings.DefaultCountdownTime
+    Public Property DisplayCorrectRespondersOnly As Boolean Implements PPTAddInShowbar.iTTTPSettings.DisplayCorrectRespondersOnly
+    Public Property IncludeNonResponders As Boolean Implements PPTAddInShowbar.iTTTPSettings.IncludeNonResponders
+    Public Property ParticipantCount_FastestResponders As Integer Implements PPTAddInShowbar.iTTTPSettings.ParticipantCount_FastestResponders
+    Public Property ParticipantCount_ParticipantScores As Integer Implements PPTAddInShowbar.iTTTPSettings.ParticipantCount_ParticipantScores
+    Public Property ParticipantInfo_FastestResponders As TurningPoint_Anywhere.iTTTPAWSettings.TTParticipantInfo Implements PPTAddInShowbar.iTTTPSettings.ParticipantInfo_FastestResponders
+    Public Property ParticipantInfo_ParticipantScores As TurningPoint_Anywhere.iTTTPAWSettings.TTParticipantInfo Implements PPTAddInShowbar.iTTTPSettings.ParticipantInfo_ParticipantScores
+    Public Property ScoreCalculation_ParticipantScores As TurningPoint_Anywhere.iTTTPAWSettings.TTScoreCalculation Implements PPTAddInShowbar.iTTTPSettings.ScoreCalculation_ParticipantScores
+    Public Property ScoreCalculation_TeamScores As TurningPoint_Anywhere.iTTTPAWSettings.TTScoreCalculation Implements PPTAddInShowbar.iTTTPSettings.ScoreCalculation_TeamScores
+    Public Property TeamDisplayCount As Integer Implements PPTAddInShowbar.iTTTPSettings.TeamDisplayCount
     Public Property DefaultAnswersCount As Integer
     Public Property IncludeScreenshots As Boolean
     Public Property QuickPollFontFamily As String
@@ -323,8 +323,8 @@ Public Class TCSettings
     Public Property ShortcutKey_RepollSlide As String
     Public Property ShortcutKey_ShowHideCountdownTimer As String
     Public Property ShortcutKey_PlayPauseCountdownTimer As String Implements TorleVia.ITTTKSettings.ShortcutKey_PlayPauseCountdownTimer
-    Public Property ShortcutKey_ShowHideResponseGrid As String
-    Public Property ShortcutKey_ShowHideConnectionInfo As String
+    Public Property ShortcutKey_ShowHideResponseGrid As String Implements PPTAddInShowbar.iTTTPSettings.ShortcutKey_ShowHideResponseGrid
+    Public Property ShortcutKey_ShowHideConnectionInfo As String Implements PPTAddInShowbar.iTTTPSettings.ShortcutKey_ShowHideConnectionInfo
     Public Property ShortcutKey_ShowHideChart As String
     Public Property ShortcutKey_ShowHidePresentationWindow As String
     Public Property ShortcutKey_ShowHideShowbar As String
