@@ -1,6 +1,8 @@
 Imports Turning.TTSessionLibrary
 Imports Turning.TTResponseSources
 Imports Lorvonia.Repository
+Imports TTPollingController
+Imports TTResponseGrids
 
 ''' <summary>
 ''' Anywhere polling: a bar over the other windows to poll the questions of a question list one
@@ -12,34 +14,52 @@ Public Module TPAWShowBar
         Dim session As TTSession = Nothing
         If Not String.IsNullOrEmpty(questionListFile) Then session = Repository.LoadQuestionListFile(questionListFile, Repository.WorkingSessionPath, True)
         If session Is Nothing OrElse session.Questions.Count = 0 Then Exit Sub
-        Using bar As New AnywhereBar(session, settings, responseSource)
+        ' The course's participant list: names on the keypads (none for the automatic and anonymous courses).
+        Dim special = course Is Nothing OrElse course Is Repository.Auto OrElse course Is Repository.Anonymous
+        Using bar As New AnywhereBar(session, If(special, Nothing, course.OpenCourse.MasterList), settings, responseSource)
             bar.ShowDialog()
             If Not bar.HasResponses Then Exit Sub
         End Using
-        If session.MetaData Is Nothing Then session.MetaData = session.UpdateMetaData()
-        session.FileName = TTDirectory.FreeFileName(Repository.SessionDirectory & "Session " & Format(Now, "yyyy-MM-dd HHmm") & ".tpzx")
-        If Repository.SaveSessionFile(session, session.MetaData, session.FileName, True) Then Repository.UpdateSession(session, course)
+        SaveSession(session, course)
     End Sub
+
+    ''' <summary>Saves the session into the repository's sessions and files it under the course.</summary>
+    Public Function SaveSession(session As TTSession, course As TTCourseInfo) As TTSessionInfo
+        If session.MetaData Is Nothing Then session.MetaData = session.UpdateMetaData()
+        If String.IsNullOrEmpty(session.FileName) OrElse Not session.FileName.EndsWith(".tpzx", StringComparison.OrdinalIgnoreCase) Then
+            session.FileName = TTDirectory.FreeFileName(Repository.SessionDirectory & "Session " & Format(Now, "yyyy-MM-dd HHmm") & ".tpzx")
+        End If
+        If Repository.SaveSessionFile(session, session.MetaData, session.FileName, True) Then Return Repository.UpdateSession(session, course)
+        Return Nothing
+    End Function
 
     Private Class AnywhereBar
         Inherits Form
-        Implements iTTPollingObject
 
         Private ReadOnly _session As TTSession
         Private ReadOnly _settings As iTTTPAWSettings
-        Private ReadOnly _source As TTResponseSource
+        Private WithEvents _controller As PollingController
+        Private ReadOnly _grid As frmResponseGrid
+        Private _display As frmResponseDisplay
         Private ReadOnly _questions As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 300}
         Private ReadOnly _poll As New Button With {.Text = "Start", .AutoSize = True}
         Private ReadOnly _chart As New Button With {.Text = "Chart", .AutoSize = True}
         Private ReadOnly _count As New Label With {.AutoSize = True, .Padding = New Padding(0, 6, 0, 0)}
-        Private _polling As Boolean
         Private _results As frmResults
         Public Property HasResponses As Boolean
 
-        Public Sub New(session As TTSession, settings As iTTTPAWSettings, source As TTResponseSource)
+        ''' <summary>The bar polls on a controller with the list; the response grid watches it and shows
+        ''' itself when the settings or the question ask for it.</summary>
+        Public Sub New(session As TTSession, participants As TTParticipantList, settings As iTTTPAWSettings, source As TTResponseSource)
             _session = session
             _settings = settings
-            _source = source
+            _controller = New PollingController(session, participants, source, Me)
+            Dim grids = TryCast(settings, iTTGridSettings)
+            If grids IsNot Nothing Then
+                _grid = New frmResponseGrid(grids, frmResponseGrid.TTSettingsType.TPAW) With {.ControllerObject = _controller}
+                _controller.AttachPollingViewer(_grid)
+                _controller.AttachParticipantListViewer(_grid)
+            End If
             Text = session.PlainFileName
             TopMost = True
             FormBorderStyle = FormBorderStyle.FixedToolWindow
@@ -54,7 +74,7 @@ Public Module TPAWShowBar
             Dim row As New FlowLayoutPanel With {.AutoSize = True, .WrapContents = False}
             row.Controls.AddRange({_questions, _poll, _chart, _count})
             Controls.Add(row)
-            AddHandler _poll.Click, Sub() If _polling Then StopPoll() Else StartPoll()
+            AddHandler _poll.Click, Sub() If _controller.IsPolling Then StopPoll() Else StartPoll()
             AddHandler _chart.Click, Sub() ShowChart()
             AddHandler _questions.SelectedIndexChanged, Sub()
                                                              StopPoll()
@@ -70,17 +90,21 @@ Public Module TPAWShowBar
         End Property
 
         Private Sub StartPoll()
-            _source.SetPollingObject(Me)
-            _source.StartTestPolling(False)
-            _polling = True
+            _controller.StartPolling(Current)
             _poll.Text = "Stop"
+            ' The response display (each participant's response) opens beside the grid the settings show.
+            Dim grids = TryCast(_settings, iTTGridSettings)
+            If grids IsNot Nothing AndAlso grids.AWResponseGrid AndAlso (_display Is Nothing OrElse _display.IsDisposed) Then
+                _display = New frmResponseDisplay(_session.ParticipantList, grids, Current) With {.ControllerObject = _controller}
+                _controller.AttachPollingViewer(_display)
+                _controller.AttachParticipantListViewer(_display)
+                _display.Show(Me)
+            End If
         End Sub
 
         Private Sub StopPoll()
-            If Not _polling Then Exit Sub
-            _source.EndPolling()
-            _source.SetPollingObject(Nothing)
-            _polling = False
+            If Not _controller.IsPolling Then Exit Sub
+            _controller.StopPolling()
             _poll.Text = "Start"
             If _settings Is Nothing OrElse _settings.AWShowResults Then ShowChart()
         End Sub
@@ -95,20 +119,17 @@ Public Module TPAWShowBar
             If Not _results.Visible Then _results.Show(Me)
         End Sub
 
-        ''' <summary>A response arrives from the receivers while the current question is open.</summary>
-        Public Sub AddResponse(deviceID As String, response As String) Implements iTTPollingObject.AddResponse
-            If InvokeRequired Then
-                BeginInvoke(New Action(Of String, String)(AddressOf AddResponse), deviceID, response)
-                Exit Sub
-            End If
-            If Not _polling Then Exit Sub
-            Current.AddResponse(deviceID, response, Now)
+        ''' <summary>A response was recorded in the current question.</summary>
+        Private Sub OnResponse(response As TTResponse) Handles _controller.ResponseReceived
             HasResponses = True
             ShowCount()
         End Sub
 
         Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
             StopPoll()
+            _controller.Finish()
+            If _grid IsNot Nothing Then _grid.Dispose()
+            If _display IsNot Nothing Then _display.Dispose()
             MyBase.OnFormClosing(e)
         End Sub
     End Class
