@@ -8,7 +8,11 @@ Imports Lorvonia.Repository.GradebookServerClasses
 Imports Lorvonia.TTNamedPipe
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
+Imports Receiver
+Imports Turning.TTResponseSources
+Imports Turning.TTSessionLibrary
 Imports TTMessaging
+Imports TTResponseGrids
 Imports Xunit
 Public Class PipeServerTests
 
@@ -37,16 +41,24 @@ Public Class PipeServerTests
     Inherits MarshalByRefObject
     Private WithEvents _client As TTPipeClient
 
-    Public Function AskResults(pipeName As String, question As String) As String
-      _client = New TTPipeClient(New RunAtOnce, pipeName)
-      Dim until As Date = Now.AddSeconds(5)
-      While Not _client.IsConnected AndAlso Now < until
-        Thread.Sleep(10)
-      End While
-      Dim request As TTMessage = _client.CreateMessage(ClientMessages.GetResults)
-      request(Messages.Question) = question
+    ''' <summary>The last live results the program sent.</summary>
+    Public Property LastLive As String = ""
+
+    ''' <summary>Sends a request (fields: key, value, ...) and returns the reply's number and the value under replyKey.</summary>
+    Public Function Ask(pipeName As String, msg As Long, replyKey As String, ParamArray fields() As String) As String
+      If _client Is Nothing OrElse Not _client.IsConnected Then
+        _client = New TTPipeClient(New RunAtOnce, pipeName)
+        Dim until As Date = Now.AddSeconds(5)
+        While Not _client.IsConnected AndAlso Now < until
+          Thread.Sleep(10)
+        End While
+      End If
+      Dim request As TTMessage = _client.CreateMessage(CType(msg, ClientMessages))
+      For i As Integer = 0 To fields.Length - 2 Step 2
+        request(fields(i)) = fields(i + 1)
+      Next
       Dim reply As TTMessage = _client.GetData(request, 5000)
-      Return If(reply Is Nothing, "none", reply.Msg & ":" & reply(Messages.Results))
+      Return If(reply Is Nothing, "none", reply.Msg & ":" & reply(replyKey))
     End Function
 
     Public Sub Close()
@@ -54,6 +66,7 @@ Public Class PipeServerTests
     End Sub
 
     Private Sub _client_ReceivedMessage(MsgID As ServerMessages, oMsg As TTMessage) Handles _client.ReceivedMessage
+      If MsgID = ServerMessages.LiveResults Then LastLive = oMsg(Messages.Results)
       If MsgID = ServerMessages.PollingQuestion Then
         Dim reply As TTMessage = _client.CreateMessage(ClientMessages.Done)
         reply.ID = oMsg.ID
@@ -97,7 +110,7 @@ Public Class PipeServerTests
     Try
       addIn = CType(domain.CreateInstanceAndUnwrap(GetType(AddInEnd).Assembly.FullName, GetType(AddInEnd).FullName), AddInEnd)
       ' The add-in asks, the program answers under the same ID.
-      Assert.Equal(CLng(ServerMessages.FetchedResults) & ":results of Q7", addIn.AskResults(pipeName, "Q7"))
+      Assert.Equal(CLng(ServerMessages.FetchedResults) & ":results of Q7", addIn.Ask(pipeName, ClientMessages.GetResults, Messages.Results, Messages.Question, "Q7"))
       Assert.True(_connected)
       ' The program asks, the add-in answers.
       Dim question As TTMessage = _server.CreateMessage(ServerMessages.PollingQuestion)
@@ -112,11 +125,12 @@ Public Class PipeServerTests
         Thread.Sleep(10)
       End While
       Assert.True(_lost)
-      Assert.Equal(CLng(ServerMessages.FetchedResults) & ":results of Q8", addIn.AskResults(pipeName, "Q8"))
+      Assert.Equal(CLng(ServerMessages.FetchedResults) & ":results of Q8", addIn.Ask(pipeName, ClientMessages.GetResults, Messages.Results, Messages.Question, "Q8"))
     Finally
       ' Both ends close before the add-in's domain goes, so no pipe thread is left in it.
       If addIn IsNot Nothing Then addIn.Close()
       _server.Disconnect()
+      _server = Nothing ' the pipe's events reach every server made in this domain: this test's replies stop here
       AppDomain.Unload(domain)
     End Try
   End Sub
@@ -176,4 +190,145 @@ Public Class PipeServerGradeTests
       server.Stop()
     End Try
   End Sub
+End Class
+
+''' <summary>Polling with the receiver stand-in's keypads: the PowerPoint showbar answering an add-in, and the Anywhere bar.</summary>
+<Collection("Repository")>
+Public Class ShowbarTests
+  Private _receiver As ReceiverStandIn
+  Private _source As TTResponseSource
+  Private _course As TTCourse
+
+  ''' <summary>A repository with a course of two named keypads, and the receiver plugged in.</summary>
+  Private Sub Plug()
+    Dim root = IO.Path.Combine(IO.Path.GetTempPath(), "showbar-" & Guid.NewGuid().ToString("N"))
+    Repository.SetPaths(IO.Path.Combine(root, "Documents"), IO.Path.Combine(root, "Data"))
+    Repository.Initialize(Nothing, Nothing, New GuestUserAccount)
+    Dim list As New TTParticipantList With {.Name = "Period 1"}
+    For Each n In {"Ann:100001", "Bob:100002"}
+      Dim p = list.AddParticipant() : p.FirstName = n.Split(":"c)(0) : p.Register(n.Split(":"c)(1))
+    Next
+    _course = Repository.CreateCourse(list, False)
+    _source = ReceiverTests.Plug(_receiver)
+  End Sub
+
+  Private Sub Unplug()
+    _source.Dispose()
+    _receiver.Dispose()
+    Repository.Terminate()
+  End Sub
+
+  Private Sub Press(device As String, key As String)
+    _receiver.Report(AscW("k"c), Encoding.ASCII.GetBytes(device & key))
+  End Sub
+
+  Private Shared Function WaitFor(ask As Func(Of String), expected As String) As String
+    Dim until As Date = Now.AddSeconds(5), got As String = ask()
+    While got <> expected AndAlso Now < until
+      Thread.Sleep(50)
+      got = ask()
+    End While
+    Return got
+  End Function
+
+  <Fact>
+  Public Sub AnAddInPollsTwoQuestionsThroughTheShowbarAndTheSessionIsFiledUnderTheCourse()
+    Plug()
+    Dim pipeName As String = "TPPipe_test" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    Dim server As New TTPipeServer(New PipeServerTests.RunAtOnce, pipeName)
+    Dim domain As AppDomain = AppDomain.CreateDomain("AddIn", Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory})
+    Dim addIn = CType(domain.CreateInstanceAndUnwrap(GetType(PipeServerTests.AddInEnd).Assembly.FullName, GetType(PipeServerTests.AddInEnd).FullName), PipeServerTests.AddInEnd)
+    Dim settings As New TurningPoint.TCSettings With {.ParticipantInfo_ParticipantScores = TurningPoint_Anywhere.iTTTPAWSettings.TTParticipantInfo.Name, .ParticipantCount_ParticipantScores = 5}
+    Dim ask = Function(msg As ClientMessages, key As String, fields() As String) addIn.Ask(pipeName, msg, key, fields)
+    Dim results = Function(id As String) ask(ClientMessages.GetResults, Messages.Results, {Messages.QuestionID, id})
+    Dim script = Tasks.Task.Run(
+      Sub()
+        Try
+          ' Before any session or question: the empty reply, at once.
+          Assert.Equal(CLng(ServerMessages.FetchedResults) & ":", results(""))
+          Assert.Equal(CLng(ServerMessages.Done) & ":2", ask(ClientMessages.LivePolling, Messages.participantcount, {}))
+          ask(ClientMessages.TurnOnLiveResults, Messages.Value, {Messages.Value, "True"})
+          Assert.Equal(CLng(ServerMessages.PollingQuestion) & ":S1", ask(ClientMessages.PollQuestion, Messages.QuestionID, {Messages.QuestionID, "S1", Messages.Question, "Capital?", Messages.Data, "Paris" & vbLf & "Rome" & vbLf & "Oslo", Messages.Key, "1"}))
+          Press("100001", "1") : Press("100002", "2")
+          Assert.Equal(CLng(ServerMessages.FetchedResults) & ":Paris=1" & vbLf & "Rome=1" & vbLf & "Oslo=0", WaitFor(Function() results("S1"), CLng(ServerMessages.FetchedResults) & ":Paris=1" & vbLf & "Rome=1" & vbLf & "Oslo=0"))
+          Press("100002", "3")
+          WaitFor(Function() results("S1"), CLng(ServerMessages.FetchedResults) & ":Paris=1" & vbLf & "Rome=0" & vbLf & "Oslo=1")
+          Assert.Equal("Paris=1" & vbLf & "Rome=0" & vbLf & "Oslo=1", addIn.LastLive)
+          Assert.Equal(CLng(ServerMessages.PollingClosed) & ":2", ask(ClientMessages.ClosePolling, Messages.responsecount, {}))
+          ask(ClientMessages.PollQuestion, Messages.QuestionID, {Messages.QuestionID, "S2", Messages.Data, "Yes" & vbLf & "No"})
+          Press("100001", "2")
+          Assert.Equal(CLng(ServerMessages.FetchedResults) & ":Yes=0" & vbLf & "No=1", WaitFor(Function() results(""), CLng(ServerMessages.FetchedResults) & ":Yes=0" & vbLf & "No=1"))
+          ask(ClientMessages.ClosePolling, Messages.responsecount, {})
+          ' The first question's results again, and its leaders (Ann chose the correct answer).
+          Assert.Equal(CLng(ServerMessages.FetchedResults) & ":Paris=1" & vbLf & "Rome=0" & vbLf & "Oslo=1", results("S1"))
+          Assert.Equal(CLng(ServerMessages.FetchedParticipantLeaders) & ":Ann=1" & vbLf & "Bob=0", ask(ClientMessages.GetParticipantLeaders, Messages.Results, {}))
+          Assert.EndsWith(".tpzx", ask(ClientMessages.SaveSession, Messages.Files, {}))
+        Finally
+          addIn.Close()
+        End Try
+      End Sub)
+    Try
+      PPTAddInShowbar.TPShowBar.SetInformation(Nothing, _course.Info)
+      PPTAddInShowbar.TPShowBar.Show(server, settings, _source)
+      script.Wait()
+      ' Filed under the course, with the names of the participants who answered.
+      Dim saved = _course.Info.Sessions.Single().Session
+      Assert.Equal({"Ann", "Bob"}, {"100001", "100002"}.Select(Function(d) saved.ParticipantList.FindByDevice(d).FirstName).ToArray())
+      Assert.Equal({2, 1}, saved.Questions.Select(Function(q) q.ResponseCount).ToArray())
+    Finally
+      server.Disconnect()
+      AppDomain.Unload(domain)
+      Unplug()
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub TheAnywhereGridShowsTheKeypadsThatAnsweredAndTheSessionKeepsTheCourseNames()
+    Plug()
+    Dim list As New TTSession(TTSessionType.AnswerKey)
+    Dim q = DirectCast(list.AddQuestion(TTQuestionType.MultipleChoice), MultiChoiceQuestion)
+    q.Text = "Capital?" : q.AddAnswer("Paris") : q.AddAnswer("Rome")
+    Dim listFile = IO.Path.Combine(Repository.SessionDirectory, "..", "Quiz.tpqx")
+    Assert.True(Repository.SaveQuestionListFile(list, listFile))
+    Dim settings As New TurningPoint.TCSettings With {.AWResponseGrid = True, .AWShowResults = False}
+    Dim answered As String() = Nothing
+    Dim script As New Windows.Forms.Timer With {.Interval = 200}
+    AddHandler script.Tick,
+      Sub()
+        script.Stop()
+        Dim bar = Application.OpenForms.Cast(Of Form)().Single(Function(f) f.GetType().Name = "AnywhereBar")
+        Try
+          CType(bar.GetType().GetField("_poll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(bar), Button).PerformClick()
+          Press("100001", "2")
+          Dim grid As frmResponseGrid = Nothing
+          Dim until As Date = Now.AddSeconds(5)
+          Do
+            Application.DoEvents()
+            Thread.Sleep(20)
+            grid = Application.OpenForms.OfType(Of frmResponseGrid)().FirstOrDefault()
+            If grid IsNot Nothing AndAlso grid.Visible Then answered = Cells(grid)
+          Loop Until (answered IsNot Nothing AndAlso answered.Length > 0) OrElse Now > until
+        Finally
+          bar.Close()
+        End Try
+      End Sub
+    script.Start()
+    Try
+      TurningPoint_Anywhere.TPAWShowBar.Show(listFile, _course.Info, settings, _source)
+      Assert.Equal({"Ann"}, answered)
+      Dim saved = _course.Info.Sessions.Single().Session
+      Assert.Equal("Ann", saved.ParticipantList.FindByDevice("100001").FirstName)
+    Finally
+      script.Dispose()
+      Unplug()
+    End Try
+  End Sub
+
+  ''' <summary>The first names of the grid's cells coloured as answered.</summary>
+  Private Shared Function Cells(grid As frmResponseGrid) As String()
+    Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+    Dim lookup = CType(GetType(frmResponseGrid).GetField("oLookup", flags).GetValue(grid), IDictionary)
+    Return lookup.Values.Cast(Of Object)().Where(Function(d) CInt(d.GetType().GetField("State").GetValue(d)) > 0).
+      Select(Function(d) CType(d.GetType().GetField("Participant").GetValue(d), TTParticipant).FirstName).ToArray()
+  End Function
 End Class

@@ -7,7 +7,7 @@ Imports Xunit
 
 ''' <summary>The response source over the 012 driver, with the receiver and keypads of stubs/Receiver.</summary>
 Public Class ReceiverTests
-    Private Shared Function Plug(ByRef r As ReceiverStandIn) As TTResponseSource
+    Friend Shared Function Plug(ByRef r As ReceiverStandIn) As TTResponseSource
         Dim l As New TcpListener(IPAddress.Loopback, 0)
         l.Start()
         Dim iPort As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
