@@ -384,23 +384,23 @@ Public Class ParticipantEditorTests
 
     ''' <summary>
     ''' An LMS on the stand-in with a course of two students per name, then the sign-in as the
-    ''' program does it and the repository of that account.
+    ''' program does it and the repository of that account (files in dir).
     ''' </summary>
-    Private Function SignInWithLms(linked As Boolean, authorized As Boolean, ParamArray courses As String()) As Global.Server.Lms
+    Friend Shared Function SignInWithLms(dir As String, linked As Boolean, authorized As Boolean, ParamArray courses As String()) As Global.Server.Lms
         Dim stub = StandIn.Server
         Dim lms As New Global.Server.Lms With {.id = Guid.NewGuid.ToString, .name = "LMS " & courses(0), .type = "CANVAS", .authorized = authorized}
         For Each name In courses
             lms.courses.Add(New Global.Server.LmsCourse With {.id = Guid.NewGuid.ToString, .name = name, .sectionCode = "01", .students = New List(Of Global.Server.Person) From {
                 New Global.Server.Person With {.firstName = "Ann", .lastName = "Lee " & name, .lmsUserId = "s1"}, New Global.Server.Person With {.firstName = "Bo", .lastName = "Ng " & name, .lmsUserId = "s2"}}})
         Next
-        Dim config = Path.Combine(_dir, "TurningPointCloud.config")
+        Dim config = Path.Combine(dir, "TurningPointCloud.config")
         Dim bootstrap As New TTConfig.ConfigData With {.regionIdentifier = "127.0.0.1", .gatewayUrl = stub.BaseUrl & "/api"}
         File.WriteAllBytes(config, TTConfig.configEncryption.Encrypt(Text.Encoding.UTF8.GetBytes(Newtonsoft.Json.JsonConvert.SerializeObject(bootstrap))))
         TTConfig.LoadConfig(config)
         TTConfig.UpdateConfig()
         TTConfig.LoadConfig(config)
         Dim cookies = SignIn(stub)
-        TurningAccountLib.TurningAccount.Initialize(stub.BaseUrl & "/api/account-api", stub.BaseUrl & "/account", "client", Path.Combine(_dir, "users.json"))
+        TurningAccountLib.TurningAccount.Initialize(stub.BaseUrl & "/api/account-api", stub.BaseUrl & "/account", "client", Path.Combine(dir, "users.json"))
         SyncLock stub.Data
             stub.Data.lmses.Add(lms)
         End SyncLock
@@ -440,7 +440,7 @@ Public Class ParticipantEditorTests
     <Fact>
     Public Sub LtiLinkSignsInToTheLmsAndSyncsTheChosenCourse()
         Dim tag = Guid.NewGuid.ToString("N").Substring(0, 6)
-        Dim lms = SignInWithLms(False, False, "Biology " & tag, "Chemistry " & tag)
+        Dim lms = SignInWithLms(_dir, False, False, "Biology " & tag, "Chemistry " & tag)
         Dim listed As New List(Of String)
         Dim result = Drive(Function() frmLTILink.Display(),
                            Sub(f)
@@ -459,7 +459,7 @@ Public Class ParticipantEditorTests
     <Fact>
     Public Sub SyncDialogSyncsOnlyTheCoursesChecked()
         Dim tag = Guid.NewGuid.ToString("N").Substring(0, 6)
-        SignInWithLms(True, True, "Algebra " & tag, "Geometry " & tag)
+        SignInWithLms(_dir, True, True, "Algebra " & tag, "Geometry " & tag)
         Dim listed As New List(Of String)
         Assert.Equal(DialogResult.OK, Drive(Function() frmSyncCourses.TrySyncCourses(False), SyncCourses(listed, "geo " & tag, True)))
         Assert.Contains("Algebra " & tag, listed)
@@ -474,7 +474,7 @@ Public Class ParticipantEditorTests
     <Fact>
     Public Sub LapsedLmsSignInIsAskedAgainBeforeTheSync()
         Dim tag = Guid.NewGuid.ToString("N").Substring(0, 6)
-        Dim lms = SignInWithLms(True, False, "Physics " & tag)
+        Dim lms = SignInWithLms(_dir, True, False, "Physics " & tag)
         Dim seen As New List(Of String), listed As New List(Of String)
         Assert.Equal(DialogResult.Cancel, Drive(Function() frmSyncCourses.TrySyncCourses(False), Answer(seen), SyncCourses(listed, "", False), SyncCourses(listed, "", False)))
         Assert.Contains(Loc.Authenticate, seen(0))

@@ -460,7 +460,7 @@ Public Class RosterServer
     ''' or a course missing from the list counts as finished. The loop has no limit of its own,
     ''' and download failures propagate out of it.
     ''' </summary>
-    Public Sub SyncDownloadCourses(courses As List(Of UnmanagedCourse))
+    Public Function SyncDownloadCourses(courses As List(Of UnmanagedCourse)) As IList(Of String)
         Dim courseList = New List(Of GetCourseListResponse.CourseInfoModel)
         Dim syncIds = TriggerCourseSyncs(courses)
 
@@ -485,7 +485,8 @@ Public Class RosterServer
         ' Passing the triggered ids makes UpdateCourseList download those courses even when
         ' AutoSyncCourses is off.
         UpdateCourseList(syncIds)
-    End Sub
+        Return syncIds.Keys
+    End Function
 
 
     ''' <summary>

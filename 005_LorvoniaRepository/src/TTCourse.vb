@@ -166,7 +166,7 @@ Public Class TTCourse
         Return If(_masterList.FindParticipantByID(id), _removedList.FindParticipantByID(id))
     End Function
 
-    ''' <summary>Takes a downloaded roster: known participants (same account id) keep their id, new ones are added, the others move to the removed list.</summary>
+    ''' <summary>Takes a downloaded roster: known participants (the same student, see SameStudent) keep their id, new ones are added, the roster's others move to the removed list.</summary>
     Friend Sub MergeRoster(roster As TTParticipantList)
         Dim known = _masterList.Participants.ToList
         For Each h In roster.Headers
@@ -174,8 +174,7 @@ Public Class TTCourse
         Next
         Dim kept As New HashSet(Of TTParticipant)
         For Each incoming In roster.Participants.ToList
-            Dim account = incoming.Header("turningid")
-            Dim match = known.FirstOrDefault(Function(p) Not String.IsNullOrEmpty(account) AndAlso p.Header("turningid") = account)
+            Dim match = known.FirstOrDefault(Function(p) Not kept.Contains(p) AndAlso SameStudent(p, incoming))
             If match Is Nothing Then
                 If String.IsNullOrEmpty(incoming.ID) Then incoming.ID = Guid.NewGuid.ToString
                 _masterList.AddParticipant(incoming)
@@ -185,7 +184,7 @@ Public Class TTCourse
             End If
         Next
         For Each p In known.Where(Function(x) Not kept.Contains(x)).ToList
-            If Not String.IsNullOrEmpty(p.Header("turningid")) Then
+            If RosterKeys.Any(Function(k) p.Header(k) <> "") Then
                 p.Remove()
                 _removedList.AddParticipant(p)
             End If
@@ -193,6 +192,17 @@ Public Class TTCourse
         _masterList.LMSSource = roster.LMSSource
         _masterList.LmsUrl = roster.LmsUrl
     End Sub
+
+    ' What the roster tells a student by: the account, else the LMS's id, else the email.
+    Private Shared ReadOnly RosterKeys As String() = {"turningid", "lmsid", "email"}
+
+    ' The first key that both hold decides, so a pending student stays the same one once enrolled.
+    Private Shared Function SameStudent(known As TTParticipant, incoming As TTParticipant) As Boolean
+        For Each k In RosterKeys
+            If known.Header(k) <> "" AndAlso incoming.Header(k) <> "" Then Return known.Header(k) = incoming.Header(k)
+        Next
+        Return False
+    End Function
 #End Region
 
 #Region "Sessions"

@@ -33,23 +33,26 @@ Public Class frmLMS
         lblStatus.SetBounds(12, 12, 436, 40)
         lstItems.SetBounds(12, 56, 436, 240)
         Dim x = 12
-        btnRoster.Visible = action = LMSActionType.Update OrElse action = LMSActionType.GradesNCAdmin
-        btnGrades.Visible = action = LMSActionType.GradeUpload OrElse action = LMSActionType.GradesNCAdmin
-        btnCreate.Visible = action = LMSActionType.CreateNew2LMSParticipantList
-        For Each b In {btnRoster, btnGrades, btnCreate}
-            If b.Visible Then b.SetBounds(x, 312, 120, 30) : x += 132
+        ' Decided from the action: a child control reads not visible until its form is shown.
+        Dim grades = action = LMSActionType.GradeUpload OrElse action = LMSActionType.GradesNCAdmin
+        Dim create = action = LMSActionType.CreateNew2LMSParticipantList
+        Dim shown = {action = LMSActionType.Update OrElse action = LMSActionType.GradesNCAdmin, grades, create}
+        Dim buttons = {btnRoster, btnGrades, btnCreate}
+        For i = 0 To buttons.Length - 1
+            buttons(i).Visible = shown(i)
+            If shown(i) Then buttons(i).SetBounds(x, 312, 120, 30) : x += 132
         Next
         btnClose.SetBounds(348, 312, 100, 30)
         Controls.AddRange({lblStatus, lstItems, btnRoster, btnGrades, btnCreate, btnClose})
         CancelButton = btnClose
-        If btnGrades.Visible Then
+        If grades Then
             For Each s In course.Sessions
                 lstItems.Items.Add(s.Name, s.UpdateableScores > 0 OrElse Not s.LastUpload.HasValue)
             Next
             For Each t In TurningGradeUpload.Totals
                 lstItems.Items.Add(TurningGradeUpload.TotalName(t))
             Next
-        ElseIf btnCreate.Visible Then
+        ElseIf create Then
             lstItems.CheckOnClick = False
         Else
             lstItems.Visible = False
@@ -111,14 +114,13 @@ Public Class frmLMS
     Private Sub btnCreate_Click(sender As Object, e As EventArgs) Handles btnCreate.Click
         Dim chosen = TryCast(lstItems.SelectedItem, RosterServer.UnmanagedCourse)
         If chosen Is Nothing Then lblStatus.Text = "Choose an LMS course first." : Return
-        Dim known = New HashSet(Of Guid)(Repository.Courses.Select(Function(c) c.CourseID))
+        Dim made As TTCourseInfo
         Try
-            RosterServer.Instance.SyncDownloadCourses(New List(Of RosterServer.UnmanagedCourse) From {chosen})
+            made = RosterServer.Instance.SyncDownloadCourses(New List(Of RosterServer.UnmanagedCourse) From {chosen}).Select(Function(id) Repository.FindCourse(New Guid(id))).FirstOrDefault
         Catch ex As Exception
             lblStatus.Text = "The participant list could not be made: " & ex.Message
             Return
         End Try
-        Dim made = Repository.Courses.FirstOrDefault(Function(c) Not known.Contains(c.CourseID))
         If made Is Nothing Then lblStatus.Text = "The LMS sent no participant list." : Return
         _lastParticipantListId = made.CourseID
         DialogResult = DialogResult.OK
