@@ -10,7 +10,7 @@ Public Class TTChannelManager
 
     Private ReadOnly _rf As New List(Of TPReceiverInfo)
     Private ReadOnly _ir As New List(Of TPReceiverInfo)
-    Private ReadOnly _channels As New SortedList(Of Integer, String)
+    Private ReadOnly _channels As New SortedList(Of Integer, Integer)
     Private ReadOnly _lock As New Object
     Private _licensedReceiver As String = ""
     Private _license As Byte() = {}
@@ -38,23 +38,24 @@ Public Class TTChannelManager
         End Get
     End Property
 
-    ''' <summary>The channel of the receiver at index; setting it retunes that receiver.</summary>
-    Public Property Channel(ByVal index As Integer) As String
+    ''' <summary>The channel of the receiver at index (a number, as the settings page's channel
+    ''' boxes hold them); setting it retunes that receiver.</summary>
+    Public Property Channel(ByVal index As Integer) As Integer
         Get
-            If index < _rf.Count Then Return _rf(index).Channel
+            If index < _rf.Count Then Return CInt(Val(_rf(index).Channel))
             Return Channels(index)
         End Get
-        Set(value As String)
+        Set(value As Integer)
             _channels(index) = value
-            If index < _rf.Count Then _rf(index).Receiver.SetChannel(value)
+            If index < _rf.Count Then _rf(index).Receiver.SetChannel(value.ToString())
         End Set
     End Property
 
-    ''' <summary>The channel chosen for the receiver slot at index ("" when none was chosen).</summary>
-    Public Function Channels(ByVal index As Integer) As String
+    ''' <summary>The channel chosen for the receiver slot at index (0 when none was chosen).</summary>
+    Public Function Channels(ByVal index As Integer) As Integer
         If _channels.ContainsKey(index) Then Return _channels(index)
-        If index < _rf.Count Then Return _rf(index).Channel
-        Return ""
+        If index < _rf.Count Then Return CInt(Val(_rf(index).Channel))
+        Return 0
     End Function
 
     Public ReadOnly Property LicensedReceiver As String
@@ -113,7 +114,7 @@ Public Class TTChannelManager
                     _rf.Add(oInfo)
                     If Source IsNot Nothing Then Source.Attach(oInfo.Receiver)
                     Dim iSlot As Integer = _rf.Count - 1
-                    If ForceChannelChange AndAlso _channels.ContainsKey(iSlot) Then oInfo.Receiver.SetChannel(_channels(iSlot))
+                    If ForceChannelChange AndAlso _channels.ContainsKey(iSlot) Then oInfo.Receiver.SetChannel(_channels(iSlot).ToString())
                     bChanged = True
                 Next
             End If

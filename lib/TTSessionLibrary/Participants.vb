@@ -517,9 +517,15 @@ Public Class TTParticipantList
         Return AddParticipant(New TTParticipant With {.ID = System.Guid.NewGuid().ToString()})
     End Function
 
-    ''' <summary>Adds a participant for a responder's device and names; permanent ones get an ID,
+    ''' <summary>The participant that has the responder's device or, failing that, its user ID,
+    ''' now with the device; else one added for the device and names: permanent ones get an ID,
     ''' others stay ID-less (a device in no list).</summary>
     Public Function AddParticipant(responder As TTResponder, permanent As Boolean) As TTParticipant
+        Dim listed = If(FindByDevice(responder.DeviceID), If(String.IsNullOrEmpty(responder.UserID), Nothing, FindParticipantByUserID(responder.UserID)))
+        If listed IsNot Nothing Then
+            listed.AssignDeviceID(responder.DeviceID)
+            Return listed
+        End If
         Dim p As New TTParticipant With {.ID = If(permanent, System.Guid.NewGuid().ToString(), "")}
         p.Devices.Add(responder.DeviceID)
         p.FirstName = responder.FirstName : p.LastName = responder.LastName : p.Userinfo = responder.UserID

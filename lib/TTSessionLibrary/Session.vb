@@ -493,7 +493,8 @@ Public Class TTSession
     End Function
 
     ''' <summary>Adds (or updates) the responder of a device. A device that no participant of the
-    ''' list has gets a participant of its own (empty ID) named from the responder.</summary>
+    ''' list has gets a participant of its own (empty ID) named from the responder, unless the list
+    ''' is enforced or new devices are not accepted.</summary>
     Public Function AddResponder(deviceID As String, firstName As String, lastName As String, Optional userID As String = Nothing, Optional anonymousID As String = Nothing) As TTResponder
         Dim r = Responder(deviceID)
         If r Is Nothing Then
@@ -502,7 +503,7 @@ Public Class TTSession
         End If
         r.AddUserData(firstName, lastName, userID)
         If Not String.IsNullOrEmpty(anonymousID) Then r.AnonymousID = anonymousID
-        If _participantList.FindByDevice(r.DeviceID) Is Nothing Then
+        If _participantList.FindByDevice(r.DeviceID) Is Nothing AndAlso AcceptNewDevices AndAlso Not _participantList.EnforceParticipantList Then
             Dim p As New TTParticipant()
             p.Devices.Add(r.DeviceID)
             p.FirstName = r.FirstName : p.LastName = r.LastName : p.Userinfo = r.UserID
@@ -636,10 +637,10 @@ Public Class TTSession
         End Get
     End Property
 
-    ''' <summary>The points of all participants' responses.</summary>
+    ''' <summary>The points possible, as a version's CalculatedPoints gives them.</summary>
     Public ReadOnly Property CalculatedPoints As Double
         Get
-            Return _questions.Sum(Function(q) q.ResponseList.Sum(Function(r) r.Points))
+            Return TotalPoints
         End Get
     End Property
 
