@@ -113,7 +113,7 @@ Public Class ReceiverTests
             Assert.Equal("123456", s.ChannelManager.RFReceivers(0).SerialNumber)
             WaitFor(Function() s.ChannelManager.RFReceivers(0).Channel = "41")
             Assert.Equal("41", s.SelfPacedConnectionInfo)
-            s.ChannelManager.Channel(0) = "12"
+            s.ChannelManager.Channel(0) = 12
             WaitFor(Function() r.Channel = "012")
             Assert.Equal("012", r.Channel)
             r.Dispose()
@@ -121,6 +121,42 @@ Public Class ReceiverTests
             Assert.Empty(s.ChannelManager.RFReceivers)
             Assert.Equal(1, changes)
         End Using
+    End Sub
+
+    ''' <summary>The connection settings page (003) shows the receiver's channel, and after a high
+    ''' channel's warning is cancelled its box shows that channel again.</summary>
+    <Fact>
+    Public Sub TheSettingsPageShowsTheChannelAndKeepsItWhenAHighChannelIsCancelled()
+        Dim app = GetType(TurningPoint.frmMain).Assembly
+        Dim devices = app.GetType("TurningPoint.ResponseDevices")
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.Instance
+        Dim settings = app.GetType("TurningPoint.Common").GetField("g_oSettings", flags)
+        Dim saved = settings.GetValue(Nothing)
+        Dim r As ReceiverStandIn = Nothing
+        Using s As TTResponseSource = Plug(r)
+            WaitFor(Function() s.ChannelManager.RFReceivers(0).Channel = "41")
+            ' As the program's start leaves them: its settings and its response source.
+            settings.SetValue(Nothing, New TurningPoint.TCSettings)
+            devices.GetProperty("m_oResponseSource", flags).SetValue(Nothing, s)
+            devices.GetProperty("m_oChannelManager", flags).SetValue(Nothing, s.ChannelManager)
+            Try
+                Using f As New Form, page = CType(Activator.CreateInstance(app.GetType("TurningPoint.TTConnectionSettings"), True), UserControl)
+                    f.Controls.Add(page)
+                    f.Show()
+                    Dim box = CType(page.Controls.Find("cboChannel1", True)(0), ComboBox)
+                    Assert.Equal(41, box.SelectedItem)
+                    box.SelectedItem = 80
+                    StandardsPdfTests.Drive(Sub(warning) warning.Close(), Sub() GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", flags).Invoke(box, {EventArgs.Empty}))
+                    Assert.Equal(41, box.SelectedItem)
+                    Assert.Equal("41", s.ChannelManager.RFReceivers(0).Channel)
+                End Using
+            Finally
+                devices.GetProperty("m_oChannelManager", flags).SetValue(Nothing, Nothing)
+                devices.GetProperty("m_oResponseSource", flags).SetValue(Nothing, Nothing)
+                settings.SetValue(Nothing, saved)
+            End Try
+        End Using
+        r.Dispose()
     End Sub
 
     <Fact>

@@ -1,10 +1,9 @@
 Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
 Imports DalveRix
 Imports Lorvonia.Repository
 Imports Receiver
 Imports TorleVia
+Imports TorleVia.LMS.Services.Accuity
 Imports Turning.TTResponseSources
 Imports Turning.TTSessionLibrary
 Imports Xunit
@@ -54,13 +53,18 @@ Public Class SelfPacedWindowTests
         Return If(row Is Nothing, "", row(column).ToString())
     End Function
 
-    <Fact>
-    Public Sub TwoKeypadsTakeTheTimedTestAndTheSavedSessionIsContinued()
+    ''' <summary>
+    ''' Opens the self-paced window as the program does (TKShowBar.Show) on the saved list "Quiz"
+    ''' (multiple choice, answer n of question n correct) and the course "Period 1", with the
+    ''' receiver stand-in plugged in. The script runs in the window once it sees the receiver (with
+    ''' the receiver and the temporary folder); then the window closes.
+    ''' </summary>
+    Private Shared Sub InWindow(questions As Integer, settings As SelfPacedTests.Settings, script As Action(Of frmMain, ReceiverStandIn, String))
         Dim root = Path.Combine(Path.GetTempPath(), "selfpaced-" & Guid.NewGuid().ToString("N"))
         Repository.SetPaths(Path.Combine(root, "Documents"), Path.Combine(root, "Data"))
         Repository.Initialize(Nothing, Nothing, New GuestUserAccount)
         Dim list As New TTSession(TTSessionType.AnswerKey)
-        For Each correct In {0, 1}
+        For correct As Integer = 0 To questions - 1
             Dim q = DirectCast(list.AddQuestion(TTQuestionType.MultipleChoice), MultiChoiceQuestion)
             q.Text = "Question " & correct
             For i As Integer = 0 To 2
@@ -71,102 +75,174 @@ Public Class SelfPacedWindowTests
         Assert.True(Repository.SaveQuestionListFile(list, listFile))
         Dim course = Repository.CreateCourse(New TTParticipantList With {.Name = "Period 1"}, False)
 
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
+        Dim port As Integer = SelfPacedTests.FreePort()
         Dim receiver As New ReceiverStandIn("123456", port)
         HIDDevice.Port = port
         Dim source As TTResponseSource = TTResponseSource.Create("", Nothing, Nothing, Nothing)
-        Dim settings As New SelfPacedTests.Settings With {.ShowLoginWindow = False, .TKTimeLimit = 1, .TKMinutes = 30, .TestComplete = 1, .AutoSaveSessions = True}
-        Dim savedFile = Path.Combine(root, "Saved", "Quiz Period 1.tpzx")
-        Directory.CreateDirectory(Path.GetDirectoryName(savedFile))
         Dim failure As Exception = Nothing
-        Dim dialogs As New Timer With {.Interval = 100}
-        AddHandler dialogs.Tick, Sub() AnswerFileDialog(savedFile)
-        Dim script As New Timer With {.Interval = 100}
-        AddHandler script.Tick,
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick,
             Sub()
-                script.Stop()
+                timer.Stop()
                 Dim frm = ControlModule.m_ofrmMain
                 Try
                     Pump(Function() source.ChannelManager.RFReceivers.Count > 0 AndAlso ResponseDevices.Channels <> "")
-                    Click(frm.btnPoll)
-                    Assert.Equal(TTPollingState.AcceptingLogins, ResponseDevices.PollingState)
-
-                    ' Logins from two keypads: new devices are welcome and join the grid.
-                    Dim k1 As New Keypad(receiver, "100001"), k2 As New Keypad(receiver, "100002")
-                    For Each k In {k1, k2}
-                        Dim reply = Run(Function() k.DoCheckIn())
-                        Assert.Equal(CInt(HIDDevice.TestStartMode.UserVerify), reply.StartMode)
-                        Assert.Equal(1, reply.Value)
-                    Next
-                    Pump(Function() frm.dgvParticipants.Rows.Count = 2)
-                    Assert.Equal(2, frm.dgvParticipants.Rows.Count)
-                    Assert.Equal(TTSubmitStatus.LoggedIn, ControlModule.m_oSession.ParticipantList.Participants("100002").TestSubmitStatus)
-
-                    ' The test starts, timed by the poll menu's 30 minutes.
-                    Click(frm.btnPoll)
-                    Assert.Equal(TTPollingState.PollingOpen, ResponseDevices.PollingState)
-                    Pump(Function() ControlModule.oTestDuration < New TimeSpan(0, 30, 0), 3000)
-                    Assert.InRange(ControlModule.oTestDuration, New TimeSpan(0, 29, 50), New TimeSpan(0, 29, 59))
-                    frm.mnuProgressMonitor.PerformClick()
-
-                    ' Answers one by one from the first keypad, the whole test from the second.
-                    For Each k In {k1, k2}
-                        k.Start()
-                    Next
-                    Pump(Function() ControlModule.m_oSession.Responder("100002") IsNot Nothing AndAlso ControlModule.m_oSession.Responder("100001") IsNot Nothing)
-                    k1.Answer(1, "1")
-                    k1.Answer(2, "2")
-                    Assert.True(Run(Function() k2.SendTest({"2", "2"})))
-                    Pump(Function() Mark("100001", 11) = ChrW(&H2713) AndAlso Mark("100002", 11) = ChrW(&H2713))
-                    Assert.Equal({ChrW(&H2713).ToString(), ChrW(&H2713).ToString()}, {Mark("100001", 10), Mark("100001", 11)})
-                    Assert.Equal({ChrW(&H2717).ToString(), ChrW(&H2713).ToString()}, {Mark("100002", 10), Mark("100002", 11)})
-                    Assert.Equal(2, ControlModule.m_oSession.ParticipantList.Participants("100001").TotalCorrect)
-                    Assert.Equal(1, ControlModule.m_oSession.ParticipantList.Participants("100002").TotalCorrect)
-
-                    ' Polling stops; the next click saves (a copy goes to the repository's sessions).
-                    Click(frm.btnPoll)
-                    Assert.Equal(TTPollingState.PollingClosed, ResponseDevices.PollingState)
-                    Assert.False(source.IsPolling)
-                    ControlModule.m_oSession.FileName = savedFile
-                    Click(frm.btnPoll)
-                    Assert.True(File.Exists(savedFile))
-                    Assert.True(File.Exists(Path.Combine(Repository.SessionDirectory, "Quiz Period 1.tpzx")))
-
-                    ' Continued later: the saved session comes back with its answers and logins reopen.
-                    Dim before = ControlModule.m_oSession
-                    dialogs.Start()
-                    frm.mnuContinuePriorSession.PerformClick()
-                    dialogs.Stop()
-                    Dim continued = ControlModule.m_oSession
-                    Assert.NotSame(before, continued)
-                    Assert.Equal(2, continued.ResponderCount)
-                    Assert.Equal(2, continued.ParticipantList.Participants("100001").TotalCorrect)
-                    Assert.Equal(1, continued.ParticipantList.Participants("100002").TotalCorrect)
-                    Assert.Equal(TTPollingState.AcceptingLogins, ResponseDevices.PollingState)
+                    script(frm, receiver, root)
                     frm.Close()
                 Catch ex As Exception
                     failure = ex
                     frm.Dispose()
                 End Try
             End Sub
-        script.Start()
+        timer.Start()
         TKShowBar.Show(listFile, course.Info, settings, source)
-        script.Dispose() : dialogs.Dispose()
+        timer.Dispose()
         ControlModule.bTimerSet = False
         source.Dispose()
         receiver.Dispose()
         Repository.Terminate()
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
+
+    <Fact>
+    Public Sub TwoKeypadsTakeTheTimedTestAndTheSavedSessionIsContinued()
+        Dim settings As New SelfPacedTests.Settings With {.ShowLoginWindow = False, .TKTimeLimit = 1, .TKMinutes = 30, .TestComplete = 1, .AutoSaveSessions = True}
+        InWindow(2, settings,
+            Sub(frm, receiver, root)
+                Dim savedFile = Path.Combine(root, "Saved", "Quiz Period 1.tpzx")
+                Directory.CreateDirectory(Path.GetDirectoryName(savedFile))
+                Click(frm.btnPoll)
+                Assert.Equal(TTPollingState.AcceptingLogins, ResponseDevices.PollingState)
+
+                ' Logins from two keypads: new devices are welcome and join the grid.
+                Dim k1 As New Keypad(receiver, "100001"), k2 As New Keypad(receiver, "100002")
+                For Each k In {k1, k2}
+                    Dim reply = Run(Function() k.DoCheckIn())
+                    Assert.Equal(CInt(HIDDevice.TestStartMode.UserVerify), reply.StartMode)
+                    Assert.Equal(1, reply.Value)
+                Next
+                Pump(Function() frm.dgvParticipants.Rows.Count = 2)
+                Assert.Equal(2, frm.dgvParticipants.Rows.Count)
+                Assert.Equal(TTSubmitStatus.LoggedIn, ControlModule.m_oSession.ParticipantList.Participants("100002").TestSubmitStatus)
+
+                ' The test starts, timed by the poll menu's 30 minutes.
+                Click(frm.btnPoll)
+                Assert.Equal(TTPollingState.PollingOpen, ResponseDevices.PollingState)
+                Pump(Function() ControlModule.oTestDuration < New TimeSpan(0, 30, 0), 3000)
+                Assert.InRange(ControlModule.oTestDuration, New TimeSpan(0, 29, 50), New TimeSpan(0, 29, 59))
+                frm.mnuProgressMonitor.PerformClick()
+
+                ' Answers one by one from the first keypad, the whole test from the second.
+                For Each k In {k1, k2}
+                    k.Start()
+                Next
+                Pump(Function() ControlModule.m_oSession.Responder("100002") IsNot Nothing AndAlso ControlModule.m_oSession.Responder("100001") IsNot Nothing)
+                k1.Answer(1, "1")
+                k1.Answer(2, "2")
+                Assert.True(Run(Function() k2.SendTest({"2", "2"})))
+                Pump(Function() Mark("100001", 11) = ChrW(&H2713) AndAlso Mark("100002", 11) = ChrW(&H2713))
+                Assert.Equal({ChrW(&H2713).ToString(), ChrW(&H2713).ToString()}, {Mark("100001", 10), Mark("100001", 11)})
+                Assert.Equal({ChrW(&H2717).ToString(), ChrW(&H2713).ToString()}, {Mark("100002", 10), Mark("100002", 11)})
+                Assert.Equal(2, ControlModule.m_oSession.ParticipantList.Participants("100001").TotalCorrect)
+                Assert.Equal(1, ControlModule.m_oSession.ParticipantList.Participants("100002").TotalCorrect)
+
+                ' Polling stops; the next click saves (a copy goes to the repository's sessions).
+                Click(frm.btnPoll)
+                Assert.Equal(TTPollingState.PollingClosed, ResponseDevices.PollingState)
+                Assert.False(ControlModule.g_oResponseSource.IsPolling)
+                ControlModule.m_oSession.FileName = savedFile
+                Click(frm.btnPoll)
+                Assert.True(File.Exists(savedFile))
+                Assert.True(File.Exists(Path.Combine(Repository.SessionDirectory, "Quiz Period 1.tpzx")))
+
+                ' Continued later: the saved session comes back with its answers and logins reopen.
+                Dim before = ControlModule.m_oSession
+                Using dialogs As New Timer With {.Interval = 100}
+                    AddHandler dialogs.Tick, Sub() AnswerFileDialog(savedFile)
+                    dialogs.Start()
+                    frm.mnuContinuePriorSession.PerformClick()
+                End Using
+                Dim continued = ControlModule.m_oSession
+                Assert.NotSame(before, continued)
+                Assert.Equal(2, continued.ResponderCount)
+                Assert.Equal(2, continued.ParticipantList.Participants("100001").TotalCorrect)
+                Assert.Equal(1, continued.ParticipantList.Participants("100002").TotalCorrect)
+                Assert.Equal(TTPollingState.AcceptingLogins, ResponseDevices.PollingState)
+            End Sub)
+    End Sub
+
+    ''' <summary>At the end of its test a keypad shows its points as a share of the points possible.</summary>
+    <Fact>
+    Public Sub AKeypadSeesItsShareOfThePointsPossible()
+        Dim settings As New SelfPacedTests.Settings With {.ShowLoginWindow = False, .TestComplete = ITTTKSettings.NXTTestComplete.Percentage, .AutoSaveSessions = True}
+        InWindow(3, settings,
+            Sub(frm, receiver, root)
+                Click(frm.btnPoll)
+                Dim keypads = {New Keypad(receiver, "100001"), New Keypad(receiver, "100002")}
+                For Each k In keypads
+                    Run(Function() k.DoCheckIn())
+                Next
+                Click(frm.btnPoll)
+                Dim shown As New List(Of String)
+                For Each test In {(keypads(0), {"1", "1", "1"}), (keypads(1), {"1", "2", "3"})}
+                    test.Item1.Start()
+                    Assert.True(Run(Function() test.Item1.SendTest(test.Item2)))
+                    shown.Add(Run(Function() test.Item1.AskFinalMessage()))
+                Next
+                Assert.Equal({"Percent:33.33%", "Percent:100.00%"}, shown)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' An Acuity class and its key, imported as the window's Integrations import them: each
+    ''' student logging in by user ID gets the keypad and its score, and the export back names the
+    ''' student's Acuity ID.
+    ''' </summary>
+    <Fact>
+    Public Sub ListedStudentsLoggingInByUserIDGetTheirKeypadsAndTheExportNamesThem()
+        Dim server As New Acuity.AcuityServer(SelfPacedTests.FreePort())
+        server.Start()
+        Dim adapter As New AccuityServiceAdapter With {.URL = server.Url, .Username = Acuity.AcuityServer.UserName, .Password = Acuity.AcuityServer.Password}
+        Try
+            InWindow(1, New SelfPacedTests.Settings With {.ShowLoginWindow = False, .AutoSaveSessions = True},
+                Sub(frm, receiver, root)
+                    adapter.authenticate()
+                    Using import As New ucAcuityImport()
+                        import.CreateControl()
+                        import.Setup(adapter)
+                        import.cboClass.SelectedIndex = 1
+                        import.dgvAssignments.Rows(0).Cells(0).Value = True
+                        Assert.True(import.CreateTest())
+                        GetType(frmMain).GetMethod("LoadTest", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {import.Test, import.PartList})
+                    End Using
+                    Click(frm.btnPoll)
+                    Dim keypads = {New Keypad(receiver, "100001"), New Keypad(receiver, "100002")}
+                    For Each login In {(keypads(0), "S1001"), (keypads(1), "S1002")}
+                        Run(Function() login.Item1.DoCheckIn())
+                        Assert.True(Run(Function() login.Item1.SendStudentID(login.Item2)).Verified)
+                    Next
+                    Click(frm.btnPoll)
+                    For Each test In {(keypads(0), {"B", "D", "A"}), (keypads(1), {"B", "A", "B"})}
+                        test.Item1.Start()
+                        Assert.True(Run(Function() test.Item1.SendTest(test.Item2)))
+                    Next
+                    Dim session = ControlModule.m_oSession
+                    Pump(Function() session.Participants.All(Function(p) p.TestSubmitStatus = TTSubmitStatus.Submitted))
+                    Assert.Equal({"Ana 3", "Ben 1"}, session.Participants.Select(Function(p) p.FirstName & " " & p.TotalCorrect))
+                    Assert.Equal({"100001", "100002"}, session.Participants.Select(Function(p) p.AssignedDeviceID))
+                    adapter.Session = session
+                    adapter.addResponses()
+                    Assert.True(adapter.Success, adapter.ErrorMessage)
+                End Sub)
+        Finally
+            server.Stop()
+        End Try
+        Assert.Equal({501L, 502L}, server.Responses.Select(Function(r) r.QueueKey).OrderBy(Function(k) k))
+    End Sub
+
     <Fact>
     Public Sub AnEnforcedListLetsInOnlyTheUserIDsOfItsParticipants()
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
+        Dim port As Integer = SelfPacedTests.FreePort()
         Dim receiver As New ReceiverStandIn("123456", port)
         HIDDevice.Port = port
         Dim test As New TTSession(TTSessionType.SelfPacedSession)
@@ -184,7 +260,19 @@ Public Class SelfPacedWindowTests
             Assert.False(k.SendStudentID("S9").Verified) ' not on the list
             Assert.False(k.SendStudentID("S2").Verified) ' on the list with another keypad
             Assert.True(k.SendStudentID("s1").Verified)
-            Assert.Equal(TTSubmitStatus.LoggedIn, test.ParticipantList.Participants("100001").TestSubmitStatus)
+            Assert.Equal(TTSubmitStatus.LoggedIn, ada.TestSubmitStatus)
+
+            ' A keypad on no list is refused, and so is the test it sends all the same.
+            ControlModule.m_oSession = test
+            Dim stranger As New Keypad(receiver, "100003")
+            Assert.NotNull(stranger.DoCheckIn())
+            Assert.False(stranger.SendStudentID("9999").Verified)
+            stranger.Start()
+            Assert.True(stranger.SendTest({"1"}))
+            Assert.NotNull(stranger.AskQuestionCount()) ' answered after the test was handled
+            Assert.Equal(2, test.ParticipantCount)
+            Assert.Null(test.Question(0).Responses("100003"))
+            ControlModule.m_oSession = Nothing
             ResponseDevices.ClearTestInfo()
         End Using
         receiver.Dispose()
