@@ -360,6 +360,39 @@ Public Class ParticipantEditorTests
         Assert.Equal("Cole", _ed.GetParticipantList().Participants(0).LastName)
     End Sub
 
+    ''' <summary>A course's roster, opened again from the course file as the Manager tab opens it,
+    ''' keeps its device ID column and saves; a repeated device ID is still refused.</summary>
+    <Fact>
+    Public Sub ReopenedCourseRosterSavesWithItsDevices()
+        NewList("A1,Cole", "B2,Abel")
+        Dim id = Repository.CreateCourse(_ed.GetParticipantList(True), False).CourseID
+        Repository.Terminate()
+        Repository.Initialize(Nothing, Nothing, New GuestUserAccount)
+        Dim course = Repository.FindCourse(id).OpenCourse
+        _ed.DisplayPList(course.MasterList, course)
+        Assert.Equal(Editor.SaveParticipantListResult.Success, _ed.AbleToSaveParticipantList())
+        Assert.Equal({"A1", "B2"}, _ed.GetParticipantList().Participants.Select(Function(p) p.AssignedDeviceID).ToArray)
+        Grid(Col("deviceid"), 1).Value = "A1"
+        PE.ValidateGrid()
+        Assert.Equal(Editor.SaveParticipantListResult.DuplicateDeviceId, _ed.AbleToSaveParticipantList())
+    End Sub
+
+    ''' <summary>Add Course with a damaged .tplx: no course, and the user is told that the file is damaged.</summary>
+    <Fact>
+    Public Sub DamagedParticipantListFileIsReported()
+        Dim broken = Path.Combine(_dir, "broken.tplx")
+        File.WriteAllText(broken, "no participant list")
+        Dim said As New List(Of String)
+        Dim shown As Repository.DisplayMessageEventHandler = Sub(m As String, s As MsgBoxStyle, t As String, ByRef r As MsgBoxResult) said.Add(m)
+        AddHandler Repository.DisplayMessage, shown
+        Try
+            Assert.Null(Drive(Function() frmCreateParticipantList.ImportParticipantListNormal(), FileDialog(broken)))
+        Finally
+            RemoveHandler Repository.DisplayMessage, shown
+        End Try
+        Assert.Contains(broken, Assert.Single(said))
+    End Sub
+
 #Region "Sorting, and the LMS and sync dialogs against the server stand-in"
     ''' <summary>A left click on a column header, as the platform delivers it (down, up, click).</summary>
     Private Sub ClickHeader(column As String)

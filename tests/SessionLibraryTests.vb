@@ -281,8 +281,8 @@ Public Class SessionLibraryTests
     Public Sub DuplicateDeviceRegistrationsStayWithTheFirst()
         Dim pl As New TTParticipantList()
         Dim a = pl.AddParticipant(), b = pl.AddParticipant()
-        a.Register("12") : b.Devices.Add("12")
-        Assert.False(b.Register("12"))               ' a registered device is refused
+        a.Register("12")
+        Assert.True(b.Register("12"))                ' a repeat is registered, then reported below
         Dim dups = pl.RemoveDuplicateDeviceRegistrations()
         Assert.Equal(New List(Of TTParticipant) From {a, b}, dups("12"))
         Assert.Equal(0, b.DeviceCount)

@@ -82,11 +82,8 @@ Public Module Common
     End Function
 
     ''' <summary>Loads a participant list or template file (.tplx, .tptx); Nothing when it cannot be read.
-    ''' cancelled is set when the file is password protected and no password was given.</summary>
+    ''' cancelled is set when no password was given, or when the loader has already said that the file is damaged.</summary>
     Public Function LoadParticipantList(fileName As String, ByRef cancelled As Boolean) As TTParticipantList
-        Dim corrupted As Boolean = False
-        Dim list = Lorvonia.Repository.TurningFileIO.LoadParticipantListFile(fileName, corrupted)
-        cancelled = False
-        Return list
+        Return Lorvonia.Repository.TurningFileIO.LoadParticipantListFile(fileName, cancelled)
     End Function
 End Module

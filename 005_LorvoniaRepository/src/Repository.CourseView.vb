@@ -8,10 +8,12 @@ Partial Public Module Repository
         If CanRefresh Then RosterServer.Instance.UpdateCourseList(Nothing, silent)
     End Sub
 
-    ''' <summary>Writes the course list now, changed or not, and shows the courses again.</summary>
+    ''' <summary>Writes the course list, changed or not, and shows the courses again: on the UI
+    ''' thread once the caller's handler has ended (its caller still updates the session's tile).</summary>
     Public Sub ForceSave()
         MakeDirty()
-        Update()
+        Dim ui = Threading.SynchronizationContext.Current
+        If ui Is Nothing Then Update() Else ui.Post(Sub(state) Update(), Nothing)
     End Sub
 End Module
 

@@ -180,7 +180,9 @@ Public Class TTCourse
                 If String.IsNullOrEmpty(incoming.ID) Then incoming.ID = Guid.NewGuid.ToString
                 _masterList.AddParticipant(incoming)
             Else
+                Dim id = match.ID
                 incoming.CopyInfoTo(match, True)
+                match.ID = id
                 kept.Add(match)
             End If
         Next

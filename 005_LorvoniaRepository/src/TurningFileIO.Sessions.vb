@@ -243,9 +243,8 @@ Partial Public Module TurningFileIO
             session.FileName = fileName
             session.WorkingDirectory = Repository.Slash(workingPath)
             result.Session = session
-            Dim known = Repository.FindRepositoryFileByGUID(ParseId(session.RepositoryID))
-            result.Result = If(known Is Nothing OrElse Not String.Equals(known.Path, fileName, StringComparison.OrdinalIgnoreCase),
-                               LoadSessionFileResult.ResultCode.WarningRepositoryFileMissing, LoadSessionFileResult.ResultCode.Success)
+            ' A file without the repository's metadata entry is of an older layout (converted on import).
+            result.Result = If(session.MetaData Is Nothing, LoadSessionFileResult.ResultCode.WarningRepositoryFileMissing, LoadSessionFileResult.ResultCode.Success)
         Catch ex As FileNotFoundException
             result.Result = LoadSessionFileResult.ResultCode.ErrorFileNotFound
         Catch ex As DecryptionFailedException
@@ -330,13 +329,14 @@ Partial Public Module TurningFileIO
         End Try
     End Function
 
-    ''' <summary>Loads a .tplx/.tptx; corrupted is set when the file cannot be read (also when no password was given).</summary>
+    ''' <summary>Loads a .tplx/.tptx; corrupted is set when the file cannot be read: a damaged file is reported here, a password prompt left unanswered is not.</summary>
     Public Function LoadParticipantListFile(fileName As String, ByRef corrupted As Boolean) As TTParticipantList
         corrupted = False
         Try
             Return ReadParticipantList(ReadArchive(fileName)(PARTICIPANTLIST_ENTRY))
         Catch ex As Exception When TypeOf ex Is DecryptionFailedException OrElse TypeOf ex Is ZipException OrElse TypeOf ex Is XmlException OrElse TypeOf ex Is KeyNotFoundException OrElse TypeOf ex Is IOException
             corrupted = True
+            If Not TypeOf ex Is DecryptionFailedException Then Repository.DisplayCorruptedFileMessage(fileName)
             Return Nothing
         End Try
     End Function

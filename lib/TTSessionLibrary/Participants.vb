@@ -13,9 +13,14 @@ Public Class TTParticipantHeader
     Public Sub New()
     End Sub
 
+    ''' <summary>The built-in fields (device ID, names, user ID, ...) are standard headers; demographics are not.</summary>
     Public Sub New(name As String)
         Me.Name = name
+        Standard = StandardNames.Contains(LCase(name))
     End Sub
+
+    Private Shared ReadOnly StandardNames As String() = {"deviceid", "firstname", "lastname", "userid", "email", "votingweight",
+        "initialpoints", "turningid", "lmsid", "lmsusername", "activelicense", "licenseexpiration"}
 
     ''' <summary>The built-in columns are shown under their usual names; demographics as written.</summary>
     Public Shared Function LookupDisplayHeader(name As String) As String
@@ -217,14 +222,12 @@ Public Class TTParticipant
         _devices.Insert(0, deviceID)
     End Sub
 
-    ''' <summary>Adds a device; False when it is empty or already registered to another participant of the list.</summary>
+    ''' <summary>Adds a device; False when it is empty. A device that another participant holds is
+    ''' added too: the callers check the list first, or report the repeats through
+    ''' RemoveDuplicateDeviceRegistrations.</summary>
     Public Function Register(deviceID As String) As Boolean
         If String.IsNullOrEmpty(deviceID) Then Return False
         deviceID = PublicMethods.NormalizeDevice(deviceID)
-        If Parent IsNot Nothing Then
-            Dim owner As TTParticipant = Parent.FindByDevice(deviceID)
-            If owner IsNot Nothing AndAlso owner IsNot Me Then Return False
-        End If
         If Not _devices.Contains(deviceID) Then _devices.Add(deviceID)
         Return True
     End Function
@@ -241,8 +244,9 @@ Public Class TTParticipant
         If Parent IsNot Nothing Then Parent.RemoveParticipant(Me)
     End Sub
 
-    ''' <summary>Copies names, user data, headers and (when asked) devices onto another participant.</summary>
+    ''' <summary>Copies the ID, names, user data, headers and (when asked) devices onto another participant.</summary>
     Public Sub CopyInfoTo(target As TTParticipant, includeDevices As Boolean)
+        target.ID = ID
         For Each kv In _values
             target.Values(kv.Key) = kv.Value
         Next
