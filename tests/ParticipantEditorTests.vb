@@ -43,7 +43,7 @@ Public Class ParticipantEditorTests
     End Sub
 
     ''' <summary>Runs show; each modal window that comes up gets the next act, in order.</summary>
-    Private Shared Function Drive(Of T)(show As Func(Of T), ParamArray acts As Action(Of Form)()) As T
+    Friend Shared Function Drive(Of T)(show As Func(Of T), ParamArray acts As Action(Of Form)()) As T
         Dim done As New List(Of Form), i = 0
         Dim timer As New Timer() With {.Interval = 100}
         AddHandler timer.Tick, Sub()
@@ -61,19 +61,19 @@ Public Class ParticipantEditorTests
         End Try
     End Function
 
-    Private Shared Sub Drive(show As Action, ParamArray acts As Action(Of Form)())
+    Friend Shared Sub Drive(show As Action, ParamArray acts As Action(Of Form)())
         Drive(Function()
                   show()
                   Return 0
               End Function, acts)
     End Sub
 
-    Private Shared Function Find(Of C As Control)(f As Control, name As String) As C
+    Friend Shared Function Find(Of C As Control)(f As Control, name As String) As C
         Return DirectCast(f.Controls.Find(name, True)(0), C)
     End Function
 
     ''' <summary>Clicks once the act has returned, so that a window the click opens is driven too.</summary>
-    Private Shared Sub Click(f As Form, name As String)
+    Friend Shared Sub Click(f As Form, name As String)
         Dim b = Find(Of Button)(f, name)
         f.BeginInvoke(New Action(AddressOf b.PerformClick))
     End Sub
@@ -87,7 +87,7 @@ Public Class ParticipantEditorTests
     End Function
 
     ''' <summary>The platform's file dialog: types the path and presses Save or Open.</summary>
-    Private Shared Function FileDialog(path As String) As Action(Of Form)
+    Friend Shared Function FileDialog(path As String) As Action(Of Form)
         Return Sub(f)
                    f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
                    Dim ok = f.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open")
@@ -235,12 +235,17 @@ Public Class ParticipantEditorTests
         Assert.Equal("A1B2C Smith, Jr|D4E5F Jones", String.Join("|", list.Participants.Cast(Of TTParticipant).Select(Function(p) p.AssignedDeviceID & " " & p.LastName)))
     End Sub
 
-    <Fact>
-    Public Sub SchemeImportCreatesACourse()
+    ''' <summary>A participant-list scheme "SIS": device ID (leading zeros trimmed); "last, first"; a Period column.</summary>
+    Friend Shared Sub WriteScheme()
         Directory.CreateDirectory(Repository.SchemesDirectory)
         File.WriteAllText(Path.Combine(Repository.SchemesDirectory, "sis.tpex"),
             "<Schemes><ImportScheme Id=""sis"" Name=""SIS"" Extension=""txt"" Delimiter="";"" Qualifier="""" NumHeaderLines=""1"">" &
             "<Column Type=""0"" Value=""0"" TrimLocation=""2"" TrimString=""0"" /><Column Type=""0"" Value=""7"" /><Column Type=""1"" Value=""Period"" /></ImportScheme></Schemes>")
+    End Sub
+
+    <Fact>
+    Public Sub SchemeImportCreatesACourse()
+        WriteScheme()
         Dim schemes As New TTSchemeList
         schemes.LoadSchemes(TTSchemeList.eSchemeLoadType.ParticipantListScheme)
         Dim target = Path.Combine(_dir, "sis.txt")

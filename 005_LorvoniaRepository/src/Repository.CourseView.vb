@@ -8,12 +8,10 @@ Partial Public Module Repository
         If CanRefresh Then RosterServer.Instance.UpdateCourseList(Nothing, silent)
     End Sub
 
-    ''' <summary>Writes the course list, changed or not, and shows the courses again: on the UI
-    ''' thread once the caller's handler has ended (its caller still updates the session's tile).</summary>
+    ''' <summary>Writes the course list now, changed or not. The courses are not shown again here:
+    ''' its callers (the session rename) update the session's tile or overview themselves.</summary>
     Public Sub ForceSave()
-        MakeDirty()
-        Dim ui = Threading.SynchronizationContext.Current
-        If ui Is Nothing Then Update() Else ui.Post(Sub(state) Update(), Nothing)
+        SaveCourseList()
     End Sub
 End Module
 
