@@ -8,10 +8,10 @@ Partial Public Module Repository
         If CanRefresh Then RosterServer.Instance.UpdateCourseList(Nothing, silent)
     End Sub
 
-    ''' <summary>Writes the course list now, changed or not, and shows the courses again.</summary>
+    ''' <summary>Writes the course list now, changed or not. The courses are not shown again here:
+    ''' its callers (the session rename) update the session's tile or overview themselves.</summary>
     Public Sub ForceSave()
-        MakeDirty()
-        Update()
+        SaveCourseList()
     End Sub
 End Module
 
