@@ -42,7 +42,7 @@ Public Class SelfPacedTests
         End Sub
     End Class
 
-    Private Shared Function FreePort() As Integer
+    Friend Shared Function FreePort() As Integer
         Dim l As New TcpListener(IPAddress.Loopback, 0)
         l.Start()
         Dim p As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
