@@ -7,6 +7,7 @@ Imports frmLMS = TTLms.frmLMS
 
 ' The LMS library: a grade upload sends the grades of licensed participants only; the LMS dialog
 ' against the server stand-in (signed in, an LMS linked), driven by a timer that acts as the user.
+' Part 006's Context client, through its example program, against the Context stand-in.
 <Collection("ui")>
 Public Class LmsTests
     Implements IDisposable
@@ -138,5 +139,22 @@ Public Class LmsTests
         Assert.Equal("Quiz 2", column.name)
         Assert.Equal({server.enrolled(0).id}, column.scores.Select(Function(s) s.userId).ToArray)
         Assert.Equal(7, column.scores(0).grade)
+    End Sub
+
+    <Fact>
+    Public Sub ContextExampleListsTheUsersLearningContextsAndAWrongPasswordIsRefused()
+        Dim server As New Context.ContextServer(SelfPacedTests.FreePort(), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "contexts.xml"))
+        server.Start()
+        Try
+            Dim output As New StringWriter()
+            Assert.Equal(0, ContextExample.Program.Run(server.Url, "instructor", "classroom", output))
+            Assert.Equal({"100  Department of Biology  instructors: 5001", "101  Biology 101 Section 1  instructors: 5002", "102  Biology 101 Section 2  instructors: 5001, 5002"},
+                         output.ToString().Split({Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries))
+            output = New StringWriter()
+            Assert.Equal(1, ContextExample.Program.Run(server.Url, "instructor", "wrong", output))
+            Assert.Equal("Login refused: Invalid user name or password.", output.ToString().Trim())
+        Finally
+            server.Stop()
+        End Try
     End Sub
 End Class
