@@ -1,8 +1,103 @@
+Imports System.IO
+Imports Lorvonia.Repository
 Imports Turning.TTSessionLibrary
+Imports TurningPoint
 Imports Xunit
 
 ' The question list editor's rules in the libraries it rests on.
+<Collection("Repository")>
 Public Class ContentTests
+    ''' <summary>A new empty folder (with its closing separator) under the temp folder.</summary>
+    Private Shared Function NewFolder() As String
+        Dim folder = Path.Combine(Path.GetTempPath(), "content-" & Guid.NewGuid.ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
+    Private Shared Function NewMultipleChoice(list As TTSession, text As String, ParamArray answers As String()) As MultiChoiceQuestion
+        Dim q = DirectCast(list.AddQuestion(TTQuestionType.MultipleChoice), MultiChoiceQuestion)
+        q.Text = text
+        For Each a In answers
+            q.AddAnswer(a, TTValueType.Incorrect)
+        Next
+        Return q
+    End Function
+
+    Private Shared Sub Click(form As Form, name As String)
+        CType(form.Controls.Find(name, True)(0), Button).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub ARenamedListStaysInItsFolderUnderTheNewName()
+        Dim folder = NewFolder()
+        Dim list As New TTSession(TTSessionType.QuestionList) With {.WorkingDirectory = folder & "work"}
+        NewMultipleChoice(list, "What is 2+3?", "4", "5")
+        Assert.True(Repository.SaveQuestionListFile(list, folder & "bravo.tpqx"))
+        Using form As New frmEditQuestionList(list)
+            form.Show()
+            form.Controls.Find("txtName", True)(0).Text = "bravo renamed"
+            Click(form, "btnSave")
+        End Using
+        Assert.Equal(folder & "bravo renamed.tpqx", list.FileName)
+        Assert.Equal({list.FileName}, Directory.GetFiles(folder))
+    End Sub
+
+    <Fact>
+    Public Sub AnEditedVersionIsInTheListOnce()
+        Dim list As New TTSession(TTSessionType.QuestionList)
+        NewMultipleChoice(list, "One") : NewMultipleChoice(list, "Two")
+        list.AddVersion("B").AddQuestion(list.Question(0))
+        list.AddVersion("C")
+        Dim save As New Timer With {.Interval = 100}
+        AddHandler save.Tick, Sub()
+                                  For Each f In Application.OpenForms.OfType(Of frmVersionEdit)().ToList()
+                                      save.Stop() : Click(f, "btnSaveEdits")
+                                  Next
+                              End Sub
+        save.Start()
+        Assert.Equal(DialogResult.OK, frmVersionEdit.Display(list, "B"))
+        Assert.Equal({"B", "C"}, list.Versions.Select(Function(v) v.Code))
+        Assert.Equal(1, list.Version("B").QuestionCount)
+    End Sub
+
+    <Fact>
+    Public Sub ASavedAndReopenedListKeepsItsHotSpotPicture()
+        Dim folder = NewFolder()
+        Dim list As New TTSession(TTSessionType.QuestionList) With {.WorkingDirectory = folder & "work"}
+        Dim q = DirectCast(list.AddQuestion(TTQuestionType.Hotspot), HotSpotQuestion)
+        Using picture As New Drawing.Bitmap(40, 30)
+            q.SaveHotSpotImage(picture)
+        End Using
+        Assert.True(Repository.SaveQuestionListFile(list, folder & "spots.tpqx"))
+        Dim back = Repository.LoadQuestionListFile(folder & "spots.tpqx", folder & "back")
+        Using picture = DirectCast(back.Question(0), HotSpotQuestion).LoadHotSpotImage()
+            Assert.Equal(New Drawing.Size(40, 30), picture.Size)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub APreviewShowsTheQuestionsAnswers()
+        Dim list As New TTSession(TTSessionType.QuestionList)
+        Using preview As New frmQuestionPreview
+            preview.SetQuestion(NewMultipleChoice(list, "What is 2+3?", "four", "five"))
+            Dim html = File.ReadAllText(preview.urlChromium)
+            Assert.Contains("What is 2+3?", html)
+            Assert.Contains("four", html)
+            Assert.Contains("five", html)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnExportedRtfHoldsEachAnswerInItsOwnParagraph()
+        Dim folder = NewFolder()
+        Dim list As New TTSession(TTSessionType.QuestionList) With {.WorkingDirectory = folder, .FileName = folder & "sums.tpqx"}
+        NewMultipleChoice(list, "What is 2+3?", "4", "5", "6")
+        GemBoxRTFConverter.StartRTFExport(list, folder & "sums.rtf")
+        Dim paragraphs = File.ReadAllText(folder & "sums.rtf").Split({"\par"}, StringSplitOptions.None)
+        Dim found = {"1. What is 2+3?", "A. 4", "B. 5", "C. 6"}.Select(Function(line) Array.FindIndex(paragraphs, Function(p) p.Contains(line))).ToList()
+        Assert.DoesNotContain(-1, found)
+        Assert.Equal(4, found.Distinct().Count())
+    End Sub
     <Fact>
     Public Sub DeletingAQuestionInAVersionKeepsItInTheList()
         Dim s As New TTSession(TTSessionType.QuestionList)

@@ -20,9 +20,10 @@ Public Class JavaLibrary
     Public Shared Event LogAction As LogActionEventHandler
     Public Shared Event LogError As LogErrorEventHandler
 
-    ''' <summary>True: the exports run in this library, so they are always available.</summary>
+    ''' <summary>A Java runtime is found: java on the PATH or in JAVA_HOME's bin folder.</summary>
     Public Shared Function IsJavaInstalled() As Boolean
-        Return True
+        Dim folders = (Environment.GetEnvironmentVariable("PATH") & Path.PathSeparator & Environment.GetEnvironmentVariable("JAVA_HOME") & Path.DirectorySeparatorChar & "bin").Split({Path.PathSeparator}, StringSplitOptions.RemoveEmptyEntries)
+        Return folders.Any(Function(f) File.Exists(Path.Combine(f.Trim(""""c), "java")) OrElse File.Exists(Path.Combine(f.Trim(""""c), "java.exe")))
     End Function
 
     Public Shared Function Base64EncodeDataObject(data As Object) As String

@@ -5,7 +5,7 @@ Partial Public Class TTQuestion
     ''' <summary>The question on a page of its own, as the content view previews it: its text, then its answers with their bullets.</summary>
     Public Function GetPresentationHTML(Optional fullImagePaths As Boolean = False) As String
         Dim sb As New Text.StringBuilder("<html><head><meta charset=""utf-8""></head><body><div>")
-        Dim html As String = GetQuestionHTML(fullImagePaths)
+        Dim html As String = If(fullImagePaths, HTMLWithFullImagePaths, Me.HTML)
         sb.Append(If(String.IsNullOrEmpty(html), Net.WebUtility.HtmlEncode(Text), html)).Append("</div>")
         Dim mc As MultiChoiceQuestion = TryCast(Me, MultiChoiceQuestion)
         If mc IsNot Nothing Then

@@ -694,10 +694,10 @@ Public Class HotSpotQuestion
         End Using
     End Function
 
-    ''' <summary>Saves the image (scaled to the maximum size) as PNG in the working directory.</summary>
+    ''' <summary>Saves the image (scaled to the maximum size) as PNG in the working directory's images folder, which the list's file keeps.</summary>
     Public Sub SaveHotSpotImage(img As Image)
-        If ImageFile Is Nothing Then ImageFile = PublicMethods.ShowGUID(GUID) & ".png"
-        If Not String.IsNullOrEmpty(WorkingDirectory) Then IO.Directory.CreateDirectory(WorkingDirectory)
+        If ImageFile Is Nothing Then ImageFile = "images/" & PublicMethods.ShowGUID(GUID) & ".png"
+        If Not String.IsNullOrEmpty(WorkingDirectory) Then IO.Directory.CreateDirectory(IO.Path.Combine(WorkingDirectory, "images"))
         Using small = CompressImage(img)
             small.Save(IO.Path.Combine(WorkingDirectory, ImageFile), Imaging.ImageFormat.Png)
         End Using

@@ -83,7 +83,7 @@ Public MustInherit Class TTContentItem
 
     Public Property HTML As String
         Get
-            If String.IsNullOrEmpty(_html) Then Return System.Net.WebUtility.HtmlEncode(If(Text, ""))
+            If String.IsNullOrEmpty(_html) Then Return If(String.IsNullOrEmpty(Text), "", "<div>" & System.Net.WebUtility.HtmlEncode(Text) & "</div>")
             Return _html
         End Get
         Set(value As String)
@@ -546,8 +546,9 @@ Public Class TTQuestion
         Return res
     End Function
 
+    ''' <summary>The question's page, with its answers, as the content view previews it.</summary>
     Public Function GetQuestionHTML(Optional fullImagePaths As Boolean = False) As String Implements ITTQuestion.GetQuestionHTML
-        Return If(fullImagePaths, HTMLWithFullImagePaths, HTML)
+        Return GetPresentationHTML(fullImagePaths)
     End Function
 
     ''' <summary>Applies the list template's timer, grid and point values.</summary>

@@ -76,7 +76,7 @@ Public Class TTSession
     End Sub
 
 #Region "Names and state"
-    ''' <summary>FileName is Path \ PlainFileName Extension; setting a part rebuilds it.</summary>
+    ''' <summary>FileName is Path (the folder with its closing separator) PlainFileName Extension; setting a part rebuilds it.</summary>
     Public Property PlainFileName As String
         Get
             Return System.IO.Path.GetFileNameWithoutExtension(If(FileName, ""))
@@ -89,7 +89,7 @@ Public Class TTSession
     Public Property Path As String
         Get
             If String.IsNullOrEmpty(FileName) Then Return ""
-            Return System.IO.Path.GetDirectoryName(FileName)
+            Return FileName.Substring(0, FileName.Length - System.IO.Path.GetFileName(FileName).Length)
         End Get
         Set(value As String)
             FileName = System.IO.Path.Combine(If(value, ""), PlainFileName & Extension)
@@ -392,8 +392,9 @@ Public Class TTSession
         MakeDirty()
     End Sub
 
-    ''' <summary>Puts newVersion in the place of oldVersion under the given code; responders move over.</summary>
+    ''' <summary>Puts newVersion (taken from where AddVersion put it) in the place of oldVersion under the given code; responders move over.</summary>
     Public Sub ReplaceVersion(oldVersion As TTVersion, newVersion As TTVersion, code As String)
+        _versions.Remove(newVersion)
         Dim i = _versions.IndexOf(oldVersion)
         newVersion.Session = Me
         newVersion.Code = code
