@@ -408,12 +408,13 @@ Public Class GradebookServer
     End Sub
 
     ''' <summary>
-    ''' Returns Nothing when the id is already tracked, for example if a poll added it before the
-    ''' upload returned.
+    ''' When the id is already tracked (a poll added it before the upload returned), that task
+    ''' takes the upload's column and is returned.
     ''' </summary>
     Public Function AddTransaction(id As String, name As String, columnId As String) As GradebookTask
         If tasks.ContainsKey(id) Then
-            Return Nothing
+            tasks(id)._columnId = columnId
+            Return tasks(id)
         Else
             Dim task As New GradebookTask(id, name, columnId)
             tasks.Add(id, task)

@@ -7,7 +7,7 @@ Public Class GradebookTask
     Private _name As String
     Private _id As String
     Private _status As ITurningTask.TaskState
-    Private _columnId As String
+    Friend _columnId As String
     Private _metadata As New SortedList(Of String, String)
     Private _failureItems As String()
     Friend failures As New List(Of GradebookServerClasses.FailureInfo)
