@@ -542,6 +542,7 @@ Partial Friend Class frmLogin
             If _loginResult = TurningAccount.AuthenticationResult.LocalSucceeded Then
                 TTMsgBox.ShowForm(My.Resources.Localization.LocalLoginAlert)
             End If
+            _userAccount = New TurningUserAccount()
             loginResult = _loginResult
         Else
             Select Case _loginResult
@@ -775,6 +776,7 @@ Partial Friend Class frmLogin
                 Select Case SignInResult
                     Case AuthenticationResult.LocalSucceeded
                         ' logged in
+                        _userAccount = New TurningUserAccount()
                         loginResult = SignInResult
                     Case AuthenticationResult.NoStoreFound ' 200
                         TTMsgBox.ShowForm(My.Resources.Localization.NoStoreFound, MsgBoxStyle.OkOnly, My.Resources.Localization.SignInFailed)
