@@ -11,10 +11,10 @@ Imports Xunit
 
 ''' <summary>
 ''' The start as My/MyApplication.vb joins it, through the program's own (Friend) members:
-''' Common.PreInitialize, then the guest login that frmLogin's btnGuestMode_Click leaves
-''' (frmLogin's constructor calls user32's SetWindowText, which Mono lacks, so the form is not
-''' built), Common's initialization worker, then frmMain with the Content and Manager tabs' views.
-''' frmMain's Load is not run: it opens the Polling tab, whose form hosts WPF.
+''' Common.PreInitialize, then the login window as Common.LoginPrompt opens it (its user32 calls
+''' reach stubs/user32) and the way the user takes there (guest, offline login), Common's
+''' initialization worker, then frmMain with the Content and Manager tabs' views. frmMain's Load is
+''' not run: it opens the Polling tab, whose form hosts WPF.
 ''' </summary>
 <Collection("Repository")>
 Public Class StartTests
@@ -72,12 +72,28 @@ Public Class StartTests
         style.GetType().GetProperty(looks(i)).SetValue(style, saved(i))
       Next
       TTUI.TTStyle.IsNewUI = newUI : TurningControls.Branding.UseNewUI = branding : TTChannelManager.IROnly = False
+      Login.GetProperty("UserAccount", Flags).SetValue(Nothing, Nothing)
       Threading.Thread.CurrentThread.CurrentUICulture = culture
       For Each f In Application.OpenForms.Cast(Of Form)().Except(openForms).ToList()
         f.Dispose()
       Next
     End Try
   End Sub
+
+  Private Shared ReadOnly Login As Type = App.GetType("TurningPoint.frmLogin")
+
+  ''' <summary>The login window as Common.LoginPrompt opens it, activated as a window manager does
+  ''' once it is up (Mono raises no Activated under Xvfb without one): its sign-in starts.</summary>
+  Private Shared Function OpenLogin() As Form
+    Dim form = CType(Activator.CreateInstance(Login, True), Form)
+    form.Show()
+    Login.GetMethod("OnActivated", Flags).Invoke(form, {EventArgs.Empty})
+    Return form
+  End Function
+
+  Private Shared Function LoginControl(Of T As Control)(form As Form, name As String) As T
+    Return CType(Member(form, Login, name), T)
+  End Function
 
   <Fact>
   Public Sub GuestStartReachesTheMainWindowWithItsLists()
@@ -93,7 +109,12 @@ Public Class StartTests
     ' The new look, as the software settings choose it (the old look's question list view hosts WPF).
     Dim settings = Member(Nothing, Common, "g_oSettings")
     settings.GetType().GetProperty("UseNewUI").SetValue(settings, True)
-    App.GetType("TurningPoint.frmLogin").GetProperty("UserAccount", Flags).SetValue(Nothing, New GuestUserAccount())
+    Dim form = OpenLogin()
+    Assert.Equal("TurningPoint", form.Text)
+    Assert.True(LoginControl(Of Panel)(form, "pnlLanding").Visible)
+    ' The mouse's click (PerformClick passes by a button that takes no focus).
+    GetType(Control).GetMethod("OnClick", Flags).Invoke(LoginControl(Of Button)(form, "btnGuestMode"), {EventArgs.Empty})
+    Assert.Equal(TurningAccountLib.TurningAccount.AuthenticationResult.OfflineLogin, Member(form, Login, "loginResult"))
     Member(Nothing, Common, "InitializationWorker_DoWork", Nothing, Nothing)
     Assert.Equal("Success", Member(Nothing, Common, "initializationResult").ToString())
     Assert.True(Repository.UserAccount.AuthorOnly)
@@ -119,6 +140,56 @@ Public Class StartTests
       Dim courseList = CType(Member(courses, courses.GetType(), "lstCourses"), ListBox)
       Assert.Contains(name, courseList.Items.Cast(Of TTCourseInfo)().Select(Function(c) c.Name))
     End Using
+  End Sub
+
+  ''' <summary>An offline login (the view that the sign-in page's Ctrl+Alt+O opens) with the user
+  ''' store that an earlier sign-in at the server stand-in left: a wrong password is refused with its
+  ''' message; the right one opens that user's own repository, not the guest's.</summary>
+  <Fact>
+  Public Sub OfflineLoginOpensTheUsersOwnRepository()
+    Dim server = StandIn.Server, store As String = Nothing, opened As String = Nothing
+    Dim seen As New List(Of String)
+    Dim answer = Sub(box As Form)
+                   seen.Add(box.Controls.Find("lblMessage", True)(0).Text)
+                   CType(box.Controls.Find("btn1", True)(0), Button).PerformClick()
+                 End Sub
+    Try
+      StandardsPdfTests.Drive(answer, Sub() RunStart(Sub()
+                 Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
+                 Assert.True(CBool(Member(Nothing, Common, "PreInitialize")))
+                 ' The store where the login window's sign-in keeps it, written after a sign-in.
+                 store = Repository.RepositoryDataDirectory & "userstore.json"
+                 TurningAccountLib.TurningAccount.Initialize(server.BaseUrl & "/api/account-api", server.BaseUrl & "/account", "client", store)
+                 TurningAccountLib.TurningAccount.LoginWithCookie(SignIn(server))
+                 Dim id = TurningAccountLib.TurningAccount.TurningId
+                 TurningAccountLib.TurningAccount.WriteUserDataToStore("pw")
+
+                 Dim form = OpenLogin()
+                 Member(form, Login, "OfflineShortCutPressed_Handler")
+                 Assert.True(LoginControl(Of Panel)(form, "pnlOfflineLogin").Visible)
+                 LoginControl(Of TextBox)(form, "txtEmail").Text = Global.Server.CloudServer.UserName
+                 LoginControl(Of TextBox)(form, "txtPassword").Text = "wrong"
+                 LoginControl(Of Button)(form, "btnLogin").PerformClick()
+                 Dim refused = CStr(Member(Nothing, App.GetType("My.Resources.Localization"), "LocalAuthenticationFailed"))
+                 Assert.Equal({refused}, seen.ToArray())
+                 Assert.Equal(TurningAccountLib.TurningAccount.AuthenticationResult.None, Member(form, Login, "loginResult"))
+
+                 LoginControl(Of TextBox)(form, "txtPassword").Text = "pw"
+                 LoginControl(Of Button)(form, "btnLogin").PerformClick()
+                 Assert.Equal(TurningAccountLib.TurningAccount.AuthenticationResult.OfflineLogin, Member(form, Login, "loginResult"))
+                 Member(Nothing, Common, "InitializationWorker_DoWork", Nothing, Nothing)
+                 opened = Repository.RepositoryDataDirectory
+                 Assert.Equal("Success", Member(Nothing, Common, "initializationResult").ToString())
+                 Assert.False(Repository.UserAccount.AuthorOnly)
+                 Assert.True(Repository.UserAccount.IsOfflineLogin)
+                 Assert.Equal(id, Repository.UserAccount.TurningId)
+                 Assert.EndsWith("\" & id.Replace("-", "").ToUpper() & "\", Repository.RepositoryDataDirectory)
+               End Sub))
+    Finally
+      If store IsNot Nothing Then File.Delete(store)
+      ' The stand-in makes the account's key set anew in each run; the repository names it.
+      If opened IsNot Nothing Then Directory.Delete(opened, True)
+    End Try
   End Sub
 
   ''' <summary>A receiver licence past its date in license.dat beside the program (the folder that
