@@ -91,6 +91,14 @@ Public Class StartTests
     Return form
   End Function
 
+  ''' <summary>Answers the program's message boxes with their first button; seen gets their messages.</summary>
+  Private Shared Function Answer(seen As List(Of String)) As Action(Of Form)
+    Return Sub(box As Form)
+             seen.Add(box.Controls.Find("lblMessage", True)(0).Text)
+             CType(box.Controls.Find("btn1", True)(0), Button).PerformClick()
+           End Sub
+  End Function
+
   Private Shared Function LoginControl(Of T As Control)(form As Form, name As String) As T
     Return CType(Member(form, Login, name), T)
   End Function
@@ -149,12 +157,8 @@ Public Class StartTests
   Public Sub OfflineLoginOpensTheUsersOwnRepository()
     Dim server = StandIn.Server, store As String = Nothing, opened As String = Nothing
     Dim seen As New List(Of String)
-    Dim answer = Sub(box As Form)
-                   seen.Add(box.Controls.Find("lblMessage", True)(0).Text)
-                   CType(box.Controls.Find("btn1", True)(0), Button).PerformClick()
-                 End Sub
     Try
-      StandardsPdfTests.Drive(answer, Sub() RunStart(Sub()
+      StandardsPdfTests.Drive(Answer(seen), Sub() RunStart(Sub()
                  Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
                  Assert.True(CBool(Member(Nothing, Common, "PreInitialize")))
                  ' The store where the login window's sign-in keeps it, written after a sign-in.
@@ -201,12 +205,8 @@ Public Class StartTests
     Dim expired = JsonConvert.SerializeObject(New With {.organizationId = Guid.NewGuid, .expirationDaysFrom2016Jan1 = 10, .capacity = 40})
     File.WriteAllBytes(licence, TurningFileIO.EncryptData(Encoding.UTF8.GetBytes(expired), TTConfig.configEncryption))
     Dim seen As New List(Of String)
-    Dim answer = Sub(box As Form)
-                   seen.Add(box.Controls.Find("lblMessage", True)(0).Text)
-                   CType(box.Controls.Find("btn1", True)(0), Button).PerformClick()
-                 End Sub
     Try
-      StandardsPdfTests.Drive(answer, Sub() RunStart(Sub()
+      StandardsPdfTests.Drive(Answer(seen), Sub() RunStart(Sub()
                  Assert.True(CBool(Member(Nothing, Common, "PreInitialize")))
                  Dim text = CStr(Member(Nothing, App.GetType("My.Resources.Localization"), "OfflineLicenseExpired"))
                  Assert.Equal({text.Replace("{1}", Repository.TurningPhoneNumber)}, seen.ToArray())
