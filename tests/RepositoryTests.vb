@@ -108,6 +108,26 @@ Public Class RepositoryTests
     Assert.DoesNotContain("dropped", IO.File.ReadAllText(logFile))
   End Sub
 
+  ''' <summary>The log viewer (the software settings' log button, Ctrl+Alt+L at sign-in) opens with
+  ''' the log's lines.</summary>
+  <Fact>
+  Public Sub LogViewerOpensWithTheLogsLines()
+    Dim line = "line " & Guid.NewGuid().ToString("N")
+    TTLog.LogMessage(TTLog.LogEventType.Warning, line, "detail")
+    frmLogViewer.ShowLogViewer()
+    Dim viewer = Application.OpenForms.OfType(Of frmLogViewer)().Single()
+    Try
+      Dim names = Function() viewer.lstEvents.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(4).Text).ToList()
+      Dim waited = Stopwatch.StartNew()
+      While Not names().Contains(line) AndAlso waited.Elapsed.TotalSeconds < 10
+        Application.DoEvents()
+      End While
+      Assert.Contains(line, names())
+    Finally
+      viewer.Close()
+    End Try
+  End Sub
+
   ''' <summary>Sign-in at the stand-in, then the user store lets the same user in offline with the password only.</summary>
   <Fact>
   Public Sub OfflineLoginWithTheStoredPassword()

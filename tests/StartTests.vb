@@ -126,9 +126,7 @@ Public Class StartTests
   ''' only, and the licence rules give nobody a seat from it.</summary>
   <Fact>
   Public Sub AnExpiredReceiverLicenceIsReportedAndGivesNoSeats()
-    Dim licence = Path.Combine(Path.GetDirectoryName(App.Location), "license.dat")
-    Dim expired = JsonConvert.SerializeObject(New With {.organizationId = Guid.NewGuid, .expirationDaysFrom2016Jan1 = 10, .capacity = 40})
-    File.WriteAllBytes(licence, TurningFileIO.EncryptData(Encoding.UTF8.GetBytes(expired), TTConfig.configEncryption))
+    Dim licence = WriteExpiredLicence()
     Dim seen As New List(Of String)
     Dim answer = Sub(box As Form)
                    seen.Add(box.Controls.Find("lblMessage", True)(0).Text)
@@ -151,6 +149,100 @@ Public Class StartTests
     Finally
       File.Delete(licence)
     End Try
+  End Sub
+
+  ''' <summary>Writes an expired receiver licence into license.dat beside the program, with
+  ''' no warning of its expiry recorded yet in the data folder's system settings.</summary>
+  Private Shared Function WriteExpiredLicence() As String
+    Dim settings = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "system.settings")
+    If File.Exists(settings) Then File.WriteAllText(settings, File.ReadAllText(settings).Replace("""gaveReceiverExpiredWarning"": true", """gaveReceiverExpiredWarning"": false"))
+    Dim licence = Path.Combine(Path.GetDirectoryName(App.Location), "license.dat")
+    Dim expired = JsonConvert.SerializeObject(New With {.organizationId = Guid.NewGuid, .expirationDaysFrom2016Jan1 = 10, .capacity = 40})
+    File.WriteAllBytes(licence, TurningFileIO.EncryptData(Encoding.UTF8.GetBytes(expired), TTConfig.configEncryption))
+    Return licence
+  End Function
+
+  ''' <summary>The expiry of the receiver licence is told once: a second start with the same
+  ''' expired license.dat shows no second warning.</summary>
+  <Fact>
+  Public Sub AnExpiredReceiverLicenceIsWarnedOfOnce()
+    Dim licence = WriteExpiredLicence()
+    Dim warnings = 0
+    Try
+      For start = 1 To 2
+        StandardsPdfTests.Drive(Sub(box)
+                                  warnings += 1
+                                  CType(box.Controls.Find("btn1", True)(0), Button).PerformClick()
+                                End Sub, Sub() RunStart(Sub() Assert.True(CBool(Member(Nothing, Common, "PreInitialize")))))
+      Next
+      Assert.Equal(1, warnings)
+    Finally
+      File.Delete(licence)
+    End Try
+  End Sub
+
+  ''' <summary>With the server stand-in offering this product one major version up: About's check
+  ''' for updates opens the update dialog on it, and the dialog's button buttonName is clicked.
+  ''' Returns the offered version, which the dialog's "New version" line names.</summary>
+  Private Shared Function OfferAnUpdate(buttonName As String, command As String) As String
+    Dim major = App.GetName().Version.Major + 1, offered = major & ".0.0"
+    StandIn.Server.Data.products.Add(New Newtonsoft.Json.Linq.JObject From {{"product", App.GetCustomAttribute(Of AssemblyProductAttribute)().Product}, {"name", "Update " & offered},
+      {"version", New Newtonsoft.Json.Linq.JObject From {{"major", major}, {"minor", 0}, {"patch", 0}}},
+      {"updateFileUrl", StandIn.Server.BaseUrl & "/updates/update.txt"}, {"updateCommand", command}})
+    Dim shown As String = Nothing
+    StandardsPdfTests.Drive(Sub(f)
+                              If shown Is Nothing AndAlso f.Controls.Find("pnlHasUpdate", True)(0).Visible Then
+                                shown = f.Controls.Find("lblNewVersion", True)(0).Text
+                                CType(f.Controls.Find(buttonName, True)(0), Button).PerformClick()
+                              End If
+                            End Sub, Sub() RunStart(Sub()
+                                                      Assert.True(CBool(Member(Nothing, Common, "PreInitialize")))
+                                                      TurningPoint.frmUpdates.CheckForUpdates() ' what About's button runs
+                                                    End Sub))
+    Assert.Contains(offered, shown)
+    Return offered
+  End Function
+
+  ''' <summary>"Skip" stores the offered version: the silent check at the main window's load finds it
+  ''' on offer again but offers it no more (its form only hides).</summary>
+  <Fact>
+  Public Sub ASkippedUpdateIsNotOfferedAgain()
+    Try
+      Dim offered = OfferAnUpdate("btnSkip", "true")
+      Dim settings = Member(Nothing, Common, "g_oSettings")
+      Assert.Equal(offered, CStr(settings.GetType().GetProperty("SkipVersion").GetValue(settings)))
+      ' The silent check, with the same settings and the offer still on the list.
+      TurningPoint.frmUpdates.ShowSilentUpdate()
+      Dim silent = CType(GetType(TurningPoint.frmUpdates).GetField("oForm", Flags).GetValue(Nothing), TurningPoint.frmUpdates)
+      Dim waited = Stopwatch.StartNew()
+      While silent.Visible AndAlso waited.Elapsed.TotalSeconds < 20
+        Application.DoEvents()
+      End While
+      Assert.False(silent.Visible)
+      Assert.Equal(offered, CType(Member(silent, silent.GetType(), "AutomaticUpdater1"), wyDay.Controls.AutomaticUpdater).Version)
+      Assert.Same(silent, GetType(TurningPoint.frmUpdates).GetField("oForm", Flags).GetValue(Nothing))
+    Finally
+      StandIn.Server.Data.products.Clear()
+      TurningPoint.frmUpdates.CloseAll()
+    End Try
+  End Sub
+
+  ''' <summary>"Update now" downloads the offered update file and starts its command (here it copies
+  ''' the file out), and the program is asked to close for the installer.</summary>
+  <Fact>
+  Public Sub UpdateNowFetchesTheOfferedFileAndRunsItsCommand()
+    Dim copy = Path.Combine(Path.GetTempPath(), "update-" & Guid.NewGuid().ToString("N") & ".txt")
+    Try
+      OfferAnUpdate("btnUpdate", "cp update.txt " & copy)
+    Finally
+      StandIn.Server.Data.products.Clear()
+    End Try
+    Dim waited = Stopwatch.StartNew()
+    While Not File.Exists(copy) AndAlso waited.Elapsed.TotalSeconds < 20
+      Threading.Thread.Sleep(100)
+    End While
+    Assert.StartsWith("Update file update.txt", File.ReadAllText(copy))
+    File.Delete(copy)
   End Sub
 
   Private Declare Function XOpenDisplay Lib "libX11" (name As IntPtr) As IntPtr

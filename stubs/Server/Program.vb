@@ -95,13 +95,16 @@ Public Class CloudServer
                   Return method = verb AndAlso m.Success
                 End Function
 
-    ' Open to everyone: region list, sign-in, product updates, the CDN.
+    ' Open to everyone: region list, sign-in, product updates and their files, the CDN.
     If route("GET", "/region") Then
       Respond(ctx, 200, New JObject From {{"regions", New JArray(Region())}})
     ElseIf route("POST", "/signin") Then
       SignIn(ctx, ParseJson(body))
     ElseIf route("GET", "/account-api/users/productUpdates") Then
       Respond(ctx, 200, New JObject From {{"products", Data.products}})
+    ElseIf route("GET", "/updates/([^/]+)") Then
+      ' The update file a product update offers (updateFileUrl): harmless text, no program.
+      Respond(ctx, 200, Encoding.UTF8.GetBytes("Update file " & m.Groups(1).Value & " of the server stand-in: it holds no program and installs nothing." & vbLf), "text/plain")
     ElseIf root = "cdn" AndAlso route("PUT", "/files/([^/]+)") Then
       PutFile(ctx, m.Groups(1).Value, body)
     ElseIf root = "cdn" AndAlso route("GET", "/files/([^/]+)") Then

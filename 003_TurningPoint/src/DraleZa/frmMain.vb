@@ -189,7 +189,7 @@ Public Class frmMain
             ' A silent update runs only with auto-update on, the next check time passed, and not
             ' in a beta build.
             If g_oSettings.AutoUpdate AndAlso g_oSettings.NextVersionCheck < Now AndAlso Not TTConfig.isBeta Then
-                frmUpdates.RunSilentUpdate()
+                frmUpdates.ShowSilentUpdate()
             End If
 
             If TTConfig.isBeta Then

@@ -901,20 +901,6 @@ Module Common
         ' No earlier line in this method reads g_oSettings.
         g_oSettings = New TCSettings
 
-        ' A license.dat beside the executable becomes the login account and sets
-        ' TTChannelManager.IROnly. An expired license date only produces a warning.
-        If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\license.dat") Then
-            Dim licenseAccount = IRFileAccount.LoadLicense(System.IO.File.ReadAllBytes(My.Application.Info.DirectoryPath & "\license.dat"))
-            If licenseAccount IsNot Nothing Then
-                If Common.g_oSettings.GiveReceiverWarning(licenseAccount.LicenseExpiration.Date) Then
-                    TTUI.TTMsgBox.ShowForm(DisplayString(My.Resources.Localization.OfflineLicenseExpired, Repository.Repository.TurningPhoneNumber))
-                End If
-
-                frmLogin.UserAccount = licenseAccount
-                Turning.TTResponseSources.TTChannelManager.IROnly = True
-            End If
-        End If
-
         ' A file named "install." next to the executable selects the install paths; without it,
         ' SetRelativePaths is used.
         If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\install.") Then
@@ -938,6 +924,21 @@ Module Common
             g_oSettings.InstallType = TCSettings.eInstallType.Relative
             Repository.Repository.SetRelativePaths()
             g_oSettings.Load()
+        End If
+
+        ' A license.dat beside the executable becomes the login account and sets
+        ' TTChannelManager.IROnly. An expired license date only produces a warning, once per expiry
+        ' (the settings loaded above record it).
+        If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\license.dat") Then
+            Dim licenseAccount = IRFileAccount.LoadLicense(System.IO.File.ReadAllBytes(My.Application.Info.DirectoryPath & "\license.dat"))
+            If licenseAccount IsNot Nothing Then
+                If Common.g_oSettings.GiveReceiverWarning(licenseAccount.LicenseExpiration.Date) Then
+                    TTUI.TTMsgBox.ShowForm(DisplayString(My.Resources.Localization.OfflineLicenseExpired, Repository.Repository.TurningPhoneNumber))
+                End If
+
+                frmLogin.UserAccount = licenseAccount
+                Turning.TTResponseSources.TTChannelManager.IROnly = True
+            End If
         End If
 
         ' The saved default location replaces the save path only if IsSettingsPathValid accepts

@@ -744,13 +744,16 @@ Public Class TCSettings
     End Sub
 
     ''' <summary>
-    ''' True when a receiver licence expiring on expiration has run out; the licence is then to be
-    ''' downgraded and the user told. The first warning is recorded.
+    ''' True the first time a receiver licence expiring on expiration is seen to have run out; the
+    ''' licence is then to be downgraded and the user told. The warning is recorded (and saved) until
+    ''' a licence that has not run out is seen, so each expiry is told once.
     ''' </summary>
     Public Function GiveReceiverWarning(expiration As Date) As Boolean
         Dim expired = expiration.Date < Date.Today
+        Dim warn = expired AndAlso Not _system.gaveReceiverExpiredWarning
         _system.gaveReceiverExpiredWarning = expired
-        Return expired
+        If warn Then SaveSystemSettings()
+        Return warn
     End Function
 
     ''' <summary>
