@@ -5,26 +5,23 @@
 ' assignments, the class roster and the assessment key. It keeps the student responses it is sent.
 Imports System.IO
 Imports System.Net
-Imports System.Text
-Imports System.Threading
 Imports System.Xml.Linq
 
 Public Module Program
   Public Sub Main(args As String())
     Dim server As New AcuityServer(If(args.Length > 0, CInt(args(0)), 8741))
-    server.Start()
-    Console.WriteLine("Acuity stand-in listening on " & server.Url)
-    Thread.Sleep(Timeout.Infinite)
+    server.Run("Acuity", server.Url)
   End Sub
 End Module
 
 Public Class AcuityServer
+  Inherits HttpStandIn
+
   Public Const NS As String = "http://assessments.example/Clicker"
   Public Const UserName As String = "teacher", Password As String = "acuity", UserId As Long = 7
   Public ReadOnly Url As String
   ''' <summary>Responses received: student id, test id, queue key, answers.</summary>
   Public ReadOnly Responses As New List(Of (StudentId As String, TestId As String, QueueKey As Long, Answers As String()))
-  Private ReadOnly _listener As New HttpListener
   Private ReadOnly X As XNamespace = NS
 
   ' Held data: (id, name) lists by parent id.
@@ -39,41 +36,19 @@ Public Class AcuityServer
   Private ReadOnly Key As (Correct As String, Choices As Integer)() = {("B", 4), ("D", 4), ("A", 3)}
 
   Public Sub New(port As Integer)
-    Url = "http://127.0.0.1:" & port & "/clicker/"
-    _listener.Prefixes.Add(Url)
+    MyBase.New(port, "/clicker/")
+    Url = Root & "/clicker/"
   End Sub
 
-  Public Sub Start()
-    _listener.Start()
-    Dim t As New Thread(AddressOf Listen) With {.IsBackground = True}
-    t.Start()
-  End Sub
-
-  Public Sub [Stop]()
-    _listener.Close()
-  End Sub
-
-  Private Sub Listen()
-    While _listener.IsListening
-      Dim ctx As HttpListenerContext
-      Try
-        ctx = _listener.GetContext()
-      Catch ex As Exception
-        Return
-      End Try
-      Dim body As String, status As Integer = 200
-      Try
-        body = Answer(XDocument.Load(ctx.Request.InputStream))
-      Catch ex As Exception
-        status = 500
-        body = Envelope(New XElement(XNamespace.Get("http://schemas.xmlsoap.org/soap/envelope/") + "Fault", New XElement("faultcode", "soap:Server"), New XElement("faultstring", ex.Message)))
-      End Try
-      Dim bytes = Encoding.UTF8.GetBytes(body)
-      ctx.Response.StatusCode = status
-      ctx.Response.ContentType = "text/xml; charset=utf-8"
-      ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)
-      ctx.Response.Close()
-    End While
+  Protected Overrides Sub Serve(ctx As HttpListenerContext)
+    Dim body As String, status As Integer = 200
+    Try
+      body = Answer(XDocument.Load(ctx.Request.InputStream))
+    Catch ex As Exception
+      status = 500
+      body = Envelope(New XElement(XNamespace.Get("http://schemas.xmlsoap.org/soap/envelope/") + "Fault", New XElement("faultcode", "soap:Server"), New XElement("faultstring", ex.Message)))
+    End Try
+    SendXml(ctx, status, body)
   End Sub
 
   Private Shared Function Envelope(content As XElement) As String

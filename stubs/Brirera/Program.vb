@@ -5,26 +5,24 @@
 ' assessment terms and assessments, the students of a section and the key of an assessment, each
 ' as the XML text the client parses. It keeps the response documents it is sent.
 Imports System.Net
-Imports System.Text
 Imports System.Threading
 Imports System.Xml.Linq
 
 Public Module Program
   Public Sub Main(args As String())
     Dim server As New BrireraServer(If(args.Length > 0, CInt(args(0)), 8742))
-    server.Start()
-    Console.WriteLine("BRIRERA stand-in listening on " & server.Url)
-    Thread.Sleep(Timeout.Infinite)
+    server.Run("BRIRERA", server.Url)
   End Sub
 End Module
 
 Public Class BrireraServer
+  Inherits HttpStandIn
+
   Public Const NS As String = "http://Renvivik.com/"
   Public Const UserName As String = "teacher", Password As String = "brirera", District As String = "D01"
   Public ReadOnly Url As String
   ''' <summary>The response documents received by InsertResponses, as sent.</summary>
   Public ReadOnly Responses As New List(Of XDocument)
-  Private ReadOnly _listener As New HttpListener
   Private _batch As Integer = 0
 
   Private ReadOnly Schools As New Dictionary(Of String, (String, String)()) From {{District, {("SC1", "Lincoln Middle School")}}}
@@ -37,44 +35,22 @@ Public Class BrireraServer
   Private ReadOnly Keys As New Dictionary(Of String, (Correct As Integer, Choices As Integer)()) From {{"AS9", {(2, 4), (4, 4), (1, 2)}}}
 
   Public Sub New(port As Integer)
-    Url = "http://127.0.0.1:" & port & "/DataWarehouse.asmx"
-    _listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
+    MyBase.New(port)
+    Url = Root & "/DataWarehouse.asmx"
   End Sub
 
-  Public Sub Start()
-    _listener.Start()
-    Dim t As New Thread(AddressOf Listen) With {.IsBackground = True}
-    t.Start()
-  End Sub
-
-  Public Sub [Stop]()
-    _listener.Close()
-  End Sub
-
-  Private Sub Listen()
-    While _listener.IsListening
-      Dim ctx As HttpListenerContext
-      Try
-        ctx = _listener.GetContext()
-      Catch ex As Exception
-        Return
-      End Try
-      Dim soap As XNamespace = "http://schemas.xmlsoap.org/soap/envelope/"
-      Dim content As XElement, status As Integer = 200
-      Try
-        Dim op As XElement = XDocument.Load(ctx.Request.InputStream).Root.Element(soap + "Body").Elements().First()
-        Dim x As XNamespace = NS
-        content = New XElement(x + (op.Name.LocalName & "Response"), New XElement(x + (op.Name.LocalName & "Result"), Answer(op.Name.LocalName, Function(n) CStr(op.Elements().FirstOrDefault(Function(e) e.Name.LocalName = n)))))
-      Catch ex As Exception
-        status = 500
-        content = New XElement(soap + "Fault", New XElement("faultcode", "soap:Server"), New XElement("faultstring", ex.Message))
-      End Try
-      Dim bytes = Encoding.UTF8.GetBytes(New XDocument(New XElement(soap + "Envelope", New XAttribute(XNamespace.Xmlns + "soap", soap), New XElement(soap + "Body", content))).ToString())
-      ctx.Response.StatusCode = status
-      ctx.Response.ContentType = "text/xml; charset=utf-8"
-      ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)
-      ctx.Response.Close()
-    End While
+  Protected Overrides Sub Serve(ctx As HttpListenerContext)
+    Dim soap As XNamespace = "http://schemas.xmlsoap.org/soap/envelope/"
+    Dim content As XElement, status As Integer = 200
+    Try
+      Dim op As XElement = XDocument.Load(ctx.Request.InputStream).Root.Element(soap + "Body").Elements().First()
+      Dim x As XNamespace = NS
+      content = New XElement(x + (op.Name.LocalName & "Response"), New XElement(x + (op.Name.LocalName & "Result"), Answer(op.Name.LocalName, Function(n) CStr(op.Elements().FirstOrDefault(Function(e) e.Name.LocalName = n)))))
+    Catch ex As Exception
+      status = 500
+      content = New XElement(soap + "Fault", New XElement("faultcode", "soap:Server"), New XElement("faultstring", ex.Message))
+    End Try
+    SendXml(ctx, status, New XDocument(New XElement(soap + "Envelope", New XAttribute(XNamespace.Xmlns + "soap", soap), New XElement(soap + "Body", content))).ToString())
   End Sub
 
   ''' <summary>The operation's answer: a word, or an XML text of the elements the client selects.</summary>

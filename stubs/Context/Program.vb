@@ -6,20 +6,18 @@
 ' learning contexts of its data file. It keeps the sessions it hands out until their logout.
 Imports System.IO
 Imports System.Net
-Imports System.Text
-Imports System.Threading
 Imports System.Xml.Linq
 
 Public Module Program
   Public Sub Main(args As String())
     Dim server As New ContextServer(If(args.Length > 0, CInt(args(0)), 8743), If(args.Length > 1, args(1), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "contexts.xml")))
-    server.Start()
-    Console.WriteLine("Context stand-in listening on " & server.Url)
-    Thread.Sleep(Timeout.Infinite)
+    server.Run("Context", server.Url)
   End Sub
 End Module
 
 Public Class ContextServer
+  Inherits HttpStandIn
+
   Private Shared ReadOnly Soap As XNamespace = "http://schemas.xmlsoap.org/soap/envelope/"
   Private Shared ReadOnly Enc As XNamespace = "http://schemas.xmlsoap.org/soap/encoding/"
   Private Shared ReadOnly Xsi As XNamespace = "http://www.w3.org/2001/XMLSchema-instance"
@@ -27,57 +25,34 @@ Public Class ContextServer
   Private ReadOnly _data As XElement
   ''' <summary>The open sessions: session id (the SessionVO's uniqueID) to user.</summary>
   Private ReadOnly _sessions As New Dictionary(Of String, XElement)
-  Private ReadOnly _listener As New HttpListener
 
   Public Sub New(port As Integer, dataFile As String)
+    MyBase.New(port)
     _data = XElement.Load(dataFile)
-    Url = "http://127.0.0.1:" & port & "/services/Context"
-    _listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
+    Url = Root & "/services/Context"
   End Sub
 
-  Public Sub Start()
-    _listener.Start()
-    Dim t As New Thread(AddressOf Listen) With {.IsBackground = True}
-    t.Start()
-  End Sub
-
-  Public Sub [Stop]()
-    _listener.Close()
-  End Sub
-
-  Private Sub Listen()
-    While _listener.IsListening
-      Dim ctx As HttpListenerContext
-      Try
-        ctx = _listener.GetContext()
-      Catch ex As Exception
-        Return
-      End Try
-      Dim content As XElement, status As Integer = 200
-      Try
-        Dim body As XElement = XDocument.Load(ctx.Request.InputStream).Root.Element(Soap + "Body")
-        Dim op As XElement = body.Elements().First()
-        ' An argument is the element of its name, or the multi-reference element its href names.
-        Dim arg = Function(n As String)
-                    Dim e As XElement = op.Elements().First(Function(a) a.Name.LocalName = n)
-                    Dim href As String = e.@href
-                    Return If(href Is Nothing, e, body.Elements().First(Function(m) "#" & m.@id = href))
-                  End Function
-        content = New XElement(op.Name.Namespace + (op.Name.LocalName & "Response"), Answer(op.Name.LocalName, arg))
-      Catch ex As Exception
-        status = 500
-        content = New XElement(Soap + "Fault", New XElement("faultcode", "soap:Server"), New XElement("faultstring", ex.Message))
-      End Try
-      Dim envelope As New XElement(Soap + "Envelope", New XAttribute(XNamespace.Xmlns + "soap", Soap), New XAttribute(XNamespace.Xmlns + "soapenc", Enc),
-        New XAttribute(XNamespace.Xmlns + "xsi", Xsi), New XAttribute(XNamespace.Xmlns + "xsd", "http://www.w3.org/2001/XMLSchema"),
-        New XAttribute(XNamespace.Xmlns + "vo", "http://www.webct.com/vista/sdk/contextv1p0"),
-        New XElement(Soap + "Body", New XAttribute(Soap + "encodingStyle", Enc.NamespaceName), content))
-      Dim bytes = Encoding.UTF8.GetBytes(New XDocument(envelope).ToString())
-      ctx.Response.StatusCode = status
-      ctx.Response.ContentType = "text/xml; charset=utf-8"
-      ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)
-      ctx.Response.Close()
-    End While
+  Protected Overrides Sub Serve(ctx As HttpListenerContext)
+    Dim content As XElement, status As Integer = 200
+    Try
+      Dim body As XElement = XDocument.Load(ctx.Request.InputStream).Root.Element(Soap + "Body")
+      Dim op As XElement = body.Elements().First()
+      ' An argument is the element of its name, or the multi-reference element its href names.
+      Dim arg = Function(n As String)
+                  Dim e As XElement = op.Elements().First(Function(a) a.Name.LocalName = n)
+                  Dim href As String = e.@href
+                  Return If(href Is Nothing, e, body.Elements().First(Function(m) "#" & m.@id = href))
+                End Function
+      content = New XElement(op.Name.Namespace + (op.Name.LocalName & "Response"), Answer(op.Name.LocalName, arg))
+    Catch ex As Exception
+      status = 500
+      content = New XElement(Soap + "Fault", New XElement("faultcode", "soap:Server"), New XElement("faultstring", ex.Message))
+    End Try
+    Dim envelope As New XElement(Soap + "Envelope", New XAttribute(XNamespace.Xmlns + "soap", Soap), New XAttribute(XNamespace.Xmlns + "soapenc", Enc),
+      New XAttribute(XNamespace.Xmlns + "xsi", Xsi), New XAttribute(XNamespace.Xmlns + "xsd", "http://www.w3.org/2001/XMLSchema"),
+      New XAttribute(XNamespace.Xmlns + "vo", "http://www.webct.com/vista/sdk/contextv1p0"),
+      New XElement(Soap + "Body", New XAttribute(Soap + "encodingStyle", Enc.NamespaceName), content))
+    SendXml(ctx, status, New XDocument(envelope).ToString())
   End Sub
 
   ''' <summary>The operation's return element (none for logout).</summary>

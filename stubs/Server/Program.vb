@@ -14,20 +14,19 @@ Imports System.IO.Compression
 Imports System.Net
 Imports System.Text
 Imports System.Text.RegularExpressions
-Imports System.Threading
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
 
 Public Module Program
   Public Sub Main(args As String())
     Dim server As New CloudServer(If(args.Length > 0, CInt(args(0)), 8765), If(args.Length > 1, args(1), Nothing))
-    server.Start()
-    Console.WriteLine("Server stand-in listening on " & server.BaseUrl)
-    Thread.Sleep(Timeout.Infinite)
+    server.Run("Server", server.BaseUrl)
   End Sub
 End Module
 
 Public Class CloudServer
+  Inherits HttpStandIn
+
   Public Const UserName As String = "instructor@example.edu"
   Private Const Password As String = "classroom"
   Private Const PageSize As Integer = 100
@@ -35,46 +34,27 @@ Public Class CloudServer
 
   Public ReadOnly BaseUrl As String
   Public ReadOnly Data As Store
-  Private ReadOnly _listener As New HttpListener
   Private ReadOnly _tokens As New HashSet(Of String)
   Private ReadOnly _userId As String = "9f1c2d3e-0000-4000-8000-000000000001"
 
   Public Sub New(port As Integer, dataFolder As String)
-    BaseUrl = "http://127.0.0.1:" & port
-    _listener.Prefixes.Add(BaseUrl & "/")
+    MyBase.New(port)
+    BaseUrl = Root
     Data = Store.Load(dataFolder)
   End Sub
 
-  Public Sub Start()
-    _listener.Start()
-    Dim t As New Thread(AddressOf Listen) With {.IsBackground = True}
-    t.Start()
-  End Sub
-
-  Public Sub [Stop]()
-    _listener.Close()
-  End Sub
-
-  Private Sub Listen()
-    While _listener.IsListening
-      Dim ctx As HttpListenerContext
+  Protected Overrides Sub Serve(ctx As HttpListenerContext)
+    Try
+      SyncLock Data
+        Handle(ctx)
+      End SyncLock
+    Catch ex As Exception
       Try
-        ctx = _listener.GetContext()
-      Catch ex As Exception
-        Return
+        Respond(ctx, 500, New JObject From {{"error", ex.Message}})
+      Catch gone As Exception
+        ' The caller has gone; the next request is served all the same.
       End Try
-      Try
-        SyncLock Data
-          Handle(ctx)
-        End SyncLock
-      Catch ex As Exception
-        Try
-          Respond(ctx, 500, New JObject From {{"error", ex.Message}})
-        Catch gone As Exception
-          ' The caller has gone; the next request is served all the same.
-        End Try
-      End Try
-    End While
+    End Try
   End Sub
 
   Private Sub Handle(ctx As HttpListenerContext)

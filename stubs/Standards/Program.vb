@@ -7,23 +7,21 @@ Imports System.IO
 Imports System.Net
 Imports System.Linq
 Imports System.Text
-Imports System.Threading
 Imports System.Xml
 Imports Ionic.Zip
 
 Public Module Program
     Public Sub Main(args As String())
         Dim server As New StandardsService(If(args.Length > 0, CInt(args(0)), 8766))
-        server.Start()
-        Console.WriteLine("Standards stand-in listening on " & server.BaseUrl)
-        Thread.Sleep(Timeout.Infinite)
+        server.Run("Standards", server.BaseUrl)
     End Sub
 End Module
 
 Public Class StandardsService
+    Inherits HttpStandIn
+
     Private Const SoapNs As String = "http://schemas.xmlsoap.org/soap/envelope/"
     Private Const ServiceNs As String = "http://tempuri.org/"
-    Private ReadOnly _listener As New HttpListener()
     Public ReadOnly BaseUrl As String
 
     ''' <summary>What it holds: each state's update date, and per subject one standard under one topic.</summary>
@@ -34,35 +32,17 @@ Public Class StandardsService
         New String() {"TX", "TXscience.xml", "Texas Standards", "SC", "Science", "2017", "5", "Grade 5", "Matter and Energy", "5.6A", "Explore the uses of energy, including mechanical, light, thermal, electrical, and sound."}}
 
     Public Sub New(port As Integer)
-        BaseUrl = "http://127.0.0.1:" & port
-        _listener.Prefixes.Add(BaseUrl & "/")
+        MyBase.New(port)
+        BaseUrl = Root
     End Sub
 
-    Public Sub Start()
-        _listener.Start()
-        Dim t As New Thread(AddressOf Listen) With {.IsBackground = True}
-        t.Start()
-    End Sub
-
-    Public Sub [Stop]()
-        _listener.Close()
-    End Sub
-
-    Private Sub Listen()
-        While _listener.IsListening
-            Dim context As HttpListenerContext
-            Try
-                context = _listener.GetContext()
-            Catch ex As Exception
-                Return
-            End Try
-            Try
-                Answer(context)
-            Catch ex As Exception
-                context.Response.StatusCode = 500
-            End Try
-            context.Response.Close()
-        End While
+    Protected Overrides Sub Serve(context As HttpListenerContext)
+        Try
+            Answer(context)
+        Catch ex As Exception
+            context.Response.StatusCode = 500
+        End Try
+        context.Response.Close()
     End Sub
 
     Private Sub Answer(context As HttpListenerContext)
