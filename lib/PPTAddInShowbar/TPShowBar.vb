@@ -67,10 +67,8 @@ Public Module TPShowBar
             _bar.ShowDialog()
         Finally
             If _controller IsNot Nothing Then _controller.Finish()
-            For Each f As Form In {_grid, _display}
-                If f IsNot Nothing Then f.Dispose()
-            Next
-            _grid = Nothing : _display = Nothing : _controller = Nothing : _liveResults = False
+            CloseGrids()
+            _controller = Nothing : _liveResults = False
             _bar.Dispose()
             _bar = Nothing
             _settings = Nothing
@@ -125,7 +123,7 @@ Public Module TPShowBar
                 reply = _pipe.CreateMessage(CType(id, ServerMessages), request.ID)
                 Dim q = Polled(request(Messages.QuestionID))
                 reply(Messages.QuestionID) = If(q Is Nothing, "", QuestionID(q))
-                reply(Messages.Results) = Join(Fetch(id, q).Select(Function(e) e.Key & "=" & e.Value).ToArray(), vbLf)
+                reply(Messages.Results) = Results(id, q)
                 reply(Messages.responsecount) = CStr(If(q?.ResponseCount, 0))
             Case ClientMessages.GetPolledQuestions
                 Dim polled = If(_controller Is Nothing, New List(Of TTQuestion), _controller.CurrentSession.Questions.Where(Function(x) x.ResponseCount > 0).ToList())
@@ -178,10 +176,14 @@ Public Module TPShowBar
         If Not String.IsNullOrEmpty(_questionList) AndAlso _questionList.EndsWith(".tpqx", StringComparison.OrdinalIgnoreCase) Then session = Repository.LoadQuestionListFile(_questionList, Repository.WorkingSessionPath, True)
         If session Is Nothing Then session = New TTSession()
         session.Simulated = simulated
-        Dim special = _course Is Nothing OrElse _course Is Repository.Auto OrElse _course Is Repository.Anonymous
         If _course IsNot Nothing AndAlso _course Is Repository.Anonymous Then session.MakeAnonymous()
-        _controller = New PollingController(session, If(special, Nothing, _course.OpenCourse.MasterList), _source, _bar) With {.Simulated = simulated}
-        For Each f In {_grid, _display}
+        _controller = New PollingController(session, TurningPoint_Anywhere.TPAWShowBar.CourseList(_course), _source, _bar) With {.Simulated = simulated}
+        CloseGrids()
+    End Sub
+
+    ''' <summary>The response grid and table of the controller that ends go with it.</summary>
+    Private Sub CloseGrids()
+        For Each f As Form In {_grid, _display}
             If f IsNot Nothing Then f.Dispose()
         Next
         _grid = Nothing : _display = Nothing
@@ -251,6 +253,11 @@ Public Module TPShowBar
         End Select
     End Function
 
+    ''' <summary>A fetch's entries as the Results field gives them: label=value lines.</summary>
+    Private Function Results(id As ClientMessages, q As TTQuestion) As String
+        Return Join(Fetch(id, q).Select(Function(e) e.Key & "=" & e.Value).ToArray(), vbLf)
+    End Function
+
     Private Function Entry(label As String, value As Double) As KeyValuePair(Of String, String)
         Return New KeyValuePair(Of String, String)(label, value.ToString(Globalization.CultureInfo.InvariantCulture))
     End Function
@@ -276,7 +283,7 @@ Public Module TPShowBar
         If Not _liveResults OrElse _pipe Is Nothing Then Exit Sub
         Dim msg = _pipe.CreateMessage(ServerMessages.LiveResults)
         msg(Messages.QuestionID) = QuestionID(response.Question)
-        msg(Messages.Results) = Join(Fetch(ClientMessages.GetResults, response.Question).Select(Function(e) e.Key & "=" & e.Value).ToArray(), vbLf)
+        msg(Messages.Results) = Results(ClientMessages.GetResults, response.Question)
         msg(Messages.responsecount) = CStr(response.Question.ResponseCount)
         _pipe.SendMessage(msg)
     End Sub

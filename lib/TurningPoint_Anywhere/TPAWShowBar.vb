@@ -14,14 +14,18 @@ Public Module TPAWShowBar
         Dim session As TTSession = Nothing
         If Not String.IsNullOrEmpty(questionListFile) Then session = Repository.LoadQuestionListFile(questionListFile, Repository.WorkingSessionPath, True)
         If session Is Nothing OrElse session.Questions.Count = 0 Then Exit Sub
-        ' The course's participant list: names on the keypads (none for the automatic and anonymous courses).
-        Dim special = course Is Nothing OrElse course Is Repository.Auto OrElse course Is Repository.Anonymous
-        Using bar As New AnywhereBar(session, If(special, Nothing, course.OpenCourse.MasterList), settings, responseSource)
+        Using bar As New AnywhereBar(session, CourseList(course), settings, responseSource)
             bar.ShowDialog()
             If Not bar.HasResponses Then Exit Sub
         End Using
         SaveSession(session, course)
     End Sub
+
+    ''' <summary>The course's participant list, names on the keypads (none for the automatic and anonymous courses).</summary>
+    Public Function CourseList(course As TTCourseInfo) As TTParticipantList
+        If course Is Nothing OrElse course Is Repository.Auto OrElse course Is Repository.Anonymous Then Return Nothing
+        Return course.OpenCourse.MasterList
+    End Function
 
     ''' <summary>Saves the session into the repository's sessions and files it under the course.</summary>
     Public Function SaveSession(session As TTSession, course As TTCourseInfo) As TTSessionInfo
