@@ -138,14 +138,6 @@ End Class
 
 Public Class PipeServerGradeTests
 
-  Private Shared Function FreePort() As Integer
-    Dim probe As New TcpListener(IPAddress.Loopback, 0)
-    probe.Start()
-    Dim port = CType(probe.LocalEndpoint, IPEndPoint).Port
-    probe.Stop()
-    Return port
-  End Function
-
   ''' <summary>
   ''' Grades go up through 005's request handler and grade data, the server keeps the column and
   ''' reports the transaction: a grade for an enrolled account posts, any other fails; a second
@@ -153,7 +145,7 @@ Public Class PipeServerGradeTests
   ''' </summary>
   <Fact>
   Public Sub GradeUploadRoundTripAgainstTheServerStandIn()
-    Dim server As New Server.CloudServer(FreePort(), Nothing)
+    Dim server As New Server.CloudServer(SelfPacedTests.FreePort(), Nothing)
     server.Start()
     Try
       Dim jar = SignIn(server).ToDictionary(Function(c) c.Name)
