@@ -45,6 +45,8 @@ Partial Class TTCourseView
         Me.imgsTreeViewImages.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit
         Me.imgsTreeViewImages.ImageSize = New System.Drawing.Size(16, 16)
         Me.imgsTreeViewImages.TransparentColor = System.Drawing.Color.Transparent
+        Me.imgsTreeViewImages.Images.Add(My.Resources.Resources.Collapsed)
+        Me.imgsTreeViewImages.Images.Add(My.Resources.Resources.Expanded)
         '
         'TTCourseView
         '
