@@ -108,16 +108,19 @@ Public Class ControlsTests
         Dim q As Turning.TTSessionLibrary.ShortAnswerQuestion = session.AddQuestion(Turning.TTSessionLibrary.TTQuestionType.ShortAnswer)
         q.SetKeywords({"Paris", "Lutetia"})
         Dim ucs As New TTUserControls.TTQuestionSettings()
-        Dim keywords As String = Nothing
-        AddHandler ucs.QuestionKeywords, Sub(v) keywords = v
+        ' A setting that changed the question is followed by DataChanged with the question.
+        Dim events As New List(Of String)
+        AddHandler ucs.QuestionKeywords, Sub(v) events.Add(v)
+        AddHandler ucs.DataChanged, Sub(oq) events.Add(If(oq Is q, "changed", "other"))
         ucs.SetQuestion(q, Nothing)
         Dim txt = Field(Of TextBox)(ucs, "Keywords (separated by ;)")
         Assert.Equal("Paris; Lutetia", txt.Text)
         txt.Text = "Paris; Lutece"
         ucs.LoseFocus()
-        Assert.Equal("Paris; Lutece", keywords)
+        Assert.Equal({"Paris; Lutece", "changed"}, events)
         Field(Of NumericUpDown)(ucs, "Correct points").Value = 5
         Assert.Equal(5.0, q.ScoringInfo.Correct)
+        Assert.Equal({"Paris; Lutece", "changed", "changed"}, events)
         Using host As New Form
             host.Controls.Add(ucs)
             host.Show()

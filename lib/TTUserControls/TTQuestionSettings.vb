@@ -6,7 +6,7 @@ Imports TurningControls
 ''' options) that the user opens and closes, filled from the question given to SetQuestion. Polling,
 ''' grouping and scoring options are written to the question at once; the answer settings that the
 ''' editor's question blade keeps (correct answers, keywords, values, true/false, narrative) are
-''' raised as events for the editor to apply.
+''' raised as events for the editor to apply. DataChanged follows each setting that changed the question.
 ''' </summary>
 Public Class TTQuestionSettings
     Inherits UserControl
@@ -24,6 +24,7 @@ Public Class TTQuestionSettings
     Public Event QuestionTypeChanged()
     Public Event Narrative(narrTitle As String)
     Public Event EditHotSpot()
+    Public Event DataChanged(oQuestion As ITTQuestion)
 
     Private _question As ITTQuestion
     Private _narratives As New List(Of TTNarrative)
@@ -292,6 +293,7 @@ Public Class TTQuestionSettings
         If t Is txtAcc Then RaiseEvent QuestionAccValue(t.Text)
         If t Is txtMin Then RaiseEvent QuestionMinValue(t.Text)
         If t Is txtMax Then RaiseEvent QuestionMaxValue(t.Text)
+        RaiseEvent DataChanged(_question)
     End Sub
 
     Private Sub TrueFalse_CheckedChanged(sender As Object, e As EventArgs)
@@ -299,6 +301,7 @@ Public Class TTQuestionSettings
         If sender Is rdoTrue Then RaiseEvent QuestionIsTrue()
         If sender Is rdoFalse Then RaiseEvent QuestionIsFalse()
         If sender Is rdoNeither Then RaiseEvent QuestionIsNeither()
+        RaiseEvent DataChanged(_question)
     End Sub
 
     ''' <summary>Writes a polling, grouping or scoring option (or the bullet style and narrative) to the question.</summary>
@@ -335,5 +338,6 @@ Public Class TTQuestionSettings
             mc.IncludeinParticipantList = chkInList.Checked
         End If
         q.QuestionListParent?.MakeDirty()
+        RaiseEvent DataChanged(_question)
     End Sub
 End Class

@@ -5,6 +5,8 @@ Public Class frmSessionEditor
     Private WithEvents oSession As Turning.TTSessionLibrary.TTSession = Nothing
     Private oVersion As Turning.TTSessionLibrary.TTVersion = Nothing
     Private CurrentQuestion As Turning.TTSessionLibrary.ITTQuestion = Nothing
+    ' The settings control hands its answer settings to the editor; here the main version's blade writes them to the question.
+    Private oBlade As QuestionBlade = Nothing
 
 #Region "Events"
 
@@ -114,6 +116,7 @@ Public Class frmSessionEditor
             Me.tqsQuestions.SetQuestion(NewQuestion, oSession.Narratives)
             Me.btnDelete.Enabled = True
             CurrentQuestion = NewQuestion
+            oBlade = New QuestionBlade(NewQuestion)
         Else
             Me.tqsQuestions.Clear()
             CurrentQuestion = Nothing
@@ -131,8 +134,7 @@ Public Class frmSessionEditor
     End Sub
 
 #Region "Can be moved to tools and add customization to dock as method"
-    Private Sub tqsQuestions_DataChanged() Handles tqsQuestions.SettingsPaneChanged
-        Dim oQuestion As Turning.TTSessionLibrary.ITTQuestion = CurrentQuestion
+    Private Sub tqsQuestions_DataChanged(ByVal oQuestion As Turning.TTSessionLibrary.ITTQuestion) Handles tqsQuestions.DataChanged
         oQuestion.Score()
         Me.tqlQuestionList.UpdateQuestion(oQuestion)
         ' Settings edits are pushed back to the viewer so both panes show the same question state.
@@ -149,6 +151,14 @@ Public Class frmSessionEditor
         Me.DoubleBuffered = True
         Me.tqvQuestion.IsSessionEditor = True
         Me.tqsQuestions.IsInSessionEditor = True
+        AddHandler tqsQuestions.QuestionCorrectText, Sub(s) oBlade.CorrectText = s
+        AddHandler tqsQuestions.QuestionKeywords, Sub(s) oBlade.Keywords = s
+        AddHandler tqsQuestions.QuestionAccValue, Sub(s) oBlade.AccValue = s
+        AddHandler tqsQuestions.QuestionMinValue, Sub(s) oBlade.MinValue = s
+        AddHandler tqsQuestions.QuestionMaxValue, Sub(s) oBlade.MaxValue = s
+        AddHandler tqsQuestions.QuestionIsTrue, Sub() oBlade.IsTrue = True
+        AddHandler tqsQuestions.QuestionIsFalse, Sub() oBlade.IsFalse = True
+        AddHandler tqsQuestions.QuestionIsNeither, Sub() oBlade.IsNeither = True
         ' Add any initialization after the InitializeComponent() call.
 
     End Sub
