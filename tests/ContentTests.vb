@@ -60,13 +60,17 @@ Public Class ContentTests
         Assert.Equal(1, list.Version("B").QuestionCount)
     End Sub
 
+    ''' <summary>The list opened as the Content tab opens it, in the repository's own working folder.</summary>
     <Fact>
     Public Sub ASavedAndReopenedListKeepsItsHotSpotPicture()
         Dim folder = NewFolder()
+        Repository.SetPaths(folder & "Documents", folder & "Data")
         Dim list As New TTSession(TTSessionType.QuestionList) With {.WorkingDirectory = folder & "work"}
-        Dim q = DirectCast(list.AddQuestion(TTQuestionType.Hotspot), HotSpotQuestion)
+        list.AddQuestion(TTQuestionType.Hotspot)
+        Assert.True(Repository.SaveQuestionListFile(list, folder & "spots.tpqx"))
+        list = Repository.LoadQuestionListFile(folder & "spots.tpqx", Repository.WorkingQuestionListPath, True)
         Using picture As New Drawing.Bitmap(40, 30)
-            q.SaveHotSpotImage(picture)
+            DirectCast(list.Question(0), HotSpotQuestion).SaveHotSpotImage(picture)
         End Using
         Assert.True(Repository.SaveQuestionListFile(list, folder & "spots.tpqx"))
         Dim back = Repository.LoadQuestionListFile(folder & "spots.tpqx", folder & "back")

@@ -698,8 +698,8 @@ Public Class HotSpotQuestion
     Public Sub SaveHotSpotImage(img As Image)
         If ImageFile Is Nothing Then ImageFile = "images/" & PublicMethods.ShowGUID(GUID) & ".png"
         If Not String.IsNullOrEmpty(WorkingDirectory) Then IO.Directory.CreateDirectory(IO.Path.Combine(WorkingDirectory, "images"))
-        Using small = CompressImage(img)
-            small.Save(IO.Path.Combine(WorkingDirectory, ImageFile), Imaging.ImageFormat.Png)
+        Using small = CompressImage(img), file As New IO.FileStream(IO.Path.Combine(WorkingDirectory, ImageFile), IO.FileMode.Create)
+            small.Save(file, Imaging.ImageFormat.Png)
         End Using
         AddFile(ImageFile)
     End Sub
