@@ -79,6 +79,29 @@ Public Class ContentTests
         End Using
     End Sub
 
+    ''' <summary>Export/share from the Content tab of every list: each lands in its own sub-folder of the output folder.</summary>
+    <Fact>
+    Public Sub SharedListsKeepTheirSubFolderInTheOutputFolder()
+        Dim folder = NewFolder()
+        Repository.SetPaths(folder & "Documents", folder & "Data")
+        Repository.Initialize(Nothing, Nothing, New GuestUserAccount)
+        Directory.CreateDirectory(Repository.QuestionListDirectory & "Imports")
+        Directory.CreateDirectory(folder & "out")
+        For Each name In {"charlie.tpqx", Path.Combine("Imports", "echo.tpqx")}
+            Assert.True(Repository.SaveQuestionListFile(New TTSession(TTSessionType.QuestionList), Repository.QuestionListDirectory & name))
+        Next
+        Using view As New frmQuestionListView2
+            view.UpdateQuestionList(Nothing)
+            ParticipantEditorTests.Drive(Sub() view.mnuExportFolder.PerformClick(), Sub(f)
+                                                                                     ParticipantEditorTests.Find(Of TextBox)(f, "txtOutputDirectory").Text = folder & "out"
+                                                                                     ParticipantEditorTests.Find(Of Button)(f, "btnSelectAll").PerformClick()
+                                                                                     ParticipantEditorTests.Click(f, "btnExport")
+                                                                                 End Sub)
+        End Using
+        Repository.Terminate()
+        Assert.Equal({Path.Combine(folder & "out", "Imports", "echo.tpqx"), Path.Combine(folder & "out", "charlie.tpqx")}, Directory.GetFiles(folder & "out", "*", SearchOption.AllDirectories).OrderByDescending(Function(f) f.Length))
+    End Sub
+
     <Fact>
     Public Sub APreviewShowsTheQuestionsAnswers()
         Dim list As New TTSession(TTSessionType.QuestionList)

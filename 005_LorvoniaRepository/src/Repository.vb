@@ -82,22 +82,22 @@ Partial Public Module Repository
     End Property
     Public ReadOnly Property QuestionListDirectory As String
         Get
-            Return _masterDirectory & "Content\"
+            Return Slash(_masterDirectory & "Content")
         End Get
     End Property
     Public ReadOnly Property SessionDirectory As String
         Get
-            Return If(_settingsBasedSessionsPath, _masterDirectory & "Sessions\")
+            Return If(_settingsBasedSessionsPath, Slash(_masterDirectory & "Sessions"))
         End Get
     End Property
     Public ReadOnly Property SchemesDirectory As String
         Get
-            Return _masterDirectory & "Schemes\"
+            Return Slash(_masterDirectory & "Schemes")
         End Get
     End Property
     Public ReadOnly Property CustomStandardsDirectory As String
         Get
-            Return _masterDirectory & "Standards\"
+            Return Slash(_masterDirectory & "Standards")
         End Get
     End Property
     Public ReadOnly Property QuestionTipsDirectory As String
@@ -174,7 +174,7 @@ Partial Public Module Repository
     End Sub
 
     Friend Function Slash(folder As String) As String
-        Return If(folder.EndsWith("\") OrElse folder.EndsWith("/"), folder, folder & "\")
+        Return If(folder.EndsWith("\") OrElse folder.EndsWith("/"), folder, folder & Path.DirectorySeparatorChar)
     End Function
 
     Public Function IsSettingsPathValid(folder As String) As Boolean

@@ -380,7 +380,7 @@ Module Common
                     ' A file already under QuestionListDirectory is loaded by name from that
                     ' folder instead of being imported again.
                     If sFile.StartsWith(Repository.Repository.QuestionListDirectory) Then
-                        oQuestionListFile = Repository.Repository.LoadQuestionListFile(Repository.Repository.QuestionListDirectory & sFile.Substring(sFile.LastIndexOf("\") + 1), Repository.Repository.WorkingQuestionListImportPath, True)
+                        oQuestionListFile = Repository.Repository.LoadQuestionListFile(Repository.Repository.QuestionListDirectory & Path.GetFileName(sFile), Repository.Repository.WorkingQuestionListImportPath, True)
                         If oQuestionListFile Is Nothing Then
                             Repository.Repository.DisplayCorruptedFileMessage(sFile)
                         End If

@@ -84,8 +84,8 @@ Public Class frmExportQuestionList
         Dim selectedFile As String = IO.Path.GetFileName(fileName)
         If IO.File.Exists(fileName) Then
             Dim subDirectory As String = IO.Path.GetDirectoryName(fileName)
-            If Not subDirectory.EndsWith("\") Then
-                subDirectory = subDirectory + "\"
+            If Not subDirectory.EndsWith(IO.Path.DirectorySeparatorChar) Then
+                subDirectory = subDirectory + IO.Path.DirectorySeparatorChar
             End If
             ' Strip the repository root so the list's own subfolder is rebuilt under the output
             ' folder. For example, root "C:\QL\" and file "C:\QL\Math\q1" give "Math\", then
