@@ -103,6 +103,18 @@ Public Class ContentTests
     End Sub
 
     <Fact>
+    Public Sub FavouritesOpenWithTheirRenameBoxHidden()
+        Dim shown As Boolean? = Nothing
+        Using form As New frmQuestionListFavorites With {.QuestionListTemplate = New TTQuestionListTemplate()}
+            ParticipantEditorTests.Drive(Function() form.ShowDialog(), Sub(f)
+                                                                           shown = f.Controls.Find("pnlRename", True)(0).Visible
+                                                                           ParticipantEditorTests.Click(f, "btnCancel")
+                                                                       End Sub)
+        End Using
+        Assert.False(shown)
+    End Sub
+
+    <Fact>
     Public Sub APreviewShowsTheQuestionsAnswers()
         Dim list As New TTSession(TTSessionType.QuestionList)
         Using preview As New frmQuestionPreview
