@@ -115,6 +115,19 @@ Public Class ContentTests
     End Sub
 
     <Fact>
+    Public Sub JavaIsNotFoundWhereThereIsNone()
+        Dim paths = Environment.GetEnvironmentVariable("PATH"), home = Environment.GetEnvironmentVariable("JAVA_HOME")
+        Try
+            Environment.SetEnvironmentVariable("PATH", NewFolder())
+            Environment.SetEnvironmentVariable("JAVA_HOME", Nothing)
+            Assert.False(Turning.TTJavaLibrary.JavaLibrary.IsJavaInstalled())
+        Finally
+            Environment.SetEnvironmentVariable("PATH", paths)
+            Environment.SetEnvironmentVariable("JAVA_HOME", home)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub APreviewShowsTheQuestionsAnswers()
         Dim list As New TTSession(TTSessionType.QuestionList)
         Using preview As New frmQuestionPreview

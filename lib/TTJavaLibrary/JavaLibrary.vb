@@ -22,7 +22,8 @@ Public Class JavaLibrary
 
     ''' <summary>A Java runtime is found: java on the PATH or in JAVA_HOME's bin folder.</summary>
     Public Shared Function IsJavaInstalled() As Boolean
-        Dim folders = (Environment.GetEnvironmentVariable("PATH") & Path.PathSeparator & Environment.GetEnvironmentVariable("JAVA_HOME") & Path.DirectorySeparatorChar & "bin").Split({Path.PathSeparator}, StringSplitOptions.RemoveEmptyEntries)
+        Dim home = Environment.GetEnvironmentVariable("JAVA_HOME")
+        Dim folders = (Environment.GetEnvironmentVariable("PATH") & If(String.IsNullOrEmpty(home), "", Path.PathSeparator & home & Path.DirectorySeparatorChar & "bin")).Split({Path.PathSeparator}, StringSplitOptions.RemoveEmptyEntries)
         Return folders.Any(Function(f) File.Exists(Path.Combine(f.Trim(""""c), "java")) OrElse File.Exists(Path.Combine(f.Trim(""""c), "java.exe")))
     End Function
 
