@@ -128,6 +128,14 @@ Public Class ContentTests
     End Sub
 
     <Fact>
+    Public Sub AnExamViewShortAnswerKeepsItsKey()
+        Dim file = NewFolder() & "hamlet.rtf"
+        IO.File.WriteAllText(file, "{\rtf1\ansi 1.\tab Who wrote Hamlet?\par ANS:\tab Shakespeare\tab PTS:\tab 1\par}")
+        Dim q = Assert.IsType(Of ShortAnswerQuestion)(QuestionListImports.ImportRTFFile(file).Question(0))
+        Assert.Equal({"Shakespeare"}, q.Keywords)
+    End Sub
+
+    <Fact>
     Public Sub APreviewShowsTheQuestionsAnswers()
         Dim list As New TTSession(TTSessionType.QuestionList)
         Using preview As New frmQuestionPreview

@@ -161,7 +161,9 @@ Public Class TTImportRTF
                     mc.AddAnswer(it.Answers(i).Substring(2), If(letters.Contains(i), TTValueType.Correct, TTValueType.Incorrect))
                 Next
             Else
-                s.AddQuestion(TTQuestionType.ShortAnswer).Text = it.Text
+                Dim sa = DirectCast(s.AddQuestion(TTQuestionType.ShortAnswer), ShortAnswerQuestion)
+                sa.Text = it.Text
+                sa.SetKeywords({it.Key})
             End If
         Next
         Return s
