@@ -60,19 +60,79 @@ Public Class ContentTests
         Assert.Equal(1, list.Version("B").QuestionCount)
     End Sub
 
+    ''' <summary>The list opened as the Content tab opens it, in the repository's own working folder.</summary>
     <Fact>
     Public Sub ASavedAndReopenedListKeepsItsHotSpotPicture()
         Dim folder = NewFolder()
+        Repository.SetPaths(folder & "Documents", folder & "Data")
         Dim list As New TTSession(TTSessionType.QuestionList) With {.WorkingDirectory = folder & "work"}
-        Dim q = DirectCast(list.AddQuestion(TTQuestionType.Hotspot), HotSpotQuestion)
+        list.AddQuestion(TTQuestionType.Hotspot)
+        Assert.True(Repository.SaveQuestionListFile(list, folder & "spots.tpqx"))
+        list = Repository.LoadQuestionListFile(folder & "spots.tpqx", Repository.WorkingQuestionListPath, True)
         Using picture As New Drawing.Bitmap(40, 30)
-            q.SaveHotSpotImage(picture)
+            DirectCast(list.Question(0), HotSpotQuestion).SaveHotSpotImage(picture)
         End Using
         Assert.True(Repository.SaveQuestionListFile(list, folder & "spots.tpqx"))
         Dim back = Repository.LoadQuestionListFile(folder & "spots.tpqx", folder & "back")
         Using picture = DirectCast(back.Question(0), HotSpotQuestion).LoadHotSpotImage()
             Assert.Equal(New Drawing.Size(40, 30), picture.Size)
         End Using
+    End Sub
+
+    ''' <summary>Export/share from the Content tab of every list: each lands in its own sub-folder of the output folder.</summary>
+    <Fact>
+    Public Sub SharedListsKeepTheirSubFolderInTheOutputFolder()
+        Dim folder = NewFolder()
+        Repository.SetPaths(folder & "Documents", folder & "Data")
+        Repository.Initialize(Nothing, Nothing, New GuestUserAccount)
+        Directory.CreateDirectory(Repository.QuestionListDirectory & "Imports")
+        Directory.CreateDirectory(folder & "out")
+        For Each name In {"charlie.tpqx", Path.Combine("Imports", "echo.tpqx")}
+            Assert.True(Repository.SaveQuestionListFile(New TTSession(TTSessionType.QuestionList), Repository.QuestionListDirectory & name))
+        Next
+        Using view As New frmQuestionListView2
+            view.UpdateQuestionList(Nothing)
+            ParticipantEditorTests.Drive(Sub() view.mnuExportFolder.PerformClick(), Sub(f)
+                                                                                     ParticipantEditorTests.Find(Of TextBox)(f, "txtOutputDirectory").Text = folder & "out"
+                                                                                     ParticipantEditorTests.Find(Of Button)(f, "btnSelectAll").PerformClick()
+                                                                                     ParticipantEditorTests.Click(f, "btnExport")
+                                                                                 End Sub)
+        End Using
+        Repository.Terminate()
+        Assert.Equal({Path.Combine(folder & "out", "Imports", "echo.tpqx"), Path.Combine(folder & "out", "charlie.tpqx")}, Directory.GetFiles(folder & "out", "*", SearchOption.AllDirectories).OrderByDescending(Function(f) f.Length))
+    End Sub
+
+    <Fact>
+    Public Sub FavouritesOpenWithTheirRenameBoxHidden()
+        Dim shown As Boolean? = Nothing
+        Using form As New frmQuestionListFavorites With {.QuestionListTemplate = New TTQuestionListTemplate()}
+            ParticipantEditorTests.Drive(Function() form.ShowDialog(), Sub(f)
+                                                                           shown = f.Controls.Find("pnlRename", True)(0).Visible
+                                                                           ParticipantEditorTests.Click(f, "btnCancel")
+                                                                       End Sub)
+        End Using
+        Assert.False(shown)
+    End Sub
+
+    <Fact>
+    Public Sub JavaIsNotFoundWhereThereIsNone()
+        Dim paths = Environment.GetEnvironmentVariable("PATH"), home = Environment.GetEnvironmentVariable("JAVA_HOME")
+        Try
+            Environment.SetEnvironmentVariable("PATH", NewFolder())
+            Environment.SetEnvironmentVariable("JAVA_HOME", Nothing)
+            Assert.False(Turning.TTJavaLibrary.JavaLibrary.IsJavaInstalled())
+        Finally
+            Environment.SetEnvironmentVariable("PATH", paths)
+            Environment.SetEnvironmentVariable("JAVA_HOME", home)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnExamViewShortAnswerKeepsItsKey()
+        Dim file = NewFolder() & "hamlet.rtf"
+        IO.File.WriteAllText(file, "{\rtf1\ansi 1.\tab Who wrote Hamlet?\par ANS:\tab Shakespeare\tab PTS:\tab 1\par}")
+        Dim q = Assert.IsType(Of ShortAnswerQuestion)(QuestionListImports.ImportRTFFile(file).Question(0))
+        Assert.Equal({"Shakespeare"}, q.Keywords)
     End Sub
 
     <Fact>
