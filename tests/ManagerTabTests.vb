@@ -116,6 +116,48 @@ Public Class ManagerTabTests
         Assert.Equal({Global.My.Resources.Localization.SessionExistsOutside, Global.My.Resources.Localization.CopyandImportPrompt}, asked.ToArray)
         Assert.Equal(2, course.SessionCount)
         Assert.StartsWith(Repository.SessionDirectory, course.Sessions(1).FilePath)
+        Assert.Equal({"Quiz 1", "Quiz 1 (1)"}, course.Sessions.Select(Function(s) s.Name).ToArray)
+    End Sub
+
+    ''' <summary>
+    ''' Edit Roster, a name changed, Save &amp; close: the course keeps its list (the editor builds a
+    ''' new one), so a session of the course imported afterwards goes to that course.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedRosterKeepsItsListForLaterSessions()
+        Dim course = NewCourse("Geo")
+        Dim id = course.MasterList.GUID
+        _view.lstCourses.SelectedItem = course.Info
+        Using editor As New TTParticipantEditor.frmParticipantEditor With {.ShowInTaskbar = False}
+            editor.ShowParticipantList(course.MasterList, course, AddressOf _view.HandleCourse)
+            editor.Show()
+            Dim grid = editor.oTTParticipantEditor.TtDataGridView1
+            grid(grid.Columns("firstname").Index, 0).Value = "Anne"
+            editor.oTTParticipantEditor.btnSaveClose.PerformClick()
+        End Using
+        Assert.Equal("Anne", course.MasterList.Participants(0).FirstName)
+        Assert.Equal(id, course.MasterList.GUID)
+
+        Dim session As New TTSession(TTSessionType.Session) With {.Name = "Week 1", .ParticipantList = course.MasterList}
+        Dim outside = Path.Combine(_dir, "Week 1.tpzx")
+        Assert.True(TurningFileIO.ExportSessionFile(session, session.UpdateMetaData(), Nothing, outside, False))
+        TurningPoint.Common.g_oSettings.DefaultImportAction = TCSettings.ImportAction.LEAVE
+        Assert.Equal("Geo", FileIO.ImportSession(outside).Course)
+        Assert.Equal({"Geo"}, Repository.Courses.Select(Function(c) c.Name).Where(Function(n) n.StartsWith("Geo")).ToArray)
+        Assert.Equal({"Week 1"}, course.Info.Sessions.Select(Function(s) s.Name).ToArray)
+    End Sub
+
+    ''' <summary>Grade upload lists the course's sessions by name, " *" after one uploaded whose grades changed since.</summary>
+    <Fact>
+    Public Sub GradeUploadListsTheSessionsByName()
+        Dim course = NewCourse("History D")
+        AddSession(course, "Week 1", "1")
+        AddSession(course, "Week 2", "2").Metadata.LastUpload = Now
+        Using upload As New frmGradeUpload
+            upload.ShowCourse(course.Info, course.MasterList.Participants.ToList, Nothing, GradebookServer.TotalColumnEnum.Points)
+            Dim list = upload.chklstGradeUploads
+            Assert.Equal({"Week 1", "Week 2 *"}, list.Items.Cast(Of Object).Take(2).Select(AddressOf list.GetItemText).ToArray)
+        End Using
     End Sub
 
     ''' <summary>Two sessions of one roster merged by participant: each student once, with the answers of both sessions.</summary>

@@ -39,8 +39,10 @@ Partial Public Class TTCourse
         End Set
     End Property
 
-    ''' <summary>The edited list becomes the course's roster (and its name the course's); refresh reloads the sessions' grades.</summary>
+    ''' <summary>The edited list becomes the course's roster (and its name the course's), keeping the roster's identity
+    ''' and LMS source (the editor builds a new list); refresh reloads the sessions' grades.</summary>
     Public Sub UpdateParticipantList(list As TTParticipantList, save As Boolean, Optional refresh As Boolean = False)
+        list.GUID = _masterList.GUID : list.LMSSource = _masterList.LMSSource
         _masterList = list
         If Not String.IsNullOrEmpty(list.Name) Then _info.Name = list.Name
         If refresh Then Me.Refresh(False)

@@ -169,13 +169,15 @@ Partial Public Class TTCourseInfo
 
     ''' <summary>Saves the session into its file (when it has none yet) and lists it in this course.</summary>
     Public Function AddSession(session As TTSession) As TTSessionInfo
+        If session.MetaData Is Nothing Then session.MetaData = session.UpdateMetaData()
+        ' Listed under the session's name: an import that renames a copy leaves the metadata's name as it was.
+        If Not String.IsNullOrEmpty(session.Name) Then session.MetaData.Name = session.Name
         If Not IO.File.Exists(session.FileName) OrElse Repository.FindRepositoryFileByPath(session.FileName) Is Nothing Then
             If Not TurningFileIO.SaveSessionFile(session, session.MetaData, session.FileName, False) Then Return Nothing
         End If
         Dim id = TurningFileIO.ParseId(session.RepositoryID)
         Dim existing = Me.Session(id)
         If existing IsNot Nothing Then _sessions.Remove(existing)
-        If session.MetaData Is Nothing Then session.MetaData = session.UpdateMetaData()
         session.MetaData.RepositoryGUID = id
         Dim info As New TTSessionInfo(Me, id, session.FileName, session.MetaData)
         _sessions.Add(info)

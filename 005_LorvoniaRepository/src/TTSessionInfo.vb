@@ -81,6 +81,12 @@ Public Class TTSessionInfo
             If TurningFileIO.SaveSessionFile(s, m, _filePath, False) Then Update(m, True)
         End Set
     End Property
+    ''' <summary>The name as the grade upload lists it: " *" when grades were uploaded and some have changed since (the session tile's red dot).</summary>
+    Public ReadOnly Property NamePlusStatus As String
+        Get
+            Return Name & If(_metadata IsNot Nothing AndAlso _metadata.LastUpload.HasValue AndAlso _metadata.UpdateableScores > 0, " *", "")
+        End Get
+    End Property
     Public ReadOnly Property DateCreated As Date
         Get
             Return If(_metadata Is Nothing, Date.MinValue, _metadata.DateCreated)
