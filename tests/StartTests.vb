@@ -144,9 +144,19 @@ Public Class StartTests
       main.ShowDataManagerTab()
       ' A course made now reaches the Manager tab's list through the repository's ActiveSetChanged.
       Dim name = "Period " & Guid.NewGuid().ToString("N").Substring(0, 6)
-      Repository.CreateCourse(New Turning.TTSessionLibrary.TTParticipantList With {.Name = name}, False)
+      Dim roster As New Turning.TTSessionLibrary.TTParticipantList With {.Name = name}
+      roster.AddHeader("deviceid")
+      Repository.CreateCourse(roster, False)
       Dim courseList = CType(Member(courses, courses.GetType(), "lstCourses"), ListBox)
       Assert.Contains(name, courseList.Items.Cast(Of TTCourseInfo)().Select(Function(c) c.Name))
+      ' Edit Roster puts the participant editor on the tab, filling it; Save & close brings the course list back.
+      courseList.SelectedItem = courseList.Items.Cast(Of TTCourseInfo)().Single(Function(c) c.Name = name)
+      CType(Member(courses, courses.GetType(), "mnuEditRoster"), ToolStripMenuItem).PerformClick()
+      Dim tab = CType(Member(main, main.GetType(), "tpDataManager"), TabPage)
+      Dim editor = tab.Controls.OfType(Of TTParticipantEditor.frmParticipantEditor)().Single()
+      Assert.Equal(tab.ClientSize, editor.Size)
+      GetType(Control).GetMethod("OnClick", Flags).Invoke(editor.oTTParticipantEditor.btnSaveClose2, {EventArgs.Empty})
+      Assert.Same(courses, tab.Controls.Cast(Of Control)().Single())
     End Using
   End Sub
 
