@@ -223,19 +223,29 @@ Public Class ShowbarTests
     Return got
   End Function
 
+  ''' <summary>
+  ''' The add-in connects to the pipe server that frmMain's start opens; Common's connection handler
+  ''' opens the showbar (modal), which answers the add-in while it is up and closes when the add-in
+  ''' leaves. frmMain's Load is not run: its Polling tab hosts WPF.
+  ''' </summary>
   <Fact>
   Public Sub AnAddInPollsTwoQuestionsThroughTheShowbarAndTheSessionIsFiledUnderTheCourse()
     Plug()
-    Dim pipeName As String = "TPPipe_test" & Guid.NewGuid().ToString("N").Substring(0, 8)
-    Dim server As New TTPipeServer(New PipeServerTests.RunAtOnce, pipeName)
+    Dim settings = TurningPoint.Common.g_oSettings
+    TurningPoint.Common.g_oSettings = New TurningPoint.TCSettings With {.ParticipantInfo_ParticipantScores = TurningPoint_Anywhere.iTTTPAWSettings.TTParticipantInfo.Name, .ParticipantCount_ParticipantScores = 5}
+    TurningPoint.ResponseDevices.m_oResponseSource = _source
+    Dim main As New TurningPoint.frmMain()
+    GetType(Form).GetEvent("Load").RemoveEventHandler(main, [Delegate].CreateDelegate(GetType(EventHandler), main, GetType(TurningPoint.frmMain).GetMethod("frmMain_Load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)))
+    main.Show()
+    PPTAddInShowbar.TPShowBar.SetInformation(Nothing, _course.Info) ' as LaunchPPT gives them
     Dim domain As AppDomain = AppDomain.CreateDomain("AddIn", Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory})
     Dim addIn = CType(domain.CreateInstanceAndUnwrap(GetType(PipeServerTests.AddInEnd).Assembly.FullName, GetType(PipeServerTests.AddInEnd).FullName), PipeServerTests.AddInEnd)
-    Dim settings As New TurningPoint.TCSettings With {.ParticipantInfo_ParticipantScores = TurningPoint_Anywhere.iTTTPAWSettings.TTParticipantInfo.Name, .ParticipantCount_ParticipantScores = 5}
-    Dim ask = Function(msg As ClientMessages, key As String, fields() As String) addIn.Ask(pipeName, msg, key, fields)
+    Dim ask = Function(msg As ClientMessages, key As String, fields() As String) addIn.Ask("TPPipe_", msg, key, fields)
     Dim results = Function(id As String) ask(ClientMessages.GetResults, Messages.Results, {Messages.QuestionID, id})
     Dim script = Tasks.Task.Run(
       Sub()
         Try
+          Assert.Equal(CLng(ServerMessages.Ping) & ":", ask(ClientMessages.Ping, Messages.Value, {}))
           ' Before any session or question: the empty reply, at once.
           Assert.Equal(CLng(ServerMessages.FetchedResults) & ":", results(""))
           Assert.Equal(CLng(ServerMessages.Done) & ":2", ask(ClientMessages.LivePolling, Messages.participantcount, {}))
@@ -257,19 +267,28 @@ Public Class ShowbarTests
           Assert.EndsWith(".tpzx", ask(ClientMessages.SaveSession, Messages.Files, {}))
         Finally
           addIn.Close()
+          ' Should the bar stay up, it is closed, so that the test ends.
+          main.BeginInvoke(New MethodInvoker(Sub() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Text = "PowerPoint")?.Close()))
         End Try
       End Sub)
     Try
-      PPTAddInShowbar.TPShowBar.SetInformation(Nothing, _course.Info)
-      PPTAddInShowbar.TPShowBar.Show(server, settings, _source)
+      While Not script.IsCompleted
+        Application.DoEvents()
+        Thread.Sleep(10)
+      End While
       script.Wait()
+      Assert.True(main.Visible) ' shown again once the bar closed
       ' Filed under the course, with the names of the participants who answered.
       Dim saved = _course.Info.Sessions.Single().Session
       Assert.Equal({"Ann", "Bob"}, {"100001", "100002"}.Select(Function(d) saved.ParticipantList.FindByDevice(d).FirstName).ToArray())
       Assert.Equal({2, 1}, saved.Questions.Select(Function(q) q.ResponseCount).ToArray())
     Finally
-      server.Disconnect()
+      TurningPoint.Common.g_oPipeServer.Disconnect()
+      main.Dispose()
       AppDomain.Unload(domain)
+      TurningPoint.ResponseDevices.m_oResponseSource = Nothing
+      TurningPoint.Common.g_oSettings = settings
+      StartTests.UnhookProgram()
       Unplug()
     End Try
   End Sub

@@ -32,7 +32,7 @@ Public Class StartTests
 
   ''' <summary>Unhooks what the program hooked into the libraries' shared events (its message and
   ''' password prompts, its views), so later tests meet no modal dialog of the program.</summary>
-  Private Shared Sub UnhookProgram()
+  Friend Shared Sub UnhookProgram()
     Dim types = GetType(Repository).Assembly.GetTypes().Concat({GetType(Turning.TTCore.TTImport.TTImportTPZ)})
     For Each f In types.SelectMany(Function(t) t.GetFields(BindingFlags.NonPublic Or BindingFlags.Static))
       If Not GetType([Delegate]).IsAssignableFrom(f.FieldType) OrElse f.FieldType.ContainsGenericParameters Then Continue For

@@ -23,6 +23,7 @@ Public Module NamedPipeCommunication
   Private ReadOnly _writeLock As New Object
   Private ReadOnly _results As New Dictionary(Of Integer, TTMessage)
   Private ReadOnly _queue As New Queue(Of TTMessage)
+  Private ReadOnly _delivering As New Object
   Private WithEvents _timer As New System.Timers.Timer(10) With {.AutoReset = False}
 
   ''' <summary>Opens the server end. Returns True when the pipe could not be made (disabled).</summary>
@@ -214,15 +215,23 @@ Public Module NamedPipeCommunication
     End SyncLock
   End Sub
 
-  ''' <summary>Raises the queued messages in order; each handler on its own, so a failing one does not stop the others.</summary>
+  ''' <summary>
+  ''' Raises the queued messages in order; each handler on its own, so a failing one does not stop
+  ''' the others. The timer is started again before each message is raised: a handler that shows a
+  ''' modal window (the showbar on FoundClient) keeps the sync object's thread in that window's
+  ''' loop, where the next ticks raise the messages that follow. A tick on another thread while a
+  ''' delivery runs leaves the queue to it.
+  ''' </summary>
   Private Sub _timer_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles _timer.Elapsed
     Dim run As Object = _run
+    If Not Monitor.TryEnter(_delivering) Then Return
     Do
       Dim oMsg As TTMessage
       SyncLock _queue
         If _queue.Count = 0 Then Exit Do
         oMsg = _queue.Dequeue()
       End SyncLock
+      If run IsNot Nothing AndAlso run Is _run Then _timer.Start()
       If Not _isServer Then
         Raise(ReceivedServerMessageEvent, CType(oMsg.Msg, ServerMessages), oMsg)
       ElseIf oMsg.Msg = ClientMessages.Focus Then
@@ -231,6 +240,7 @@ Public Module NamedPipeCommunication
         Raise(ReceivedClientMessageEvent, CType(oMsg.Msg, ClientMessages), oMsg)
       End If
     Loop
+    Monitor.Exit(_delivering) ' Raise lets no handler's exception out of the loop
     If run IsNot Nothing AndAlso run Is _run Then _timer.Start()
   End Sub
 
