@@ -59,7 +59,7 @@ Public Class SelfPacedWindowTests
     ''' receiver stand-in plugged in. The script runs in the window once it sees the receiver (with
     ''' the receiver and the temporary folder); then the window closes.
     ''' </summary>
-    Private Shared Sub InWindow(questions As Integer, settings As SelfPacedTests.Settings, script As Action(Of frmMain, ReceiverStandIn, String))
+    Private Shared Sub InWindow(questions As Integer, settings As ITTTKSettings, script As Action(Of frmMain, ReceiverStandIn, String))
         Dim root = Path.Combine(Path.GetTempPath(), "selfpaced-" & Guid.NewGuid().ToString("N"))
         Repository.SetPaths(Path.Combine(root, "Documents"), Path.Combine(root, "Data"))
         Repository.Initialize(Nothing, Nothing, New GuestUserAccount)
@@ -196,7 +196,8 @@ Public Class SelfPacedWindowTests
     ''' <summary>
     ''' An Acuity class and its key, imported as the window's Integrations import them: each
     ''' student logging in by user ID gets the keypad and its score, and the export back names the
-    ''' student's Acuity ID.
+    ''' student's Acuity ID. With the program's fresh settings (no LMS remembered), Integrations
+    ''' opens and offers its LMSes.
     ''' </summary>
     <Fact>
     Public Sub ListedStudentsLoggingInByUserIDGetTheirKeypadsAndTheExportNamesThem()
@@ -204,8 +205,14 @@ Public Class SelfPacedWindowTests
         server.Start()
         Dim adapter As New AccuityServiceAdapter With {.URL = server.Url, .Username = Acuity.AcuityServer.UserName, .Password = Acuity.AcuityServer.Password}
         Try
-            InWindow(1, New SelfPacedTests.Settings With {.ShowLoginWindow = False, .AutoSaveSessions = True},
+            InWindow(1, New TurningPoint.TCSettings With {.ShowLoginWindow = False, .AutoSaveSessions = True},
                 Sub(frm, receiver, root)
+                    Dim offered As String() = Nothing
+                    StandardsPdfTests.Drive(Sub(lms)
+                                                offered = CType(lms, frmNewLMS).cboLMS.Items.Cast(Of String)().ToArray()
+                                                lms.Close()
+                                            End Sub, Sub() frm.mnuIntegrations.PerformClick())
+                    Assert.Equal({"Acuity", "BRIRERA"}, offered)
                     adapter.authenticate()
                     Using import As New ucAcuityImport()
                         import.CreateControl()

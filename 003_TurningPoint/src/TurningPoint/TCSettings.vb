@@ -646,7 +646,8 @@ Public Class TCSettings
     End Sub
 
     Private Shared Function Convert(value As Object, target As Type) As Object
-        If value Is Nothing Then Return If(target.IsValueType, Activator.CreateInstance(target), Nothing)
+        ' A string setting that the file lacks reads as an empty string, not Nothing.
+        If value Is Nothing Then Return If(target.IsValueType, Activator.CreateInstance(target), If(target Is GetType(String), "", Nothing))
         If TypeOf value Is JToken Then Return DirectCast(value, JToken).ToObject(target)
         If target Is GetType(Color) AndAlso TypeOf value Is Integer Then Return ChartSettings.ReadColor(CInt(value))
         If target Is GetType(Integer) AndAlso TypeOf value Is Color Then Return ChartSettings.WriteColor(DirectCast(value, Color))
