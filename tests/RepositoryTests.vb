@@ -35,6 +35,7 @@ Public Class RepositoryTests
       Assert.Equal("http://127.0.0.1:8765/upload", TTConfig.SessionUploadUrl)
       Assert.Equal("http://127.0.0.1:8765/cdn", TTConfig.CdnContentUrl)
       Assert.Equal("http://127.0.0.1:8765/polling", TTConfig.PollingUrl)
+      Assert.Equal("http://127.0.0.1:8765/", TTConfig.ExamviewConverterUrl)
 
       Dim shipped = FindShippedConfig()
       If shipped IsNot Nothing Then IO.File.Copy(file, shipped, True)

@@ -127,6 +127,7 @@ Class Region
         config.cdnContentUrl = tmp
         tmp = GetUrl("POLLING")
         config.pollingUrl = tmp
+        config.examviewConverterUrl = GetUrl("EXAMVIEW_CONVERTER")
         Return config
     End Function
 End Class

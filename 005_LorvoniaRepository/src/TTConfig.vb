@@ -28,6 +28,7 @@ Public Module TTConfig
         Public gatewayUrl As String
         Public cdnContentUrl As String
         Public pollingUrl As String
+        Public examviewConverterUrl As String
         Public testingFeatures As Boolean = False
         Public betaExpiration As DateTime?
 
@@ -149,6 +150,7 @@ Public Module TTConfig
     Public ReadOnly Property ExamviewConverterUrl As String
         Get
             If myConfig Is Nothing Then Return Nothing
+            If Not String.IsNullOrEmpty(myConfig.examviewConverterUrl) Then Return myConfig.examviewConverterUrl
             ' Exact identifier match; every other region, including unknown ones, gets the default
             ' converter address.
             Select Case myConfig.regionIdentifier

@@ -9,6 +9,9 @@
 ' The LMSes of the data (Store.lmses) stand in for the learning management systems: the account's
 ' LMS address (lms/<id>/launch) links the LMS to the account as an LMS sign-in and launch would;
 ' the courses of a linked LMS are then offered as unmanaged courses and synced into courses.
+' It also stands for the ExamView/CPS converter (api/UploadApi, StatusApi, DownloadApi; open to
+' all, as the program sends no sign-in). ExamView's and CPS's files are the maker's binary formats,
+' which no package reads: a converted file gives a question list named after it, with no questions.
 Imports System.IO
 Imports System.IO.Compression
 Imports System.Net
@@ -101,6 +104,10 @@ Public Class CloudServer
       LinkLms(ctx, m.Groups(1).Value, If(_tokens.Contains(req.QueryString("token")), _userId, Nothing), req.QueryString("callback"))
     ElseIf route("GET", "/lms/[^/]+") OrElse route("GET", "/authenticate/success") Then
       Respond(ctx, 200, Encoding.UTF8.GetBytes("<html><body>" & WebUtility.HtmlEncode(p) & "</body></html>"), "text/html")
+    ElseIf route("POST", "/UploadApi") Then
+      ConvertUpload(ctx, ParseJson(body))
+    ElseIf route("POST", "/(Status|Download)Api") Then
+      ConversionAnswer(ctx, CStr(ParseJson(body)("id")), m.Groups(1).Value.ToLowerInvariant() = "download")
     ElseIf Not SignedIn(req) Then
       Respond(ctx, 401, New JObject From {{"error", "AUTHENTICATION_EXCEPTION"}})
     ElseIf route("GET", "/account-api/user") Then
@@ -239,7 +246,8 @@ Public Class CloudServer
   Private Function Region() As JObject
     Dim urls As New JArray
     For Each pair In {"LORVONIA_ACCOUNT|account", "RESPONSEWARE|responseware", "POLLING_SERVER|responseware", "ROSTER|account", "GRADEBOOK|api",
-                      "SESSION_ANALYTICS|upload", "GLOBAL_LORVONIA_API|api", "CDN_CONTENT|cdn", "POLLING|polling"}
+                      "SESSION_ANALYTICS|upload", "GLOBAL_LORVONIA_API|api", "CDN_CONTENT|cdn", "POLLING|polling",
+                      "EXAMVIEW_CONVERTER|"}
       urls.Add(New JObject From {{"type", pair.Split("|"c)(0)}, {"url", BaseUrl & "/" & pair.Split("|"c)(1)}})
     Next
     Return New JObject From {{"id", "127.0.0.1"}, {"displayName", "Local server"}, {"urls", urls}}
@@ -361,6 +369,41 @@ Public Class CloudServer
     Dim page = items.Skip(offset).Take(PageSize).ToList()
     Return New JObject From {{name, JArray.FromObject(page)}, {"paginginfo", New JObject From {{"maxResults", items.Count}}}}
   End Function
+#End Region
+
+#Region "ExamView conversion"
+  ''' <summary>Body {data (Base64), filename}: an ExamView test or bank or a CPS file (.tst, .bnk, .cxm) is taken and gets an id; any other is UNSUPPORTED_FILE.</summary>
+  Private Sub ConvertUpload(ctx As HttpListenerContext, body As JObject)
+    Dim name As String = CStr(body("filename"))
+    If Not {".tst", ".bnk", ".cxm"}.Contains(Path.GetExtension(If(name, "")).ToLowerInvariant()) Then Respond(ctx, 400, New JObject From {{"errorcode", "UNSUPPORTED_FILE"}}) : Return
+    Dim c As New Conversion With {.id = Guid.NewGuid().ToString(), .filename = name, .empty = String.IsNullOrEmpty(CStr(body("data")))}
+    Data.conversions.Add(c)
+    Save(ctx, New JObject From {{"id", c.id}})
+  End Sub
+
+  ''' <summary>
+  ''' A conversion's status (CONVERTING when first asked, then COMPLETED; an empty file has
+  ''' NO_SUPPORTED_QUESTIONS) or its download: a .tpqx of a question list named after the file.
+  ''' </summary>
+  Private Sub ConversionAnswer(ctx As HttpListenerContext, id As String, download As Boolean)
+    Dim c = Data.conversions.Find(Function(x) x.id = id)
+    If c Is Nothing OrElse c.empty Then
+      Respond(ctx, 400, New JObject From {{"errorcode", If(c Is Nothing, "UNKNOWN_IDENTIFIER", "NO_SUPPORTED_QUESTIONS")}})
+    ElseIf Not download Then
+      c.polls += 1
+      Save(ctx, New JObject From {{"status", If(c.polls = 1, "CONVERTING", "COMPLETED")}, {"percent", If(c.polls = 1, "50", "100")}})
+    Else
+      ' A .tpqx: a zip holding QuestionList.xml, written by the session library.
+      Dim list As New Turning.TTSessionLibrary.TTSession(Turning.TTSessionLibrary.TTSessionType.QuestionList) With {.Name = Path.GetFileNameWithoutExtension(c.filename)}
+      Dim xml As New MemoryStream, file As New MemoryStream
+      list.SaveQuestionList(xml)
+      Using zip As New Ionic.Zip.ZipFile
+        zip.AddEntry("QuestionList.xml", xml.ToArray())
+        zip.Save(file)
+      End Using
+      Respond(ctx, 200, New JObject From {{"data", Convert.ToBase64String(file.ToArray())}, {"filename", c.filename & ".tpqx"}})
+    End If
+  End Sub
 #End Region
 
 #Region "HTTP"

@@ -1,7 +1,8 @@
 ' Stand-in for the cloud servers (data part): what the server keeps — courses with their rosters,
 ' grade columns, gradebook transactions, user settings, uploaded files and sessions, product
 ' updates, the account's encryption key set, the learning management systems (LMS) the account
-' can link with their courses — in memory, and in store.json when a data folder is given.
+' can link with their courses, the files sent for conversion — in memory, and in store.json when
+' a data folder is given.
 Imports System.IO
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
@@ -119,6 +120,14 @@ Public Class KeySet
   Public vector As String
 End Class
 
+''' <summary>A file sent to the ExamView/CPS converter: empty when its data was; polls counts its status requests.</summary>
+Public Class Conversion
+  Public id As String
+  Public filename As String
+  Public empty As Boolean
+  Public polls As Integer
+End Class
+
 Public Class Store
   Public courses As New List(Of Course)
   Public columns As New List(Of GradeColumn)
@@ -128,6 +137,7 @@ Public Class Store
   Public sessions As New List(Of UploadedSession)
   Public keySets As New List(Of KeySet)
   Public lmses As New List(Of Lms)
+  Public conversions As New List(Of Conversion)
   ''' <summary>Product updates on offer (GetUpdatesResponse.ProductUpdate); none unless the data file lists some.</summary>
   Public products As New JArray
 
