@@ -1,8 +1,11 @@
 Imports System.IO
+Imports DocumentFormat.OpenXml.Packaging
 Imports Lorvonia.Repository
 Imports Turning.TTSessionLibrary
 Imports TurningPoint
 Imports Xunit
+Imports PT = Tests.ParticipantEditorTests
+Imports W = DocumentFormat.OpenXml.Wordprocessing
 
 ' The question list editor's rules in the libraries it rests on.
 <Collection("Repository")>
@@ -120,5 +123,104 @@ Public Class ContentTests
         Dim text As String = "cat;" & ChrW(9) & "café;" & ChrW(&H2603) & "dog"
         Assert.Equal(2, TTUserControls.TTQuestionSettings.RemoveInvalidNXTCharacters(text))
         Assert.Equal("cat;café;dog", text)
+    End Sub
+
+    ''' <summary>Each question of the list with its correct answers: "text: answer, answer".</summary>
+    Private Shared Function Keyed(list As TTSession) As String()
+        Return list.Questions.Cast(Of MultiChoiceQuestion).Select(Function(q) q.Text & ": " & String.Join(", ", q.Answers.Cast(Of TTAnswer).Where(Function(a) a.IsCorrect).Select(Function(a) a.Text))).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' ImportFile as the program runs it: it looks for the importer at BaseDirectory &amp;
+    ''' "PhoenixImport.jar", the base folder closed by a separator as .NET and the program's own
+    ''' domain under Mono give it; the domain that xunit makes under Mono has none, so it is closed here.
+    ''' </summary>
+    Private Shared Function Import(file As String) As TTSession
+        Dim setup = CType(GetType(AppDomain).GetProperty("SetupInformationNoCopy", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(AppDomain.CurrentDomain), AppDomainSetup)
+        Dim base = setup.ApplicationBase
+        setup.ApplicationBase = base.TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
+        Try
+            Return QuestionListImports.ImportFile(file)
+        Finally
+            setup.ApplicationBase = base
+        End Try
+    End Function
+
+    ''' <summary>A QTI 2 choice item: its prompt, choices A, B, ... and the correct one.</summary>
+    Private Shared Function QtiItem(prompt As String, correct As String, ParamArray choices As String()) As String
+        Return "<assessmentItem xmlns=""http://www.imsglobal.org/xsd/imsqti_v2p1"" identifier=""q"" title=""q"">" &
+            "<responseDeclaration identifier=""RESPONSE"" cardinality=""single"" baseType=""identifier""><correctResponse><value>" & correct & "</value></correctResponse></responseDeclaration>" &
+            "<itemBody><choiceInteraction responseIdentifier=""RESPONSE"" maxChoices=""1""><prompt>" & prompt & "</prompt>" &
+            String.Concat(choices.Select(Function(c, i) "<simpleChoice identifier=""" & ChrW(65 + i) & """>" & c & "</simpleChoice>")) &
+            "</choiceInteraction></itemBody></assessmentItem>"
+    End Function
+
+    ''' <summary>Import of a Word file (ExamView's plain layout) and of a QTI zip (a manifest and its items), through the importer program beside the program.</summary>
+    <Fact>
+    Public Sub ImportedWordAndQtiFilesGiveTheirQuestionsWithTheirCorrectAnswers()
+        Dim folder = NewFolder()
+        Repository.SetPaths(folder & "Documents", folder & "Data")
+        Dim lines = {"1. What is 2+3?", "a. 4", "b. 5", "ANS: B", "2. Which are prime?", "a. 2", "b. 4", "c. 7", "ANS: A, C"}
+        Using doc = WordprocessingDocument.Create(folder & "quiz.docx", DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
+            doc.AddMainDocumentPart().Document = New W.Document(New W.Body(lines.Select(Function(l) New W.Paragraph(New W.Run(New W.Text(l))))))
+        End Using
+        Using zip As New Ionic.Zip.ZipFile
+            zip.AddEntry("imsmanifest.xml", "<manifest xmlns=""http://www.imsglobal.org/xsd/imscp_v1p1""><resources>" &
+                "<resource identifier=""r1"" type=""imsqti_item_xmlv2p1"" href=""items/capital.xml""/><resource identifier=""r2"" type=""imsqti_item_xmlv2p1"" href=""items/sum.xml""/></resources></manifest>")
+            zip.AddEntry("items/capital.xml", QtiItem("Capital of France?", "B", "Rome", "Paris"))
+            zip.AddEntry("items/sum.xml", QtiItem("What is 2+2?", "A", "4", "5", "6"))
+            zip.Save(folder & "qti.zip")
+        End Using
+
+        Assert.Equal({"What is 2+3?: 5", "Which are prime?: 2, 7"}, Keyed(Import(folder & "quiz.docx")))
+        Assert.Equal({"Capital of France?: Paris", "What is 2+2?: 4"}, Keyed(Import(folder & "qti.zip")))
+    End Sub
+
+    ''' <summary>A file the importer finds no question in (a binary Word .doc) leaves no output: the caller's error message.</summary>
+    <Fact>
+    Public Sub AnImportedFileWithoutQuestionsGivesTheErrorMessage()
+        Dim folder = NewFolder()
+        Repository.SetPaths(folder & "Documents", folder & "Data")
+        File.WriteAllBytes(folder & "old.doc", {&HD0, &HCF, &H11, &HE0, 0, 0, 0, 0})
+        Dim seen As String = Nothing
+        Assert.Null(PT.Drive(Function() Import(folder & "old.doc"), Sub(box)
+                                                                                               seen = box.Controls.Find("lblMessage", True)(0).Text
+                                                                                               PT.Click(box, "btn1")
+                                                                                           End Sub))
+        Assert.Equal(Global.My.Resources.Localization.ErrorOpeningFile, seen)
+    End Sub
+
+    ''' <summary>
+    ''' Convert ExamView on the Content tab, against the server stand-in (the shipped config names it):
+    ''' a test file comes back as a list named after it; a text file is not supported.
+    ''' </summary>
+    <Fact>
+    Public Sub AConvertedExamViewFileIsAddedAndATextFileIsNotSupported()
+        Dim folder = NewFolder(), settings = TurningPoint.Common.g_oSettings
+        Repository.SetPaths(folder & "Documents", folder & "Data")
+        Repository.Initialize(Nothing, Nothing, New GuestUserAccount)
+        TurningPoint.Common.g_oSettings = New TCSettings
+        TTConfig.LoadConfig(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TurningPointCloud.config"))
+        Assert.NotNull(StandIn.Server)
+        File.WriteAllBytes(folder & "unit 1.tst", {1, 2, 3})
+        File.WriteAllText(folder & "notes.txt", "notes")
+        Dim rows As New List(Of String)
+        Try
+            Using lists As New frmQuestionListView2 With {.ShowInTaskbar = False}
+                lists.Show()
+                For Each name In {"unit 1.tst", "notes.txt"}
+                    PT.Drive(Sub() lists.mnuConvertExamView.PerformClick(), PT.FileDialog(folder & name), Sub(summary)
+                                                                                                            rows.AddRange(PT.Find(Of ListView)(summary, "lstvSummary").Items.Cast(Of ListViewItem).Select(Function(i) i.Text & ": " & i.SubItems(1).Text))
+                                                                                                            PT.Click(summary, "btnOk")
+                                                                                                        End Sub)
+                Next
+            End Using
+            Assert.Equal({"unit 1.tst: " & TurningPoint.Common.DisplayString(Global.My.Resources.Localization.AddedToFolderX, "") & " - " & TurningPoint.Common.DisplayString(Global.My.Resources.Localization.NumQuestionsX, "0"),
+                          "notes: " & Global.My.Resources.Localization.FileNotSupported}, rows)
+            Assert.Equal("unit 1", Repository.LoadQuestionListObject(Repository.QuestionListDirectory & "unit 1.tst.tpqx").Name)
+        Finally
+            Repository.Terminate()
+            TurningPoint.Common.g_oSettings = settings
+        End Try
     End Sub
 End Class
