@@ -499,8 +499,8 @@ Module FileIO
         Dim oDoc As XmlDocument = Nothing
 
         If sDirectory Is Nothing Or sDirectory = "" Then sDirectory = QuestionListDirectory
-        ' sDirectory is stored as the session's Path, so it is kept with a trailing backslash.
-        If Not sDirectory.EndsWith("\") Then sDirectory = sDirectory & "\"
+        ' sDirectory is stored as the session's Path, so it is kept with a trailing separator.
+        If Not sDirectory.EndsWith(Path.DirectorySeparatorChar) Then sDirectory = sDirectory & Path.DirectorySeparatorChar
 
         If DisplayMessages AndAlso Not File.Exists(sFile) Then
             TTMsgBox.ShowForm(My.Resources.Localization.FileNotFoundAtLocation, MsgBoxStyle.OkOnly, My.Resources.Localization.FileDNE, Nothing, "OK")
@@ -623,7 +623,7 @@ Module FileIO
     ''' </summary>
     Public Function ImportPowerPointFile(ByVal sFile As String, ByVal sDirectory As String, Optional ByVal bSaveFile As Boolean = True, Optional ByVal sWorkingDirectory As String = "") As String
         If sDirectory Is Nothing Or sDirectory = "" Then sDirectory = QuestionListDirectory
-        If Not sDirectory.EndsWith("\") Then sDirectory = sDirectory & "\"
+        If Not sDirectory.EndsWith(Path.DirectorySeparatorChar) Then sDirectory = sDirectory & Path.DirectorySeparatorChar
 
         ' A failure to create the folder is ignored here; File.Copy then fails and Nothing is
         ' returned.

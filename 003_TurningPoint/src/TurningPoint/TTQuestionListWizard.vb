@@ -43,12 +43,12 @@ Partial Friend Class TTQuestionListWizard
         End Get
         Set(value As String)
             ' A null or empty value falls back to the repository's question list directory, and a
-            ' trailing backslash is always added, so callers can append a file name directly.
+            ' trailing separator is always added, so callers can append a file name directly.
             If (IsNothing(value) OrElse value = "") Then
                 value = Lorvonia.Repository.Repository.QuestionListDirectory
             End If
-            If Not value.EndsWith("\") Then
-                value = value & "\"
+            If Not value.EndsWith(IO.Path.DirectorySeparatorChar) Then
+                value = value & IO.Path.DirectorySeparatorChar
             End If
             _questionListDirectory = value
         End Set

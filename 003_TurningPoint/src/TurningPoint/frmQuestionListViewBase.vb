@@ -566,14 +566,14 @@ Public MustInherit Class frmQuestionListViewBase
 
                         Analytics.EVConversion.converted_file_size = bytes.Length
                         Dim item As New SelectionInfo
-                        ' The name runs from after the last "\" to the last ".". For example,
+                        ' The name runs from after the last separator to the last ".". For example,
                         ' C:\Lists\quiz.tst.tpqx gives quiz.tst.
-                        Dim start As Integer = filename.LastIndexOf("\") + 1
+                        Dim start As Integer = filename.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
                         item.Name = filename.Substring(start, filename.LastIndexOf(".") - start)
                         Dim Filepath As String = System.IO.Path.GetDirectoryName(filename)
-                        ' ParentDirectory is stored with a trailing backslash.
-                        If Not Filepath.EndsWith("\") Then
-                            Filepath = Filepath & "\"
+                        ' ParentDirectory is stored with a trailing separator.
+                        If Not Filepath.EndsWith(IO.Path.DirectorySeparatorChar) Then
+                            Filepath = Filepath & IO.Path.DirectorySeparatorChar
                         End If
                         item.ParentDirectory = Filepath
                         lastImportedItem = item
