@@ -155,6 +155,12 @@ Public Class StartTests
       Dim tab = CType(Member(main, main.GetType(), "tpDataManager"), TabPage)
       Dim editor = tab.Controls.OfType(Of TTParticipantEditor.frmParticipantEditor)().Single()
       Assert.Equal(tab.ClientSize, editor.Size)
+      ' Its footer's Save & close lies within the tab page.
+      Dim saveClose = editor.oTTParticipantEditor.btnSaveClose2.Bounds, parent = editor.oTTParticipantEditor.btnSaveClose2.Parent
+      While parent IsNot tab
+        saveClose.Offset(parent.Location) : parent = parent.Parent
+      End While
+      Assert.True(tab.ClientRectangle.Contains(saveClose), saveClose.ToString())
       GetType(Control).GetMethod("OnClick", Flags).Invoke(editor.oTTParticipantEditor.btnSaveClose2, {EventArgs.Empty})
       Assert.Same(courses, tab.Controls.Cast(Of Control)().Single())
     End Using
