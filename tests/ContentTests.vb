@@ -252,7 +252,8 @@ Public Class ContentTests
 
     ''' <summary>
     ''' Convert ExamView on the Content tab, against the server stand-in (the shipped config names it):
-    ''' a test file comes back as a list named after it; a text file is not supported.
+    ''' a test file comes back as a list named after it; a text file is not supported. Import question
+    ''' list, of a list from a folder of its own: the summary names the file, not its path.
     ''' </summary>
     <Fact>
     Public Sub AConvertedExamViewFileIsAddedAndATextFileIsNotSupported()
@@ -264,19 +265,21 @@ Public Class ContentTests
         Assert.NotNull(StandIn.Server)
         File.WriteAllBytes(folder & "unit 1.tst", {1, 2, 3})
         File.WriteAllText(folder & "notes.txt", "notes")
+        Assert.True(Repository.SaveQuestionListFile(New TTSession(TTSessionType.QuestionList), folder & "echo.tpqx"))
         Dim rows As New List(Of String)
         Try
             Using lists As New frmQuestionListView2 With {.ShowInTaskbar = False}
                 lists.Show()
-                For Each name In {"unit 1.tst", "notes.txt"}
-                    PT.Drive(Sub() lists.mnuConvertExamView.PerformClick(), PT.FileDialog(folder & name), Sub(summary)
+                For Each name In {"unit 1.tst", "notes.txt", "echo.tpqx"}
+                    Dim menu = If(name = "echo.tpqx", lists.mnuImportQList, lists.mnuConvertExamView)
+                    PT.Drive(Sub() menu.PerformClick(), PT.FileDialog(folder & name), Sub(summary)
                                                                                                             rows.AddRange(PT.Find(Of ListView)(summary, "lstvSummary").Items.Cast(Of ListViewItem).Select(Function(i) i.Text & ": " & i.SubItems(1).Text))
                                                                                                             PT.Click(summary, "btnOk")
                                                                                                         End Sub)
                 Next
             End Using
             Assert.Equal({"unit 1.tst: " & TurningPoint.Common.DisplayString(Global.My.Resources.Localization.AddedToFolderX, "") & " - " & TurningPoint.Common.DisplayString(Global.My.Resources.Localization.NumQuestionsX, "0"),
-                          "notes: " & Global.My.Resources.Localization.FileNotSupported}, rows)
+                          "notes: " & Global.My.Resources.Localization.FileNotSupported, "echo.tpqx: " & TurningPoint.Common.DisplayString(Global.My.Resources.Localization.AddedToFolderX, "Content")}, rows)
             Assert.Equal("unit 1", Repository.LoadQuestionListObject(Repository.QuestionListDirectory & "unit 1.tst.tpqx").Name)
         Finally
             Repository.Terminate()

@@ -103,6 +103,7 @@ Public Class ManagerTabTests
                                     Assert.Equal(options, {"optMoveTo", "optLeaveAt", "optUpdateLocation"}.Where(Function(o) PT.Find(Of RadioButton)(f, o).Visible).ToArray)
                                     If options.Length > 0 Then PT.Find(Of RadioButton)(f, options(1)).Checked = True
                                     PT.Click(f, "btnOk")
+                                    Assert.Equal("Quiz 1.tpzx", PT.Find(Of Label)(f, "lblFileName").Text)
                                 End Sub
                      End Function
         Dim first = PT.Drive(Function() FileIO.ImportSession(outside), answer({"optMoveTo", "optLeaveAt"}))

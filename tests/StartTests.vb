@@ -268,6 +268,42 @@ Public Class StartTests
     End Try
   End Sub
 
+  ''' <summary>A standards list and a scheme given to the running program (Common.OpenFileHandler)
+  ''' from a folder of their own, after a start with a receiver licence (the guest may import no
+  ''' standards): each is moved into the Standards or Schemes folder under its own name.</summary>
+  <Fact>
+  Public Sub OpenedStandardsAndSchemeFilesAreMovedUnderTheirOwnNames()
+    Dim licence = WriteExpiredLicence(), folder = Path.Combine(Path.GetTempPath(), "open-" & Guid.NewGuid().ToString("N"))
+    Directory.CreateDirectory(folder)
+    File.WriteAllText(Path.Combine(folder, "Grade5 math.tps"), "<standardslist />")
+    File.WriteAllText(Path.Combine(folder, "Grades.tpex"), "<Schemes><ExportScheme Id=""g"" Name=""Grades"" Extension=""txt"" /></Schemes>")
+    Dim moved = {"", ""}
+    Try
+      StandardsPdfTests.Drive(Answer(New List(Of String)), Sub() RunStart(Sub()
+                 Assert.True(CBool(Member(Nothing, Common, "PreInitialize")))
+                 Member(Nothing, Common, "InitializationWorker_DoWork", Nothing, Nothing)
+                 moved = {Repository.CustomStandardsDirectory & "Grade5 math.tps", Repository.SchemesDirectory & "Grades.tpex"}
+                 Using main As New TurningPoint.frmMain() With {.ShowInTaskbar = False}
+                   Member(main, main.GetType(), "ShowCourseView")
+                   ' Shown without its Load, which opens the Polling tab (WPF).
+                   RemoveHandler main.Load, CType([Delegate].CreateDelegate(GetType(EventHandler), main, main.GetType().GetMethod("frmMain_Load", Flags)), EventHandler)
+                   main.Show()
+                   For Each name In {"Grade5 math.tps", "Grades.tpex"}
+                     Member(Nothing, Common, "OpenFileHandler", Path.Combine(folder, name), True)
+                   Next
+                 End Using
+               End Sub))
+      Assert.True(File.Exists(moved(0)), moved(0))
+      Assert.True(File.Exists(moved(1)), moved(1))
+    Finally
+      File.Delete(licence)
+      Directory.Delete(folder, True)
+      For Each f In moved
+        If f <> "" Then File.Delete(f)
+      Next
+    End Try
+  End Sub
+
   ''' <summary>With the server stand-in offering this product one major version up: About's check
   ''' for updates opens the update dialog on it, and the dialog's button buttonName is clicked.
   ''' Returns the offered version, which the dialog's "New version" line names.</summary>

@@ -486,7 +486,7 @@ Module Common
                             ' Only XML whose root element is standardslist is accepted. The file
                             ' is then moved, not copied, into CustomStandardsDirectory.
                             If IsValidStandardsFile(sFile) Then
-                                File.Move(sFile, Repository.Repository.CustomStandardsDirectory & sFile.Substring(sFile.LastIndexOf("\") + 1))
+                                File.Move(sFile, Repository.Repository.CustomStandardsDirectory & Path.GetFileName(sFile))
                                 TTUI.TTMsgBox.ShowForm(My.Resources.Localization.StandardsImportSuccess, MsgBoxStyle.OkOnly, My.Application.Info.ProductName)
                                 g_frmMain.ShowContentManagerTab(False)
                             Else
@@ -548,7 +548,7 @@ Module Common
 
                         ' File.Move takes the file out of its source location. It is reached only
                         ' when a scheme loaded with an Id.
-                        File.Move(sFile, Repository.Repository.SchemesDirectory & sFile.Substring(sFile.LastIndexOf("\") + 1))
+                        File.Move(sFile, Repository.Repository.SchemesDirectory & Path.GetFileName(sFile))
                         TTUI.TTMsgBox.ShowForm(My.Resources.Localization.SchemeImportSuccess, MsgBoxStyle.OkOnly, My.Application.Info.ProductName)
                         g_frmMain.ShowDataManagerTab()
 
@@ -644,7 +644,7 @@ Module Common
 
         If File.Exists(ImportFileInfo.SourcePath) Then
             oImportSummary = New ImportSummary()
-            oImportSummary.FileName = ImportFileInfo.SourcePath.Substring(ImportFileInfo.SourcePath.LastIndexOf("\") + 1)
+            oImportSummary.FileName = Path.GetFileName(ImportFileInfo.SourcePath)
 
             ' Gives the extension without its dot, in upper case, for analytics. "list.tpqx" gives
             ' "TPQX", and a name with no extension gives "".
@@ -677,7 +677,7 @@ Module Common
                 If Not sPPTFile Is Nothing Then
                     ' Keeps only the file name that the import returned. If it differs from the
                     ' source name, the file was renamed and the summary says so.
-                    sPPTFile = sPPTFile.Substring(sPPTFile.LastIndexOf("\") + 1)
+                    sPPTFile = Path.GetFileName(sPPTFile)
                     Dim sQuestionListInfo As New SelectionInfo
                     sQuestionListInfo.IsPPTFile = True
                     sQuestionListInfo.Name = sPPTFile.Substring(0, sPPTFile.LastIndexOf("."))
@@ -692,7 +692,7 @@ Module Common
                             sDestFolder = ImportFileInfo.DestinationFolder.ToString.Substring(1, ImportFileInfo.DestinationFolder.ToString.Length - 1)
                         End If
                     End If
-                    If ImportFileInfo.SourcePath.Substring(ImportFileInfo.SourcePath.LastIndexOf("\") + 1) <> sPPTFile Then
+                    If Path.GetFileName(ImportFileInfo.SourcePath) <> sPPTFile Then
                         oImportSummary.Status = DisplayString(My.Resources.Localization.RenamedXAddedToFolderY, sPPTFile, sDestFolder)
                     Else
                         oImportSummary.Status = DisplayString(My.Resources.Localization.AddedToFolderX, sDestFolder)
@@ -743,9 +743,9 @@ Module Common
                         ' rather than an empty string.
                         If sPPTFile.EndsWith("\") Then
                             sPPTFile = sPPTFile.Substring(0, sPPTFile.Length - 1)
-                            sPPTFile = sPPTFile.Substring(sPPTFile.LastIndexOf("\") + 1)
+                            sPPTFile = Path.GetFileName(sPPTFile)
                         Else
-                            sPPTFile = sPPTFile.Substring(sPPTFile.LastIndexOf("\") + 1)
+                            sPPTFile = Path.GetFileName(sPPTFile)
                         End If
 
                         If bShowImported Then

@@ -234,8 +234,7 @@ Friend Class frmSessionImport
     Friend Sub SetCondition(ByVal Filename As String, ByVal Condition As ImportConditions)
 
         oOption = ImportOptions.Ignore
-        ' LastIndexOf returns -1 when there is no backslash, so the whole string is shown.
-        lblFileName.Text = Filename.Substring(Filename.LastIndexOf("\") + 1)
+        lblFileName.Text = IO.Path.GetFileName(Filename)
         Me.Height = (pnlTop.Height + 70 * _scaleFactor.Height)    ' set initial form height
         ' Reset must run before any EnableOption call, because it zeroes iOptions and hides every
         ' option.
