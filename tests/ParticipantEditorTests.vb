@@ -232,7 +232,7 @@ Public Class ParticipantEditorTests
                                                                       End Sub, Answer(seen))
         Dim list = _ed.GetParticipantList()
         Assert.Equal(2, list.Count)
-        Assert.Equal("0A1B2C Smith, Jr|0D4E5F Jones", String.Join("|", list.Participants.Cast(Of TTParticipant).Select(Function(p) p.AssignedDeviceID & " " & p.LastName)))
+        Assert.Equal("A1B2C Smith, Jr|D4E5F Jones", String.Join("|", list.Participants.Cast(Of TTParticipant).Select(Function(p) p.AssignedDeviceID & " " & p.LastName)))
     End Sub
 
     ''' <summary>A participant-list scheme "SIS": device ID (leading zeros trimmed); "last, first"; a Period column.</summary>

@@ -146,9 +146,9 @@ Public Class ReportsTests
     <Fact>
     Public Sub ResultsByParticipantScoresEachParticipant()
         Dim t = Run(New TTResultsByParticipantReport, MakeSession())
-        Assert.Contains("Name: Ann L0 User id: - Total points: 2.00 Responding device: 00A0 Score: 100.00%", t)
-        Assert.Contains("Name: Bob L1 User id: - Total points: 0.00 Responding device: 00A1 Score: 0.00%", t)
-        Assert.Contains("Name: Cid L2 User id: - Total points: 1.00 Responding device: 00A2 Score: 50.00%", t)
+        Assert.Contains("Name: Ann L0 User id: - Total points: 2.00 Responding device: A0 Score: 100.00%", t)
+        Assert.Contains("Name: Bob L1 User id: - Total points: 0.00 Responding device: A1 Score: 0.00%", t)
+        Assert.Contains("Name: Cid L2 User id: - Total points: 1.00 Responding device: A2 Score: 50.00%", t)
     End Sub
 
     <Fact>
@@ -310,7 +310,7 @@ Public Class ReportsTests
         Dim r As New TTParticipantReport With {.Course = course, .ShowPerformancePoints = True, .SessionDetails = TTParticipantReport.SessionDetailsType.NAME_ONLY}
         r.InitiateReport(html, True, False)
         Dim t = Text(html)
-        Assert.Contains("Name: Cid L2 Devices: 00A2 User ID: - Demographics: Blue Session Count: 1 of 1 Total Points: 1.00 of 2.00 Percentage: 50.00%", t)
+        Assert.Contains("Name: Cid L2 Devices: A2 User ID: - Demographics: Blue Session Count: 1 of 1 Total Points: 1.00 of 2.00 Percentage: 50.00%", t)
         Assert.Contains("Quiz 1 1.00 2.00 50.00% Totals 1.00 2.00 50.00%", t)
     End Sub
 

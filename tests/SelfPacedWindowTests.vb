@@ -171,7 +171,7 @@ Public Class SelfPacedWindowTests
             End Sub)
     End Sub
 
-    ''' <summary>At the end of its test a keypad shows its points as a share of the points possible.</summary>
+    ''' <summary>At the end of its test a keypad shows its points as a share of the points possible; the window counts the two tests that came in.</summary>
     <Fact>
     Public Sub AKeypadSeesItsShareOfThePointsPossible()
         Dim settings As New SelfPacedTests.Settings With {.ShowLoginWindow = False, .TestComplete = ITTTKSettings.NXTTestComplete.Percentage, .AutoSaveSessions = True}
@@ -190,7 +190,32 @@ Public Class SelfPacedWindowTests
                     shown.Add(Run(Function() test.Item1.AskFinalMessage()))
                 Next
                 Assert.Equal({"Percent:33.33%", "Percent:100.00%"}, shown)
+                Pump(Function() frm.lblTestsReceivedData.Text.EndsWith(" 2"))
+                Assert.Equal(TorleVia.My.Resources.Localization.CompletedTests & " 2", frm.lblTestsReceivedData.Text)
             End Sub)
+    End Sub
+
+    ''' <summary>Session &gt; Save writes the session with its answers; the window then closes without asking to save it.</summary>
+    <Fact>
+    Public Sub ASavedSessionClosesWithoutTheUnsavedPrompt()
+        Dim asked As Boolean
+        Dim prompts As New Timer With {.Interval = 100}
+        AddHandler prompts.Tick, Sub()
+                                     For Each f In Application.OpenForms.OfType(Of TTUserControls.frmUnsavedSession)().ToList()
+                                         asked = True : f.DialogResult = DialogResult.No
+                                     Next
+                                 End Sub
+        InWindow(1, New SelfPacedTests.Settings With {.ShowLoginWindow = False},
+            Sub(frm, receiver, root)
+                Dim session = ControlModule.m_oSession
+                session.Question(0).AddResponse("100001", "1", Now)
+                session.FileName = Path.Combine(root, "Quiz Period 1.tpzx")
+                frm.mnuSaveAnsKeySession.PerformClick()
+                Assert.True(File.Exists(session.FileName))
+                prompts.Start()
+            End Sub)
+        prompts.Dispose()
+        Assert.False(asked)
     End Sub
 
     ''' <summary>
@@ -258,16 +283,21 @@ Public Class SelfPacedWindowTests
         ada.Userinfo = "S1"
         Dim bob = test.ParticipantList.AddParticipant()
         bob.Userinfo = "S2" : bob.AssignDeviceID("100009")
+        Dim ann = test.ParticipantList.AddParticipant()
+        ann.Userinfo = "1001" : ann.AssignDeviceID("00100001") ' registered with leading zeros
         test.ParticipantList.EnforceParticipantList = True
         Using source As TTResponseSource = TTResponseSource.Create("", Nothing, Nothing, Nothing)
             ResponseDevices.Initialize(source)
             ResponseDevices.StartTestPolling(New Queue(Of TTParticipant), test, HIDDevice.UserIDInput.Text, HIDDevice.StudentIDMode.Optional, 0, False, "", New List(Of String), False)
-            Dim k As New Keypad(receiver, "100001")
+            Dim k As New Keypad(receiver, "100002")
             Assert.NotNull(k.DoCheckIn())
             Assert.False(k.SendStudentID("S9").Verified) ' not on the list
             Assert.False(k.SendStudentID("S2").Verified) ' on the list with another keypad
             Assert.True(k.SendStudentID("s1").Verified)
             Assert.Equal(TTSubmitStatus.LoggedIn, ada.TestSubmitStatus)
+            Dim annsKeypad As New Keypad(receiver, "100001")
+            Assert.NotNull(annsKeypad.DoCheckIn())
+            Assert.True(annsKeypad.SendStudentID("1001").Verified)
 
             ' A keypad on no list is refused, and so is the test it sends all the same.
             ControlModule.m_oSession = test
@@ -277,7 +307,7 @@ Public Class SelfPacedWindowTests
             stranger.Start()
             Assert.True(stranger.SendTest({"1"}))
             Assert.NotNull(stranger.AskQuestionCount()) ' answered after the test was handled
-            Assert.Equal(2, test.ParticipantCount)
+            Assert.Equal(3, test.ParticipantCount)
             Assert.Null(test.Question(0).Responses("100003"))
             ControlModule.m_oSession = Nothing
             ResponseDevices.ClearTestInfo()

@@ -190,6 +190,7 @@ Partial Public Module TurningFileIO
         session.RepositoryID = known.RepositoryID.ToString
         session.FileName = fileName
         session.WasSaved = True
+        session.MakeClean()
     End Sub
 
     ''' <summary>A copy for another person: encrypted with the password, or plain when it is empty. Not added to the repository.</summary>

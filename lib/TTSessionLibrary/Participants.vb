@@ -214,26 +214,21 @@ Public Class TTParticipant
         End Get
     End Property
 
-    ''' <summary>Makes the device the participant's assigned (first) device. A device is kept as it was
-    ''' given (leading zeros too: FormatedDeviceID drops them) and matched as NormalizeDevice gives it.</summary>
+    ''' <summary>Makes the device the participant's assigned (first) device.</summary>
     Public Sub AssignDeviceID(deviceID As String)
         If String.IsNullOrEmpty(deviceID) Then Return
-        Dim i = IndexOfDevice(deviceID)
-        If i < 0 Then deviceID = deviceID.Trim() Else deviceID = _devices(i) : _devices.RemoveAt(i)
+        deviceID = PublicMethods.NormalizeDevice(deviceID)
+        _devices.Remove(deviceID)
         _devices.Insert(0, deviceID)
     End Sub
-
-    Friend Function IndexOfDevice(deviceID As String) As Integer
-        Dim d = PublicMethods.NormalizeDevice(deviceID)
-        Return _devices.FindIndex(Function(x) PublicMethods.NormalizeDevice(x) = d)
-    End Function
 
     ''' <summary>Adds a device; False when it is empty. A device that another participant holds is
     ''' added too: the callers check the list first, or report the repeats through
     ''' RemoveDuplicateDeviceRegistrations.</summary>
     Public Function Register(deviceID As String) As Boolean
         If String.IsNullOrEmpty(deviceID) Then Return False
-        If IndexOfDevice(deviceID) < 0 Then _devices.Add(deviceID.Trim())
+        deviceID = PublicMethods.NormalizeDevice(deviceID)
+        If Not _devices.Contains(deviceID) Then _devices.Add(deviceID)
         Return True
     End Function
 
@@ -242,8 +237,7 @@ Public Class TTParticipant
     End Sub
 
     Friend Sub UnregisterDevice(deviceID As String)
-        Dim i = IndexOfDevice(deviceID)
-        If i >= 0 Then _devices.RemoveAt(i)
+        _devices.Remove(deviceID)
     End Sub
 
     Public Sub Remove()
@@ -453,7 +447,7 @@ Public Class TTParticipantCollection
         Get
             If String.IsNullOrEmpty(deviceID) Then Return Nothing
             Dim d = PublicMethods.NormalizeDevice(deviceID)
-            Return Me.FirstOrDefault(Function(p) p.IndexOfDevice(d) >= 0)
+            Return Me.FirstOrDefault(Function(p) p.Devices.Contains(d))
         End Get
     End Property
 End Class
@@ -605,7 +599,7 @@ Public Class TTParticipantList
     Public Function RemoveDuplicateDeviceRegistrations() As SortedList(Of String, List(Of TTParticipant))
         Dim owners As New Dictionary(Of String, List(Of TTParticipant))
         For Each p In _participants
-            For Each d In p.Devices.Select(AddressOf PublicMethods.NormalizeDevice)
+            For Each d In p.Devices
                 If Not owners.ContainsKey(d) Then owners(d) = New List(Of TTParticipant)
                 owners(d).Add(p)
             Next

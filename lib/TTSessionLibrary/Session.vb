@@ -797,10 +797,10 @@ Public Class TTSession
         MakeClean()
     End Sub
 
-    ''' <summary>The responders whose test is complete.</summary>
+    ''' <summary>The responders whose test came in (TestSent) or is complete.</summary>
     Public ReadOnly Property CompletedTests As Integer
         Get
-            Return _responders.Where(Function(r) r.TestState = TTResponder.eTestState.Complete).Count()
+            Return _responders.Where(Function(r) r.TestState = TTResponder.eTestState.TestSent OrElse r.TestState = TTResponder.eTestState.Complete).Count()
         End Get
     End Property
 
