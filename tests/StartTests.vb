@@ -128,6 +128,24 @@ Public Class StartTests
     Assert.True(Repository.UserAccount.AuthorOnly)
 
     Using main As New TurningPoint.frmMain()
+      ' The header with a task in each state and an account's items shown: the task summary
+      ' counts each state on one line, between the Manager tab and the account's items.
+      Dim tasks = {ITurningTask.TaskState.Failed, ITurningTask.TaskState.PartialSuccess, ITurningTask.TaskState.Inprogress, ITurningTask.TaskState.Succeeded}.Select(
+        Function(s)
+          TurningTasks.CreateFakeTask(s.ToString(), s, 1)
+          Return TurningTasks.GetAllTasks.Last
+        End Function).ToList()
+      While tasks.Any(Function(t) Not t.HasCompleted) : Threading.Thread.Sleep(10) : End While
+      For Each item In {"pnlManagerTab", "pnlOffline", "pnlUserInfo", "pnlSeats"}
+        CType(Member(main, main.GetType(), item), Control).Visible = True
+      Next
+      Dim summary = CType(Member(main, main.GetType(), "taskStatusDisplay"), TurningPoint.TaskStatus)
+      summary.UpdateStatus()
+      Dim line = summary.Controls(0), text = line.Text
+      tasks.ForEach(AddressOf TurningTasks.ClearTask)
+      Assert.Equal("Failed 1  Partial success 1  Inprogress 1  Succeeded 1", text)
+      Assert.InRange(summary.Left, CType(Member(main, main.GetType(), "pnlManagerTab"), Control).Right, CType(Member(main, main.GetType(), "pnlOffline"), Control).Left - summary.Width)
+      Assert.InRange(TextRenderer.MeasureText(text, line.Font).Width, 1, line.Width)
       Member(main, main.GetType(), "ShowCourseView")
       ' ShowQuestionListView's new-look branch, step by step: Mono cannot compile the method
       ' itself, as its other branch names the WPF-hosting frmQuestionListView.
