@@ -123,6 +123,9 @@ Public Class SelfPacedWindowTests
                 Next
                 Pump(Function() frm.dgvParticipants.Rows.Count = 2)
                 Assert.Equal(2, frm.dgvParticipants.Rows.Count)
+                ' The window fits a 1024x768 screen with the grid inside it.
+                Dim grid = frm.RectangleToClient(frm.dgvParticipants.RectangleToScreen(frm.dgvParticipants.ClientRectangle))
+                Assert.True(frm.Width <= 1024 AndAlso frm.Height <= 768 AndAlso frm.ClientRectangle.Contains(grid), grid.ToString())
                 Assert.Equal(TTSubmitStatus.LoggedIn, ControlModule.m_oSession.ParticipantList.Participants("100002").TestSubmitStatus)
 
                 ' The test starts, timed by the poll menu's 30 minutes.
