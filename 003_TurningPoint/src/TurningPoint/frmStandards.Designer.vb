@@ -94,6 +94,7 @@ Partial Class frmStandards
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1007, 529)
         Me.Controls.Add(Me.splStandards)
+        Me.Dock = System.Windows.Forms.DockStyle.Fill
         Me.DoubleBuffered = True
         Me.Name = "frmStandards"
         Me.ShowIcon = False
