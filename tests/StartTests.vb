@@ -129,7 +129,9 @@ Public Class StartTests
 
     Using main As New TurningPoint.frmMain()
       ' The header with a task in each state and an account's items shown: the task summary
-      ' counts each state on one line, between the Manager tab and the account's items.
+      ' counts each state on one line, between the Manager tab and the account's items. Tasks
+      ' that earlier tests left (grade uploads) are cleared first.
+      TurningTasks.GetAllTasks.ToList().ForEach(AddressOf TurningTasks.ClearTask)
       Dim tasks = {ITurningTask.TaskState.Failed, ITurningTask.TaskState.PartialSuccess, ITurningTask.TaskState.Inprogress, ITurningTask.TaskState.Succeeded}.Select(
         Function(s)
           TurningTasks.CreateFakeTask(s.ToString(), s, 1)
