@@ -156,14 +156,25 @@ Public Class StartTests
       Dim editor = tab.Controls.OfType(Of TTParticipantEditor.frmParticipantEditor)().Single()
       Assert.Equal(tab.ClientSize, editor.Size)
       ' Its footer's Save & close lies within the tab page.
-      Dim saveClose = editor.oTTParticipantEditor.btnSaveClose2.Bounds, parent = editor.oTTParticipantEditor.btnSaveClose2.Parent
-      While parent IsNot tab
-        saveClose.Offset(parent.Location) : parent = parent.Parent
-      End While
-      Assert.True(tab.ClientRectangle.Contains(saveClose), saveClose.ToString())
+      AssertWithin(tab, editor.oTTParticipantEditor.btnSaveClose2)
       GetType(Control).GetMethod("OnClick", Flags).Invoke(editor.oTTParticipantEditor.btnSaveClose2, {EventArgs.Empty})
       Assert.Same(courses, tab.Controls.Cast(Of Control)().Single())
+      ' The course's results manager fills the tab as well: its options and its footer's Back lie within the tab page.
+      CType(Member(courses, courses.GetType(), "mnuResultsManager"), ToolStripMenuItem).PerformClick()
+      Dim results = tab.Controls.OfType(Of TurningPoint.frmResultsManager2)().Single()
+      Assert.Equal(tab.ClientSize, results.Size)
+      AssertWithin(tab, results.pnlRight)
+      AssertWithin(tab, results.btnBack)
     End Using
+  End Sub
+
+  ''' <summary>Asserts that control c, placed inside tab, lies within the tab page.</summary>
+  Private Shared Sub AssertWithin(tab As TabPage, c As Control)
+    Dim bounds = c.Bounds, parent = c.Parent
+    While parent IsNot tab
+      bounds.Offset(parent.Location) : parent = parent.Parent
+    End While
+    Assert.True(tab.ClientRectangle.Contains(bounds), bounds.ToString())
   End Sub
 
   ''' <summary>An offline login (the view that the sign-in page's Ctrl+Alt+O opens) with the user
