@@ -472,8 +472,7 @@ Module FileIO
     End Sub
 
     ''' <summary>
-    ''' No dialog is shown for an empty list. Only the part after the last "\" is shown as the file
-    ''' name.
+    ''' No dialog is shown for an empty list. Only the file name, without its folder, is shown.
     ''' </summary>
     Public Sub DisplaySummary(ByVal oResults As List(Of FileImportResult))
         If oResults.Count = 0 Then Exit Sub
@@ -482,7 +481,7 @@ Module FileIO
         oSummary.Clear(My.Resources.Localization.ImportSummary, My.Resources.Localization.Filename, My.Resources.Localization.Status)
         For Each result In oResults
             Dim sFile As String = result.OriginalFile
-            sFile = sFile.Substring(sFile.LastIndexOf("\") + 1)
+            sFile = Path.GetFileName(sFile)
             oSummary.AddItem(sFile, result.ActionDescription)
         Next
         oSummary.ShowDialog()
@@ -652,7 +651,7 @@ Module FileIO
         End If
 
         Try
-            Dim sNewFile As String = FreeFileName(sDirectory & sFile.Substring(sFile.LastIndexOf("\") + 1))
+            Dim sNewFile As String = FreeFileName(sDirectory & Path.GetFileName(sFile))
             File.Copy(sFile, sNewFile)
             Return sNewFile
         Catch e As Exception
@@ -840,7 +839,7 @@ Module FileIO
         ''' </summary>
         Public ReadOnly Property WasRenamed As Boolean
             Get
-                Return _OriginalFile.Substring(_OriginalFile.LastIndexOf("\") + 1) <> _NewFile.Substring(_NewFile.LastIndexOf("\") + 1)
+                Return Path.GetFileName(_OriginalFile) <> Path.GetFileName(_NewFile)
             End Get
         End Property
         Public Sub New(ByVal sFile As String)
@@ -872,7 +871,7 @@ Module FileIO
                     Case frmSessionImport.ImportOptions.UpdateLocation
                         Return My.Resources.Localization.UpdatedLocation
                     Case Else
-                        Dim RemainingText As String = _NewFile.Substring(_NewFile.LastIndexOf("\") + 1)
+                        Dim RemainingText As String = Path.GetFileName(_NewFile)
                         ' LegacySession is checked before the rename test, so a converted session
                         ' always reports its new name and course.
                         Select Case ImportCondition

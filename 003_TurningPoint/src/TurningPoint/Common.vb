@@ -376,7 +376,7 @@ Module Common
                     Dim oQuestionListFile As TTSession
                     Dim oSelection As SelectionInfo
                     Dim dtStart = Now
-                    Dim bFileExists = File.Exists(Repository.Repository.QuestionListDirectory & sFile.Substring(sFile.LastIndexOf("\") + 1))
+                    Dim bFileExists = File.Exists(Repository.Repository.QuestionListDirectory & Path.GetFileName(sFile))
                     ' A file already under QuestionListDirectory is loaded by name from that
                     ' folder instead of being imported again.
                     If sFile.StartsWith(Repository.Repository.QuestionListDirectory) Then

@@ -98,10 +98,9 @@ Module ResponseDevices
         If result = DialogResult.Retry Then
             Dim dlg As New SaveFileDialog
             dlg.Filter = Repository.SessionFilter
-            ' The filename must contain a backslash. For example, C:\Sessions\a.tpzx gives the
-            ' folder C:\Sessions and the name a.tpzx.
-            dlg.InitialDirectory = filename.Substring(0, filename.LastIndexOf("\"))
-            dlg.FileName = filename.Substring(filename.LastIndexOf("\") + 1)
+            ' For example, C:\Sessions\a.tpzx gives the folder C:\Sessions and the name a.tpzx.
+            dlg.InitialDirectory = IO.Path.GetDirectoryName(filename)
+            dlg.FileName = IO.Path.GetFileName(filename)
             Dim dlgResult As DialogResult = dlg.ShowDialog
             If dlgResult = DialogResult.OK Then
                 filename = dlg.FileName
@@ -127,7 +126,7 @@ Module ResponseDevices
         End If
 
         ' Only the file name, without its folder, is shown in the instructions.
-        filename = filename.Substring(filename.LastIndexOf("\") + 1)
+        filename = IO.Path.GetFileName(filename)
         frmPasswordPrompt.lblInstructions.Text = Common.DisplayString(My.Resources.Localization.PasswordPromptInstructions, filename)
         ' The first prompt starts empty with OK disabled. Later prompts keep the typed text and
         ' show the invalid label, because the previous password was rejected.

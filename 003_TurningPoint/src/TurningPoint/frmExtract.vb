@@ -117,16 +117,14 @@ Partial Public Class frmExtract
                 Dim fileName As String
                 For i = 0 To PowerPointFiles.Count - 1 Step 1
                     Try
-                        ' Keeps the part after the last backslash. With no backslash, LastIndexOf
-                        ' gives -1 and the whole string is kept.
-                        fileName = PowerPointFiles(i).Substring(PowerPointFiles(i).LastIndexOf("\") + 1)
+                        fileName = Path.GetFileName(PowerPointFiles(i))
                         ' Replace swaps every copy of the first invalid character, so each pass
                         ' removes one kind and the loop ends. For example, "a:b?c" becomes
                         ' "a_b_c".
                         While fileName.IndexOfAny(System.IO.Path.GetInvalidFileNameChars) <> -1
                             fileName = fileName.Replace(fileName.Substring(fileName.IndexOfAny(System.IO.Path.GetInvalidFileNameChars), 1), "_")
                         End While
-                        fileName = outputdir & "\" & fileName
+                        fileName = Path.Combine(outputdir, fileName)
                         IO.File.Copy(PowerPointFiles(i), fileName, True)
                     Catch ex As Exception
 
@@ -143,7 +141,7 @@ Partial Public Class frmExtract
             'write out question list 
             If chkQuestionList.Checked Then
                 'save out modified question list
-                Repository.Repository.SaveQuestionListFile(m_Session.ExtractQuestionList(Repository.Repository.WorkingQuestionListPath), outputdir & "\" & m_SessionName & ".tpqx")
+                Repository.Repository.SaveQuestionListFile(m_Session.ExtractQuestionList(Repository.Repository.WorkingQuestionListPath), Path.Combine(outputdir, m_SessionName & ".tpqx"))
             End If
 
             'copy screen shots
@@ -153,9 +151,9 @@ Partial Public Class frmExtract
                         If m_SessionName <> "" Then
                             ' Session "Week 3" gives "<output>\Week 3_Screenshots". With no
                             ' session name, the last folder of the screenshot path is used.
-                            outputDir = outputDir & "\" & m_SessionName & "_Screenshots"
+                            outputDir = Path.Combine(outputDir, m_SessionName & "_Screenshots")
                         Else
-                            outputDir = outputDir & "\" & m_ScreenShotsPath.Substring(m_ScreenShotsPath.LastIndexOf("\") + 1)
+                            outputDir = Path.Combine(outputDir, Path.GetFileName(m_ScreenShotsPath))
                         End If
                         IO.Directory.CreateDirectory(outputDir)
                     Catch ex As Exception
@@ -179,7 +177,7 @@ Partial Public Class frmExtract
                             ' The file name without its extension must parse as a Guid.
                             ' "<guid>.png" gives strExt ".png", and any other name throws and is
                             ' skipped.
-                            strID = sourceFilePath.Substring(sourceFilePath.LastIndexOf("\") + 1)
+                            strID = Path.GetFileName(sourceFilePath)
                             strExt = strID.Substring(strID.LastIndexOf("."))
                             strID = strID.Substring(0, strID.LastIndexOf("."))
                             id = New Guid(strID)
@@ -187,7 +185,7 @@ Partial Public Class frmExtract
                             ' Index is zero-based, so Index 0 becomes "Question 1.png". Without
                             ' overwrite, a second file for the same question throws and is
                             ' skipped.
-                            IO.File.Copy(sourceFilePath, outputDir & "\" & "Question " & question.Index + 1 & strExt)
+                            IO.File.Copy(sourceFilePath, Path.Combine(outputDir, "Question " & question.Index + 1 & strExt))
                         Catch ex As Exception
 
                         End Try
