@@ -70,6 +70,9 @@ Partial Public Module TurningFileIO
                 For Each d In Directory.GetDirectories(mediaFolder)
                     zip.AddDirectory(d, IO.Path.GetFileName(d))
                 Next
+                For Each f In Directory.GetFiles(mediaFolder)
+                    If Not IsEntryName(IO.Path.GetFileName(f)) Then zip.AddFile(f, "")
+                Next
             End If
             zip.Save(temp)
         End Using
@@ -79,8 +82,8 @@ Partial Public Module TurningFileIO
 
     ''' <summary>
     ''' Reads the archive's entries (name without extension -> plain bytes), extracting its
-    ''' folders into mediaFolder. A password archive asks for the password (through the
-    ''' repository's prompt) until it fits or the user cancels.
+    ''' folders and other files into mediaFolder. A password archive asks for the password
+    ''' (through the repository's prompt) until it fits or the user cancels.
     ''' </summary>
     Private Function ReadArchive(path As String, Optional mediaFolder As String = Nothing) As Dictionary(Of String, Byte())
         If Not File.Exists(path) Then Throw New FileNotFoundException(path)
@@ -88,7 +91,7 @@ Partial Public Module TurningFileIO
         Using zip = ZipFile.Read(path)
             For Each entry In zip
                 If entry.IsDirectory Then Continue For
-                If entry.FileName.Contains("/") Then
+                If entry.FileName.Contains("/") OrElse Not IsEntryName(entry.FileName) Then
                     If mediaFolder IsNot Nothing Then entry.Extract(mediaFolder, ExtractExistingFileAction.OverwriteSilently)
                     Continue For
                 End If
@@ -142,6 +145,11 @@ Partial Public Module TurningFileIO
             End If
         Next
         Return result
+    End Function
+
+    ''' <summary>An archive's own entry (Info.json, name.xml, name.dat), not a file of the working folder.</summary>
+    Private Function IsEntryName(name As String) As Boolean
+        Return name = "Info.json" OrElse name.EndsWith(".xml", StringComparison.OrdinalIgnoreCase) OrElse name.EndsWith(".dat", StringComparison.OrdinalIgnoreCase)
     End Function
 
     Private Function Bytes(save As Action(Of Stream)) As Byte()
