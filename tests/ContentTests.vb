@@ -253,7 +253,8 @@ Public Class ContentTests
     ''' <summary>
     ''' Convert ExamView on the Content tab, against the server stand-in (the shipped config names it):
     ''' a test file comes back as a list named after it; a text file is not supported. Import question
-    ''' list, of a list from a folder of its own: the summary names the file, not its path.
+    ''' list, of a list and a PowerPoint file from a folder of their own: the summary names the file, not
+    ''' its path, and the PowerPoint file is copied into the Content folder under its name.
     ''' </summary>
     <Fact>
     Public Sub AConvertedExamViewFileIsAddedAndATextFileIsNotSupported()
@@ -265,13 +266,14 @@ Public Class ContentTests
         Assert.NotNull(StandIn.Server)
         File.WriteAllBytes(folder & "unit 1.tst", {1, 2, 3})
         File.WriteAllText(folder & "notes.txt", "notes")
+        File.WriteAllText(folder & "deck.pptx", "slides")
         Assert.True(Repository.SaveQuestionListFile(New TTSession(TTSessionType.QuestionList), folder & "echo.tpqx"))
         Dim rows As New List(Of String)
         Try
             Using lists As New frmQuestionListView2 With {.ShowInTaskbar = False}
                 lists.Show()
-                For Each name In {"unit 1.tst", "notes.txt", "echo.tpqx"}
-                    Dim menu = If(name = "echo.tpqx", lists.mnuImportQList, lists.mnuConvertExamView)
+                For Each name In {"unit 1.tst", "notes.txt", "echo.tpqx", "deck.pptx"}
+                    Dim menu = If(name = "echo.tpqx" OrElse name = "deck.pptx", lists.mnuImportQList, lists.mnuConvertExamView)
                     PT.Drive(Sub() menu.PerformClick(), PT.FileDialog(folder & name), Sub(summary)
                                                                                                             rows.AddRange(PT.Find(Of ListView)(summary, "lstvSummary").Items.Cast(Of ListViewItem).Select(Function(i) i.Text & ": " & i.SubItems(1).Text))
                                                                                                             PT.Click(summary, "btnOk")
@@ -279,7 +281,9 @@ Public Class ContentTests
                 Next
             End Using
             Assert.Equal({"unit 1.tst: " & TurningPoint.Common.DisplayString(Global.My.Resources.Localization.AddedToFolderX, "") & " - " & TurningPoint.Common.DisplayString(Global.My.Resources.Localization.NumQuestionsX, "0"),
-                          "notes: " & Global.My.Resources.Localization.FileNotSupported, "echo.tpqx: " & TurningPoint.Common.DisplayString(Global.My.Resources.Localization.AddedToFolderX, "Content")}, rows)
+                          "notes: " & Global.My.Resources.Localization.FileNotSupported, "echo.tpqx: " & TurningPoint.Common.DisplayString(Global.My.Resources.Localization.AddedToFolderX, "Content"),
+                          "deck.pptx: " & TurningPoint.Common.DisplayString(Global.My.Resources.Localization.AddedToFolderX, "Content")}, rows)
+            Assert.Equal("slides", File.ReadAllText(Path.Combine(Repository.QuestionListDirectory, "deck.pptx")))
             Assert.Equal("unit 1", Repository.LoadQuestionListObject(Repository.QuestionListDirectory & "unit 1.tst.tpqx").Name)
         Finally
             Repository.Terminate()

@@ -200,4 +200,86 @@ Public Class ManagerTabTests
         Dim course = Repository.Courses.Single(Function(c) c.Name = "roster").OpenCourse
         Assert.Equal({"AB12", ""}, course.MasterList.Participants.Select(Function(p) p.AssignedDeviceID).ToArray)
     End Sub
+
+    ''' <summary>
+    ''' Extract from a session tile's menu, of a session saved with a presentation at the top of its
+    ''' folder and a screenshot for each of its two questions: the presentation keeps its name, and
+    ''' the pictures are named after their questions, in the chosen folder.
+    ''' </summary>
+    <Fact>
+    Public Sub ExtractWritesThePresentationAndTheScreenshotsUnderTheirNames()
+        Dim course = NewCourse("Art E")
+        Dim work = Path.Combine(_dir, "work")
+        Directory.CreateDirectory(Path.Combine(work, "Screenshots"))
+        File.WriteAllText(Path.Combine(work, "deck.pptx"), "slides")
+        Dim s As New TTSession(TTSessionType.Session) With {.Name = "Week 1", .ParticipantList = course.MasterList, .WorkingDirectory = work & Path.DirectorySeparatorChar}
+        For Each word In {"One", "Two"}
+            Dim q = s.AddQuestion(TTQuestionType.MultipleChoice)
+            q.Text = word
+            File.WriteAllText(Path.Combine(work, "Screenshots", PublicMethods.ShowGUID(q.GUID) & ".jpg"), word)
+        Next
+        s.FileName = Path.Combine(Repository.SessionDirectory, "Week 1.tpzx")
+        Dim info = course.Info.AddSession(s)
+        _view.lstCourses.SelectedItem = course.Info
+        info.IsSelected = True
+        SessionBlade.menuBlade = Blades.Single
+        Dim output = Path.Combine(_dir, "out")
+        Directory.CreateDirectory(output)
+        PT.Drive(Sub() SessionBlade.mnuExtract.PerformClick(), Sub(f)
+                                                                   PT.Find(Of TextBox)(f, "txtOutputDirectory").Text = output
+                                                                   PT.Find(Of CheckBox)(f, "chkPPT").Checked = True
+                                                                   PT.Find(Of CheckBox)(f, "chkScreenshots").Checked = True
+                                                                   PT.Click(f, "btnOK")
+                                                               End Sub)
+        Dim shots = Path.Combine(output, "Week 1_Screenshots")
+        Assert.Equal({"deck.pptx"}, Directory.GetFiles(output).Select(AddressOf Path.GetFileName).ToArray)
+        Assert.Equal({"One", "Two"}, {"Question 1.jpg", "Question 2.jpg"}.Select(Function(n) File.ReadAllText(Path.Combine(shots, n))).ToArray)
+    End Sub
+
+    ''' <summary>
+    ''' Import Sessions on the Manager tab, of a session of a course from a folder outside, moved
+    ''' in: it keeps its name, and the summary names the file and the course it was added to.
+    ''' </summary>
+    <Fact>
+    Public Sub ASessionMovedInUnderItsNameIsSummarizedAsAddedToItsCourse()
+        Dim course = NewCourse("Paths Course")
+        Dim session As New TTSession(TTSessionType.Session) With {.Name = "Quiz 1", .ParticipantList = course.MasterList}
+        Dim outside = Path.Combine(_dir, "Quiz 1.tpzx")
+        Assert.True(TurningFileIO.ExportSessionFile(session, session.UpdateMetaData(), Nothing, outside, False))
+        Dim rows As New List(Of String)
+        PT.Drive(Sub() _view.ImportSessionHandler(), PT.FileDialog(outside), Sub(f)
+                                                                                 PT.Find(Of RadioButton)(f, "optMoveTo").Checked = True
+                                                                                 PT.Click(f, "btnOk")
+                                                                             End Sub, Sub(summary)
+                                                                                          rows.AddRange(PT.Find(Of ListView)(summary, "lstvSummary").Items.Cast(Of ListViewItem).Select(Function(i) i.Text & ": " & i.SubItems(1).Text))
+                                                                                          PT.Click(summary, "btnOk")
+                                                                                      End Sub)
+        Assert.Equal({"Quiz 1.tpzx: " & TurningPoint.Common.DisplayString(Global.My.Resources.Localization.AddedToY, "Paths Course")}, rows)
+        Assert.Equal(Path.Combine(Repository.SessionDirectory, "Quiz 1.tpzx"), course.Info.Sessions.Single.FilePath)
+    End Sub
+
+    ''' <summary>
+    ''' A session save that fails (a folder stands where its file goes), then Retry: the save
+    ''' dialog offers the session's folder and name, and Save there, once the place is free, saves it.
+    ''' </summary>
+    <Fact>
+    Public Sub RetryAfterAFailedSaveOffersTheSessionsFolderAndName()
+        Dim session As New TTSession(TTSessionType.Session) With {.Name = "Quiz 2"}
+        Dim target = Path.Combine(Repository.SessionDirectory, "Quiz 2.tpzx")
+        Directory.CreateDirectory(target)
+        Dim offered As String = Nothing
+        ResponseDevices.SetRepositoryHandlers()
+        Try
+            Assert.True(PT.Drive(Function() TurningFileIO.SaveSessionFile(session, session.UpdateMetaData(), target), Sub(f) PT.Click(f, "btn1"), Sub(f)
+                                                                                                                                                   offered = f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text
+                                                                                                                                                   Directory.Delete(target)
+                                                                                                                                                   PT.FileDialog(offered)(f)
+                                                                                                                                               End Sub))
+        Finally
+            StartTests.UnhookProgram()
+        End Try
+        Assert.Equal("Quiz 2.tpzx", offered)
+        Assert.Equal(target, session.FileName)
+        Assert.True(File.Exists(target))
+    End Sub
 End Class
