@@ -146,7 +146,7 @@ Public Class StartTests
       summary.UpdateStatus()
       Dim line = summary.Controls(0), text = line.Text
       tasks.ForEach(AddressOf TurningTasks.ClearTask)
-      Assert.Matches("^Failed 1  Partial success 1  Inprogress 1  Succeeded [1-9][0-9]*$", text)
+      Assert.Matches("^Failed 1  Partial success 1  In progress 1  Succeeded [1-9][0-9]*$", text)
       Assert.InRange(summary.Left, CType(Member(main, main.GetType(), "pnlManagerTab"), Control).Right, CType(Member(main, main.GetType(), "pnlOffline"), Control).Left - summary.Width)
       Assert.InRange(TextRenderer.MeasureText(text, line.Font).Width, 1, line.Width)
       Member(main, main.GetType(), "ShowCourseView")
