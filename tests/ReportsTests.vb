@@ -146,9 +146,9 @@ Public Class ReportsTests
     <Fact>
     Public Sub ResultsByParticipantScoresEachParticipant()
         Dim t = Run(New TTResultsByParticipantReport, MakeSession())
-        Assert.Contains("Name: Ann L0 User id: - Total points: 2.00 Responding device: A0 Score: 100.00%", t)
-        Assert.Contains("Name: Bob L1 User id: - Total points: 0.00 Responding device: A1 Score: 0.00%", t)
-        Assert.Contains("Name: Cid L2 User id: - Total points: 1.00 Responding device: A2 Score: 50.00%", t)
+        Assert.Contains("Name: Ann L0 User ID: - Total points: 2.00 Responding device: A0 Score: 100.00%", t)
+        Assert.Contains("Name: Bob L1 User ID: - Total points: 0.00 Responding device: A1 Score: 0.00%", t)
+        Assert.Contains("Name: Cid L2 User ID: - Total points: 1.00 Responding device: A2 Score: 50.00%", t)
     End Sub
 
     <Fact>
