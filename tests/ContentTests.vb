@@ -286,4 +286,23 @@ Public Class ContentTests
             TurningPoint.Common.g_oSettings = settings
         End Try
     End Sub
+
+    ''' <summary>The new list wizard's bullet choice "1, 2, 3, 4" numbers the answers of the questions it
+    ''' makes (CreateQuestionList, as Create list runs it before it saves).</summary>
+    <Fact>
+    Public Sub TheWizardsNumberBulletsNumberTheAnswers()
+        Dim folder = NewFolder()
+        Repository.SetPaths(folder & "Documents", folder & "Data")
+        Using form As New frmQuestionListWizard With {.QuestionListDirectory = folder}
+            form.Show()
+            Dim wizard = form.TtQuestionListWizard1
+            wizard.tbName.Text = "numbered"
+            wizard.cboBulletFormat.SelectedItem = "1, 2, 3, 4"
+            Const Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            wizard.GetType().GetMethod("CreateQuestionList", Flags).Invoke(wizard, {False})
+            Dim list = CType(wizard.GetType().GetField("_questionList", Flags).GetValue(wizard), TTSession)
+            Assert.NotEmpty(list.Questions)
+            Assert.All(list.Questions, Sub(q) Assert.Equal({"1", "2"}, {0, 1}.Select(AddressOf DirectCast(q, MultiChoiceQuestion).GetBullet)))
+        End Using
+    End Sub
 End Class

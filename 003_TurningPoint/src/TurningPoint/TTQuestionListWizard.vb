@@ -186,8 +186,8 @@ Partial Friend Class TTQuestionListWizard
         cboBulletFormat.Items.Clear()
         cboBulletFormat.Items.Add("A, B, C, D")
         cboBulletFormat.Items.Add("a, b, c, d")
+        cboBulletFormat.Items.Add("None")
         cboBulletFormat.Items.Add("1, 2, 3, 4")
-        cboBulletFormat.Items.Add("0, 1, 2, 3")
         cboBulletFormat.SelectedIndex = 0
     End Sub
 
