@@ -155,7 +155,7 @@ Partial Class TTTPSettings
         resources.ApplyResources(Me.cboResponseRender, "cboResponseRender")
         Me.cboResponseRender.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboResponseRender.FormattingEnabled = True
-        Me.cboResponseRender.Items.AddRange(New Object() {resources.GetString("cboResponseRender.Items"), resources.GetString("cboResponseRender.Items1"), resources.GetString("cboResponseRender.Items2")})
+        Me.cboResponseRender.Items.AddRange(New Object() {resources.GetString("cboResponseRender.Items")})
         Me.cboResponseRender.Name = "cboResponseRender"
         Me.ToolTip1.SetToolTip(Me.cboResponseRender, resources.GetString("cboResponseRender.ToolTip"))
         'chkOpenConnectionInfoOnPresentationStart
