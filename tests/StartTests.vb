@@ -145,10 +145,11 @@ Public Class StartTests
       Dim summary = CType(Member(main, main.GetType(), "taskStatusDisplay"), TurningPoint.TaskStatus)
       summary.UpdateStatus()
       Dim line = summary.Controls(0), text = line.Text
+      Dim width = line.Width ' the line is sized to its text, which the cleared tasks change
       tasks.ForEach(AddressOf TurningTasks.ClearTask)
       Assert.Matches("^Failed 1  Partial success 1  Inprogress 1  Succeeded [1-9][0-9]*$", text)
       Assert.InRange(summary.Left, CType(Member(main, main.GetType(), "pnlManagerTab"), Control).Right, CType(Member(main, main.GetType(), "pnlOffline"), Control).Left - summary.Width)
-      Assert.InRange(TextRenderer.MeasureText(text, line.Font).Width, 1, line.Width)
+      Assert.InRange(TextRenderer.MeasureText(text, line.Font).Width, 1, width)
       Member(main, main.GetType(), "ShowCourseView")
       ' ShowQuestionListView's new-look branch, step by step: Mono cannot compile the method
       ' itself, as its other branch names the WPF-hosting frmQuestionListView.

@@ -13,7 +13,7 @@ Public Class TaskStatus
 
     Private Shared ReadOnly Order As ITurningTask.TaskState() = {ITurningTask.TaskState.Failed, ITurningTask.TaskState.PartialSuccess,
         ITurningTask.TaskState.Inprogress, ITurningTask.TaskState.Succeeded}
-    Private WithEvents lnkStatus As New LinkLabel With {.Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleRight, .LinkColor = Color.White}
+    Private WithEvents lnkStatus As New LinkLabel With {.Dock = DockStyle.Right, .TextAlign = ContentAlignment.MiddleLeft, .LinkColor = Color.White}
     Private _defaultStatus As ITurningTask.TaskState = ITurningTask.TaskState.Inprogress
 
     Public Sub New()
@@ -42,6 +42,7 @@ Public Class TaskStatus
             parts.Add(Common.DisplayString(StateText(state), count))
         Next
         lnkStatus.Text = String.Join("  ", parts)
+        lnkStatus.Width = TextRenderer.MeasureText(lnkStatus.Text, lnkStatus.Font).Width
         Visible = found
     End Sub
 
