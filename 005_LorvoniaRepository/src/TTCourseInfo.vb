@@ -55,6 +55,7 @@ Partial Public Class TTCourseInfo
     Friend _updateCount As Integer
     Private _course As TTCourse
     Private _isSelected As Boolean
+    Private _isExpanded As Boolean
 
     Private Shared _totalUpdateCount As Integer
 
@@ -112,6 +113,14 @@ Partial Public Class TTCourseInfo
         End Get
     End Property
     Public Property IsExpanded As Boolean
+        Get
+            Return _isExpanded
+        End Get
+        Set(value As Boolean)
+            _isExpanded = value
+            Changed("IsExpanded")
+        End Set
+    End Property
     Public Property IsSelected As Boolean
         Get
             Return _isSelected
