@@ -364,7 +364,7 @@ Public Class TTCourse
     Public ReadOnly Property AverageScore As Double
         Get
             Dim included = Sessions.Where(Function(m) Not m.IsExcluded).ToList
-            Return If(included.Count = 0, 0, included.Average(Function(m) m.AverageScore))
+            Return If(included.Count = 0, 0, included.Average(Function(m) m.AverageScore) * 100)
         End Get
     End Property
 

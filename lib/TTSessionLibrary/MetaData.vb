@@ -109,12 +109,12 @@ Public Class TTSessionMetaData
         IsDirty = True
     End Sub
 
-    ''' <summary>The mean percentage of the total of the entries with a score.</summary>
+    ''' <summary>The mean share (0 to 1) of the total of the entries with a score.</summary>
     Public ReadOnly Property AverageScore As Double
         Get
             Dim scored = _gradeEntries.Where(Function(g) g.HasScore).ToList()
             If scored.Count = 0 OrElse TotalPoints = 0 Then Return 0
-            Return scored.Average(Function(g) g.Total) * 100 / TotalPoints
+            Return scored.Average(Function(g) g.Total) / TotalPoints
         End Get
     End Property
 
