@@ -30,8 +30,8 @@ Public Class TTBrowser
 End Class
 
 ''' <summary>
-''' A label whose text is a format with values: DisplayString fills the placeholders, and the label
-''' draws the values in bold and the rest of the text plain.
+''' A label whose text is a format with values: DisplayString fills {1}, {2}, ... with the values
+''' in order, and the label draws the values in bold and the rest of the text plain.
 ''' </summary>
 Public Class TTSplitLabel
     Inherits Label
@@ -45,7 +45,7 @@ Public Class TTSplitLabel
         For Each m As Text.RegularExpressions.Match In rx.Matches(If(format, ""))
             If m.Index > pos Then _parts.Add(New KeyValuePair(Of String, Boolean)(format.Substring(pos, m.Index - pos), False))
             Dim i As Integer = CInt(m.Groups(1).Value)
-            _parts.Add(New KeyValuePair(Of String, Boolean)(If(i < values.Length AndAlso values(i) IsNot Nothing, values(i).ToString(), ""), True))
+            _parts.Add(New KeyValuePair(Of String, Boolean)(If(i >= 1 AndAlso i <= values.Length AndAlso values(i - 1) IsNot Nothing, values(i - 1).ToString(), ""), True))
             pos = m.Index + m.Length
         Next
         If pos < If(format, "").Length Then _parts.Add(New KeyValuePair(Of String, Boolean)(format.Substring(pos), False))
