@@ -18,8 +18,8 @@ Public Class TTSessionInfo
         INTERNAL_ASSESSMENT
     End Enum
     Public Enum eTTSessionType
-        session
-        quiz
+        session = TTSessionType.Session
+        quiz = TTSessionType.Quiz
     End Enum
 
     Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
