@@ -238,6 +238,7 @@ Public Class TTCourse
         Return _sessions(index).Value
     End Function
     Public Function SessionIndex(repositoryGuid As Object) As Integer
+        If TypeOf repositoryGuid Is TTSessionMetaData Then repositoryGuid = DirectCast(repositoryGuid, TTSessionMetaData).RepositoryGUID
         Dim id = TurningFileIO.ParseId(repositoryGuid)
         Return _sessions.FindIndex(Function(s) s.Key = id)
     End Function
