@@ -20,7 +20,7 @@ Partial Public Module Analytics
 
     Public Enum ReportType
         Assessment
-        Attendance
+        ATTENDANCE
         ComparativeResults
         DemographicComparison
         Participant
@@ -37,6 +37,18 @@ Partial Public Module Analytics
         StudentEvent
         StudentGroup
         TeamScores
+        SESSION_INFO
+        STUDENT_QUESTION_LIST
+        TEACHER_QUESTION_LIST
+        ANSWER_KEY
+        COMPARATIVE_RESULTS = ComparativeResults
+        DEMOGRAPHIC_COMPARISON = DemographicComparison
+        RESULTS_BY_DEMOGRAPHIC = ResultsByDemographic
+        RESULTS_BY_PARTICIPANT = ResultsByParticipant
+        RESULTS_BY_QUESTION = ResultsByQuestion
+        RESULTS_DETAIL = ResultsDetail
+        SESSION_LOG = SessionLog
+        TEAM_SCORES = TeamScores
     End Enum
 
     Public Enum LMSType
