@@ -51,14 +51,16 @@ Public Class ManagerTabTests
         Return Repository.CreateCourse(list, False)
     End Function
 
-    ''' <summary>A session of the course's roster in the session folder: one question, answered by each device in turn.</summary>
+    ''' <summary>A session of the course's roster in the session folder: a question for each character of the answers (one where none is given), answered by each device in turn.</summary>
     Private Shared Function AddSession(course As TTCourse, name As String, ParamArray answers As String()) As TTSessionInfo
         Dim s As New TTSession(TTSessionType.Session) With {.Name = name, .ParticipantList = course.MasterList}
-        Dim q = DirectCast(s.AddQuestion(TTQuestionType.MultipleChoice), MultiChoiceQuestion)
-        q.Text = name
-        q.AddAnswer("Paris", TTValueType.Correct) : q.AddAnswer("Rome", TTValueType.Incorrect)
-        For i = 0 To answers.Length - 1
-            q.AddResponse(course.MasterList.Participants(i).AssignedDeviceID, answers(i), Now)
+        For j = 0 To If(answers.Length = 0, 0, answers(0).Length - 1)
+            Dim q = DirectCast(s.AddQuestion(TTQuestionType.MultipleChoice), MultiChoiceQuestion)
+            q.Text = name
+            q.AddAnswer("Paris", TTValueType.Correct) : q.AddAnswer("Rome", TTValueType.Incorrect)
+            For i = 0 To answers.Length - 1
+                q.AddResponse(course.MasterList.Participants(i).AssignedDeviceID, answers(i)(j), Now)
+            Next
         Next
         s.FileName = Path.Combine(Repository.SessionDirectory, name & ".tpzx")
         Return course.Info.AddSession(s)
@@ -200,4 +202,124 @@ Public Class ManagerTabTests
         Dim course = Repository.Courses.Single(Function(c) c.Name = "roster").OpenCourse
         Assert.Equal({"AB12", ""}, course.MasterList.Participants.Select(Function(p) p.AssignedDeviceID).ToArray)
     End Sub
+
+    ''' <summary>Quiz 1 of two questions (Ann 2 points, Bob 1, Cid 1) and Quiz 2 of one (Ann 0, Bob 1,
+    ''' Cid 1): each 2 of 3, both averages 66.67%.</summary>
+    Private Shared Function QuizCourse() As TTCourse
+        Dim course = NewCourse("Mgr Course")
+        AddSession(course, "Quiz 1", "11", "12", "21")
+        AddSession(course, "Quiz 2", "2", "1", "1")
+        Return course
+    End Function
+
+    ''' <summary>The old look's course list, with the response source whose events its constructor takes.</summary>
+    Private Shared Sub OldLook(act As Action(Of frmCourseListView))
+        ResponseDevices.m_oResponseSource = Turning.TTResponseSources.TTResponseSource.Create("", Nothing, Nothing, Nothing)
+        Dim view As New frmCourseListView With {.ShowInTaskbar = False, .Width = 992, .Height = 599}
+        Try
+            view.Show()
+            act(view)
+        Finally
+            view.Terminate()
+            view.Dispose()
+            ResponseDevices.m_oResponseSource.Dispose()
+            ResponseDevices.m_oResponseSource = Nothing
+        End Try
+    End Sub
+
+    ''' <summary>Old look: the course's expand arrow shows its sessions.</summary>
+    <Fact>
+    Public Sub OldLookCourseShowsItsSessionsWhenExpanded()
+        Dim course = QuizCourse()
+        OldLook(Sub(view)
+                    Dim item = view.clvCourses.Controls.OfType(Of ucCourseItem).Single(Function(c) c.Course Is course.Info)
+                    Assert.False(item.pnlSessions.Visible)
+                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(item.pbExpand, {EventArgs.Empty})
+                    Assert.True(item.pnlSessions.Visible)
+                    Assert.Equal({"Quiz 1", "Quiz 2"}, item.pnlSessions.Controls.OfType(Of ucSessionItem).Select(Function(s) s.Session.Name).OrderBy(Function(n) n).ToArray)
+                End Sub)
+    End Sub
+
+    ''' <summary>Old look: Quiz 1's average reads 66.67% in its session overview and in the old results
+    ''' manager's header.</summary>
+    <Fact>
+    Public Sub OldLookShowsTheSessionAverageAsAPercentage()
+        Dim course = QuizCourse()
+        OldLook(Sub(view)
+                    course.Info.Sessions(0).IsSelected = True
+                    Assert.Equal("66.67%", view.lblAvgScore.Text)
+                End Sub)
+        ' The old results manager on the course, without its grid: ShowCourse recurses here (Mono
+        ' raises CellValueChanged for a value set again).
+        Using results As New frmResultsManager With {._Course = course}
+            results.SessionSelected(course.Session(0))
+            Assert.Equal("Average score 66.67", results.lblAvgScore.Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A participant who answered in both sessions: the old look's participant pane shows the
+    ''' sessions and points it counts (2 of 2 sessions, 2 of 3 points), as does the new look's
+    ''' participant information.
+    ''' </summary>
+    <Fact>
+    Public Sub ParticipantPaneAndInformationShowTheirCounts()
+        Dim course = QuizCourse()
+        Dim ann = course.MasterList.Participants(0)
+        Dim xOfY = Function(x As String, y As String) TurningPoint.Common.DisplayString(Global.My.Resources.Localization.XofX, x, y)
+        Using results As New frmResultsManager With {._Course = course}
+            results.oRMPane.ShowParticipant(ann)
+            Assert.Equal({xOfY("2", "2"), xOfY("2", "3")}, {results.oRMPane.lblSessionCount.Text, results.oRMPane.lblTotalPoints.Text})
+        End Using
+        Using results As New frmResultsManager2, info As New frmParticipantInfo
+            results.ShowCourse(course)
+            info.ShowParticipant(ann, course, results)
+            Assert.Equal({xOfY("2", "2"), xOfY("2", "3")}, {info.lblSessionCount.Text, info.lblTotalPoints.Text})
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The new look's session information on Quiz 1, opened on its column, reads its average in
+    ''' whole percent (67); Next shows Quiz 2 and Previous Quiz 1 again.
+    ''' </summary>
+    <Fact>
+    Public Sub SessionInformationStepsThroughTheSessions()
+        Dim course = QuizCourse()
+        Using results As New frmResultsManager2, info As New frmSessionInfo With {.ShowInTaskbar = False}
+            results.ShowCourse(course)
+            results.SelectSession(course.Session(0).RepositoryGUID, False)
+            ' Mono leaves the grid's first displayed cell empty, which Windows sets, and raises
+            ' CellValueChanged for a value set again, on which the grid's handler recurses without
+            ' end (the session's boxes, when filled, update the grid): the cell is set, the handler
+            ' unhooked.
+            results.oRMGrid.FirstDisplayedCell = results.oRMGrid(0, 0)
+            Dim handler = GetType(frmResultsManager2).GetMethod("oRMGrid_CellValueChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            RemoveHandler results.oRMGrid.CellValueChanged, DirectCast([Delegate].CreateDelegate(GetType(DataGridViewCellEventHandler), results, handler), DataGridViewCellEventHandler)
+            info.ShowSession(course.Session(0), course, results)
+            info.Show()
+            Assert.Equal("Average score 67", info.lblAverageScore.Text)
+            info.btnNext.PerformClick()
+            Assert.Equal("Quiz 2", info.lblName.Text)
+            info.btnPrevious.PerformClick()
+            Assert.Equal("Quiz 1", info.lblName.Text)
+        End Using
+    End Sub
+End Class
+
+''' <summary>
+''' The program's start makes frmMain through My.Forms (MyApplication's OnCreateMainForm), so My.Forms
+''' is laid out before anything loads the forms that host WPF; the start tests make frmMain
+''' themselves. Under Mono, once such a form has failed to load, My.Forms, which names every form,
+''' can no longer be laid out, nor the forms that read it made (session and participant information):
+''' the collection of those tests lays it out first, as the start does.
+''' </summary>
+<CollectionDefinition("Repository")>
+Public Class RepositoryCollection
+    Implements ICollectionFixture(Of RepositoryCollection.ProgramForms)
+
+    Public Class ProgramForms
+        Public Sub New()
+            GetType(TurningPoint.frmMain).Assembly.GetType("My.MyProject").GetProperty("Forms", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        End Sub
+    End Class
 End Class

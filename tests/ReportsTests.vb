@@ -325,4 +325,15 @@ Public Class ReportsTests
         Assert.Contains("Paris *,66.67%,2", lines)
         Assert.Contains("Rome,33.33%,1", lines)
     End Sub
+
+    ''' <summary>The attendance report's HTML export (written from the report's own HTML, not the
+    ''' page's) writes the file chosen in its save dialog.</summary>
+    <Fact>
+    Public Sub AttendanceHtmlExportWritesTheChosenFile()
+        Dim r As New TTAttendanceReport
+        Dim html = ReportsTests.Html(r, MakeSession())
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".html")
+        Assert.True(ParticipantEditorTests.Drive(Function() r.ExportAsHtml(html), ParticipantEditorTests.FileDialog(file)))
+        Assert.Equal(html, IO.File.ReadAllText(file))
+    End Sub
 End Class
