@@ -238,6 +238,7 @@ Public Class TTCourse
         Return _sessions(index).Value
     End Function
     Public Function SessionIndex(repositoryGuid As Object) As Integer
+        If TypeOf repositoryGuid Is TTSessionMetaData Then repositoryGuid = DirectCast(repositoryGuid, TTSessionMetaData).RepositoryGUID
         Dim id = TurningFileIO.ParseId(repositoryGuid)
         Return _sessions.FindIndex(Function(s) s.Key = id)
     End Function
@@ -364,7 +365,7 @@ Public Class TTCourse
     Public ReadOnly Property AverageScore As Double
         Get
             Dim included = Sessions.Where(Function(m) Not m.IsExcluded).ToList
-            Return If(included.Count = 0, 0, included.Average(Function(m) m.AverageScore))
+            Return If(included.Count = 0, 0, included.Average(Function(m) m.AverageScore) * 100)
         End Get
     End Property
 
