@@ -334,7 +334,7 @@ Public Class ManagerTabTests
         ' raises CellValueChanged for a value set again).
         Using results As New frmResultsManager With {._Course = course}
             results.SessionSelected(course.Session(0))
-            Assert.Equal("Average score 66.67", results.lblAvgScore.Text)
+            Assert.Equal(TurningPoint.Common.DisplayString(Global.My.Resources.Localization.AverageScoreX, "66.67"), results.lblAvgScore.Text)
         End Using
     End Sub
 
@@ -378,7 +378,7 @@ Public Class ManagerTabTests
             RemoveHandler results.oRMGrid.CellValueChanged, DirectCast([Delegate].CreateDelegate(GetType(DataGridViewCellEventHandler), results, handler), DataGridViewCellEventHandler)
             info.ShowSession(course.Session(0), course, results)
             info.Show()
-            Assert.Equal("Average score 67", info.lblAverageScore.Text)
+            Assert.Equal(TurningPoint.Common.DisplayString(Global.My.Resources.Localization.AverageScoreX, "67"), info.lblAverageScore.Text)
             info.btnNext.PerformClick()
             Assert.Equal("Quiz 2", info.lblName.Text)
             info.btnPrevious.PerformClick()
