@@ -797,10 +797,11 @@ Public Class TTSession
         MakeClean()
     End Sub
 
-    ''' <summary>The responders whose test came in (TestSent) or is complete.</summary>
+    ''' <summary>The responders whose test came in: their answers are in the session and no test of
+    ''' theirs is under way (TestInitiated); a keypad that ends its test goes back to None.</summary>
     Public ReadOnly Property CompletedTests As Integer
         Get
-            Return _responders.Where(Function(r) r.TestState = TTResponder.eTestState.TestSent OrElse r.TestState = TTResponder.eTestState.Complete).Count()
+            Return _responders.Where(Function(r) r.TestState <> TTResponder.eTestState.TestInitiated AndAlso _questions.Any(Function(q) q.Responses(r.DeviceID) IsNot Nothing)).Count()
         End Get
     End Property
 
