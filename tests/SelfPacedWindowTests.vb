@@ -57,9 +57,10 @@ Public Class SelfPacedWindowTests
     ''' Opens the self-paced window as the program does (TKShowBar.Show) on the saved list "Quiz"
     ''' (multiple choice, answer n of question n correct) and the course "Period 1", with the
     ''' receiver stand-in plugged in. The script runs in the window once it sees the receiver (with
-    ''' the receiver and the temporary folder); then the window closes.
+    ''' the receiver and the temporary folder); then the window closes. The course lists a
+    ''' participant of each user ID given.
     ''' </summary>
-    Private Shared Sub InWindow(questions As Integer, settings As ITTTKSettings, script As Action(Of frmMain, ReceiverStandIn, String))
+    Private Shared Sub InWindow(questions As Integer, settings As ITTTKSettings, script As Action(Of frmMain, ReceiverStandIn, String), ParamArray userIDs As String())
         Dim root = Path.Combine(Path.GetTempPath(), "selfpaced-" & Guid.NewGuid().ToString("N"))
         Repository.SetPaths(Path.Combine(root, "Documents"), Path.Combine(root, "Data"))
         Repository.Initialize(Nothing, Nothing, New GuestUserAccount)
@@ -73,7 +74,11 @@ Public Class SelfPacedWindowTests
         Next
         Dim listFile = Path.Combine(root, "Quiz.tpqx")
         Assert.True(Repository.SaveQuestionListFile(list, listFile))
-        Dim course = Repository.CreateCourse(New TTParticipantList With {.Name = "Period 1"}, False)
+        Dim roster As New TTParticipantList With {.Name = "Period 1"}
+        For Each id In userIDs
+            roster.AddParticipant().Userinfo = id
+        Next
+        Dim course = Repository.CreateCourse(roster, False)
 
         Dim port As Integer = SelfPacedTests.FreePort()
         Dim receiver As New ReceiverStandIn("123456", port)
@@ -174,28 +179,38 @@ Public Class SelfPacedWindowTests
             End Sub)
     End Sub
 
-    ''' <summary>At the end of its test a keypad shows its points as a share of the points possible; the window counts the two tests that came in.</summary>
+    ''' <summary>
+    ''' The course's keypads log in by user ID and take the test in a keypad's order (start, the whole
+    ''' test, TestComplete, the final message): each sees its share of the points possible and the
+    ''' window counts the three tests that came in; a keypad refused at login sends its test all the
+    ''' same and is not counted.
+    ''' </summary>
     <Fact>
-    Public Sub AKeypadSeesItsShareOfThePointsPossible()
-        Dim settings As New SelfPacedTests.Settings With {.ShowLoginWindow = False, .TestComplete = ITTTKSettings.NXTTestComplete.Percentage, .AutoSaveSessions = True}
+    Public Sub KeypadsSeeTheirShareOfThePointsPossibleAndTheWindowCountsTheirTests()
+        Dim settings As New SelfPacedTests.Settings With {.ShowLoginWindow = False, .UserIDLogin = ITTTKSettings.NXTUserIDLogin.RequiredPrevious, .TKEnforceParticipantList = True,
+            .TestComplete = ITTTKSettings.NXTTestComplete.Percentage, .AutoSaveSessions = True}
         InWindow(3, settings,
             Sub(frm, receiver, root)
                 Click(frm.btnPoll)
-                Dim keypads = {New Keypad(receiver, "100001"), New Keypad(receiver, "100002")}
+                Dim stranger As New Keypad(receiver, "100009")
+                Dim keypads = {(stranger, "9999", {"1", "2", "3"}), (New Keypad(receiver, "100001"), "1001", {"1", "1", "1"}),
+                    (New Keypad(receiver, "100002"), "1002", {"1", "2", "3"}), (New Keypad(receiver, "100003"), "1003", {"1", "2", "1"})}
                 For Each k In keypads
-                    Run(Function() k.DoCheckIn())
+                    Run(Function() k.Item1.DoCheckIn())
+                    Assert.Equal(k.Item1 IsNot stranger, Run(Function() k.Item1.SendStudentID(k.Item2)).Verified)
                 Next
                 Click(frm.btnPoll)
                 Dim shown As New List(Of String)
-                For Each test In {(keypads(0), {"1", "1", "1"}), (keypads(1), {"1", "2", "3"})}
-                    test.Item1.Start()
-                    Assert.True(Run(Function() test.Item1.SendTest(test.Item2)))
-                    shown.Add(Run(Function() test.Item1.AskFinalMessage()))
+                For Each k In keypads
+                    k.Item1.Start()
+                    Assert.True(Run(Function() k.Item1.SendTest(k.Item3)))
+                    k.Item1.Complete()
+                    If k.Item1 IsNot stranger Then shown.Add(Run(Function() k.Item1.AskFinalMessage()))
                 Next
-                Assert.Equal({"Percent:33.33%", "Percent:100.00%"}, shown)
-                Pump(Function() frm.lblTestsReceivedData.Text.EndsWith(" 2"))
-                Assert.Equal(TorleVia.My.Resources.Localization.CompletedTests & " 2", frm.lblTestsReceivedData.Text)
-            End Sub)
+                Assert.Equal({"Percent:33.33%", "Percent:100.00%", "Percent:66.67%"}, shown)
+                Pump(Function() frm.lblTestsReceivedData.Text.EndsWith(" 3"))
+                Assert.Equal(TorleVia.My.Resources.Localization.CompletedTests & " 3", frm.lblTestsReceivedData.Text)
+            End Sub, "1001", "1002", "1003")
     End Sub
 
     ''' <summary>Session &gt; Save writes the session with its answers; the window then closes without asking to save it.</summary>
