@@ -284,6 +284,7 @@ Public Class ManagerTabTests
         Assert.Equal(target, session.FileName)
         Assert.True(File.Exists(target))
     End Sub
+
     ''' <summary>Quiz 1 of two questions (Ann 2 points, Bob 1, Cid 1) and Quiz 2 of one (Ann 0, Bob 1,
     ''' Cid 1): each 2 of 3, both averages 66.67%.</summary>
     Private Shared Function QuizCourse() As TTCourse
@@ -385,22 +386,4 @@ Public Class ManagerTabTests
             Assert.Equal("Quiz 1", info.lblName.Text)
         End Using
     End Sub
-End Class
-
-''' <summary>
-''' The program's start makes frmMain through My.Forms (MyApplication's OnCreateMainForm), so My.Forms
-''' is laid out before anything loads the forms that host WPF; the start tests make frmMain
-''' themselves. Under Mono, once such a form has failed to load, My.Forms, which names every form,
-''' can no longer be laid out, nor the forms that read it made (session and participant information):
-''' the collection of those tests lays it out first, as the start does.
-''' </summary>
-<CollectionDefinition("Repository")>
-Public Class RepositoryCollection
-    Implements ICollectionFixture(Of RepositoryCollection.ProgramForms)
-
-    Public Class ProgramForms
-        Public Sub New()
-            GetType(TurningPoint.frmMain).Assembly.GetType("My.MyProject").GetProperty("Forms", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
-        End Sub
-    End Class
 End Class
