@@ -805,16 +805,16 @@ Public Class TTSession
         End Get
     End Property
 
-    ''' <summary>How many responses each responder (of the version, or all) gave, over the given questions.</summary>
+    ''' <summary>How many responses each responder (of the version, or all) with an answer in the given questions gave there.</summary>
     Friend Function ResponseCounts(questions As IEnumerable(Of TTQuestion), version As TTVersion) As List(Of Integer)
         Dim rs = _responders.Where(Function(r) version Is Nothing OrElse r.Version Is version).ToList()
-        Return rs.Select(Function(r) questions.Where(Function(q) q.Responses(r.DeviceID) IsNot Nothing).Count()).ToList()
+        Return rs.Select(Function(r) questions.Where(Function(q) q.Responses(r.DeviceID) IsNot Nothing).Count()).Where(Function(c) c > 0).ToList()
     End Function
 
-    ''' <summary>The share (0 to 1) of the points possible that the responders earned on average.</summary>
+    ''' <summary>The share (0 to 1) of the points possible that the responders with an answer in the questions earned on average.</summary>
     Friend Function AverageScoreShare(questions As IEnumerable(Of TTQuestion), version As TTVersion) As Double
         Dim total = questions.Sum(Function(q) q.MaxPoints)
-        Dim rs = _responders.Where(Function(r) version Is Nothing OrElse r.Version Is version).ToList()
+        Dim rs = _responders.Where(Function(r) (version Is Nothing OrElse r.Version Is version) AndAlso questions.Any(Function(q) q.Responses(r.DeviceID) IsNot Nothing)).ToList()
         If total = 0 OrElse rs.Count = 0 Then Return 0
         Return rs.Average(Function(r) questions.Sum(Function(q) If(q.Responses(r.DeviceID) Is Nothing, 0, q.Responses(r.DeviceID).Points))) / total
     End Function
@@ -839,9 +839,10 @@ Public Class TTSession
         End Get
     End Property
 
-    ''' <summary>The versions that at least one responder answered.</summary>
+    ''' <summary>The versions that at least one responder answered; a session without versions that has responses counts as one.</summary>
     Public ReadOnly Property RespondedVersionCount As Integer
         Get
+            If Not HasVersions Then Return If(HasResponses, 1, 0)
             Return _versions.Where(Function(v) _responders.Any(Function(r) r.Version Is v AndAlso _questions.Any(Function(q) q.Responses(r.DeviceID) IsNot Nothing))).Count()
         End Get
     End Property
