@@ -182,8 +182,9 @@ Public Class SelfPacedWindowTests
     ''' <summary>
     ''' The course's keypads log in by user ID and take the test in a keypad's order (start, the whole
     ''' test, TestComplete, the final message): each sees its share of the points possible and the
-    ''' window counts the three tests that came in; a keypad refused at login sends its test all the
-    ''' same and is not counted.
+    ''' window counts the three tests that came in, and its progress monitor's overall figures read
+    ''' them (3 of 3 answered, 66.67 on average); a keypad refused at login sends its test all the
+    ''' same and is counted in neither.
     ''' </summary>
     <Fact>
     Public Sub KeypadsSeeTheirShareOfThePointsPossibleAndTheWindowCountsTheirTests()
@@ -210,6 +211,8 @@ Public Class SelfPacedWindowTests
                 Assert.Equal({"Percent:33.33%", "Percent:100.00%", "Percent:66.67%"}, shown)
                 Pump(Function() frm.lblTestsReceivedData.Text.EndsWith(" 3"))
                 Assert.Equal(TorleVia.My.Resources.Localization.CompletedTests & " 3", frm.lblTestsReceivedData.Text)
+                Click(frm.lblTestsReceivedData)
+                Assert.Equal({"Average Number of Answered Questions: 3 / 3", "Average Score: 66.67"}, {ControlModule.m_ofrmProgress.lblAvgAnswered.Text, ControlModule.m_ofrmProgress.lblAvgScore.Text})
             End Sub, "1001", "1002", "1003")
     End Sub
 
