@@ -359,9 +359,9 @@ Partial Class TTTPSettings
     ''' Speech and Zoom.
     ''' </summary>
     Private Sub InitializePromptMenu()
-        Me.cboPrompt.Items.Add(My.Resources.Localization.None)
         Me.cboPrompt.Items.Add(My.Resources.Localization.PromptBevel)
         Me.cboPrompt.Items.Add(My.Resources.Localization.PromptExplosion)
+        Me.cboPrompt.Items.Add(My.Resources.Localization.None)
         Me.cboPrompt.Items.Add(My.Resources.Localization.PromptSpeech)
         Me.cboPrompt.Items.Add(My.Resources.Localization.PromptMarquis)
     End Sub
