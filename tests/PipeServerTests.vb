@@ -294,6 +294,23 @@ Public Class ShowbarTests
   End Sub
 
   <Fact>
+  Public Sub ThePromptChosenOnThePowerPointSettingsPageIsStored()
+    Dim settings = TurningPoint.Common.g_oSettings
+    TurningPoint.Common.g_oSettings = New TurningPoint.TCSettings
+    Try
+      Using f As New Form, page As New TurningPoint.TTTPSettings
+        f.Controls.Add(page) : f.Show()
+        page.cboPrompt.SelectedItem = "None"
+        Assert.Equal(PPTAddInShowbar.iTTTPSettings.PromptTypes.None, TurningPoint.Common.g_oSettings.PromptType)
+        page.cboPrompt.SelectedItem = "Bevel"
+        Assert.Equal(PPTAddInShowbar.iTTTPSettings.PromptTypes.Bevel, TurningPoint.Common.g_oSettings.PromptType)
+      End Using
+    Finally
+      TurningPoint.Common.g_oSettings = settings
+    End Try
+  End Sub
+
+  <Fact>
   Public Sub TheAnywhereGridShowsTheKeypadsThatAnsweredAndTheSessionKeepsTheCourseNames()
     Plug()
     Dim list As New TTSession(TTSessionType.AnswerKey)
