@@ -182,9 +182,9 @@ Public Class SelfPacedWindowTests
     ''' <summary>
     ''' The course's keypads log in by user ID and take the test in a keypad's order (start, the whole
     ''' test, TestComplete, the final message): each sees its share of the points possible and the
-    ''' window counts the three tests that came in, and its progress monitor's overall figures read
-    ''' them (3 of 3 answered, 66.67 on average); a keypad refused at login sends its test all the
-    ''' same and is counted in neither.
+    ''' window counts the three logins and the three tests that came in, and its progress monitor's
+    ''' overall figures read them (3 of 3 answered, 66.67 on average); a keypad refused at login
+    ''' sends its test all the same and is counted in none.
     ''' </summary>
     <Fact>
     Public Sub KeypadsSeeTheirShareOfThePointsPossibleAndTheWindowCountsTheirTests()
@@ -200,6 +200,8 @@ Public Class SelfPacedWindowTests
                     Run(Function() k.Item1.DoCheckIn())
                     Assert.Equal(k.Item1 IsNot stranger, Run(Function() k.Item1.SendStudentID(k.Item2)).Verified)
                 Next
+                Pump(Function() frm.lblLoginsData.Text = "3")
+                Assert.Equal("3", frm.lblLoginsData.Text)
                 Click(frm.btnPoll)
                 Dim shown As New List(Of String)
                 For Each k In keypads

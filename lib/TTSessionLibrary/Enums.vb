@@ -119,14 +119,9 @@ End Enum
 Public Enum TTSubmitStatus
     NotSent = 0 : None = 0
     NotReceived = 1
-    LoggedIn = 2
-    InProgress = 3
-    Submitted = 4
-    Complete = 5
-    Invalid = 6
-    SavedComplete = 7
-    SavedInvalidTest = 8
-    Temporary = 9
+    LoggedIn = 2 : InProgress = 2 : Temporary = 2
+    Submitted = 3 : Complete = 3 : SavedComplete = 3
+    Invalid = 4 : SavedInvalidTest = 4
 End Enum
 
 Public Enum TTParticipantDisplay
