@@ -801,9 +801,14 @@ Public Class TTSession
     ''' theirs is under way (TestInitiated); a keypad that ends its test goes back to None.</summary>
     Public ReadOnly Property CompletedTests As Integer
         Get
-            Return _responders.Where(Function(r) r.TestState <> TTResponder.eTestState.TestInitiated AndAlso _questions.Any(Function(q) q.Responses(r.DeviceID) IsNot Nothing)).Count()
+            Return _responders.Where(Function(r) r.TestState <> TTResponder.eTestState.TestInitiated AndAlso HasAnswerIn(r, _questions)).Count()
         End Get
     End Property
+
+    ''' <summary>Whether the responder has an answer in one of the questions.</summary>
+    Private Shared Function HasAnswerIn(r As TTResponder, questions As IEnumerable(Of TTQuestion)) As Boolean
+        Return questions.Any(Function(q) q.Responses(r.DeviceID) IsNot Nothing)
+    End Function
 
     ''' <summary>How many responses each responder (of the version, or all) with an answer in the given questions gave there.</summary>
     Friend Function ResponseCounts(questions As IEnumerable(Of TTQuestion), version As TTVersion) As List(Of Integer)
@@ -814,7 +819,7 @@ Public Class TTSession
     ''' <summary>The share (0 to 1) of the points possible that the responders with an answer in the questions earned on average.</summary>
     Friend Function AverageScoreShare(questions As IEnumerable(Of TTQuestion), version As TTVersion) As Double
         Dim total = questions.Sum(Function(q) q.MaxPoints)
-        Dim rs = _responders.Where(Function(r) (version Is Nothing OrElse r.Version Is version) AndAlso questions.Any(Function(q) q.Responses(r.DeviceID) IsNot Nothing)).ToList()
+        Dim rs = _responders.Where(Function(r) (version Is Nothing OrElse r.Version Is version) AndAlso HasAnswerIn(r, questions)).ToList()
         If total = 0 OrElse rs.Count = 0 Then Return 0
         Return rs.Average(Function(r) questions.Sum(Function(q) If(q.Responses(r.DeviceID) Is Nothing, 0, q.Responses(r.DeviceID).Points))) / total
     End Function
@@ -843,7 +848,7 @@ Public Class TTSession
     Public ReadOnly Property RespondedVersionCount As Integer
         Get
             If Not HasVersions Then Return If(HasResponses, 1, 0)
-            Return _versions.Where(Function(v) _responders.Any(Function(r) r.Version Is v AndAlso _questions.Any(Function(q) q.Responses(r.DeviceID) IsNot Nothing))).Count()
+            Return _versions.Where(Function(v) _responders.Any(Function(r) r.Version Is v AndAlso HasAnswerIn(r, _questions))).Count()
         End Get
     End Property
 
