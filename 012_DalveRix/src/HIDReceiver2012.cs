@@ -220,6 +220,11 @@ namespace DalveRix
             }
             ASCIIEncoding asciiEncoder = new ASCIIEncoding();
 
+            if (IRBufferCount + iBufferCount - 2 > IRBuffer.Length)
+            {
+                Array.Resize(ref IRBuffer, IRBufferCount + iBufferCount - 2);
+            }
+
             for (int iCount = 0; iCount < (iBufferCount - 2); iCount++)
             {
                 IRBuffer[IRBufferCount + iCount] = irPacket[iCount];
