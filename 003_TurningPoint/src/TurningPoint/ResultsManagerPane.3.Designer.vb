@@ -1,6 +1,0 @@
-Namespace TurningPoint
-Friend Partial Class ResultsManagerPane
-    Inherits System.Windows.Forms.UserControl
-
-End Class
-End Namespace

@@ -1,6 +1,0 @@
-Namespace TurningPoint
-    Partial Class ResultsManagerPane
-        Inherits System.Windows.Forms.UserControl
-
-    End Class
-End Namespace
