@@ -1,6 +1,0 @@
-Namespace ValraRo
-Partial Class TTTPSettings
-    Inherits System.Windows.Forms.UserControl
-
-End Class
-End Namespace
