@@ -5,7 +5,7 @@ Namespace TurningPoint
     Partial Friend Class TTQuestionListWizard
         Inherits UserControl
 
-        Partial Friend NotInheritable Class ak
+        Partial Friend NotInheritable Class TagJoinSelectors
 
             ''' <summary>
             ''' Builds the join key for a list-side tag. A VB anonymous type with Key fields
@@ -14,11 +14,11 @@ Namespace TurningPoint
             ''' Both sides of a pair must yield the same fields in the same order, or no key will
             ''' ever be equal.
             ''' </summary>
-            Friend Function le(stdDiffL As TTStandard) As Object
+            Friend Function DifficultyListKey(stdDiffL As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffL.Source.ToLower(), Key .Key1 = stdDiffL.Text}
             End Function
 
-            Friend Function lf(stdDiffQ As TTStandard) As Object
+            Friend Function DifficultyQuestionKey(stdDiffQ As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffQ.Source.ToLower(), Key .Key1 = stdDiffQ.Text}
             End Function
 
@@ -26,188 +26,188 @@ Namespace TurningPoint
             ''' Result selector that pairs the matched tags. The fields take the parameter names,
             ''' which the filters read as stdDiffL and stdDiffQ.
             ''' </summary>
-            Friend Function lg(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
+            Friend Function DifficultyMatch(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
                 Return New With {stdDiffL, stdDiffQ}
             End Function
 
             ''' <summary>
-            ''' The parameter is Object, so a.stdDiffL is bound late at run time. Renaming a field
-            ''' in the result selector fails only when this runs, not at compile time.
+            ''' The parameter is Object, so match.stdDiffL is bound late at run time. Renaming a
+            ''' field in the result selector fails only when this runs, not at compile time.
             ''' </summary>
-            Friend Function lh(a As Object) As Boolean
-                Return a.stdDiffL.Source = "difficulty"
+            Friend Function IsDifficultyMatch(match As Object) As Boolean
+                Return match.stdDiffL.Source = "difficulty"
             End Function
 
-            Friend Function li(stdDiffL As TTStandard) As Object
+            Friend Function ReferenceListKey(stdDiffL As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffL.Source.ToLower(), Key .Key1 = stdDiffL.Text}
             End Function
 
-            Friend Function lj(stdDiffQ As TTStandard) As Object
+            Friend Function ReferenceQuestionKey(stdDiffQ As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffQ.Source.ToLower(), Key .Key1 = stdDiffQ.Text}
             End Function
 
-            Friend Function lk(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
+            Friend Function ReferenceMatch(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
                 Return New With {stdDiffL, stdDiffQ}
             End Function
 
-            Friend Function ll(a As Object) As Boolean
-                Return a.stdDiffL.Source = "reference"
+            Friend Function IsReferenceMatch(match As Object) As Boolean
+                Return match.stdDiffL.Source = "reference"
             End Function
 
-            Friend Function lm(stdDiffL As TTStandard) As Object
+            Friend Function LearningObjectiveListKey(stdDiffL As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffL.Source.ToLower(), Key .Key1 = stdDiffL.Text}
             End Function
 
-            Friend Function ln(stdDiffQ As TTStandard) As Object
+            Friend Function LearningObjectiveQuestionKey(stdDiffQ As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffQ.Source.ToLower(), Key .Key1 = stdDiffQ.Text}
             End Function
 
-            Friend Function lo(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
+            Friend Function LearningObjectiveMatch(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
                 Return New With {stdDiffL, stdDiffQ}
             End Function
 
-            Friend Function lp(a As Object) As Boolean
-                Return a.stdDiffL.Source = "learningobjective"
+            Friend Function IsLearningObjectiveMatch(match As Object) As Boolean
+                Return match.stdDiffL.Source = "learningobjective"
             End Function
 
-            Friend Function lq(stdDiffL As TTStandard) As Object
+            Friend Function NationalStandardListKey(stdDiffL As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffL.Source.ToLower(), Key .Key1 = stdDiffL.Text}
             End Function
 
-            Friend Function lr(stdDiffQ As TTStandard) As Object
+            Friend Function NationalStandardQuestionKey(stdDiffQ As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffQ.Source.ToLower(), Key .Key1 = stdDiffQ.Text}
             End Function
 
-            Friend Function ls(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
+            Friend Function NationalStandardMatch(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
                 Return New With {stdDiffL, stdDiffQ}
             End Function
 
-            Friend Function lt(a As Object) As Boolean
-                Return a.stdDiffL.Source = "nationalstandard"
+            Friend Function IsNationalStandardMatch(match As Object) As Boolean
+                Return match.stdDiffL.Source = "nationalstandard"
             End Function
 
-            Friend Function lu(stdDiffL As TTStandard) As Object
+            Friend Function StateStandardListKey(stdDiffL As TTStandard) As Object
                 ' State standards add State to the key, so the same text under two states gives
                 ' two different keys and does not match.
                 Return New With {Key .Key0 = stdDiffL.Source.ToLower(), Key .Key1 = stdDiffL.Text, Key .Key2 = stdDiffL.State}
             End Function
 
-            Friend Function lv(stdDiffQ As TTStandard) As Object
+            Friend Function StateStandardQuestionKey(stdDiffQ As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffQ.Source.ToLower(), Key .Key1 = stdDiffQ.Text, Key .Key2 = stdDiffQ.State}
             End Function
 
-            Friend Function lw(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
+            Friend Function StateStandardMatch(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
                 Return New With {stdDiffL, stdDiffQ}
             End Function
 
-            Friend Function lx(a As Object) As Boolean
+            Friend Function IsStateStandardMatch(match As Object) As Boolean
                 ' And evaluates both sides even when the source test is false. State is part of
                 ' the join key, so it is equal on both tags and checking stdDiffQ covers both.
                 ' Only tags for the user's state from settings pass.
-                Return a.stdDiffL.Source = "statestandard" And a.stdDiffQ.State = Common.g_oSettings.UserState
+                Return match.stdDiffL.Source = "statestandard" And match.stdDiffQ.State = Common.g_oSettings.UserState
             End Function
 
-            Friend Function ly(stdDiffL As TTStandard) As Object
+            Friend Function LocalStandardListKey(stdDiffL As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffL.Source.ToLower(), Key .Key1 = stdDiffL.Text}
             End Function
 
-            Friend Function lz(stdDiffQ As TTStandard) As Object
+            Friend Function LocalStandardQuestionKey(stdDiffQ As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffQ.Source.ToLower(), Key .Key1 = stdDiffQ.Text}
             End Function
 
-            Friend Function ma(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
+            Friend Function LocalStandardMatch(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
                 Return New With {stdDiffL, stdDiffQ}
             End Function
 
-            Friend Function mb(a As Object) As Boolean
-                Return a.stdDiffL.Source = "localstandard"
+            Friend Function IsLocalStandardMatch(match As Object) As Boolean
+                Return match.stdDiffL.Source = "localstandard"
             End Function
 
-            Friend Function mc(stdDiffL As TTStandard) As Object
+            Friend Function TopicListKey(stdDiffL As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffL.Source.ToLower(), Key .Key1 = stdDiffL.Text}
             End Function
 
-            Friend Function md(stdDiffQ As TTStandard) As Object
+            Friend Function TopicQuestionKey(stdDiffQ As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffQ.Source.ToLower(), Key .Key1 = stdDiffQ.Text}
             End Function
 
-            Friend Function [me](stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
+            Friend Function TopicMatch(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
                 Return New With {stdDiffL, stdDiffQ}
             End Function
 
-            Friend Function mf(a As Object) As Boolean
-                Return a.stdDiffL.Source = "topic"
+            Friend Function IsTopicMatch(match As Object) As Boolean
+                Return match.stdDiffL.Source = "topic"
             End Function
 
-            Friend Function mg(stdDiffL As TTStandard) As Object
+            Friend Function KeywordsListKey(stdDiffL As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffL.Source.ToLower(), Key .Key1 = stdDiffL.Text}
             End Function
 
-            Friend Function mh(stdDiffQ As TTStandard) As Object
+            Friend Function KeywordsQuestionKey(stdDiffQ As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffQ.Source.ToLower(), Key .Key1 = stdDiffQ.Text}
             End Function
 
-            Friend Function mi(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
+            Friend Function KeywordsMatch(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
                 Return New With {stdDiffL, stdDiffQ}
             End Function
 
-            Friend Function mj(a As Object) As Boolean
-                Return a.stdDiffL.Source = "keywords"
+            Friend Function IsKeywordsMatch(match As Object) As Boolean
+                Return match.stdDiffL.Source = "keywords"
             End Function
 
-            Friend Function mk(stdDiffL As TTStandard) As Object
+            Friend Function MiscellaneousListKey(stdDiffL As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffL.Source.ToLower(), Key .Key1 = stdDiffL.Text}
             End Function
 
-            Friend Function ml(stdDiffQ As TTStandard) As Object
+            Friend Function MiscellaneousQuestionKey(stdDiffQ As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffQ.Source.ToLower(), Key .Key1 = stdDiffQ.Text}
             End Function
 
-            Friend Function mm(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
+            Friend Function MiscellaneousMatch(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
                 Return New With {stdDiffL, stdDiffQ}
             End Function
 
-            Friend Function mn(a As Object) As Boolean
-                Return a.stdDiffL.Source = "miscellaneous"
+            Friend Function IsMiscellaneousMatch(match As Object) As Boolean
+                Return match.stdDiffL.Source = "miscellaneous"
             End Function
 
-            Friend Function mo(stdDiffL As TTStandard) As Object
+            Friend Function NotesListKey(stdDiffL As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffL.Source.ToLower(), Key .Key1 = stdDiffL.Text}
             End Function
 
-            Friend Function mp(stdDiffQ As TTStandard) As Object
+            Friend Function NotesQuestionKey(stdDiffQ As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffQ.Source.ToLower(), Key .Key1 = stdDiffQ.Text}
             End Function
 
-            Friend Function mq(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
+            Friend Function NotesMatch(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
                 Return New With {stdDiffL, stdDiffQ}
             End Function
 
-            Friend Function mr(a As Object) As Boolean
-                Return a.stdDiffL.Source = "notes"
+            Friend Function IsNotesMatch(match As Object) As Boolean
+                Return match.stdDiffL.Source = "notes"
             End Function
 
-            Friend Function ms(stdDiffL As TTStandard) As Object
+            Friend Function OtherStandardListKey(stdDiffL As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffL.Source.ToLower(), Key .Key1 = stdDiffL.Text}
             End Function
 
-            Friend Function mt(stdDiffQ As TTStandard) As Object
+            Friend Function OtherStandardQuestionKey(stdDiffQ As TTStandard) As Object
                 Return New With {Key .Key0 = stdDiffQ.Source.ToLower(), Key .Key1 = stdDiffQ.Text}
             End Function
 
-            Friend Function mu(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
+            Friend Function OtherStandardMatch(stdDiffL As TTStandard, stdDiffQ As TTStandard) As Object
                 Return New With {stdDiffL, stdDiffQ}
             End Function
 
-            Friend Function mv(a As Object) As Boolean
-                Return a.stdDiffL.Source = "otherstandard"
+            Friend Function IsOtherStandardMatch(match As Object) As Boolean
+                Return match.stdDiffL.Source = "otherstandard"
             End Function
 
             ''' <summary>
             ''' Projects each tag to its display text.
             ''' </summary>
-            Friend Function mw(a As TTStandard) As String
-                Return a.Text
+            Friend Function TagText(tag As TTStandard) As String
+                Return tag.Text
             End Function
 
         End Class
@@ -215,26 +215,26 @@ Namespace TurningPoint
         ''' <summary>
         ''' Holds the session captured for a SourceID lookup.
         ''' </summary>
-        Friend NotInheritable Class al
+        Friend NotInheritable Class SourceIdLookup
 
-            Public mx As TTSession
+            Public capturedSession As TTSession
 
             ''' <summary>
-            ''' Copies the captured session from arg0. When arg0 is Nothing, mx stays Nothing until
-            ''' it is assigned.
+            ''' Copies the captured session from copyFrom. When copyFrom is Nothing,
+            ''' capturedSession stays Nothing until it is assigned.
             ''' </summary>
-            Public Sub New(arg0 As al)
-                If arg0 IsNot Nothing Then
-                    Me.mx = arg0.mx
+            Public Sub New(copyFrom As SourceIdLookup)
+                If copyFrom IsNot Nothing Then
+                    Me.capturedSession = copyFrom.capturedSession
                 End If
             End Sub
 
             ''' <summary>
-            ''' mx must be set before this runs, or reading its SourceID throws a
+            ''' capturedSession must be set before this runs, or reading its SourceID throws a
             ''' NullReferenceException. Sessions match on SourceID alone.
             ''' </summary>
-            Friend Function my(a As TTSession) As Boolean
-                Return a.SourceID = mx.SourceID
+            Friend Function HasSameSourceId(session As TTSession) As Boolean
+                Return session.SourceID = capturedSession.SourceID
             End Function
 
         End Class
@@ -242,22 +242,22 @@ Namespace TurningPoint
         ''' <summary>
         ''' Holds the chosen category object that tags are filtered by.
         ''' </summary>
-        Friend NotInheritable Class am
+        Friend NotInheritable Class CategoryTagFilter
 
-            Public mz As Object
+            Public chosenCategory As Object
 
-            Public Sub New(arg0 As am)
-                If arg0 IsNot Nothing Then
-                    Me.mz = arg0.mz
+            Public Sub New(copyFrom As CategoryTagFilter)
+                If copyFrom IsNot Nothing Then
+                    Me.chosenCategory = copyFrom.chosenCategory
                 End If
             End Sub
 
             ''' <summary>
-            ''' mz.tag is read late-bound, so any object with a tag member works here. Source is
-            ''' lowercased before the compare, so only a lowercase tag value can match.
+            ''' chosenCategory.tag is read late-bound, so any object with a tag member works here.
+            ''' Source is lowercased before the compare, so only a lowercase tag value can match.
             ''' </summary>
-            Friend Function na(std As TTStandard) As Boolean
-                Return std.Source.ToLower() = mz.tag
+            Friend Function IsInChosenCategory(std As TTStandard) As Boolean
+                Return std.Source.ToLower() = chosenCategory.tag
             End Function
 
         End Class
