@@ -59,11 +59,11 @@ Public Class CRC32
         table = New UInteger(255) {}
         Dim temp As UInteger = 0
         For i As UInteger = 0UI To CUInt(table.Length - 1)
-            temp = CUInt(i)
+            temp = i
             ' Eight shifts, one for each bit of the byte value i.
             For j = 8 To 1 Step -1
                 If (temp And 1UL) = 1UL Then
-                    temp = CUInt((CUInt((temp) >> 1)) Xor poly)
+                    temp = (temp >> 1) Xor poly
                 Else
                     temp >>= 1
                 End If

@@ -93,7 +93,7 @@ Public Class EditorBrowser
 
     Private Sub ConsoleMessage(sender As Object, e As ConsoleMessageEventArgs)
         ' Script console output from the editor page is logged as a warning.
-        TTLog.LogMessage(TTLog.LogEventType.Warning, "Script Error", CStr(e.Message))
+        TTLog.LogMessage(TTLog.LogEventType.Warning, "Script Error", e.Message)
     End Sub
 
     Public Overrides Sub SetQuestion(question As ITTQuestion)

@@ -823,7 +823,7 @@ Namespace TurningPoint
         HtmlShredder(complete, url, pathFile)
         writteHTMLOnRTFFile(" <div>NARREND</div>", url, pathFile)
         ' The stored value is " NAR: name <br/>", or "" when the narrative has no title.
-        existingNarratives.Add(narr.GUID, CType(If(narrativename <> "", " NAR: " & narrativename & " <br/>", ""), String))
+        existingNarratives.Add(narr.GUID, If(narrativename <> "", " NAR: " & narrativename & " <br/>", ""))
         narrMetadata = existingNarratives(narr.GUID)
       End If
 

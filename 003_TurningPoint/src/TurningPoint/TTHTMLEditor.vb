@@ -125,7 +125,7 @@ Public Class TTHTMLEditor
                 Case "SaveQuestion"
                     SaveQuestionChanges()
                 Case "DisplayMessage"
-                    DisplayMessage(CType(args(1), String))
+                    DisplayMessage(args(1))
             End Select
         End If
     End Sub
@@ -697,12 +697,12 @@ Public Class TTHTMLEditor
 
         Dim E_NOINTERFACE As Integer = &H80004002
 
-        QueryService = CType(E_NOINTERFACE, Int32)
+        QueryService = E_NOINTERFACE
         ppvObject = IntPtr.Zero
 
         If guidService = GetType(IInternetSecurityManager).GUID Then
             ' return IInternetSecurityManager interface
-            ppvObject = Marshal.GetComInterfaceForObject(CType(Me, IInternetSecurityManager), GetType(IInternetSecurityManager))
+            ppvObject = Marshal.GetComInterfaceForObject(Me, GetType(IInternetSecurityManager))
             QueryService = CType(S_OK, Int32)
         End If
 

@@ -29,9 +29,9 @@ Partial Friend Class TTTKSettings
     Private Sub LoadSettings(ByVal settings As TCSettings)
         ' Setting SelectedIndex raises SelectedIndexChanged when the index changes, and that
         ' handler writes the value back to g_oSettings.
-        cboParticipantLogin.SelectedIndex = CType(settings.UserIDLogin, Integer)
+        cboParticipantLogin.SelectedIndex = settings.UserIDLogin
 
-        cboTestTimeLimit.SelectedIndex = CType(settings.TKTimeLimit, Integer)
+        cboTestTimeLimit.SelectedIndex = settings.TKTimeLimit
 
         ' The text boxes save only on LostFocus, so their values are copied into g_oSettings here
         ' directly.
@@ -41,7 +41,7 @@ Partial Friend Class TTTKSettings
         txtMinutes.Text = settings.TKMinutes
         g_oSettings.TKMinutes = settings.TKMinutes
 
-        cboCompletedTestMsg.SelectedIndex = CType(settings.TestComplete, Integer)
+        cboCompletedTestMsg.SelectedIndex = settings.TestComplete
 
         txtCustomTestMsg.Text = settings.CustomTestCompleteMessage
         g_oSettings.CustomTestCompleteMessage = settings.CustomTestCompleteMessage

@@ -263,7 +263,7 @@ Partial Public Class frmHotSpotEditor
         For Each part As TTParticipant In Me.selectedParticipants
             ' Responses are looked up by the question key. A participant with no response here
             ' gives Nothing, and the check below skips them.
-            Dim response = DirectCast(part.Responses(CInt(Me._question.Key)), HotSpotResponse)
+            Dim response = DirectCast(part.Responses(Me._question.Key), HotSpotResponse)
             If response IsNot Nothing Then
                 Dim distance As Double = Math.Sqrt(Math.Pow(response.PointResponse.InnerPoint.X - point.X, 2) + Math.Pow(response.PointResponse.InnerPoint.Y - point.Y, 2))
 

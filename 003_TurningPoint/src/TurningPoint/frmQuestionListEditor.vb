@@ -731,7 +731,7 @@ Public Class frmQuestionListEditor
 		' The index is restored after UpdateVersions rebinds the combo box.
 		Dim oldSelectedIndex = cboVersion.SelectedIndex
 
-		questionVersion = CType(_questionList.Version(CStr(cboVersion.SelectedItem.Code)), TTVersion)
+		questionVersion = _questionList.Version(CStr(cboVersion.SelectedItem.Code))
 
 		questionsExisting = 0
 		essaysExisting = 0
@@ -855,7 +855,7 @@ Public Class frmQuestionListEditor
 				If Not session.Question(li).TPQuestionType = TTQuestionType.None Then
 					oObject = New ListviewObject
 					oObject.DisplayText = (session.Question(li).Text)
-					oObject.Index = CInt(li)
+					oObject.Index = li
 					oForm.lbxQuestions.Items.Add(oObject, True)
 				End If
 			End If

@@ -537,7 +537,7 @@ Friend Class frmResultsManager
         ' out of 25 gives 80.00%, and with a benchmark of 75 the benchmark cell shows "+5.00%".
         ' When TotalPoints is 0 the percent is 0, with no division.
         If _Course.TotalPoints > 0 Then
-            dPerformance = CDbl(((iPoints + iParticipationPoints) / _Course.TotalPoints * 100))
+            dPerformance = (iPoints + iParticipationPoints) / _Course.TotalPoints * 100
         Else
             dPerformance = 0
         End If
@@ -552,7 +552,7 @@ Friend Class frmResultsManager
             oRow.Cells("colParticipation").Style.Format = Common.RM_POINT_DISPLAY
             oRow.Cells("colTotal").Value = iPoints + iParticipationPoints
             oRow.Cells("colTotal").Style.Format = Common.RM_POINT_DISPLAY
-            dBench = CDbl(dPerformance - _Course.Benchmark)
+            dBench = dPerformance - _Course.Benchmark
             If dBench >= 0 Then
                 oRow.Cells("colBenchmark").Value = "+" & FormatNumber(dBench, 2) & "%"
                 oRow.Cells("colBenchmark").Style.BackColor = kPositiveColor
@@ -806,7 +806,7 @@ Friend Class frmResultsManager
                 Catch
                     dPerformance = 0
                 End Try
-                dBenchmark = CDbl(dPerformance - _Course.Benchmark)
+                dBenchmark = dPerformance - _Course.Benchmark
                 If dBenchmark >= 0 Then
                     oRow.Cells("colBenchmark").Value = "+" & FormatNumber(dBenchmark, 2) & "%"
                     oRow.Cells("colBenchmark").Style.BackColor = kPositiveColor

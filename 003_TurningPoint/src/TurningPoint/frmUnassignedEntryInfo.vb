@@ -136,7 +136,7 @@ Friend Class frmUnassignedEntryInfo
     End Sub
 
     Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
-        Dim nextRowIndex = DirectCast(_resultsManager.oRMGrid.SelectedCells(0).RowIndex, Int32)
+        Dim nextRowIndex = _resultsManager.oRMGrid.SelectedCells(0).RowIndex
         Dim newRowIndex As Integer = 0
 
         ' Rows strictly between oUnassigned and oRemoved hold the unassigned entries, and Next
@@ -157,7 +157,7 @@ Friend Class frmUnassignedEntryInfo
     End Sub
 
     Private Sub btnPrevious_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrevious.Click
-        Dim PreviousRowIndex = DirectCast(_resultsManager.oRMGrid.SelectedCells(0).RowIndex, Int32)
+        Dim PreviousRowIndex = _resultsManager.oRMGrid.SelectedCells(0).RowIndex
         Dim newRowIndex As Integer = 0
 
         ' Mirror of btnNext. With the same indices, Previous from row 11 wraps to row 13.

@@ -142,7 +142,7 @@ Friend Class ucCourseListView
         If course.IsSpecialCourse Then
             Return course.Name
         Else
-            Return (DirectCast(course, Repository.TTCourseInfo)).CourseID.ToString
+            Return course.CourseID.ToString
         End If
     End Function
 
