@@ -153,8 +153,7 @@ Module FileIO
     End Function
 
     Public Function ImportParticipantList(ByVal sFile As String) As FileImportResult
-        Dim oImportResult As New FileImportResult(sFile)
-        Return oImportResult
+        Return New FileImportResult(sFile)
     End Function
 
     ''' <summary>

@@ -838,11 +838,9 @@ Public Class QuestionBlade
                     End If
                     Return value
                 Case TTQuestionType.ShortAnswer
-                    Dim value As String = GetShortAnswerCorrectText()
-                    Return value
+                    Return GetShortAnswerCorrectText()
                 Case TTQuestionType.Matching
-                    Dim value As String = GetMatchingCorrectText()
-                    Return value
+                    Return GetMatchingCorrectText()
                 Case Else
                     Return ""
             End Select
