@@ -694,7 +694,7 @@ Partial Public Class frmQuestionListView
         If brwQuestionPreview.ReadyState = WebBrowserReadyState.Complete Then
             ' The zoom argument is a quarter of the browser width times the scale, e.g. 800 px at
             ' factor 1.0 gives 200.
-            brwQuestionPreview.ActiveXInstance.ExecWB(63, 2, CInt(brwQuestionPreview.Width / 4 * ScaleFactor.Width), IntPtr.Zero)
+            brwQuestionPreview.ActiveXInstance.ExecWB(OLECMDID_OPTICAL_ZOOM, OLECMDEXECOPT_DONTPROMPTUSER, CInt(brwQuestionPreview.Width / 4 * ScaleFactor.Width), IntPtr.Zero)
         End If
     End Sub
 

@@ -65,7 +65,7 @@ Friend Class frmSessionImport
 
             ' OK stays disabled until an actionable option is chosen; Cancel (0) and Ignore both
             ' count as no choice.
-            If _Option = ImportOptions.Ignore Or _Option = 0 Then
+            If _Option = ImportOptions.Ignore Or _Option = ImportOptions.Cancel Then
                 btnOk.Enabled = False
             Else
                 btnOk.Enabled = True
@@ -438,7 +438,7 @@ Friend Class frmSessionImport
     Private Sub frmSessionImport_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing by any route other than OK while an option is selected returns Cancel, so that
         ' option is not applied. Ignore and Cancel pass through unchanged.
-        If (Me.DialogResult = System.Windows.Forms.DialogResult.Cancel) AndAlso (Me._Option <> 0) AndAlso (Me._Option <> ImportOptions.Ignore) Then
+        If (Me.DialogResult = System.Windows.Forms.DialogResult.Cancel) AndAlso (Me._Option <> ImportOptions.Cancel) AndAlso (Me._Option <> ImportOptions.Ignore) Then
             Me._Option = ImportOptions.Cancel
         End If
     End Sub
