@@ -695,8 +695,6 @@ Public Class TTHTMLEditor
     Function QueryService(ByRef guidService As Guid, ByRef riid As Guid, ByRef ppvObject As IntPtr) As <MarshalAs(UnmanagedType.I4)> Integer _
         Implements IServiceProvider.QueryService
 
-        Dim E_NOINTERFACE As Integer = &H80004002
-
         QueryService = E_NOINTERFACE
         ppvObject = IntPtr.Zero
 
@@ -712,18 +710,18 @@ Public Class TTHTMLEditor
 
     Public Function GetMoniker(ByVal dwAssign As UInteger, ByVal dwWhichMoniker As UInteger, ByVal ppmk As System.Runtime.InteropServices.ComTypes.IMoniker) As Integer Implements iOLEClientSite.GetMoniker
         ppmk = Nothing
-        Return &H80004001 'E_NOTIMPL
+        Return E_NOTIMPL
     End Function
 
     Public Function OnShowWindow(ByVal fShow As Integer) As Integer Implements iOLEClientSite.OnShowWindow
-        Return &H80004001 'E_NOTIMPL
+        Return E_NOTIMPL
     End Function
     Public Function RequestNewObjectLayout() As Integer Implements iOLEClientSite.RequestNewObjectLayout
-        Return &H80004001 'E_NOTIMPL
+        Return E_NOTIMPL
     End Function
 
     Public Function SaveObject() As Integer Implements iOLEClientSite.SaveObject
-        Return &H80004001 'E_NOTIMPL
+        Return E_NOTIMPL
     End Function
 
     Public Function ShowObject() As Integer Implements iOLEClientSite.ShowObject
@@ -732,7 +730,7 @@ Public Class TTHTMLEditor
 
     Public Function GetContainer(ByVal ppContainer As iOLEContainer) As Integer Implements iOLEClientSite.GetContainer
         ppContainer = Nothing
-        Return &H80004001 'E_NOTIMPL
+        Return E_NOTIMPL
     End Function
 End Class
 End Namespace
