@@ -700,11 +700,11 @@ Namespace TurningPoint
         AddHandler GemBox.Document.ComponentInfo.FreeLimitReached, Sub(sender, e) e.FreeLimitReachedAction = FreeLimitReachedAction.ContinueAsTrial
 
         ' The full HTML buffer is encoded as UTF-8 and loaded in a single pass.
-        Dim hf As DocumentModel = DocumentModel.Load(New System.IO.MemoryStream(Encoding.UTF8.GetBytes(rtfHTML.ToString())))
+        Dim document As DocumentModel = DocumentModel.Load(New System.IO.MemoryStream(Encoding.UTF8.GetBytes(rtfHTML.ToString())))
 
         Dim outputOptions As RtfSaveOptions = SaveOptions.RtfDefault
 
-        For Each section In hf.Sections
+        For Each section In document.Sections
           section.PageSetup.PageMargins = marginLayout
           For Each block In section.Blocks
             If TypeOf block Is Paragraph Then
@@ -723,7 +723,7 @@ Namespace TurningPoint
         outputOptions.ExportPictureWithMetafile = True
 
 
-        hf.Save(pathFile, outputOptions)
+        document.Save(pathFile, outputOptions)
 
       Catch ex As Exception
         Throw ex
@@ -759,10 +759,10 @@ Namespace TurningPoint
 
         AddHandler GemBox.Document.ComponentInfo.FreeLimitReached, Sub(sender, e) e.FreeLimitReachedAction = FreeLimitReachedAction.ContinueAsTrial
 
-        Dim hf As DocumentModel = DocumentModel.Load(url)
+        Dim document As DocumentModel = DocumentModel.Load(url)
         Dim outputOptions As RtfSaveOptions = SaveOptions.RtfDefault
 
-        For Each section In hf.Sections
+        For Each section In document.Sections
 
           For Each block In section.Blocks
             If TypeOf block Is Paragraph Then
@@ -775,7 +775,7 @@ Namespace TurningPoint
         Next
 
         outputOptions.ExportPictureWithMetafile = True
-        hf.Save(MemoryStream, outputOptions)
+        document.Save(MemoryStream, outputOptions)
 
         Dim ouput As String = Encoding.ASCII.GetString(MemoryStream.ToArray())
         ' AppendToRTF holds back the tail, so AppendRemainderToRTF must run after the last snippet
@@ -1124,10 +1124,10 @@ Namespace TurningPoint
         ' Here the free limit throws instead. The catch below turns that into the export failure
         ' message.
         AddHandler GemBox.Document.ComponentInfo.FreeLimitReached, Sub(sender, e) e.FreeLimitReachedAction = FreeLimitReachedAction.ThrowException
-        Dim hf As DocumentModel = DocumentModel.Load(New System.IO.MemoryStream(Encoding.UTF8.GetBytes(report)))
+        Dim document As DocumentModel = DocumentModel.Load(New System.IO.MemoryStream(Encoding.UTF8.GetBytes(report)))
         Dim outputOptions As RtfSaveOptions = SaveOptions.RtfDefault
         outputOptions.ExportPictureWithMetafile = True
-        hf.Save(memoryStream, outputOptions)
+        document.Save(memoryStream, outputOptions)
 
         Dim FileStream As IO.FileStream
 

@@ -22,7 +22,7 @@ Public MustInherit Class WebEditor
     ''' <summary>
     ''' Defaults to 1,1 (no scaling) until SetScaleFactor replaces it.
     ''' </summary>
-    Protected en As SizeF = New SizeF(1.0F, 1.0F)    'scale factor
+    Protected scaleFactor As SizeF = New SizeF(1.0F, 1.0F)
     Protected _question As ITTQuestion
     Protected _narrative As TTNarrative
     Protected questionList As TTSession
@@ -72,7 +72,7 @@ Public MustInherit Class WebEditor
     End Sub
 
     Public Sub SetScaleFactor(newScale As SizeF)
-        en = newScale
+        scaleFactor = newScale
     End Sub
 
     Public Property IsSessionEditor() As Boolean

@@ -814,29 +814,29 @@ Friend Class frmCourseListViewBase
             Dim DataGridViewRow1 As DataGridViewRow = CType(x, DataGridViewRow)
             Dim DataGridViewRow2 As DataGridViewRow = CType(y, DataGridViewRow)
 
-            Dim Int_date1, Int_date2 As DateTime
+            Dim date1, date2 As DateTime
 
             ' Parse the two objects passed as a parameter
             Dim strdate1 As String = DataGridViewRow1.Cells(index).Value
             If String.IsNullOrEmpty(strdate1) Then
                 ' Empty cells become DateTime.MinValue, so they sort first when ascending and last
                 ' when descending.
-                Int_date1 = New DateTime
+                date1 = New DateTime
             Else
                 ' Only the exact invariant "MMM d, yyyy" form parses; any other text throws
                 ' FormatException during the sort.
-                Int_date1 = DateTime.ParseExact(strdate1, "MMM d, yyyy", System.Globalization.CultureInfo.InvariantCulture)
+                date1 = DateTime.ParseExact(strdate1, "MMM d, yyyy", System.Globalization.CultureInfo.InvariantCulture)
             End If
 
             strdate1 = DataGridViewRow2.Cells(index).Value
             If String.IsNullOrEmpty(strdate1) Then
-                Int_date2 = New DateTime
+                date2 = New DateTime
             Else
-                Int_date2 = DateTime.ParseExact(strdate1, "MMM d, yyyy", System.Globalization.CultureInfo.InvariantCulture)
+                date2 = DateTime.ParseExact(strdate1, "MMM d, yyyy", System.Globalization.CultureInfo.InvariantCulture)
             End If
 
 
-            Return Int_date1.CompareTo(Int_date2) * sortOrderModifier
+            Return date1.CompareTo(date2) * sortOrderModifier
 
         End Function 'Compare
 

@@ -203,8 +203,8 @@ Public Class frmNarratives
             Dim associatedQuestions As List(Of TTQuestion) = _session.Questions.Where(Function(question) question.NarrativeGUID = activeNarrative.GUID).ToList
             If associatedQuestions.Count > 0 Then
                 Dim text As String = DisplayString(My.Resources.Localization.RemoveNarrativeQuestion, CStr(associatedQuestions.Count))
-                Dim add As String = My.Resources.Localization.Narratives
-                If TTUI.TTMsgBox.ShowForm(text, MsgBoxStyle.YesNo, add, Nothing, "OK") = Windows.Forms.DialogResult.No Then
+                Dim caption As String = My.Resources.Localization.Narratives
+                If TTUI.TTMsgBox.ShowForm(text, MsgBoxStyle.YesNo, caption, Nothing, "OK") = Windows.Forms.DialogResult.No Then
                     Exit Sub
                 End If
             End If

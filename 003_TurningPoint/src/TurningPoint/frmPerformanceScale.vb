@@ -193,8 +193,8 @@ Public Class frmPerformanceScale
         For Each oRange In oColl
 
             ' Add a new range 
-            Dim oRange1 = New TTCourse.Range(oRange.Minimum, oRange.Text)
-            _ranges.Add(oRange1)
+            Dim newRange = New TTCourse.Range(oRange.Minimum, oRange.Text)
+            _ranges.Add(newRange)
             _range = New ttcPerformanceRange
             _range.Name = "Range" & _ranges.Count
             Me.Controls.Add(_range)

@@ -699,8 +699,8 @@ Public Class frmQuestionListEditor
 	End Sub
 
 	Private Sub mnuVersionsAdd_Click(sender As Object, e As EventArgs) Handles mnuVersionsAdd.Click
-		Dim ot As System.Windows.Forms.DialogResult = frmVersionAdd.Display(_questionList)
-		If ot = Windows.Forms.DialogResult.OK Then
+		Dim result As System.Windows.Forms.DialogResult = frmVersionAdd.Display(_questionList)
+		If result = Windows.Forms.DialogResult.OK Then
 			UpdateVersions()
 			cboVersion.SelectedIndex = cboVersion.Items.Count - 1
 		End If

@@ -929,11 +929,11 @@ Public Class frmQuestionListView2
     Private Sub AddNewFolder()
         ' The input box rejects invalid file name characters. Surrounding spaces are trimmed, and
         ' a blank name does nothing.
-        Dim blah As String = TTUI.TTInputBox.ShowForm(My.Resources.Localization.NewFolder, My.Resources.Localization.FolderName, "", False, Nothing, System.IO.Path.GetInvalidFileNameChars, My.Resources.Localization.Save)
-        blah = blah.Trim
-        If (blah <> "") Then
-            If IO.Directory.Exists(_currentDirectory & "\" & blah) = False Then
-                IO.Directory.CreateDirectory(_currentDirectory & "\" & blah)
+        Dim folderName As String = TTUI.TTInputBox.ShowForm(My.Resources.Localization.NewFolder, My.Resources.Localization.FolderName, "", False, Nothing, System.IO.Path.GetInvalidFileNameChars, My.Resources.Localization.Save)
+        folderName = folderName.Trim
+        If (folderName <> "") Then
+            If IO.Directory.Exists(_currentDirectory & "\" & folderName) = False Then
+                IO.Directory.CreateDirectory(_currentDirectory & "\" & folderName)
             Else
                 TTUI.TTMsgBox.ShowForm(My.Resources.Localization.FolderExists)
             End If

@@ -203,12 +203,12 @@ Friend Class frmResultsManager2
     ''' </summary>
     Public Sub CopySelection(rm As frmResultsManager)
         If rm.oRMGrid.SelectedRows.Count = 1 Then
-            Dim obj As DataGridViewCell = rm.oRMGrid.SelectedCells(0)
+            Dim selectedCell As DataGridViewCell = rm.oRMGrid.SelectedCells(0)
             Dim row As DataGridViewRow = Nothing
-            If (oRowLookup.ContainsKey(CType(obj.OwningRow.Tag, TTParticipant).ID)) Then
-                row = oRowLookup(CType(obj.OwningRow.Tag, TTParticipant).ID)
-            ElseIf (oRowLookup.ContainsKey(CType(obj.OwningRow.Tag, TTParticipant).AssignedDeviceID)) Then
-                row = oRowLookup(CType(obj.OwningRow.Tag, TTParticipant).AssignedDeviceID)
+            If (oRowLookup.ContainsKey(CType(selectedCell.OwningRow.Tag, TTParticipant).ID)) Then
+                row = oRowLookup(CType(selectedCell.OwningRow.Tag, TTParticipant).ID)
+            ElseIf (oRowLookup.ContainsKey(CType(selectedCell.OwningRow.Tag, TTParticipant).AssignedDeviceID)) Then
+                row = oRowLookup(CType(selectedCell.OwningRow.Tag, TTParticipant).AssignedDeviceID)
             End If
             If (row IsNot Nothing) Then
                 oRMGrid.SelectionMode = DataGridViewSelectionMode.FullRowSelect
@@ -219,16 +219,16 @@ Friend Class frmResultsManager2
                 oRMGrid.SelectionMode = DataGridViewSelectionMode.FullColumnSelect
                 oRMGrid.Columns(rm.oRMGrid.SelectedColumns(0).Name).Selected = True
             ElseIf rm.oRMGrid.SelectedCells.Count = 1 Then
-                Dim obj As DataGridViewCell = rm.oRMGrid.SelectedCells(0)
+                Dim selectedCell As DataGridViewCell = rm.oRMGrid.SelectedCells(0)
                 Dim row As DataGridViewRow = Nothing
-                If (oRowLookup.ContainsKey(CType(obj.OwningRow.Tag, TTParticipant).ID)) Then
-                    row = oRowLookup(CType(obj.OwningRow.Tag, TTParticipant).ID)
-                ElseIf (oRowLookup.ContainsKey(CType(obj.OwningRow.Tag, TTParticipant).AssignedDeviceID)) Then
-                    row = oRowLookup(CType(obj.OwningRow.Tag, TTParticipant).AssignedDeviceID)
+                If (oRowLookup.ContainsKey(CType(selectedCell.OwningRow.Tag, TTParticipant).ID)) Then
+                    row = oRowLookup(CType(selectedCell.OwningRow.Tag, TTParticipant).ID)
+                ElseIf (oRowLookup.ContainsKey(CType(selectedCell.OwningRow.Tag, TTParticipant).AssignedDeviceID)) Then
+                    row = oRowLookup(CType(selectedCell.OwningRow.Tag, TTParticipant).AssignedDeviceID)
                 End If
                 If (row IsNot Nothing) Then
                     oRMGrid.SelectionMode = DataGridViewSelectionMode.CellSelect
-                    row.Cells(obj.OwningColumn.Name).Selected = True
+                    row.Cells(selectedCell.OwningColumn.Name).Selected = True
                 End If
             End If
         End If

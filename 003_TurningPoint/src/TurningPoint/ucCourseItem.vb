@@ -83,10 +83,10 @@ Friend Class ucCourseItem
         ' Key 0 is read on each pass because every removal shifts the remaining keys down. The
         ' handler is detached before the item is terminated.
         While _sessions.Keys.Count > 0
-            Dim foo As Guid = _sessions.Keys(0)
-            RemoveHandler _sessions(foo).SessionAction, AddressOf SessionActionHandler
-            _sessions(foo).Terminate()
-            _sessions.Remove(foo)
+            Dim sessionKey As Guid = _sessions.Keys(0)
+            RemoveHandler _sessions(sessionKey).SessionAction, AddressOf SessionActionHandler
+            _sessions(sessionKey).Terminate()
+            _sessions.Remove(sessionKey)
         End While
         _course = Nothing
     End Sub
