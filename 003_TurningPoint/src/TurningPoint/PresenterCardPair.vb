@@ -64,9 +64,8 @@ Public Class PresenterCardPair
 
     Private Sub btnClearPairedDevice_Click(sender As Object, e As EventArgs) Handles btnClearPairedDevice.Click
         lblPresCardPairDeviceId.Text = My.Resources.Localization.BracketedNone
-        Dim empString As String = Nothing
         ' Clearing stores Nothing as the paired ID, not the display label.
-        SaveChanges(empString)
+        SaveChanges(Nothing)
         Me.Close()
     End Sub
 
