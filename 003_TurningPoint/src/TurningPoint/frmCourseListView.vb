@@ -201,7 +201,7 @@ Partial Friend Class frmCourseListView
             'add to new course
             currentSessionInfo = currentCourse.Info.AddSession(oSession)
 
-            Dim temp As TTCourseInfo = currentCourse.Info
+            Dim newCourseInfo As TTCourseInfo = currentCourse.Info
             'Save changes
             Repository.Update()
 
@@ -210,8 +210,8 @@ Partial Friend Class frmCourseListView
             Repository.MakeDirty()
             ' Selection and expansion of the new course are set after the list control has been
             ' refreshed.
-            temp.IsSelected = True
-            temp.IsExpanded = True
+            newCourseInfo.IsSelected = True
+            newCourseInfo.IsExpanded = True
         End If
     End Sub
 

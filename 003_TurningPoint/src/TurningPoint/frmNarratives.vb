@@ -273,9 +273,9 @@ Public Class frmNarratives
     End Sub
     Private Sub txtNarrativeTitle_LostFocus(sender As Object, e As EventArgs) Handles txtNarrativeTitle.LostFocus
         If activeNarrative IsNot Nothing Then
-            Dim tmp As String = txtNarrativeTitle.Text.Trim
+            Dim trimmedTitle As String = txtNarrativeTitle.Text.Trim
             ' A blank or whitespace-only title restores the previous title.
-            If tmp = String.Empty Then
+            If trimmedTitle = String.Empty Then
                 'cannot have a blank title.
                 txtNarrativeTitle.Text = activeNarrative.title
                 Exit Sub
@@ -288,8 +288,8 @@ Public Class frmNarratives
                 txtNarrativeTitle.Select()
                 txtNarrativeTitle.SelectAll()
             Else
-                txtNarrativeTitle.Text = tmp
-                activeNarrative.title = tmp
+                txtNarrativeTitle.Text = trimmedTitle
+                activeNarrative.title = trimmedTitle
                 ' Sorting can move the entry, so it is selected again afterwards.
                 _narratives.Sort(sorter)
                 lstNarratives.SelectedItem = activeNarrative

@@ -258,15 +258,15 @@ Public Class frmQuestionListFavorites
         ' Suffixes start at 2. For example, if "Layout" and "Layout (2)" exist, the result is
         ' "Layout (3)".
         Dim counter As Integer = 2
-        Dim temp As New List(Of String)
+        Dim existingNames As New List(Of String)
 
         ' Get a list of the current names
         For Each t As TTQuestionListTemplate In _templates
-            temp.Add(t.Name)
+            existingNames.Add(t.Name)
         Next
 
-        ' While temp contains the current name, add a number to the end until it is no longer contained.
-        While temp.Contains(renamedName)
+        ' While existingNames contains the current name, add a number to the end until it is no longer contained.
+        While existingNames.Contains(renamedName)
             renamedName = name & " (" & counter & ")"
             counter += 1
         End While

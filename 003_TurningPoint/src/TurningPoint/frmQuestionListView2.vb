@@ -744,7 +744,7 @@ Public Class frmQuestionListView2
             ' DragEnter and DragLeave reset it to Nothing so that the next drag scans again.
             If FileDragDropList Is Nothing Then
                 FileDragDropList = New List(Of ImportFileInfo)
-                Dim obj As ImportFileInfo
+                Dim droppedFile As ImportFileInfo
 
                 Dim fileList() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
                 For Each filePath As String In fileList
@@ -752,29 +752,29 @@ Public Class frmQuestionListView2
                         Dim subFiles() As String = IO.Directory.GetFiles(filePath, "*.*", IO.SearchOption.AllDirectories)
 
                         For i1 As Integer = 0 To subFiles.Length - 1
-                            obj = New ImportFileInfo
-                            obj.SourcePath = subFiles(i1)
+                            droppedFile = New ImportFileInfo
+                            droppedFile.SourcePath = subFiles(i1)
                             ' Keeps the dropped folder's own name in the relative path. For
                             ' example, dropping C:\x\Quiz that holds C:\x\Quiz\Sub\a.tpqx gives
                             ' "\Quiz\Sub".
-                            obj.DestinationFolder = Replace(IO.Directory.GetParent(subFiles(i1)).FullName, IO.Directory.GetParent(filePath).FullName, "")
+                            droppedFile.DestinationFolder = Replace(IO.Directory.GetParent(subFiles(i1)).FullName, IO.Directory.GetParent(filePath).FullName, "")
 
                             ' The extension test is case-insensitive through ToUpper. Files with
                             ' other extensions are left out of the import.
                             If subFiles(i1).ToUpper.EndsWith(".TPQX") OrElse subFiles(i1).ToUpper.EndsWith(".TPQ") OrElse
                                 subFiles(i1).ToUpper.EndsWith(".TKY") OrElse subFiles(i1).ToUpper.EndsWith(".PPT") OrElse
                                 subFiles(i1).ToUpper.EndsWith(".PPTX") OrElse subFiles(i1).ToUpper.EndsWith(".XML") OrElse subFiles(i1).ToUpper.EndsWith(".TQZ") Then
-                                FileDragDropList.Add(obj)
+                                FileDragDropList.Add(droppedFile)
                             End If
                         Next
                     ElseIf IO.File.Exists(filePath) Then   ' copy a single file
-                        obj = New ImportFileInfo
-                        obj.SourcePath = filePath
-                        obj.DestinationFolder = ""
+                        droppedFile = New ImportFileInfo
+                        droppedFile.SourcePath = filePath
+                        droppedFile.DestinationFolder = ""
                         If filePath.ToUpper.EndsWith(".TPQX") OrElse filePath.ToUpper.EndsWith(".TPQ") OrElse
                             filePath.ToUpper.EndsWith(".TKY") OrElse filePath.ToUpper.EndsWith(".PPT") OrElse
                             filePath.ToUpper.EndsWith(".PPTX") OrElse filePath.ToUpper.EndsWith(".XML") OrElse filePath.ToUpper.EndsWith(".TQZ") Then
-                            FileDragDropList.Add(obj)
+                            FileDragDropList.Add(droppedFile)
                         End If
                     End If
                 Next

@@ -109,18 +109,18 @@ Friend Class ucCourseItem
     Public Sub UpdateCourse()
         Dim sessionToSelect As ucSessionItem = Nothing
         Dim selectCourse As Boolean = False
-        Dim temp As New SortedList(Of Guid, TTSessionInfo)
+        Dim activeSessionsByID As New SortedList(Of Guid, TTSessionInfo)
         For Each s In _course.ActiveSessions
             ' SortedList.Add throws on a duplicate RepositoryID, so active sessions must have
             ' distinct IDs. AddSession has the same rule for _sessions.
-            temp.Add(s.RepositoryID, s)
+            activeSessionsByID.Add(s.RepositoryID, s)
         Next
         pnlSessions.SuspendLayout()
         Dim i As Integer = 0
         ' A removal shifts the next key into slot i, so i only advances when the entry at i is
         ' kept.
         While i < _sessions.Count
-            If Not temp.ContainsKey(_sessions.Keys(i)) Then
+            If Not activeSessionsByID.ContainsKey(_sessions.Keys(i)) Then
                 ' Selection passes to the session after the removed one in tab order. If there is
                 ' none, it passes to the next course in the parent, and failing that to this
                 ' course. Me.Parent must be set for the second step.
