@@ -211,7 +211,7 @@ Public Class frmMain
 
 #Region "Form"
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         Language.LoadLanguage()
 

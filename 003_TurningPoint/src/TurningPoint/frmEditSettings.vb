@@ -42,7 +42,7 @@ Partial Public Class frmEditSettings
         Close()
     End Sub
 
-    Private Sub frmSettings_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmEditSettings_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' KeyPreview lets the form see this before the text box does. Ctrl+Alt+F is ignored.
         If e.KeyCode = Keys.F AndAlso Not e.Alt AndAlso e.Control Then
             TTUI.FindDialog.ShowFind(txtSettings, findText, matchCase)

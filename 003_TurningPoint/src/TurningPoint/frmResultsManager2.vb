@@ -1573,7 +1573,7 @@ Friend Class frmResultsManager2
         TTCourseInfo.FixUpdateCount(Me._Course.CourseID)
     End Sub
 
-    Private Sub frmResultsManager_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
+    Private Sub frmResultsManager2_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
         If originSession IsNot Nothing AndAlso oColumnLookup.ContainsKey(originSession.RepositoryGUID) Then
             oRMGrid.ClearSelection()
             oRMGrid.SelectionMode = DataGridViewSelectionMode.FullColumnSelect
@@ -1627,7 +1627,7 @@ Friend Class frmResultsManager2
         End If
     End Sub
 
-    Private Sub frmResultsManager_Closed(sender As Object, e As EventArgs) Handles Me.Closed
+    Private Sub frmResultsManager2_Closed(sender As Object, e As EventArgs) Handles Me.Closed
         gradeChangeWatcher.Enabled = False
     End Sub
 
