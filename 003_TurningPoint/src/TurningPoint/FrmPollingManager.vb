@@ -648,7 +648,7 @@ Public Class frmPollingManager
         If e.Index < 0 Then Exit Sub
 
         If g_oSettings.UseNewUI Then
-            lstCourses_DrawItem2(sender, e)
+            lbxCourses_DrawItem2(sender, e)
         Else
             Dim sb As New SolidBrush(lbxCourses.ForeColor)
             Dim iconImage As Bitmap
@@ -746,7 +746,7 @@ Public Class frmPollingManager
     End Sub
 
     ' OwnerDraw routine for new list
-    Private Sub lstCourses_DrawItem2(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
+    Private Sub lbxCourses_DrawItem2(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
         If e.Index < 0 Then Exit Sub
         Dim SolidBrush As New SolidBrush(e.ForeColor)
         ' With BORDER_INDENT at 2, text is inset 6 px on the left and 2 px at the top, and is 4 px
@@ -816,7 +816,7 @@ Public Class frmPollingManager
         End If
     End Sub
 
-    Private Sub lstCourses_MouseMove(sender As Object, e As MouseEventArgs) Handles lbxCourses.MouseMove
+    Private Sub lbxCourses_MouseMove(sender As Object, e As MouseEventArgs) Handles lbxCourses.MouseMove
         If g_oSettings.UseNewUI Then
             ' Highlight hovered course item
             Dim index As Integer = lbxCourses.IndexFromPoint(e.Location)
@@ -845,7 +845,7 @@ Public Class frmPollingManager
         End If
     End Sub
 
-    Private Sub lstCourses_MouseLeave(sender As Object, e As EventArgs) Handles lbxCourses.MouseLeave, lbxCourses.DragLeave
+    Private Sub lbxCourses_MouseLeave(sender As Object, e As EventArgs) Handles lbxCourses.MouseLeave, lbxCourses.DragLeave
         If g_oSettings.UseNewUI Then
             If courseHoverIndex <> -1 Then
                 ' The rectangle is taken before the index resets, so the old row redraws without

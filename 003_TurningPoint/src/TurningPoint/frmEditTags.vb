@@ -84,7 +84,7 @@ Public Class frmEditTags
 
     End Sub
 
-    Private Sub lbxTemplates_DoubleClick(sender As Object, e As EventArgs) Handles lbxTags.DoubleClick
+    Private Sub lbxTags_DoubleClick(sender As Object, e As EventArgs) Handles lbxTags.DoubleClick
 
         ' SelectedItem is Nothing when nothing is selected, and GetItemRectangle would fail on
         ' index -1.

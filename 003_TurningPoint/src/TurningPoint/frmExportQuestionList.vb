@@ -28,7 +28,7 @@ Public Class frmExportQuestionList
         Me.txtOutputDirectory.Text = FolderBrowserDialog1.SelectedPath
     End Sub
 
-    Private Sub btnShare_Click(sender As Object, e As EventArgs) Handles btnExport.Click
+    Private Sub btnExport_Click(sender As Object, e As EventArgs) Handles btnExport.Click
         Dim iCountCheckedItems As Integer = 0
         If Trim(Me.txtOutputDirectory.Text) <> "" Then
             ' "/" is rejected even though Directory.Exists accepts it.

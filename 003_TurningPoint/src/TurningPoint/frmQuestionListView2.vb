@@ -1178,7 +1178,7 @@ Public Class frmQuestionListView2
 
     Private nameChangeQuestionList As Turning.TTSessionLibrary.TTSession
 
-    Private Sub btnEditCourseName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEditName.Click
+    Private Sub btnEditName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEditName.Click
         If btnEditName.Visible Then
             btnEditName.Visible = False
             lblName.Visible = False
@@ -1192,7 +1192,7 @@ Public Class frmQuestionListView2
         End If
     End Sub
 
-    Private Sub txtCourseName_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.LostFocus
+    Private Sub txtName_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.LostFocus
 
     End Sub
 
@@ -1203,7 +1203,7 @@ Public Class frmQuestionListView2
         lblName.Visible = True
     End Sub
 
-    Private Sub txtCourseName_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.Leave
+    Private Sub txtName_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.Leave
         ' nameChangeQuestionList records which list the edit began on. If the selection changed
         ' while the box was open, leaving the box does not rename the newly selected list.
         If txtName.Visible AndAlso nameChangeQuestionList Is currentQuestionList Then
@@ -1242,7 +1242,7 @@ Public Class frmQuestionListView2
         Return True
     End Function
 
-    Private Sub txtCourseName_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles txtName.PreviewKeyDown
+    Private Sub txtName_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles txtName.PreviewKeyDown
         If e.KeyCode = Keys.Escape Then
             ' Escape clears nameChangeQuestionList and hides the box first, so the Leave that
             ' follows does not commit the typed name.
@@ -1256,7 +1256,7 @@ Public Class frmQuestionListView2
 
     Private Sub lblName_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblName.MouseDoubleClick
         If btnEditName.Visible Then
-            btnEditCourseName_Click(sender, Nothing)
+            btnEditName_Click(sender, Nothing)
         End If
     End Sub
 

@@ -983,7 +983,7 @@ Friend Class frmResultsManager
     ''' Paints the default cell, then grid lines, an upload-status dot in session headers and an
     ''' override marker in session cells. e.Handled stops the grid from painting over this.
     ''' </summary>
-    Private Sub gradesTable_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles oRMGrid.CellPainting
+    Private Sub oRMGrid_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles oRMGrid.CellPainting
         Dim bIsOverridePoints As Boolean
         ' Static pens and brush are created once and shared by every paint call of every instance
         ' of this class.

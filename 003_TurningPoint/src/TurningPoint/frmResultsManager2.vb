@@ -926,7 +926,7 @@ Friend Class frmResultsManager2
     ''' The cell is painted fully first and the event is marked handled, so the separators, header
     ''' text and icons drawn here sit on top and are not painted over by the grid.
     ''' </summary>
-    Private Sub gradesTable_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles oRMGrid.CellPainting
+    Private Sub oRMGrid_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles oRMGrid.CellPainting
         Dim excluded As Boolean = False
 
         Static dotPen As Pen = New Pen(Color.Gray)
