@@ -15,7 +15,7 @@ Public Class frmExportSession
         InitializeListViewSessions()
     End Sub
 
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
+    Private Sub btnBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
     End Sub
 

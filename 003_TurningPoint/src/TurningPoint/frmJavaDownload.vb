@@ -9,7 +9,7 @@ Public Class frmJavaDownload
         form.ShowDialog()
     End Sub
 
-    Private Sub OK_Button_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
+    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
         DialogResult = DialogResult.OK
 
         Me.Close()

@@ -264,7 +264,7 @@ Public Class frmNarratives
         End If
     End Sub
 
-    Private Sub DeleteNarrativeTooToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteNarrativeToolStripMenuItem.Click
+    Private Sub DeleteNarrativeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteNarrativeToolStripMenuItem.Click
         btnNarrativeDelete.PerformClick()
     End Sub
 
