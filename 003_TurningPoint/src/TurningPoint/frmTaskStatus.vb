@@ -13,7 +13,7 @@ Public Class frmTaskStatus
         instance.SetDefaultStatus(defaultStatus)
         ' Show and Focus alone do not bring a minimized window back.
         If instance.WindowState = FormWindowState.Minimized Then
-            Common.ShowWindow(instance.Handle, 9)
+            Common.ShowWindow(instance.Handle, Common.SW_RESTORE)
         End If
         instance.Show()
         instance.Focus()
