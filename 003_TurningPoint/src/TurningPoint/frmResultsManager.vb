@@ -49,7 +49,7 @@ Friend Class frmResultsManager
     ''' <summary>
     ''' -1 means no total column is selected, and this value is passed as the total to grade upload.
     ''' </summary>
-    Private totalColumnSelected As Lorvonia.Repository.GradebookServer.TotalColumnEnum = CType(-1, Lorvonia.Repository.GradebookServer.TotalColumnEnum)
+    Private totalColumnSelected As Lorvonia.Repository.GradebookServer.TotalColumnEnum = Lorvonia.Repository.GradebookServer.TotalColumnEnum.None
     Private showAllParticipantTotals As Boolean = False
 
 #End Region
@@ -1269,7 +1269,7 @@ Friend Class frmResultsManager
         ' export use. They are cleared on every change, so those actions see only the current
         ' selection.
         oSelectedSession = Nothing
-        totalColumnSelected = CType(-1, Lorvonia.Repository.GradebookServer.TotalColumnEnum)
+        totalColumnSelected = Lorvonia.Repository.GradebookServer.TotalColumnEnum.None
 
         Select Case oRMGrid.SelectionMode
             'Session
