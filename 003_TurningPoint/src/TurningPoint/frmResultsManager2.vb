@@ -48,7 +48,7 @@ Friend Class frmResultsManager2
     ''' <summary>
     ''' -1 means no total column is selected.
     ''' </summary>
-    Private totalColumnSelected As Lorvonia.Repository.GradebookServer.TotalColumnEnum = -1
+    Private totalColumnSelected As Lorvonia.Repository.GradebookServer.TotalColumnEnum = Lorvonia.Repository.GradebookServer.TotalColumnEnum.None
     Private suppressColumnChanges As Boolean = False
     Private sortImage() As Image = Nothing
     Private nameDisplayWidth As Integer = 0
@@ -1100,7 +1100,7 @@ Friend Class frmResultsManager2
         nCol = oRMGrid.FirstDisplayedScrollingColumnIndex
 
         oSelectedSession = Nothing
-        totalColumnSelected = -1
+        totalColumnSelected = TotalColumnEnum.None
         Select Case oRMGrid.SelectionMode
             Case DataGridViewSelectionMode.FullColumnSelect
                 If oRMGrid.SelectedColumns.Count < 1 Then
