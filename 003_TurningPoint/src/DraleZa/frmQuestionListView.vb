@@ -321,7 +321,7 @@ Partial Public Class frmQuestionListView
                 Else
                     TTMsgBox.ShowForm(FolderExists, MsgBoxStyle.OkOnly, "", Nothing, "OK")
                 End If
-            ElseIf selectionInfo.QuestionView = 0 OrElse selectionInfo.QuestionView = SelectionInfo.eQuestionView.PPTFileOverview Then
+            ElseIf selectionInfo.QuestionView = SelectionInfo.eQuestionView.QuestionListOverview OrElse selectionInfo.QuestionView = SelectionInfo.eQuestionView.PPTFileOverview Then
                 If Not Directory.Exists(selectionInfo.ParentDirectory & "\" & name) Then
                     Directory.CreateDirectory(selectionInfo.ParentDirectory & "\" & name)
                 Else
