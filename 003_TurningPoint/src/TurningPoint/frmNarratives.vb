@@ -203,8 +203,8 @@ Public Class frmNarratives
             Dim associatedQuestions As List(Of TTQuestion) = _session.Questions.Where(Function(question) question.NarrativeGUID = activeNarrative.GUID).ToList
             If associatedQuestions.Count > 0 Then
                 Dim text As String = DisplayString(My.Resources.Localization.RemoveNarrativeQuestion, CStr(associatedQuestions.Count))
-                Dim add As String = My.Resources.Localization.Narratives
-                If TTUI.TTMsgBox.ShowForm(text, MsgBoxStyle.YesNo, add, Nothing, "OK") = Windows.Forms.DialogResult.No Then
+                Dim caption As String = My.Resources.Localization.Narratives
+                If TTUI.TTMsgBox.ShowForm(text, MsgBoxStyle.YesNo, caption, Nothing, "OK") = Windows.Forms.DialogResult.No Then
                     Exit Sub
                 End If
             End If
@@ -264,7 +264,7 @@ Public Class frmNarratives
         End If
     End Sub
 
-    Private Sub DeleteNarrativeTooToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteNarrativeToolStripMenuItem.Click
+    Private Sub DeleteNarrativeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteNarrativeToolStripMenuItem.Click
         btnNarrativeDelete.PerformClick()
     End Sub
 
@@ -273,9 +273,9 @@ Public Class frmNarratives
     End Sub
     Private Sub txtNarrativeTitle_LostFocus(sender As Object, e As EventArgs) Handles txtNarrativeTitle.LostFocus
         If activeNarrative IsNot Nothing Then
-            Dim tmp As String = txtNarrativeTitle.Text.Trim
+            Dim trimmedTitle As String = txtNarrativeTitle.Text.Trim
             ' A blank or whitespace-only title restores the previous title.
-            If tmp = String.Empty Then
+            If trimmedTitle = String.Empty Then
                 'cannot have a blank title.
                 txtNarrativeTitle.Text = activeNarrative.title
                 Exit Sub
@@ -288,8 +288,8 @@ Public Class frmNarratives
                 txtNarrativeTitle.Select()
                 txtNarrativeTitle.SelectAll()
             Else
-                txtNarrativeTitle.Text = tmp
-                activeNarrative.title = tmp
+                txtNarrativeTitle.Text = trimmedTitle
+                activeNarrative.title = trimmedTitle
                 ' Sorting can move the entry, so it is selected again afterwards.
                 _narratives.Sort(sorter)
                 lstNarratives.SelectedItem = activeNarrative

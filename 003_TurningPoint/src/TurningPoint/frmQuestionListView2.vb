@@ -744,7 +744,7 @@ Public Class frmQuestionListView2
             ' DragEnter and DragLeave reset it to Nothing so that the next drag scans again.
             If FileDragDropList Is Nothing Then
                 FileDragDropList = New List(Of ImportFileInfo)
-                Dim obj As ImportFileInfo
+                Dim droppedFile As ImportFileInfo
 
                 Dim fileList() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
                 For Each filePath As String In fileList
@@ -752,29 +752,29 @@ Public Class frmQuestionListView2
                         Dim subFiles() As String = IO.Directory.GetFiles(filePath, "*.*", IO.SearchOption.AllDirectories)
 
                         For i1 As Integer = 0 To subFiles.Length - 1
-                            obj = New ImportFileInfo
-                            obj.SourcePath = subFiles(i1)
+                            droppedFile = New ImportFileInfo
+                            droppedFile.SourcePath = subFiles(i1)
                             ' Keeps the dropped folder's own name in the relative path. For
                             ' example, dropping C:\x\Quiz that holds C:\x\Quiz\Sub\a.tpqx gives
                             ' "\Quiz\Sub".
-                            obj.DestinationFolder = Replace(IO.Directory.GetParent(subFiles(i1)).FullName, IO.Directory.GetParent(filePath).FullName, "")
+                            droppedFile.DestinationFolder = Replace(IO.Directory.GetParent(subFiles(i1)).FullName, IO.Directory.GetParent(filePath).FullName, "")
 
                             ' The extension test is case-insensitive through ToUpper. Files with
                             ' other extensions are left out of the import.
                             If subFiles(i1).ToUpper.EndsWith(".TPQX") OrElse subFiles(i1).ToUpper.EndsWith(".TPQ") OrElse
                                 subFiles(i1).ToUpper.EndsWith(".TKY") OrElse subFiles(i1).ToUpper.EndsWith(".PPT") OrElse
                                 subFiles(i1).ToUpper.EndsWith(".PPTX") OrElse subFiles(i1).ToUpper.EndsWith(".XML") OrElse subFiles(i1).ToUpper.EndsWith(".TQZ") Then
-                                FileDragDropList.Add(obj)
+                                FileDragDropList.Add(droppedFile)
                             End If
                         Next
                     ElseIf IO.File.Exists(filePath) Then   ' copy a single file
-                        obj = New ImportFileInfo
-                        obj.SourcePath = filePath
-                        obj.DestinationFolder = ""
+                        droppedFile = New ImportFileInfo
+                        droppedFile.SourcePath = filePath
+                        droppedFile.DestinationFolder = ""
                         If filePath.ToUpper.EndsWith(".TPQX") OrElse filePath.ToUpper.EndsWith(".TPQ") OrElse
                             filePath.ToUpper.EndsWith(".TKY") OrElse filePath.ToUpper.EndsWith(".PPT") OrElse
                             filePath.ToUpper.EndsWith(".PPTX") OrElse filePath.ToUpper.EndsWith(".XML") OrElse filePath.ToUpper.EndsWith(".TQZ") Then
-                            FileDragDropList.Add(obj)
+                            FileDragDropList.Add(droppedFile)
                         End If
                     End If
                 Next
@@ -929,11 +929,11 @@ Public Class frmQuestionListView2
     Private Sub AddNewFolder()
         ' The input box rejects invalid file name characters. Surrounding spaces are trimmed, and
         ' a blank name does nothing.
-        Dim blah As String = TTUI.TTInputBox.ShowForm(My.Resources.Localization.NewFolder, My.Resources.Localization.FolderName, "", False, Nothing, System.IO.Path.GetInvalidFileNameChars, My.Resources.Localization.Save)
-        blah = blah.Trim
-        If (blah <> "") Then
-            If IO.Directory.Exists(_currentDirectory & "\" & blah) = False Then
-                IO.Directory.CreateDirectory(_currentDirectory & "\" & blah)
+        Dim folderName As String = TTUI.TTInputBox.ShowForm(My.Resources.Localization.NewFolder, My.Resources.Localization.FolderName, "", False, Nothing, System.IO.Path.GetInvalidFileNameChars, My.Resources.Localization.Save)
+        folderName = folderName.Trim
+        If (folderName <> "") Then
+            If IO.Directory.Exists(_currentDirectory & "\" & folderName) = False Then
+                IO.Directory.CreateDirectory(_currentDirectory & "\" & folderName)
             Else
                 TTUI.TTMsgBox.ShowForm(My.Resources.Localization.FolderExists)
             End If
@@ -1178,7 +1178,7 @@ Public Class frmQuestionListView2
 
     Private nameChangeQuestionList As Turning.TTSessionLibrary.TTSession
 
-    Private Sub btnEditCourseName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEditName.Click
+    Private Sub btnEditName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEditName.Click
         If btnEditName.Visible Then
             btnEditName.Visible = False
             lblName.Visible = False
@@ -1192,7 +1192,7 @@ Public Class frmQuestionListView2
         End If
     End Sub
 
-    Private Sub txtCourseName_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.LostFocus
+    Private Sub txtName_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.LostFocus
 
     End Sub
 
@@ -1203,7 +1203,7 @@ Public Class frmQuestionListView2
         lblName.Visible = True
     End Sub
 
-    Private Sub txtCourseName_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.Leave
+    Private Sub txtName_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.Leave
         ' nameChangeQuestionList records which list the edit began on. If the selection changed
         ' while the box was open, leaving the box does not rename the newly selected list.
         If txtName.Visible AndAlso nameChangeQuestionList Is currentQuestionList Then
@@ -1242,7 +1242,7 @@ Public Class frmQuestionListView2
         Return True
     End Function
 
-    Private Sub txtCourseName_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles txtName.PreviewKeyDown
+    Private Sub txtName_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles txtName.PreviewKeyDown
         If e.KeyCode = Keys.Escape Then
             ' Escape clears nameChangeQuestionList and hides the box first, so the Leave that
             ' follows does not commit the typed name.
@@ -1256,7 +1256,7 @@ Public Class frmQuestionListView2
 
     Private Sub lblName_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblName.MouseDoubleClick
         If btnEditName.Visible Then
-            btnEditCourseName_Click(sender, Nothing)
+            btnEditName_Click(sender, Nothing)
         End If
     End Sub
 
@@ -1298,7 +1298,7 @@ Public Class frmQuestionListView2
         If brwQuestionPreview.ReadyState = WebBrowserReadyState.Complete Then
             ' The zoom follows the control width, for example 400 wide at scale 1 gives 100. It is
             ' applied only once the document has finished loading.
-            brwQuestionPreview.ActiveXInstance.ExecWB(63, 2, CInt(CType(brwQuestionPreview.Width, System.Double) / 4 * ScaleFactor.Width), IntPtr.Zero)
+            brwQuestionPreview.ActiveXInstance.ExecWB(OLECMDID_OPTICAL_ZOOM, OLECMDEXECOPT_DONTPROMPTUSER, CInt(CType(brwQuestionPreview.Width, System.Double) / 4 * ScaleFactor.Width), IntPtr.Zero)
         End If
     End Sub
 

@@ -49,7 +49,7 @@ Friend Class frmResultsManager
     ''' <summary>
     ''' -1 means no total column is selected, and this value is passed as the total to grade upload.
     ''' </summary>
-    Private totalColumnSelected As Lorvonia.Repository.GradebookServer.TotalColumnEnum = CType(-1, Lorvonia.Repository.GradebookServer.TotalColumnEnum)
+    Private totalColumnSelected As Lorvonia.Repository.GradebookServer.TotalColumnEnum = Lorvonia.Repository.GradebookServer.TotalColumnEnum.None
     Private showAllParticipantTotals As Boolean = False
 
 #End Region
@@ -537,7 +537,7 @@ Friend Class frmResultsManager
         ' out of 25 gives 80.00%, and with a benchmark of 75 the benchmark cell shows "+5.00%".
         ' When TotalPoints is 0 the percent is 0, with no division.
         If _Course.TotalPoints > 0 Then
-            dPerformance = CDbl(((iPoints + iParticipationPoints) / _Course.TotalPoints * 100))
+            dPerformance = (iPoints + iParticipationPoints) / _Course.TotalPoints * 100
         Else
             dPerformance = 0
         End If
@@ -552,7 +552,7 @@ Friend Class frmResultsManager
             oRow.Cells("colParticipation").Style.Format = Common.RM_POINT_DISPLAY
             oRow.Cells("colTotal").Value = iPoints + iParticipationPoints
             oRow.Cells("colTotal").Style.Format = Common.RM_POINT_DISPLAY
-            dBench = CDbl(dPerformance - _Course.Benchmark)
+            dBench = dPerformance - _Course.Benchmark
             If dBench >= 0 Then
                 oRow.Cells("colBenchmark").Value = "+" & FormatNumber(dBench, 2) & "%"
                 oRow.Cells("colBenchmark").Style.BackColor = kPositiveColor
@@ -806,7 +806,7 @@ Friend Class frmResultsManager
                 Catch
                     dPerformance = 0
                 End Try
-                dBenchmark = CDbl(dPerformance - _Course.Benchmark)
+                dBenchmark = dPerformance - _Course.Benchmark
                 If dBenchmark >= 0 Then
                     oRow.Cells("colBenchmark").Value = "+" & FormatNumber(dBenchmark, 2) & "%"
                     oRow.Cells("colBenchmark").Style.BackColor = kPositiveColor
@@ -983,7 +983,7 @@ Friend Class frmResultsManager
     ''' Paints the default cell, then grid lines, an upload-status dot in session headers and an
     ''' override marker in session cells. e.Handled stops the grid from painting over this.
     ''' </summary>
-    Private Sub gradesTable_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles oRMGrid.CellPainting
+    Private Sub oRMGrid_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles oRMGrid.CellPainting
         Dim bIsOverridePoints As Boolean
         ' Static pens and brush are created once and shared by every paint call of every instance
         ' of this class.
@@ -1269,7 +1269,7 @@ Friend Class frmResultsManager
         ' export use. They are cleared on every change, so those actions see only the current
         ' selection.
         oSelectedSession = Nothing
-        totalColumnSelected = CType(-1, Lorvonia.Repository.GradebookServer.TotalColumnEnum)
+        totalColumnSelected = Lorvonia.Repository.GradebookServer.TotalColumnEnum.None
 
         Select Case oRMGrid.SelectionMode
             'Session

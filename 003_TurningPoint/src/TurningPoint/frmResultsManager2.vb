@@ -48,7 +48,7 @@ Friend Class frmResultsManager2
     ''' <summary>
     ''' -1 means no total column is selected.
     ''' </summary>
-    Private totalColumnSelected As Lorvonia.Repository.GradebookServer.TotalColumnEnum = -1
+    Private totalColumnSelected As Lorvonia.Repository.GradebookServer.TotalColumnEnum = Lorvonia.Repository.GradebookServer.TotalColumnEnum.None
     Private suppressColumnChanges As Boolean = False
     Private sortImage() As Image = Nothing
     Private nameDisplayWidth As Integer = 0
@@ -203,12 +203,12 @@ Friend Class frmResultsManager2
     ''' </summary>
     Public Sub CopySelection(rm As frmResultsManager)
         If rm.oRMGrid.SelectedRows.Count = 1 Then
-            Dim obj As DataGridViewCell = rm.oRMGrid.SelectedCells(0)
+            Dim selectedCell As DataGridViewCell = rm.oRMGrid.SelectedCells(0)
             Dim row As DataGridViewRow = Nothing
-            If (oRowLookup.ContainsKey(CType(obj.OwningRow.Tag, TTParticipant).ID)) Then
-                row = oRowLookup(CType(obj.OwningRow.Tag, TTParticipant).ID)
-            ElseIf (oRowLookup.ContainsKey(CType(obj.OwningRow.Tag, TTParticipant).AssignedDeviceID)) Then
-                row = oRowLookup(CType(obj.OwningRow.Tag, TTParticipant).AssignedDeviceID)
+            If (oRowLookup.ContainsKey(CType(selectedCell.OwningRow.Tag, TTParticipant).ID)) Then
+                row = oRowLookup(CType(selectedCell.OwningRow.Tag, TTParticipant).ID)
+            ElseIf (oRowLookup.ContainsKey(CType(selectedCell.OwningRow.Tag, TTParticipant).AssignedDeviceID)) Then
+                row = oRowLookup(CType(selectedCell.OwningRow.Tag, TTParticipant).AssignedDeviceID)
             End If
             If (row IsNot Nothing) Then
                 oRMGrid.SelectionMode = DataGridViewSelectionMode.FullRowSelect
@@ -219,16 +219,16 @@ Friend Class frmResultsManager2
                 oRMGrid.SelectionMode = DataGridViewSelectionMode.FullColumnSelect
                 oRMGrid.Columns(rm.oRMGrid.SelectedColumns(0).Name).Selected = True
             ElseIf rm.oRMGrid.SelectedCells.Count = 1 Then
-                Dim obj As DataGridViewCell = rm.oRMGrid.SelectedCells(0)
+                Dim selectedCell As DataGridViewCell = rm.oRMGrid.SelectedCells(0)
                 Dim row As DataGridViewRow = Nothing
-                If (oRowLookup.ContainsKey(CType(obj.OwningRow.Tag, TTParticipant).ID)) Then
-                    row = oRowLookup(CType(obj.OwningRow.Tag, TTParticipant).ID)
-                ElseIf (oRowLookup.ContainsKey(CType(obj.OwningRow.Tag, TTParticipant).AssignedDeviceID)) Then
-                    row = oRowLookup(CType(obj.OwningRow.Tag, TTParticipant).AssignedDeviceID)
+                If (oRowLookup.ContainsKey(CType(selectedCell.OwningRow.Tag, TTParticipant).ID)) Then
+                    row = oRowLookup(CType(selectedCell.OwningRow.Tag, TTParticipant).ID)
+                ElseIf (oRowLookup.ContainsKey(CType(selectedCell.OwningRow.Tag, TTParticipant).AssignedDeviceID)) Then
+                    row = oRowLookup(CType(selectedCell.OwningRow.Tag, TTParticipant).AssignedDeviceID)
                 End If
                 If (row IsNot Nothing) Then
                     oRMGrid.SelectionMode = DataGridViewSelectionMode.CellSelect
-                    row.Cells(obj.OwningColumn.Name).Selected = True
+                    row.Cells(selectedCell.OwningColumn.Name).Selected = True
                 End If
             End If
         End If
@@ -926,7 +926,7 @@ Friend Class frmResultsManager2
     ''' The cell is painted fully first and the event is marked handled, so the separators, header
     ''' text and icons drawn here sit on top and are not painted over by the grid.
     ''' </summary>
-    Private Sub gradesTable_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles oRMGrid.CellPainting
+    Private Sub oRMGrid_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles oRMGrid.CellPainting
         Dim excluded As Boolean = False
 
         Static dotPen As Pen = New Pen(Color.Gray)
@@ -1100,7 +1100,7 @@ Friend Class frmResultsManager2
         nCol = oRMGrid.FirstDisplayedScrollingColumnIndex
 
         oSelectedSession = Nothing
-        totalColumnSelected = -1
+        totalColumnSelected = TotalColumnEnum.None
         Select Case oRMGrid.SelectionMode
             Case DataGridViewSelectionMode.FullColumnSelect
                 If oRMGrid.SelectedColumns.Count < 1 Then
@@ -1573,7 +1573,7 @@ Friend Class frmResultsManager2
         TTCourseInfo.FixUpdateCount(Me._Course.CourseID)
     End Sub
 
-    Private Sub frmResultsManager_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
+    Private Sub frmResultsManager2_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
         If originSession IsNot Nothing AndAlso oColumnLookup.ContainsKey(originSession.RepositoryGUID) Then
             oRMGrid.ClearSelection()
             oRMGrid.SelectionMode = DataGridViewSelectionMode.FullColumnSelect
@@ -1627,7 +1627,7 @@ Friend Class frmResultsManager2
         End If
     End Sub
 
-    Private Sub frmResultsManager_Closed(sender As Object, e As EventArgs) Handles Me.Closed
+    Private Sub frmResultsManager2_Closed(sender As Object, e As EventArgs) Handles Me.Closed
         gradeChangeWatcher.Enabled = False
     End Sub
 
