@@ -19,7 +19,7 @@ Friend Module SessionXml
     End Function
 
     ''' <summary>An element with the attributes of the name/value pairs (Nothing values left out).</summary>
-    Private Function El(name As String, ParamArray pairs() As Object) As XElement
+    Private Function ElementWith(name As String, ParamArray pairs() As Object) As XElement
         Dim e As New XElement(name)
         For i As Integer = 0 To pairs.Length - 2 Step 2
             If pairs(i + 1) IsNot Nothing Then e.SetAttributeValue(CStr(pairs(i)), Fmt(pairs(i + 1)))
@@ -27,43 +27,43 @@ Friend Module SessionXml
         Return e
     End Function
 
-    Private Function With2(e As XElement, ParamArray content() As Object) As XElement
+    Private Function WithContent(e As XElement, ParamArray content() As Object) As XElement
         e.Add(content)
         Return e
     End Function
 
-    Private Function A(e As XElement, name As String, Optional def As String = "") As String
+    Private Function AttrString(e As XElement, name As String, Optional def As String = "") As String
         Dim at = e.Attribute(name)
         Return If(at Is Nothing, def, at.Value)
     End Function
 
-    Private Function AI(e As XElement, name As String, Optional def As Integer = 0) As Integer
+    Private Function AttrInt(e As XElement, name As String, Optional def As Integer = 0) As Integer
         Dim v As Integer
-        Return If(Integer.TryParse(A(e, name), NumberStyles.Integer, Inv, v), v, def)
+        Return If(Integer.TryParse(AttrString(e, name), NumberStyles.Integer, Inv, v), v, def)
     End Function
 
-    Private Function AD(e As XElement, name As String, Optional def As Double = 0) As Double
+    Private Function AttrDouble(e As XElement, name As String, Optional def As Double = 0) As Double
         Dim v As Double
-        Return If(Double.TryParse(A(e, name), NumberStyles.Float, Inv, v), v, def)
+        Return If(Double.TryParse(AttrString(e, name), NumberStyles.Float, Inv, v), v, def)
     End Function
 
-    Private Function AB(e As XElement, name As String, Optional def As Boolean = False) As Boolean
-        Dim v = A(e, name)
+    Private Function AttrBool(e As XElement, name As String, Optional def As Boolean = False) As Boolean
+        Dim v = AttrString(e, name)
         Return If(v = "", def, v = "true" OrElse v = "True" OrElse v = "1")
     End Function
 
-    Private Function ADate(e As XElement, name As String) As DateTime
+    Private Function AttrDate(e As XElement, name As String) As DateTime
         Dim v As DateTime
-        Return If(DateTime.TryParse(A(e, name), Inv, DateTimeStyles.RoundtripKind, v), v, DateTime.MinValue)
+        Return If(DateTime.TryParse(AttrString(e, name), Inv, DateTimeStyles.RoundtripKind, v), v, DateTime.MinValue)
     End Function
 
-    Private Function AG(e As XElement, name As String) As Guid
-        Return PublicMethods.ParseGUID(A(e, name))
+    Private Function AttrGuid(e As XElement, name As String) As Guid
+        Return PublicMethods.ParseGUID(AttrString(e, name))
     End Function
 
-    Private Function ANullD(e As XElement, name As String) As Double?
-        If A(e, name) = "" Then Return Nothing
-        Return AD(e, name)
+    Private Function AttrNullableDouble(e As XElement, name As String) As Double?
+        If AttrString(e, name) = "" Then Return Nothing
+        Return AttrDouble(e, name)
     End Function
 
     Private Function Txt(e As XElement, name As String) As String
@@ -106,7 +106,7 @@ Friend Module SessionXml
 
 #Region "Questions"
     Friend Function WriteQuestion(q As TTQuestion, withResponses As Boolean) As XElement
-        Dim e = El("question", "type", KindOf(q), "guid", q.GUID, "source", q.SourceID,
+        Dim e = ElementWith("question", "type", KindOf(q), "guid", q.GUID, "source", q.SourceID,
                    "countdown", q.CountdownTime, "timer", q.CountdownTimer, "grid", q.ResponseGrid, "showresults", q.ShowResults,
                    "indicator", q.UseCorrectAnswerIndicator, "anonymous", q.Anonymous, "firstonly", q.FirstResponseOnly,
                    "groupassignment", q.GroupAssignment, "narrative", If(q.NarrativeGUID = Guid.Empty, Nothing, CObj(q.NarrativeGUID)),
@@ -116,7 +116,7 @@ Friend Module SessionXml
         WriteContent(e, q)
         If q.HTMLRationale IsNot Nothing Then e.Add(New XElement("rationale", q.HTMLRationale))
         If q.FilesRational.Count > 0 Then e.Add(StringList("rationalefiles", "file", q.FilesRational))
-        If q.Standards.Count > 0 Then e.Add(New XElement("standards", q.Standards.Select(Function(st) El("standard", "id", st.ID, "text", st.Text, "source", st.Source, "state", st.State))))
+        If q.Standards.Count > 0 Then e.Add(New XElement("standards", q.Standards.Select(Function(st) ElementWith("standard", "id", st.ID, "text", st.Text, "source", st.Source, "state", st.State))))
         Dim mc = TryCast(q, MultiChoiceQuestion)
         If mc IsNot Nothing Then
             e.Add(New XAttribute("bullet", Fmt(mc.BulletStyle)), New XAttribute("truefalse", Fmt(mc.TrueFalse)), New XAttribute("limit", Fmt(mc.ResponseLimit)),
@@ -125,7 +125,7 @@ Friend Module SessionXml
             If mc.GroupName IsNot Nothing Then e.SetAttributeValue("groupname", mc.GroupName)
             Dim answers As New XElement("answers")
             For Each ans In mc.Answers
-                Dim ae = El("answer", "id", ans.ID, "value", ans.ValueType, "points", If(ans.IsOverriden, CObj(ans.Points), Nothing))
+                Dim ae = ElementWith("answer", "id", ans.ID, "value", ans.ValueType, "points", If(ans.IsOverriden, CObj(ans.Points), Nothing))
                 WriteContent(ae, ans)
                 answers.Add(ae)
             Next
@@ -134,9 +134,9 @@ Friend Module SessionXml
         Dim ma = TryCast(q, MatchingQuestion)
         If ma IsNot Nothing Then
             e.Add(New XElement("matches", ma.Matches.Select(Function(m)
-                                                                 Dim me2 = El("match", "answer", If(m.Answer Is Nothing, -1, ma.Answers.IndexOf(m.Answer)))
-                                                                 WriteContent(me2, m)
-                                                                 Return me2
+                                                                 Dim matchElement = ElementWith("match", "answer", If(m.Answer Is Nothing, -1, ma.Answers.IndexOf(m.Answer)))
+                                                                 WriteContent(matchElement, m)
+                                                                 Return matchElement
                                                              End Function)))
         End If
         Dim nr = TryCast(q, NumericResponseQuestion)
@@ -151,17 +151,17 @@ Friend Module SessionXml
         Dim m2m = TryCast(q, M2MQuestion)
         If m2m IsNot Nothing Then
             e.Add(New XAttribute("period", Fmt(m2m.PeriodLength)), New XAttribute("low", Fmt(m2m.LowValue)), New XAttribute("high", Fmt(m2m.HighValue)),
-                  New XElement("tags", m2m.Tags.Select(Function(t) El("tag", "name", t.Name, "period", t.Period, "description", t.Description))))
+                  New XElement("tags", m2m.Tags.Select(Function(t) ElementWith("tag", "name", t.Name, "period", t.Period, "description", t.Description))))
         End If
         Dim hs = TryCast(q, HotSpotQuestion)
         If hs IsNot Nothing Then
             If hs.ImageFile IsNot Nothing Then e.SetAttributeValue("image", hs.ImageFile)
-            e.Add(New XElement("areas", hs.Areas.Select(Function(ar) With2(El("area", "name", ar.Name, "value", ar.ValueType),
+            e.Add(New XElement("areas", hs.Areas.Select(Function(ar) WithContent(ElementWith("area", "name", ar.Name, "value", ar.ValueType),
                                                                                ar.Shapes.Select(AddressOf WriteShape)))))
         End If
         If withResponses Then
-            e.Add(New XElement("responses", q.ResponseList.Select(Function(r) El("response", "device", r.Responder.DeviceID, "time", r.Time, "value", r.Response))))
-            e.Add(New XElement("history", q.HistoryList.Select(Function(r) El("response", "device", r.Responder.DeviceID, "time", r.Time, "value", r.Response))))
+            e.Add(New XElement("responses", q.ResponseList.Select(Function(r) ElementWith("response", "device", r.Responder.DeviceID, "time", r.Time, "value", r.Response))))
+            e.Add(New XElement("history", q.HistoryList.Select(Function(r) ElementWith("response", "device", r.Responder.DeviceID, "time", r.Time, "value", r.Response))))
         End If
         Return e
     End Function
@@ -177,88 +177,88 @@ Friend Module SessionXml
 
     Private Function WriteShape(sh As HotSpotShape) As XElement
         Dim r = TryCast(sh, HotSpotRectangle)
-        If r IsNot Nothing Then Return El("rectangle", "x", r.rectangle.X, "y", r.rectangle.Y, "width", r.rectangle.Width, "height", r.rectangle.Height)
-        Return New XElement("polygon", sh.Points.Select(Function(p) El("point", "x", p.X, "y", p.Y)))
+        If r IsNot Nothing Then Return ElementWith("rectangle", "x", r.rectangle.X, "y", r.rectangle.Y, "width", r.rectangle.Width, "height", r.rectangle.Height)
+        Return New XElement("polygon", sh.Points.Select(Function(p) ElementWith("point", "x", p.X, "y", p.Y)))
     End Function
 
     Private Function ReadShape(e As XElement) As HotSpotShape
-        If e.Name.LocalName = "rectangle" Then Return New HotSpotRectangle With {.rectangle = New Rectangle(AI(e, "x"), AI(e, "y"), AI(e, "width"), AI(e, "height"))}
+        If e.Name.LocalName = "rectangle" Then Return New HotSpotRectangle With {.rectangle = New Rectangle(AttrInt(e, "x"), AttrInt(e, "y"), AttrInt(e, "width"), AttrInt(e, "height"))}
         Dim sh As New HotSpotShape()
-        sh.Points.AddRange(e.Elements("point").Select(Function(p) New Point(AI(p, "x"), AI(p, "y"))))
+        sh.Points.AddRange(e.Elements("point").Select(Function(p) New Point(AttrInt(p, "x"), AttrInt(p, "y"))))
         Return sh
     End Function
 
     ''' <summary>A question of the session from its element; responses are added when present.</summary>
     Friend Function ReadQuestion(e As XElement, session As TTSession, withResponses As Boolean) As TTQuestion
-        Dim q = TTSession.CreateQuestion(CType(AI(e, "type"), TTQuestionType), session)
-        q.GUID = AG(e, "guid") : q.SourceID = A(e, "source", Nothing)
-        q.CountdownTime = AI(e, "countdown", 30) : q.CountdownTimer = AB(e, "timer")
-        q.ResponseGrid = CType(AI(e, "grid"), TTQuestion.TTResponseGrid) : q.ShowResults = AB(e, "showresults", True)
-        q.UseCorrectAnswerIndicator = AB(e, "indicator") : q.Anonymous = AB(e, "anonymous") : q.FirstResponseOnly = AB(e, "firstonly")
-        q.GroupAssignment = AB(e, "groupassignment")
-        q.NarrativeGUID = AG(e, "narrative") : q.RepollGUID = AG(e, "repoll")
-        q.StartTime = ADate(e, "start") : q.EndTime = ADate(e, "end")
-        q.ScoringInfo.Correct = AD(e, "correct", 1) : q.ScoringInfo.Incorrect = AD(e, "incorrect")
-        q.ScoringInfo.KeywordValueType = CType(AI(e, "keywordvalue", TTValueType.Correct), TTValueType) : q.ScoringInfo.SpeedScoring = AB(e, "speed")
+        Dim q = TTSession.CreateQuestion(CType(AttrInt(e, "type"), TTQuestionType), session)
+        q.GUID = AttrGuid(e, "guid") : q.SourceID = AttrString(e, "source", Nothing)
+        q.CountdownTime = AttrInt(e, "countdown", 30) : q.CountdownTimer = AttrBool(e, "timer")
+        q.ResponseGrid = CType(AttrInt(e, "grid"), TTQuestion.TTResponseGrid) : q.ShowResults = AttrBool(e, "showresults", True)
+        q.UseCorrectAnswerIndicator = AttrBool(e, "indicator") : q.Anonymous = AttrBool(e, "anonymous") : q.FirstResponseOnly = AttrBool(e, "firstonly")
+        q.GroupAssignment = AttrBool(e, "groupassignment")
+        q.NarrativeGUID = AttrGuid(e, "narrative") : q.RepollGUID = AttrGuid(e, "repoll")
+        q.StartTime = AttrDate(e, "start") : q.EndTime = AttrDate(e, "end")
+        q.ScoringInfo.Correct = AttrDouble(e, "correct", 1) : q.ScoringInfo.Incorrect = AttrDouble(e, "incorrect")
+        q.ScoringInfo.KeywordValueType = CType(AttrInt(e, "keywordvalue", TTValueType.Correct), TTValueType) : q.ScoringInfo.SpeedScoring = AttrBool(e, "speed")
         ReadContent(e, q)
         q.HTMLRationale = Txt(e, "rationale")
         q.FilesRational.AddRange(Items(e, "rationalefiles", "file").Select(Function(x) x.Value))
-        q.Standards.AddRange(Items(e, "standards", "standard").Select(Function(x) New TTStandard(A(x, "id"), A(x, "text"), A(x, "source"), A(x, "state"))))
+        q.Standards.AddRange(Items(e, "standards", "standard").Select(Function(x) New TTStandard(AttrString(x, "id"), AttrString(x, "text"), AttrString(x, "source"), AttrString(x, "state"))))
         Dim mc = TryCast(q, MultiChoiceQuestion)
         If mc IsNot Nothing Then
-            mc.BulletStyle = CType(AI(e, "bullet"), TTBulletStyle) : mc.TrueFalse = AB(e, "truefalse") : mc.ResponseLimit = AI(e, "limit", 1)
-            mc.Team = AB(e, "team") : mc.AllOrNothingScoring = AB(e, "allornothing") : mc.AllowDuplicates = AB(e, "duplicates")
-            mc.IncludeinParticipantList = AB(e, "inparticipantlist") : mc.GroupName = A(e, "groupname", Nothing)
+            mc.BulletStyle = CType(AttrInt(e, "bullet"), TTBulletStyle) : mc.TrueFalse = AttrBool(e, "truefalse") : mc.ResponseLimit = AttrInt(e, "limit", 1)
+            mc.Team = AttrBool(e, "team") : mc.AllOrNothingScoring = AttrBool(e, "allornothing") : mc.AllowDuplicates = AttrBool(e, "duplicates")
+            mc.IncludeinParticipantList = AttrBool(e, "inparticipantlist") : mc.GroupName = AttrString(e, "groupname", Nothing)
             For Each ae In Items(e, "answers", "answer")
-                Dim ans = mc.AddAnswer(A(ae, "text"), CType(AI(ae, "value"), TTValueType))
-                ans.ID = A(ae, "id", ans.ID)
+                Dim ans = mc.AddAnswer(AttrString(ae, "text"), CType(AttrInt(ae, "value"), TTValueType))
+                ans.ID = AttrString(ae, "id", ans.ID)
                 ReadContent(ae, ans)
-                If A(ae, "points") <> "" Then ans.SetPoints(AD(ae, "points"))
+                If AttrString(ae, "points") <> "" Then ans.SetPoints(AttrDouble(ae, "points"))
             Next
         End If
         Dim ma = TryCast(q, MatchingQuestion)
         If ma IsNot Nothing Then
-            For Each me2 In Items(e, "matches", "match")
-                Dim i = AI(me2, "answer", -1)
+            For Each matchElement In Items(e, "matches", "match")
+                Dim i = AttrInt(matchElement, "answer", -1)
                 Dim m = ma.SetMatch(ma.MatchCount, "", Nothing, If(i >= 0 AndAlso i < ma.Answers.Count, ma.Answers(i), Nothing))
-                ReadContent(me2, m)
+                ReadContent(matchElement, m)
             Next
         End If
         Dim nr = TryCast(q, NumericResponseQuestion)
         If nr IsNot Nothing Then
-            nr.AcceptableValue = AD(e, "acceptable") : nr.MinimumValue = AD(e, "minimum") : nr.MaximumValue = AD(e, "maximum")
-            nr.NumericValueType = CType(AI(e, "valuetype"), NumericResponseValueType) : nr.HasCorrectValue = AB(e, "hascorrect")
+            nr.AcceptableValue = AttrDouble(e, "acceptable") : nr.MinimumValue = AttrDouble(e, "minimum") : nr.MaximumValue = AttrDouble(e, "maximum")
+            nr.NumericValueType = CType(AttrInt(e, "valuetype"), NumericResponseValueType) : nr.HasCorrectValue = AttrBool(e, "hascorrect")
         End If
         Dim sa = TryCast(q, ShortAnswerQuestion)
         If sa IsNot Nothing Then
-            sa.IsCaseSensitive = AB(e, "casesensitive")
+            sa.IsCaseSensitive = AttrBool(e, "casesensitive")
             sa.Keywords.AddRange(Items(e, "keywords", "keyword").Select(Function(x) x.Value))
         End If
         Dim m2m = TryCast(q, M2MQuestion)
         If m2m IsNot Nothing Then
-            m2m.PeriodLength = AI(e, "period", 1) : m2m.LowValue = AI(e, "low", 1) : m2m.HighValue = AI(e, "high", 9)
+            m2m.PeriodLength = AttrInt(e, "period", 1) : m2m.LowValue = AttrInt(e, "low", 1) : m2m.HighValue = AttrInt(e, "high", 9)
             For Each t In Items(e, "tags", "tag")
-                m2m.AddTag(A(t, "name"), AI(t, "period")).Description = A(t, "description", Nothing)
+                m2m.AddTag(AttrString(t, "name"), AttrInt(t, "period")).Description = AttrString(t, "description", Nothing)
             Next
         End If
         Dim hs = TryCast(q, HotSpotQuestion)
         If hs IsNot Nothing Then
-            hs.ImageFile = A(e, "image", Nothing)
+            hs.ImageFile = AttrString(e, "image", Nothing)
             For Each ar In Items(e, "areas", "area")
-                Dim g As New HotSpotGroup With {.Name = A(ar, "name"), .ValueType = CType(AI(ar, "value", 1), TTValueType)}
+                Dim g As New HotSpotGroup With {.Name = AttrString(ar, "name"), .ValueType = CType(AttrInt(ar, "value", 1), TTValueType)}
                 g.Shapes.AddRange(ar.Elements().Select(AddressOf ReadShape))
                 hs.Areas.Add(g)
             Next
         End If
         If withResponses Then
             For Each re In Items(e, "history", "response")
-                Dim r = q.NewResponse(session, A(re, "device"), A(re, "value"), ADate(re, "time"))
+                Dim r = q.NewResponse(session, AttrString(re, "device"), AttrString(re, "value"), AttrDate(re, "time"))
                 q.HistoryList.Add(r)
             Next
             For Each re In Items(e, "responses", "response")
-                Dim device = PublicMethods.NormalizeDevice(A(re, "device")), time = ADate(re, "time")
-                Dim r = q.HistoryList.LastOrDefault(Function(h) h.Responder.DeviceID = device AndAlso h.Time = time AndAlso h.Response = A(re, "value"))
-                If r Is Nothing Then r = q.NewResponse(session, device, A(re, "value"), time)
+                Dim device = PublicMethods.NormalizeDevice(AttrString(re, "device")), time = AttrDate(re, "time")
+                Dim r = q.HistoryList.LastOrDefault(Function(h) h.Responder.DeviceID = device AndAlso h.Time = time AndAlso h.Response = AttrString(re, "value"))
+                If r Is Nothing Then r = q.NewResponse(session, device, AttrString(re, "value"), time)
                 q.ResponseList.Add(r)
             Next
             q.Score()
@@ -273,7 +273,7 @@ Friend Module SessionXml
 
 #Region "Question lists and sessions"
     Private Function WriteTemplateAttrs(t As TTQuestionListTemplate) As XElement
-        Return El("template", "name", t.Name, "type", t.QuestionType, "questions", t.NumberOfQuestions, "choices", t.NumberOfChoices, "bullet", t.BulletStyle,
+        Return ElementWith("template", "name", t.Name, "type", t.QuestionType, "questions", t.NumberOfQuestions, "choices", t.NumberOfChoices, "bullet", t.BulletStyle,
                   "indicator", t.CorrectAnswerIndicator, "correct", t.CorrectValue, "incorrect", t.IncorrectValue, "countdown", t.CountdownTime,
                   "timer", t.CountdownTimer, "grid", t.ResponseGrid, "showresults", t.ShowResults,
                   "questionfont", t.QuestionFont, "questionsize", t.QuestionFontSize, "answerfont", t.AnswerFont, "answersize", t.AnswerFontSize,
@@ -288,63 +288,63 @@ Friend Module SessionXml
     Friend Function ReadTemplate(e As XElement) As TTQuestionListTemplate
         Dim t As New TTQuestionListTemplate()
         If e Is Nothing Then Return t
-        t.Name = A(e, "name") : t.QuestionType = CType(AI(e, "type"), TTQuestionListTemplate.TTExternalQuestionType)
-        t.NumberOfQuestions = AI(e, "questions", 1) : t.NumberOfChoices = AI(e, "choices", 4) : t.BulletStyle = CType(AI(e, "bullet"), TTBulletStyle)
-        t.CorrectAnswerIndicator = AB(e, "indicator") : t.CorrectValue = AD(e, "correct", 1) : t.IncorrectValue = AD(e, "incorrect")
-        t.CountdownTime = AI(e, "countdown", 30) : t.CountdownTimer = AB(e, "timer") : t.ResponseGrid = CType(AI(e, "grid"), TTQuestion.TTResponseGrid)
-        t.ShowResults = AB(e, "showresults", True)
-        t.QuestionFont = A(e, "questionfont", t.QuestionFont) : t.QuestionFontSize = CSng(AD(e, "questionsize", t.QuestionFontSize))
-        t.AnswerFont = A(e, "answerfont", t.AnswerFont) : t.AnswerFontSize = CSng(AD(e, "answersize", t.AnswerFontSize))
-        t.NarrativeFont = A(e, "narrativefont", t.NarrativeFont) : t.NarrativeFontSize = CSng(AD(e, "narrativesize", t.NarrativeFontSize))
-        t.RationaleFont = A(e, "rationalefont", t.RationaleFont) : t.RationaleFontSize = CSng(AD(e, "rationalesize", t.RationaleFontSize))
-        t.StandardFont = A(e, "standardfont", t.StandardFont) : t.StandardFontSize = CSng(AD(e, "standardsize", t.StandardFontSize))
+        t.Name = AttrString(e, "name") : t.QuestionType = CType(AttrInt(e, "type"), TTQuestionListTemplate.TTExternalQuestionType)
+        t.NumberOfQuestions = AttrInt(e, "questions", 1) : t.NumberOfChoices = AttrInt(e, "choices", 4) : t.BulletStyle = CType(AttrInt(e, "bullet"), TTBulletStyle)
+        t.CorrectAnswerIndicator = AttrBool(e, "indicator") : t.CorrectValue = AttrDouble(e, "correct", 1) : t.IncorrectValue = AttrDouble(e, "incorrect")
+        t.CountdownTime = AttrInt(e, "countdown", 30) : t.CountdownTimer = AttrBool(e, "timer") : t.ResponseGrid = CType(AttrInt(e, "grid"), TTQuestion.TTResponseGrid)
+        t.ShowResults = AttrBool(e, "showresults", True)
+        t.QuestionFont = AttrString(e, "questionfont", t.QuestionFont) : t.QuestionFontSize = CSng(AttrDouble(e, "questionsize", t.QuestionFontSize))
+        t.AnswerFont = AttrString(e, "answerfont", t.AnswerFont) : t.AnswerFontSize = CSng(AttrDouble(e, "answersize", t.AnswerFontSize))
+        t.NarrativeFont = AttrString(e, "narrativefont", t.NarrativeFont) : t.NarrativeFontSize = CSng(AttrDouble(e, "narrativesize", t.NarrativeFontSize))
+        t.RationaleFont = AttrString(e, "rationalefont", t.RationaleFont) : t.RationaleFontSize = CSng(AttrDouble(e, "rationalesize", t.RationaleFontSize))
+        t.StandardFont = AttrString(e, "standardfont", t.StandardFont) : t.StandardFontSize = CSng(AttrDouble(e, "standardsize", t.StandardFontSize))
         Return t
     End Function
 
     ''' <summary>The question-list part shared by both layouts: template, narratives, tags, sources,
     ''' questions and versions.</summary>
     Private Function WriteList(s As TTSession, rootName As String, withResponses As Boolean) As XElement
-        Dim root = El(rootName, "name", s.Name, "description", s.Description, "created", s.CreationDate, "type", s.SessionType,
+        Dim root = ElementWith(rootName, "name", s.Name, "description", s.Description, "created", s.CreationDate, "type", s.SessionType,
                       "anonymous", s.IsAnonymous, "readonly", s.IsReadOnly)
         root.Add(WriteTemplateAttrs(s.Template))
-        root.Add(New XElement("sources", s.Sources.Select(Function(kv) El("source", "key", kv.Key, "value", kv.Value))))
+        root.Add(New XElement("sources", s.Sources.Select(Function(kv) ElementWith("source", "key", kv.Key, "value", kv.Value))))
         root.Add(StringList("tags", "tag", s.Tags))
-        root.Add(New XElement("narratives", s.Narratives.Select(Function(n) With2(El("narrative", "guid", n.GUID, "title", n.title), n.html))))
+        root.Add(New XElement("narratives", s.Narratives.Select(Function(n) WithContent(ElementWith("narrative", "guid", n.GUID, "title", n.title), n.html))))
         root.Add(New XElement("questions", s.Questions.Select(Function(q) WriteQuestion(q, withResponses))))
-        root.Add(New XElement("versions", s.Versions.Select(Function(v) With2(El("version", "code", v.Code),
-            v.Questions.Select(Function(vq) El("question", "guid", vq.Base.GUID,
+        root.Add(New XElement("versions", s.Versions.Select(Function(v) WithContent(ElementWith("version", "code", v.Code),
+            v.Questions.Select(Function(vq) ElementWith("question", "guid", vq.Base.GUID,
                                                "map", If(TypeOf vq Is TTVersionedMultiChoiceQuestion, String.Join(",", DirectCast(vq, TTVersionedMultiChoiceQuestion).AnswerMap), Nothing)))))))
         Return root
     End Function
 
     Private Sub ReadList(s As TTSession, root As XElement, withResponses As Boolean)
-        s.Name = A(root, "name") : s.Description = A(root, "description")
-        Dim created = ADate(root, "created")
+        s.Name = AttrString(root, "name") : s.Description = AttrString(root, "description")
+        Dim created = AttrDate(root, "created")
         If created <> DateTime.MinValue Then s.CreationDate = created
-        If A(root, "type") <> "" Then s.SessionType = CType(AI(root, "type"), TTSessionType)
-        s.IsAnonymous = AB(root, "anonymous") : s.IsReadOnly = AB(root, "readonly")
+        If AttrString(root, "type") <> "" Then s.SessionType = CType(AttrInt(root, "type"), TTSessionType)
+        s.IsAnonymous = AttrBool(root, "anonymous") : s.IsReadOnly = AttrBool(root, "readonly")
         s.Template = ReadTemplate(root.Element("template"))
         For Each src In Items(root, "sources", "source")
-            s.Sources(A(src, "key")) = A(src, "value")
+            s.Sources(AttrString(src, "key")) = AttrString(src, "value")
         Next
         s.Tags.AddRange(Items(root, "tags", "tag").Select(Function(x) x.Value))
         For Each n In Items(root, "narratives", "narrative")
-            s.Narratives.Add(New TTNarrative(s) With {.GUID = AG(n, "guid"), .title = A(n, "title"), .html = n.Value})
+            s.Narratives.Add(New TTNarrative(s) With {.GUID = AttrGuid(n, "guid"), .title = AttrString(n, "title"), .html = n.Value})
         Next
         For Each qe In Items(root, "questions", "question")
             s.Questions.Add(ReadQuestion(qe, s, withResponses))
         Next
         For Each ve In Items(root, "versions", "version")
-            Dim v As New TTVersion(s) With {.Code = A(ve, "code")}
+            Dim v As New TTVersion(s) With {.Code = AttrString(ve, "code")}
             For Each vq In ve.Elements("question")
-                Dim g = AG(vq, "guid")
+                Dim g = AttrGuid(vq, "guid")
                 Dim baseQ = s.Questions.FirstOrDefault(Function(q) q.GUID = g)
                 If baseQ Is Nothing Then Continue For
                 Dim added = v.AddQuestion(baseQ)
                 Dim mv = TryCast(added, TTVersionedMultiChoiceQuestion)
-                If mv IsNot Nothing AndAlso A(vq, "map") <> "" Then
+                If mv IsNot Nothing AndAlso AttrString(vq, "map") <> "" Then
                     mv.AnswerMap.Clear()
-                    mv.AnswerMap.AddRange(A(vq, "map").Split(","c).Select(Function(x) Integer.Parse(x, Inv)))
+                    mv.AnswerMap.AddRange(AttrString(vq, "map").Split(","c).Select(Function(x) Integer.Parse(x, Inv)))
                 End If
             Next
             s.Versions.Add(v)
@@ -364,12 +364,12 @@ Friend Module SessionXml
         root.Add(New XAttribute("id", Fmt(s.SessionID)), New XAttribute("autolist", Fmt(s.IsAutoList)), New XAttribute("merged", Fmt(s.Merged)),
                  New XAttribute("simulated", Fmt(s.Simulated)), New XAttribute("repositoryid", If(s.RepositoryID, "")), New XAttribute("sourceid", If(s.SourceID, "")),
                  New XAttribute("seats", Fmt(s.ActiveSeatCount)), New XAttribute("product", If(s.ProductName, "")), New XAttribute("productversion", If(s.ProductVersion, "")))
-        root.Add(New XElement("feedback", s.UserFeedBack.Select(Function(f) With2(El("message", "device", f.ID, "time", f.Time), f.Message))))
+        root.Add(New XElement("feedback", s.UserFeedBack.Select(Function(f) WithContent(ElementWith("message", "device", f.ID, "time", f.Time), f.Message))))
         root.AddFirst(WriteParticipantList(s.ParticipantList, "participantlist"))
-        root.Add(New XElement("responders", s.Responders.Select(Function(r) El("responder", "device", r.DeviceID, "first", r.FirstName, "last", r.LastName,
+        root.Add(New XElement("responders", s.Responders.Select(Function(r) ElementWith("responder", "device", r.DeviceID, "first", r.FirstName, "last", r.LastName,
                      "user", r.UserID, "anonymous", r.AnonymousID, "version", If(r.Version Is Nothing, Nothing, r.Version.Code),
                      "testindex", r.DeviceTestIndex, "teststate", r.TestState))))
-        root.Add(New XElement("events", s.Events.Select(Function(ev) El("event", "time", ev.Time, "name", ev.Name, "detail", ev.Detail))))
+        root.Add(New XElement("events", s.Events.Select(Function(ev) ElementWith("event", "time", ev.Time, "name", ev.Name, "detail", ev.Detail))))
         root.Add(StringList("licenses", "license", s.InstructorLicenses))
         SaveDoc(root, stream)
     End Sub
@@ -381,22 +381,22 @@ Friend Module SessionXml
         s.ParticipantList = pl
         ' Responders come before the questions so that responses find them.
         For Each re In Items(root, "responders", "responder")
-            Dim r As New TTResponder(A(re, "device")) With {.FirstName = A(re, "first"), .LastName = A(re, "last"), .UserID = A(re, "user"),
-                .AnonymousID = A(re, "anonymous"), .DeviceTestIndex = AI(re, "testindex"), .TestState = CType(AI(re, "teststate"), TTResponder.eTestState)}
+            Dim r As New TTResponder(AttrString(re, "device")) With {.FirstName = AttrString(re, "first"), .LastName = AttrString(re, "last"), .UserID = AttrString(re, "user"),
+                .AnonymousID = AttrString(re, "anonymous"), .DeviceTestIndex = AttrInt(re, "testindex"), .TestState = CType(AttrInt(re, "teststate"), TTResponder.eTestState)}
             s.AddResponderObject(r)
         Next
         ReadList(s, root, True)
         For Each re In Items(root, "responders", "responder")
-            If A(re, "version") <> "" Then s.Responder(A(re, "device")).Version = s.Version(A(re, "version"))
+            If AttrString(re, "version") <> "" Then s.Responder(AttrString(re, "device")).Version = s.Version(AttrString(re, "version"))
         Next
-        s.SessionID = AG(root, "id") : s.IsAutoList = AB(root, "autolist") : s.Merged = AB(root, "merged") : s.Simulated = AB(root, "simulated")
-        s.RepositoryID = A(root, "repositoryid") : s.SourceID = A(root, "sourceid") : s.ActiveSeatCount = AI(root, "seats")
+        s.SessionID = AttrGuid(root, "id") : s.IsAutoList = AttrBool(root, "autolist") : s.Merged = AttrBool(root, "merged") : s.Simulated = AttrBool(root, "simulated")
+        s.RepositoryID = AttrString(root, "repositoryid") : s.SourceID = AttrString(root, "sourceid") : s.ActiveSeatCount = AttrInt(root, "seats")
         For Each ev In Items(root, "events", "event")
-            s.Events.Add(New TTSessionEvent With {.Time = ADate(ev, "time"), .Name = A(ev, "name"), .Detail = A(ev, "detail")})
+            s.Events.Add(New TTSessionEvent With {.Time = AttrDate(ev, "time"), .Name = AttrString(ev, "name"), .Detail = AttrString(ev, "detail")})
         Next
-        s.ProductName = A(root, "product") : s.ProductVersion = A(root, "productversion")
+        s.ProductName = AttrString(root, "product") : s.ProductVersion = AttrString(root, "productversion")
         For Each f In Items(root, "feedback", "message")
-            s.UserFeedBack.Add(New TTUserFeedback With {.ID = A(f, "device"), .Time = ADate(f, "time"), .Message = f.Value})
+            s.UserFeedBack.Add(New TTUserFeedback With {.ID = AttrString(f, "device"), .Time = AttrDate(f, "time"), .Message = f.Value})
         Next
         s.InstructorLicenses.AddRange(Items(root, "licenses", "license").Select(Function(x) x.Value))
     End Sub
@@ -404,41 +404,41 @@ Friend Module SessionXml
 
 #Region "Participant lists"
     Friend Function WriteParticipantList(list As TTParticipantList, elementName As String, Optional asTemplate As Boolean = False) As XElement
-        Dim root = El(elementName, "name", list.Name, "guid", list.GUID, "created", list.CreationDate, "lmsurl", list.LmsUrl,
+        Dim root = ElementWith(elementName, "name", list.Name, "guid", list.GUID, "created", list.CreationDate, "lmsurl", list.LmsUrl,
                       "lmssource", list.LMSSource, "locked", list.IsLocked)
-        root.Add(New XElement("headers", list.Headers.Select(Function(h) With2(El("header", "name", h.Name, "hidden", h.IsHidden,
+        root.Add(New XElement("headers", list.Headers.Select(Function(h) WithContent(ElementWith("header", "name", h.Name, "hidden", h.IsHidden,
             "standard", h.Standard, "group", h.Group, "readonly", h.IsReadOnly, "team", h.Team),
             Enumerable.Range(0, h.ChoiceCount).Select(Function(i) New XElement("choice", h.Choice(i)))))))
         If Not asTemplate Then
-            root.Add(New XElement("participants", list.Participants.Select(Function(p) With2(El("participant", "id", p.ID,
+            root.Add(New XElement("participants", list.Participants.Select(Function(p) WithContent(ElementWith("participant", "id", p.ID,
                 "userid", p.Userinfo, "email", p.Email, "lmsid", p.LmsId, "turningid", p.TurningId, "licensed", p.IsLicensed,
                 "viewable", p.IsViewable, "weight", p.VotingWeight, "initial", p.InitialPoints, "anonymous", p.AnonymousName, "status", p.TestSubmitStatus),
                 p.Devices.Select(Function(d) New XElement("device", d)),
-                p.Values.Select(Function(kv) With2(El("value", "name", kv.Key), kv.Value))))))
+                p.Values.Select(Function(kv) WithContent(ElementWith("value", "name", kv.Key), kv.Value))))))
         End If
         Return root
     End Function
 
     Friend Sub ReadParticipantList(list As TTParticipantList, e As XElement)
-        list.Name = A(e, "name") : list.GUID = AG(e, "guid")
-        Dim created = ADate(e, "created")
+        list.Name = AttrString(e, "name") : list.GUID = AttrGuid(e, "guid")
+        Dim created = AttrDate(e, "created")
         If created <> DateTime.MinValue Then list.CreationDate = created
-        list.LmsUrl = A(e, "lmsurl") : list.LMSSource = A(e, "lmssource") : list.IsLocked = AB(e, "locked")
+        list.LmsUrl = AttrString(e, "lmsurl") : list.LMSSource = AttrString(e, "lmssource") : list.IsLocked = AttrBool(e, "locked")
         For Each he In Items(e, "headers", "header")
-            Dim h = list.AddHeader(A(he, "name"))
-            h.IsHidden = AB(he, "hidden") : h.Standard = AB(he, "standard") : h.Group = AB(he, "group") : h.IsReadOnly = AB(he, "readonly") : h.Team = AB(he, "team")
+            Dim h = list.AddHeader(AttrString(he, "name"))
+            h.IsHidden = AttrBool(he, "hidden") : h.Standard = AttrBool(he, "standard") : h.Group = AttrBool(he, "group") : h.IsReadOnly = AttrBool(he, "readonly") : h.Team = AttrBool(he, "team")
             For Each c In he.Elements("choice")
                 h.AddChoice(c.Value)
             Next
         Next
         For Each pe In Items(e, "participants", "participant")
-            Dim p As New TTParticipant With {.ID = A(pe, "id"), .Userinfo = A(pe, "userid", Nothing), .Email = A(pe, "email", Nothing),
-                .LmsId = A(pe, "lmsid", Nothing), .TurningId = A(pe, "turningid", Nothing), .IsLicensed = AB(pe, "licensed", True),
-                .IsViewable = AB(pe, "viewable", True), .VotingWeight = AD(pe, "weight", 1), .InitialPoints = AD(pe, "initial"),
-                .AnonymousName = A(pe, "anonymous", Nothing), .TestSubmitStatus = CType(AI(pe, "status"), TTSubmitStatus)}
+            Dim p As New TTParticipant With {.ID = AttrString(pe, "id"), .Userinfo = AttrString(pe, "userid", Nothing), .Email = AttrString(pe, "email", Nothing),
+                .LmsId = AttrString(pe, "lmsid", Nothing), .TurningId = AttrString(pe, "turningid", Nothing), .IsLicensed = AttrBool(pe, "licensed", True),
+                .IsViewable = AttrBool(pe, "viewable", True), .VotingWeight = AttrDouble(pe, "weight", 1), .InitialPoints = AttrDouble(pe, "initial"),
+                .AnonymousName = AttrString(pe, "anonymous", Nothing), .TestSubmitStatus = CType(AttrInt(pe, "status"), TTSubmitStatus)}
             p.Devices.AddRange(pe.Elements("device").Select(Function(d) d.Value))
             For Each v In pe.Elements("value")
-                p.Values(A(v, "name")) = v.Value
+                p.Values(AttrString(v, "name")) = v.Value
             Next
             list.AddParticipant(p)
         Next
@@ -447,14 +447,14 @@ Friend Module SessionXml
 
 #Region "Metadata"
     Friend Function WriteMetaData(m As TTSessionMetaData) As XDocument
-        Dim root = El("metadata", "name", m.Name, "description", m.Description, "excluded", m.IsExcluded, "repositoryguid", m.RepositoryGUID,
+        Dim root = ElementWith("metadata", "name", m.Name, "description", m.Description, "excluded", m.IsExcluded, "repositoryguid", m.RepositoryGUID,
                       "created", m.DateCreated, "type", m.SessionType, "manual", m.IsManual, "participationpoints", m.ParticipationPoints,
                       "participationthreshold", m.ParticipationThreshold, "attendancepoints", m.AttendancePoints, "attendancethreshold", m.AttendanceThreshold,
                       "questioncount", m.QuestionCount, "activecount", m.ActiveParticipantsCount, "respondercount", m.ResponderCount,
                       "maxpoints", m.CalculatedMaxPoints, "maxoverride", If(m.MaxOverride.HasValue, CObj(m.MaxOverride.Value), Nothing),
                       "lastupload", If(m.LastUpload.HasValue, CObj(m.LastUpload.Value), Nothing))
         For Each g In m.GradeEntries
-            root.Add(El("gradeentry", "participant", g.ParticipantID, "device", g.AssignedDevice, "responses", g.ResponseCount, "score", g.CalculatedScore,
+            root.Add(ElementWith("gradeentry", "participant", g.ParticipantID, "device", g.AssignedDevice, "responses", g.ResponseCount, "score", g.CalculatedScore,
                         "showgrade", g.DoShowGrade, "email", g.DeviceEmail, "first", g.DeviceFirstName, "last", g.DeviceLastName, "userid", g.DeviceUserId,
                         "uploaded", If(g.UploadedScore.HasValue, CObj(g.UploadedScore.Value), Nothing),
                         "pointoverride", If(g.PointOverride.HasValue, CObj(g.PointOverride.Value), Nothing),
@@ -465,26 +465,26 @@ Friend Module SessionXml
     End Function
 
     Friend Sub ReadMetaData(m As TTSessionMetaData, e As XElement)
-        m.Name = A(e, "name") : m.Description = A(e, "description") : m.IsExcluded = AB(e, "excluded") : Guid.TryParse(A(e, "repositoryguid"), m.RepositoryGUID)
-        m.DateCreated = ADate(e, "created") : m.SessionType = CType(AI(e, "type", TTSessionType.Session), TTSessionType) : m.SetManual(AB(e, "manual"))
-        m.ParticipationPoints = AD(e, "participationpoints") : m.ParticipationThreshold = AD(e, "participationthreshold")
-        m.AttendancePoints = AD(e, "attendancepoints") : m.AttendanceThreshold = AD(e, "attendancethreshold")
-        m.QuestionCount = AI(e, "questioncount") : m.ActiveParticipantsCount = AI(e, "activecount") : m.ResponderCount = AI(e, "respondercount")
-        m.CalculatedMaxPoints = AD(e, "maxpoints")
-        Dim mo = ANullD(e, "maxoverride")
+        m.Name = AttrString(e, "name") : m.Description = AttrString(e, "description") : m.IsExcluded = AttrBool(e, "excluded") : Guid.TryParse(AttrString(e, "repositoryguid"), m.RepositoryGUID)
+        m.DateCreated = AttrDate(e, "created") : m.SessionType = CType(AttrInt(e, "type", TTSessionType.Session), TTSessionType) : m.SetManual(AttrBool(e, "manual"))
+        m.ParticipationPoints = AttrDouble(e, "participationpoints") : m.ParticipationThreshold = AttrDouble(e, "participationthreshold")
+        m.AttendancePoints = AttrDouble(e, "attendancepoints") : m.AttendanceThreshold = AttrDouble(e, "attendancethreshold")
+        m.QuestionCount = AttrInt(e, "questioncount") : m.ActiveParticipantsCount = AttrInt(e, "activecount") : m.ResponderCount = AttrInt(e, "respondercount")
+        m.CalculatedMaxPoints = AttrDouble(e, "maxpoints")
+        Dim mo = AttrNullableDouble(e, "maxoverride")
         If mo.HasValue Then m.OverrideMaxPoints(mo.Value) Else m.UnsetMaxPoints()
-        If A(e, "lastupload") <> "" Then m.LastUpload = ADate(e, "lastupload")
+        If AttrString(e, "lastupload") <> "" Then m.LastUpload = AttrDate(e, "lastupload")
         For Each ge In e.Elements("gradeentry")
-            Dim g As New TTGradeEntry(m) With {.AssignedDevice = A(ge, "device"), .ResponseCount = AI(ge, "responses"), .CalculatedScore = AD(ge, "score"),
-                .DoShowGrade = AB(ge, "showgrade", True), .DeviceEmail = A(ge, "email"), .DeviceFirstName = A(ge, "first"), .DeviceLastName = A(ge, "last"),
-                .DeviceUserId = A(ge, "userid"), .UploadedScore = ANullD(ge, "uploaded")}
+            Dim g As New TTGradeEntry(m) With {.AssignedDevice = AttrString(ge, "device"), .ResponseCount = AttrInt(ge, "responses"), .CalculatedScore = AttrDouble(ge, "score"),
+                .DoShowGrade = AttrBool(ge, "showgrade", True), .DeviceEmail = AttrString(ge, "email"), .DeviceFirstName = AttrString(ge, "first"), .DeviceLastName = AttrString(ge, "last"),
+                .DeviceUserId = AttrString(ge, "userid"), .UploadedScore = AttrNullableDouble(ge, "uploaded")}
             m.AddEntry(g)
-            g.ParticipantID = A(ge, "participant")
-            Dim v = ANullD(ge, "pointoverride")
+            g.ParticipantID = AttrString(ge, "participant")
+            Dim v = AttrNullableDouble(ge, "pointoverride")
             If v.HasValue Then g.SetPointOverride(v.Value)
-            v = ANullD(ge, "participationoverride")
+            v = AttrNullableDouble(ge, "participationoverride")
             If v.HasValue Then g.OverrideParticipationPoints(v.Value)
-            v = ANullD(ge, "attendanceoverride")
+            v = AttrNullableDouble(ge, "attendanceoverride")
             If v.HasValue Then g.OverrideAttendancePoints(v.Value)
         Next
         m.IsDirty = False
