@@ -221,7 +221,7 @@ Public Class TTSession
     End Function
 
     Public Function FindQuestionByID(id As Object) As TTQuestion
-        Return _questions.FirstOrDefault(Function(q) String.Equals(q.GUID.ToString(), CStr(id.ToString()).Trim("{"c, "}"c), StringComparison.OrdinalIgnoreCase))
+        Return _questions.FirstOrDefault(Function(q) String.Equals(q.GUID.ToString(), id.ToString().Trim("{"c, "}"c), StringComparison.OrdinalIgnoreCase))
     End Function
 
     Public Shared Function CreateQuestion(type As TTQuestionType, parent As TTSession) As TTQuestion

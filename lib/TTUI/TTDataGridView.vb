@@ -23,7 +23,7 @@ Public Class TTDataGridView
         If target = row.Index Then Return
         If DataSource IsNot Nothing Then
             Dim bs = TryCast(DataSource, BindingSource)
-            Dim list As IList = If(bs IsNot Nothing, CType(bs.List, IList), TryCast(DataSource, IList))
+            Dim list As IList = If(bs IsNot Nothing, bs.List, TryCast(DataSource, IList))
             If list Is Nothing Then Return
             Dim item As Object = list(row.Index)
             list.RemoveAt(row.Index) : list.Insert(target, item)
