@@ -519,8 +519,7 @@ Public Class TTQuestion
 
     ''' <summary>The answer tally of the responses (of the given participants, a demographic group, or all).</summary>
     Public Function GetResults(Optional participants As Object = Nothing) As TTResults Implements ITTQuestion.GetResults
-        Dim list As List(Of TTResponse) = FilterResponses(participants)
-        Return BuildResults(list)
+        Return BuildResults(FilterResponses(participants))
     End Function
 
     Friend Function FilterResponses(participants As Object) As List(Of TTResponse)
