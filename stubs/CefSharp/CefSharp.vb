@@ -315,8 +315,7 @@ Namespace CefSharp.WinForms
             Try
                 _view.Navigate(url, Nothing, Nothing, headers)
             Catch ex As Exception
-                Dim args As New LoadErrorEventArgs With {.Frame = _main, .ErrorCode = CefErrorCode.Failed, .ErrorText = ex.Message, .FailedUrl = url}
-                LoadFailed(args)
+                LoadFailed(New LoadErrorEventArgs With {.Frame = _main, .ErrorCode = CefErrorCode.Failed, .ErrorText = ex.Message, .FailedUrl = url})
             End Try
         End Sub
 
@@ -410,8 +409,7 @@ Namespace CefSharp.WinForms
                 Catch ex As Net.WebException When ex.Response IsNot Nothing
                     response = DirectCast(ex.Response, Net.HttpWebResponse)
                 Catch ex As Net.WebException
-                    Dim args As New LoadErrorEventArgs With {.Frame = _main, .ErrorCode = CefErrorCode.Failed, .ErrorText = ex.Message, .FailedUrl = url}
-                    LoadFailed(args)
+                    LoadFailed(New LoadErrorEventArgs With {.Frame = _main, .ErrorCode = CefErrorCode.Failed, .ErrorText = ex.Message, .FailedUrl = url})
                     Exit Do
                 End Try
                 status = CInt(response.StatusCode)
@@ -421,8 +419,7 @@ Namespace CefSharp.WinForms
                 url = New Uri(New Uri(url), location).ToString()
                 If RequestHandler IsNot Nothing AndAlso RequestHandler.OnBeforeBrowse(Me, Me, _main, New Request(url), False, True) Then Exit Do
             Loop
-            Dim ended As New FrameLoadEndEventArgs With {.Frame = _main, .Url = _current, .HttpStatusCode = status}
-            LoadEnded(ended)
+            LoadEnded(New FrameLoadEndEventArgs With {.Frame = _main, .Url = _current, .HttpStatusCode = status})
             LoadingState(False)
         End Sub
 
@@ -474,8 +471,7 @@ Namespace CefSharp.WinForms
             ResourceHandler(url, isMain)?.OnResourceLoadComplete(Me, Me, New Frame(Me, isMain), New Request(url), New Response With {.StatusCode = 200},
                 If(_view.Document IsNot Nothing, UrlRequestStatus.Success, UrlRequestStatus.Failed), If(_view.DocumentText, "").Length)
             If isMain Then RequestHandler?.OnDocumentAvailableInMainFrame(Me, Me)
-            Dim ended As New FrameLoadEndEventArgs With {.Frame = New Frame(Me, isMain), .Url = url, .HttpStatusCode = If(_view.Document IsNot Nothing, 200, 0)}
-            LoadEnded(ended)
+            LoadEnded(New FrameLoadEndEventArgs With {.Frame = New Frame(Me, isMain), .Url = url, .HttpStatusCode = If(_view.Document IsNot Nothing, 200, 0)})
             If isMain Then
                 LoadingState(False)
             End If
