@@ -22,7 +22,7 @@ Public Class AcuityServer
   Public ReadOnly Url As String
   ''' <summary>Responses received: student id, test id, queue key, answers.</summary>
   Public ReadOnly Responses As New List(Of (StudentId As String, TestId As String, QueueKey As Long, Answers As String()))
-  Private ReadOnly X As XNamespace = NS
+  Private ReadOnly ClickerNamespace As XNamespace = NS
 
   ' Held data: (id, name) lists by parent id.
   Private ReadOnly Districts As New Dictionary(Of Long, (Long, String)()) From {{UserId, {(10L, "North District")}}}
@@ -100,12 +100,12 @@ Public Class AcuityServer
             Responses.Add((one("studentId"), one("testId"), CLng(Val(one("queueKey"))), v("answers").Select(Function(e) e.Value).ToArray()))
           Next
         End SyncLock
-        Return Envelope(New XElement(X + (name & "Response")))
+        Return Envelope(New XElement(ClickerNamespace + (name & "Response")))
       Case Else
         Throw New InvalidOperationException("Unknown operation " & name)
     End Select
-    Dim resultElement As New XElement(X + (name & "Result"), result)
-    Return Envelope(New XElement(X + (name & "Response"), resultElement))
+    Dim resultElement As New XElement(ClickerNamespace + (name & "Result"), result)
+    Return Envelope(New XElement(ClickerNamespace + (name & "Response"), resultElement))
   End Function
 
   Private Shared Function List(element As String, source As Dictionary(Of Long, (Long, String)()), parent As Long) As XElement()
