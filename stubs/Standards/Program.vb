@@ -60,23 +60,23 @@ Public Class StandardsService
         request.Load(context.Request.InputStream)
         Dim ns As New XmlNamespaceManager(request.NameTable)
         ns.AddNamespace("s", SoapNs)
-        Dim call_ As XmlElement = CType(request.SelectSingleNode("/s:Envelope/s:Body/*", ns), XmlElement)
+        Dim soapCall As XmlElement = CType(request.SelectSingleNode("/s:Envelope/s:Body/*", ns), XmlElement)
         Dim result As New StringBuilder()
-        Select Case call_.LocalName
+        Select Case soapCall.LocalName
             Case "AvailableStandards"
                 For Each entry In Updated
                     result.AppendFormat("<TTStandardInfo><StateCode>{0}</StateCode><UpdateDate>{1:s}</UpdateDate><Length>{2}</Length></TTStandardInfo>",
                                         entry.Key, entry.Value, BuildZip(entry.Key).Length)
                 Next
             Case "DownloadPath"
-                Dim code As String = call_.InnerText.Trim.ToUpper
+                Dim code As String = soapCall.InnerText.Trim.ToUpper
                 If Not Updated.ContainsKey(code) Then Throw New ArgumentException(code)
                 result.Append(BaseUrl & "/standards/" & code & ".zip")
             Case Else
-                Throw New NotSupportedException(call_.LocalName)
+                Throw New NotSupportedException(soapCall.LocalName)
         End Select
         Dim envelope As String = String.Format("<?xml version=""1.0"" encoding=""utf-8""?><soap:Envelope xmlns:soap=""{0}""><soap:Body><{1}Response xmlns=""{2}""><{1}Result>{3}</{1}Result></{1}Response></soap:Body></soap:Envelope>",
-                                               SoapNs, call_.LocalName, ServiceNs, result)
+                                               SoapNs, soapCall.LocalName, ServiceNs, result)
         Send(context, "text/xml; charset=utf-8", Encoding.UTF8.GetBytes(envelope))
     End Sub
 
