@@ -293,7 +293,7 @@ Public Class ReportsTests
         ' and the paging control's page.
         Dim s = MakeSession()
         s.ParticipantList.AddHeader("firstname") : s.ParticipantList.AddHeader("lastname")
-        Dim r As New TTResultsDetailReport With {.DisplayQuestionResults = CType(2, TTResultsDetailReport.QuestionResultType), .DisplayTotalPoints = True, .DisplayScore = True}
+        Dim r As New TTResultsDetailReport With {.DisplayQuestionResults = TTResultsDetailReport.QuestionResultType.SCORES, .DisplayTotalPoints = True, .DisplayScore = True}
         r.ParticipantInfo = s.ParticipantList.Headers.Where(Function(h) {"firstname", "lastname"}.Contains(h.Name)).ToList()
         r.PagedParticipants = s.Participants.ToList()
         Dim t = Run(r, s)
