@@ -34,7 +34,8 @@ Public Class ChartsGridsTests
         End Sub
         Public Sub LoadFormLocation(oForm As Form) Implements iTTGridSettings.LoadFormLocation
         End Sub
-    
+    End Class
+
     <Fact>
     Public Sub ChartImageDrawsABarPerAnswer()
         Dim q As MultiChoiceQuestion = Nothing
@@ -95,7 +96,6 @@ Public Class ChartsGridsTests
             Assert.Equal("No Answer", frmResponseDisplay.ParticipantData.FindParticipantDataByKey(s.ParticipantList.Participants(0).Key).Response)
         End Using
     End Sub
-End Class
 
     ''' <summary>A session with three registered participants and a three-answer question, current.</summary>
     Private Shared Function MakeSession(ByRef q As MultiChoiceQuestion) As TTSession
@@ -139,66 +139,6 @@ End Class
         End Using
     End Sub
 
-    <Fact>
-    Public Sub ChartImageDrawsABarPerAnswer()
-        Dim q As MultiChoiceQuestion = Nothing
-        MakeSession(q)
-        q.AddResponse("0Ann", "3", Now) : q.AddResponse("0Bob", "3", Now) : q.AddResponse("0Cid", "1", Now)
-        Dim data As New TTChart.TTChartData With {.DesiredSize = New Size(640, 480), .Colors = {Color.Red, Color.Blue, Color.Lime},
-            .DataSet = New List(Of List(Of TTResults)) From {New List(Of TTResults) From {q.GetResults()}}}
-        Using img = DirectCast(New TTChart.TTChartGenerator().GenerateImage(data), Bitmap)
-            ' One series, so every bar takes its first colour; the bars stand left to right.
-            Dim third = img.Width \ 3
-            Dim paris = CountPixels(img, Color.Red, 0, third), rome = CountPixels(img, Color.Red, third, 2 * third), oslo = CountPixels(img, Color.Red, 2 * third)
-            Assert.Equal(0, rome)
-            Assert.True(paris > 0)
-            Assert.InRange(oslo / paris, 1.6, 2.4)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub WordCloudCountsTheWordsOfTextResponses()
-        TTChart.TTWordCloud.SetStopWords({"the", " A "})
-        Dim s As New TTSession()
-        Dim q = s.AddQuestion(TTQuestionType.ShortAnswer)
-        q.AddResponse("1", "The blue sky", Now) : q.AddResponse("2", "a BLUE sea", Now) : q.AddResponse("3", "sky, blue!", Now)
-        Dim texts = q.Responses.Cast(Of TTResponse).Select(Function(r) r.ReportResponse).ToList()
-        Dim counts = TTChart.TTWordCloud.GenerateWordCounts(texts)
-        Assert.Equal({"blue 3", "sea 1", "sky 2"}, counts.Select(Function(w) w.Text.ToLower() & " " & w.Count).ToArray())
-        Using img = DirectCast(New TTChart.TTWordCloud(400, 300, New List(Of Color) From {Color.Red}).GenerateWordCloud(counts), Bitmap)
-            Assert.Equal(New Size(400, 300), img.Size)
-            Assert.True(CountPixels(img, Color.Red) > 100)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub ResponseGridColoursTheCellsOfThoseWhoAnswered()
-        Dim q As MultiChoiceQuestion = Nothing
-        Dim s = MakeSession(q)
-        Dim settings As New GridSettings
-        Using grid As New frmResponseGrid(settings, frmResponseGrid.TTSettingsType.TPAW) With {.ControllerObject = New BaseController With {.CurrentSession = s, .CurrentQuestion = q}}
-            grid.LoadParticipants(s.ParticipantList)
-            grid.OnResponseReceived(q.AddResponse("0Bob", "2", Now))
-            Using bmp As New Bitmap(grid.ClientSize.Width, grid.ClientSize.Height)
-                Using g = Graphics.FromImage(bmp)
-                    grid.GetType().GetMethod("OnPaint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New PaintEventArgs(g, grid.ClientRectangle)})
-                End Using
-                Assert.True(CountPixels(bmp, settings.TPAWCellColor2) > 100)
-            End Using
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub ResponseDisplayShowsTheAnswerEachParticipantChose()
-        Dim q As MultiChoiceQuestion = Nothing
-        Dim s = MakeSession(q)
-        Using display As New frmResponseDisplay(s.ParticipantList, New GridSettings, q)
-            display.OnResponseReceived(q.AddResponse("0Cid", "2", Now))
-            Dim cid = frmResponseDisplay.ParticipantData.FindParticipantDataByKey(s.ParticipantList.Participants(2).Key)
-            Assert.Equal("Rome", cid.Response)
-            Assert.Equal("No Answer", frmResponseDisplay.ParticipantData.FindParticipantDataByKey(s.ParticipantList.Participants(0).Key).Response)
-        End Using
-    End Sub
     <Fact>
     Public Sub PercentLabelsRoundToTheSettingsPlacesAndPad()
         Dim settings As New TTChart.BaseChartSettings With {.AWChartValueFormat = TTChart.ITTChartSettings.DataValueFormat.OneP}
