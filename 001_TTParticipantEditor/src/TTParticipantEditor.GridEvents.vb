@@ -435,7 +435,7 @@ Partial Public Class TTParticipantEditor
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub tbDropTarget_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles _
+    Private Sub TtDataGridView1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles _
     TtDataGridView1.DragDrop
 
         Dim fileList() As String
@@ -454,7 +454,7 @@ Partial Public Class TTParticipantEditor
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub tbDropTarget_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles _
+    Private Sub TtDataGridView1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles _
         TtDataGridView1.DragEnter
         If _bDisplayControls = True Then
             ' With _bDisplayControls off, Effect is not set here.

@@ -118,19 +118,19 @@ Partial Public Class TTParticipantEditor
 #End Region
 
 #Region "Edit"
-    Private Sub mnuCut_Click1(sender As System.Object, e As System.EventArgs) Handles mnuCut.Click
+    Private Sub mnuCut_Click(sender As System.Object, e As System.EventArgs) Handles mnuCut.Click
         Cut()
     End Sub
-    Private Sub mnuCopy_Click1(sender As System.Object, e As System.EventArgs) Handles mnuCopy.Click
+    Private Sub mnuCopy_Click(sender As System.Object, e As System.EventArgs) Handles mnuCopy.Click
         Copy()
     End Sub
-    Private Sub mnuPaste_Click1(sender As System.Object, e As System.EventArgs) Handles mnuPaste.Click
+    Private Sub mnuPaste_Click(sender As System.Object, e As System.EventArgs) Handles mnuPaste.Click
         Paste()
     End Sub
-    Private Sub mnuClear_Click1(sender As System.Object, e As System.EventArgs) Handles mnuClear.Click
+    Private Sub mnuClear_Click(sender As System.Object, e As System.EventArgs) Handles mnuClear.Click
         ClearSelection()
     End Sub
-    Private Sub mnuSelectAll_Click1(sender As System.Object, e As System.EventArgs) Handles mnuSelectAll.Click
+    Private Sub mnuSelectAll_Click(sender As System.Object, e As System.EventArgs) Handles mnuSelectAll.Click
         TtDataGridView1.SelectAll()
     End Sub
     Private Sub mnuFind_Click(sender As System.Object, e As System.EventArgs) Handles mnuFind.Click
@@ -155,7 +155,7 @@ Partial Public Class TTParticipantEditor
     Private Sub mnuExportCSV_Click(sender As System.Object, e As System.EventArgs) Handles mnuExportCSV.Click
         ExportCSV()
     End Sub
-    Private Sub mnuHTML_Click(sender As System.Object, e As System.EventArgs) Handles mnuExportHTML.Click
+    Private Sub mnuExportHTML_Click(sender As System.Object, e As System.EventArgs) Handles mnuExportHTML.Click
         ExportHTML()
     End Sub
     Private Sub mnuExportTemplate_Click(sender As System.Object, e As System.EventArgs) Handles mnuExportTemplate.Click
@@ -252,31 +252,31 @@ Partial Public Class TTParticipantEditor
 
 #Region "Context Menu Items"
 
-    Private Sub mnuCut_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCCut.Click
+    Private Sub mnuRCCut_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCCut.Click
         Cut()
     End Sub
-    Private Sub mnuCopy_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCCopy.Click
+    Private Sub mnuRCCopy_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCCopy.Click
         Copy()
     End Sub
-    Private Sub mnuPaste_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCPaste.Click
+    Private Sub mnuRCPaste_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCPaste.Click
         Paste()
     End Sub
-    Private Sub mnuClear_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCClearCell.Click
+    Private Sub mnuRCClearCell_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCClearCell.Click
         ClearSelection()
     End Sub
-    Private Sub mnuSelectAll_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCSelectAll.Click
+    Private Sub mnuRCSelectAll_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCSelectAll.Click
         TtDataGridView1.SelectAll()
     End Sub
 
 
-    Private Sub mnuAdd_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCAdd.Click
+    Private Sub mnuRCAdd_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCAdd.Click
         AddColumn()
     End Sub
-    Private Sub mnuRemove_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCRemove.Click
+    Private Sub mnuRCRemove_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCRemove.Click
         RemoveColumn()
     End Sub
 
-    Private Sub mnuEditRename_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCEditRename.Click
+    Private Sub mnuRCEditRename_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCEditRename.Click
         If TtDataGridView1.SelectedCells.Count > 0 Then
             If (TtDataGridView1.Columns(TtDataGridView1.SelectedCells(0).ColumnIndex).GetType() Is GetType(DataGridViewComboBoxColumn)) Then
                 EditGroup()
@@ -289,7 +289,7 @@ Partial Public Class TTParticipantEditor
         ClearSelection()
     End Sub
 
-    Private Sub mnuSort_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCSort.Click
+    Private Sub mnuRCSort_Click(sender As System.Object, e As System.EventArgs) Handles mnuRCSort.Click
         SortColumn(-1)
     End Sub
 

@@ -44,7 +44,7 @@ Class frmImportDelimitedParticipantList
         UpdateGrid()
         PopulateStartingRowMenu()
         ' This must run after PopulateStartingRowMenu. Selecting the first row fires
-        ' cbxStartingRow_SelectedIndexChanged, which rebuilds this menu while mAllowUpdate is
+        ' cboStartingRow_SelectedIndexChanged, which rebuilds this menu while mAllowUpdate is
         ' False and so leaves it with no selection.
         PopulateStartingColumnMenu()
         PopulateDeviceIdHeaderMenu()
@@ -540,14 +540,14 @@ Class frmImportDelimitedParticipantList
         End If
     End Sub
 
-    Private Sub cbxStartingRow_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboStartingRow.SelectedIndexChanged
+    Private Sub cboStartingRow_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboStartingRow.SelectedIndexChanged
         mStartingRow = cboStartingRow.SelectedIndex
         mStartingCol = 0
         UpdateGrid()
         PopulateStartingColumnMenu()
     End Sub
 
-    Private Sub cbxStartingCol_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboStartingCol.SelectedIndexChanged
+    Private Sub cboStartingCol_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboStartingCol.SelectedIndexChanged
         ' The menu is not rebuilt here, so every column of the current layout stays selectable.
         mStartingCol = cboStartingCol.SelectedIndex
         UpdateGrid()

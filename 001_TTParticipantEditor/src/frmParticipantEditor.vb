@@ -61,7 +61,7 @@ Public Class frmParticipantEditor
     ''' first, because _handler is invoked here without a Nothing check whenever the editor is
     ''' dirty.
     ''' </summary>
-    Private Sub TtParticipantEditor1_CloseMe() Handles oTTParticipantEditor.CloseMe
+    Private Sub oTTParticipantEditor_CloseMe() Handles oTTParticipantEditor.CloseMe
         If Me.oTTParticipantEditor.IsDirty Then
             'show progress while the sessions are updated
             Dim f As TTUI.frmProgress
@@ -85,7 +85,7 @@ Public Class frmParticipantEditor
         End If
     End Sub
 
-    Private Sub TtParticipantEditor1_SaveMe() Handles oTTParticipantEditor.SaveMe
+    Private Sub oTTParticipantEditor_SaveMe() Handles oTTParticipantEditor.SaveMe
 
         Dim oPList As TTParticipantList
         oPList = oTTParticipantEditor.GetParticipantList(False)

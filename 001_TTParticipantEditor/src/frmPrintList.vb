@@ -158,7 +158,7 @@ Public Class frmPrintList
         mGridPrinter = Nothing
     End Sub
 
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
 
@@ -192,7 +192,7 @@ Public Class frmPrintList
         End If
     End Sub
 
-    Private Sub lvFields_ItemChecked(sender As Object, e As ItemCheckedEventArgs) Handles lvPListFields.ItemChecked
+    Private Sub lvPListFields_ItemChecked(sender As Object, e As ItemCheckedEventArgs) Handles lvPListFields.ItemChecked
         If bUpdateCheckboxes Then
             bUpdateCheckboxes = False
             Dim allChecked As Boolean = True
