@@ -730,9 +730,9 @@ Partial Public Class TTParticipantEditor
 
         ' Validation runs before the prompt, so the user is asked only about a list that can
         ' be saved.
-        Dim bSuccess As SaveParticipantListResult = AbleToSaveParticipantList()
+        Dim eSaveResult As SaveParticipantListResult = AbleToSaveParticipantList()
 
-        Select Case bSuccess
+        Select Case eSaveResult
             Case SaveParticipantListResult.Success
                 'Save the current Course and Sessions
                 Dim result As DialogResult = ShowChangesWarning()

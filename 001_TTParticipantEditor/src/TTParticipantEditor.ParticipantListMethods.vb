@@ -23,7 +23,7 @@ Partial Public Class TTParticipantEditor
         Dim oHeader As TTParticipantHeader = Nothing
         Dim sCellValue As String
         Dim HeaderNames() As String
-        Dim IgnoreDisplayIndexes As New List(Of Integer)
+        Dim ColumnIndexesInDisplayOrder As New List(Of Integer)
         Dim DisplayIndex As Integer, ColumnIndex As Integer
 
         oPList.Name = ParticipantListName
@@ -39,30 +39,30 @@ Partial Public Class TTParticipantEditor
 
         ' Sort columns by DisplayIndex (which sometimes will not be a numeric sequence at this point)
         For DisplayIndex = 0 To TtDataGridView1.Columns.Count - 1
-            ' Maps display positions to column indexes: IgnoreDisplayIndexes ends up holding
+            ' Maps display positions to column indexes: ColumnIndexesInDisplayOrder ends up holding
             ' column indexes in on-screen order. A display index that no column has is skipped,
             ' and Exit For keeps the first match, so gaps in the DisplayIndex sequence add
             ' nothing.
             For ColumnIndex = 0 To TtDataGridView1.Columns.Count - 1
                 If TtDataGridView1.Columns(ColumnIndex).DisplayIndex = DisplayIndex Then
-                    IgnoreDisplayIndexes.Add(ColumnIndex)
+                    ColumnIndexesInDisplayOrder.Add(ColumnIndex)
                     Exit For
                 End If
             Next
         Next
 
         ' Order matters and display index is used as the sorting tool
-        For DisplayIndex = 0 To IgnoreDisplayIndexes.Count - 1
-            oColInfo = TtDataGridView1.Columns(IgnoreDisplayIndexes(DisplayIndex)).Tag
+        For DisplayIndex = 0 To ColumnIndexesInDisplayOrder.Count - 1
+            oColInfo = TtDataGridView1.Columns(ColumnIndexesInDisplayOrder(DisplayIndex)).Tag
 
             ' Sessions don't need a header
-            If TtDataGridView1.Columns(IgnoreDisplayIndexes(DisplayIndex)).Name = "SESSIONS" Then
+            If TtDataGridView1.Columns(ColumnIndexesInDisplayOrder(DisplayIndex)).Name = "SESSIONS" Then
                 ' Don't add a new header
             Else
 
-                If TtDataGridView1.Columns(IgnoreDisplayIndexes(DisplayIndex)).GetType Is GetType(System.Windows.Forms.DataGridViewComboBoxColumn) Then
+                If TtDataGridView1.Columns(ColumnIndexesInDisplayOrder(DisplayIndex)).GetType Is GetType(System.Windows.Forms.DataGridViewComboBoxColumn) Then
                     ' Combo boxes have extra considerations
-                    oColInfo = TtDataGridView1.Columns(IgnoreDisplayIndexes(DisplayIndex)).Tag
+                    oColInfo = TtDataGridView1.Columns(ColumnIndexesInDisplayOrder(DisplayIndex)).Tag
                     If oColInfo IsNot Nothing Then
                         ' HeaderName from the ColumnInfo is used rather than HeaderText, because a
                         ' team column's HeaderText is wrapped in the TeamDescriptor text.
@@ -71,13 +71,13 @@ Partial Public Class TTParticipantEditor
                             oHeader.AddChoice(oColInfo.Choices(iChoice))
                         Next
                     End If
-                ElseIf TtDataGridView1.Columns(IgnoreDisplayIndexes(DisplayIndex)).Name.StartsWith("COL") Then
+                ElseIf TtDataGridView1.Columns(ColumnIndexesInDisplayOrder(DisplayIndex)).Name.StartsWith("COL") Then
                     ' Column without Tag info and users column name becomes the Header's HeaderName
                     ' Noting that COL was added to the column name to keep unique when adding columns in the editor
-                    oHeader = oPList.AddHeader(TtDataGridView1.Columns(IgnoreDisplayIndexes(DisplayIndex)).HeaderText)
+                    oHeader = oPList.AddHeader(TtDataGridView1.Columns(ColumnIndexesInDisplayOrder(DisplayIndex)).HeaderText)
                 Else
                     ' Hard code names don't have user-defined column names so just use the Name
-                    oHeader = oPList.AddHeader(TtDataGridView1.Columns(IgnoreDisplayIndexes(DisplayIndex)).Name)
+                    oHeader = oPList.AddHeader(TtDataGridView1.Columns(ColumnIndexesInDisplayOrder(DisplayIndex)).Name)
                 End If
             End If
 
@@ -89,12 +89,12 @@ Partial Public Class TTParticipantEditor
                 End If
                 ' HeaderNames is indexed by column index, not display position, so the row loop
                 ' below can look up each cell's header by its plain grid column index.
-                HeaderNames(IgnoreDisplayIndexes(DisplayIndex)) = oHeader.Name
-            ElseIf LookupInternalHeader(TtDataGridView1.Columns(IgnoreDisplayIndexes(DisplayIndex)).HeaderText) = "deviceid" Then
-                HeaderNames(IgnoreDisplayIndexes(DisplayIndex)) = "deviceid"
+                HeaderNames(ColumnIndexesInDisplayOrder(DisplayIndex)) = oHeader.Name
+            ElseIf LookupInternalHeader(TtDataGridView1.Columns(ColumnIndexesInDisplayOrder(DisplayIndex)).HeaderText) = "deviceid" Then
+                HeaderNames(ColumnIndexesInDisplayOrder(DisplayIndex)) = "deviceid"
             Else
                 ' ID column has no header related to it
-                HeaderNames(IgnoreDisplayIndexes(DisplayIndex)) = String.Empty
+                HeaderNames(ColumnIndexesInDisplayOrder(DisplayIndex)) = String.Empty
             End If
         Next
 
@@ -578,7 +578,7 @@ Partial Public Class TTParticipantEditor
 
     Private Sub ExportCSV()
         Dim sline As New Text.StringBuilder
-        Dim sCSVFileName As String = String.Empty
+        Dim sCSVLine As String = String.Empty
         Dim iRow As Integer = 0, iCol As Integer = 0
         Dim oColInfo As ColumnInfo
 
@@ -589,46 +589,46 @@ Partial Public Class TTParticipantEditor
         If sdFileSave.ShowDialog <> Windows.Forms.DialogResult.Cancel Then
 
             '3. add in headers
-            sCSVFileName = String.Empty
+            sCSVLine = String.Empty
             For iCol = 0 To TtDataGridView1.ColumnCount - 1
                 oColInfo = TtDataGridView1.Columns(iCol).Tag
                 ' Only columns carrying a ColumnInfo tag and not marked hidden are exported. Both
                 ' column-adding helpers always set that tag.
                 If oColInfo IsNot Nothing AndAlso Not oColInfo.isHidden Then
-                    sCSVFileName &= TtDataGridView1.Columns(iCol).HeaderText & ","
+                    sCSVLine &= TtDataGridView1.Columns(iCol).HeaderText & ","
                 End If
             Next
 
             ' Each column adds a trailing comma, so the last one is trimmed. For example,
             ' "Smith,Ann," becomes "Smith,Ann".
-            If sCSVFileName.EndsWith(",") Then
-                sCSVFileName = sCSVFileName.Substring(0, sCSVFileName.Length - 1)
+            If sCSVLine.EndsWith(",") Then
+                sCSVLine = sCSVLine.Substring(0, sCSVLine.Length - 1)
             End If
-            sline.Append(sCSVFileName)
+            sline.Append(sCSVLine)
             sline.AppendLine()
 
             For iRow = 0 To TtDataGridView1.RowCount - 1
-                sCSVFileName = String.Empty
+                sCSVLine = String.Empty
                 For iCol = 0 To TtDataGridView1.ColumnCount - 1
                     oColInfo = TtDataGridView1.Columns(iCol).Tag
                     If oColInfo IsNot Nothing AndAlso Not oColInfo.isHidden Then
                         If TtDataGridView1.Item(iCol, iRow).Value Is Nothing Then
-                            sCSVFileName &= ","
+                            sCSVLine &= ","
                         Else
                             ' A value containing a comma is wrapped in double quotes, so it stays
                             ' one CSV field.
                             If TtDataGridView1.Item(iCol, iRow).Value.ToString.Contains(",") Then
-                                sCSVFileName = sCSVFileName & """" & TtDataGridView1.Item(iCol, iRow).Value & """"c & ","
+                                sCSVLine = sCSVLine & """" & TtDataGridView1.Item(iCol, iRow).Value & """"c & ","
                             Else
-                                sCSVFileName = sCSVFileName & TtDataGridView1.Item(iCol, iRow).Value & ","
+                                sCSVLine = sCSVLine & TtDataGridView1.Item(iCol, iRow).Value & ","
                             End If
                         End If
                     End If
                 Next
-                If sCSVFileName.EndsWith(",") Then
-                    sCSVFileName = sCSVFileName.Substring(0, sCSVFileName.Length - 1)
+                If sCSVLine.EndsWith(",") Then
+                    sCSVLine = sCSVLine.Substring(0, sCSVLine.Length - 1)
                 End If
-                sline.Append(sCSVFileName)
+                sline.Append(sCSVLine)
                 sline.AppendLine()
             Next
 

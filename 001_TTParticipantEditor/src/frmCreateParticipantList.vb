@@ -240,7 +240,7 @@ Public Class frmCreateParticipantList
         Dim retVal As TTCourse = Nothing
         openFile.Filter = My.Resources.Localization.ParticipantListFile & "|" & "*.tplx" & ";" & "*.tpl"
         If openFile.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim trThreadList As New TTParticipantList
+            Dim importedList As New TTParticipantList
             Dim pListText As String = ""
             Dim xDoc As XmlDocument
             Dim sr As StreamReader = Nothing
@@ -259,33 +259,33 @@ Public Class frmCreateParticipantList
             End Try
             Try
                 If openFile.FileName.EndsWith(".tplx", StringComparison.CurrentCultureIgnoreCase) Then
-                    trThreadList = TurningFileIO.LoadParticipantListFile(openFile.FileName, isCorruptedFile)
+                    importedList = TurningFileIO.LoadParticipantListFile(openFile.FileName, isCorruptedFile)
                 ElseIf openFile.FileName.EndsWith(".tpl", StringComparison.CurrentCultureIgnoreCase) Then
                     Dim importTPZ As New TTImportTPZ
                     xDoc = New XmlDocument
                     ' With no resolver, external DTDs and entities in the file are not fetched.
                     xDoc.XmlResolver = Nothing
                     xDoc.LoadXml(pListText)
-                    trThreadList = importTPZ.LoadParticipantList(xDoc)
-                    If Not trThreadList Is Nothing Then
+                    importedList = importTPZ.LoadParticipantList(xDoc)
+                    If Not importedList Is Nothing Then
                         ' .tpl content carries no list name here, so the file name is used.
-                        trThreadList.Name = IO.Path.GetFileNameWithoutExtension(openFile.FileName)
+                        importedList.Name = IO.Path.GetFileNameWithoutExtension(openFile.FileName)
                     End If
                 ElseIf openFile.FileName.EndsWith(".tptx", StringComparison.CurrentCultureIgnoreCase) Then
-                    trThreadList = TurningFileIO.LoadParticipantListFile(openFile.FileName, isCorruptedFile)
+                    importedList = TurningFileIO.LoadParticipantListFile(openFile.FileName, isCorruptedFile)
                 End If
             Catch ex As Exception
-                trThreadList = Nothing
+                importedList = Nothing
             End Try
-            If Not trThreadList Is Nothing Then
+            If Not importedList Is Nothing Then
                 ' Duplicates are grouped under a string key. The user is told only when at least
                 ' one was removed.
-                Dim tp_removed As SortedList(Of String, List(Of TTParticipant)) = trThreadList.RemoveDuplicateDeviceRegistrations()
+                Dim tp_removed As SortedList(Of String, List(Of TTParticipant)) = importedList.RemoveDuplicateDeviceRegistrations()
                 If tp_removed.Count > 0 Then
                     frmDuplicatesRemoved._delegateDisplay.Invoke(tp_removed)
                 End If
 
-                retVal = CreateCourse(trThreadList, False) 'This will save this course
+                retVal = CreateCourse(importedList, False) 'This will save this course
             ElseIf Not isCorruptedFile Then
                 DisplayCorruptedFileMessage(openFile.FileName)
             End If

@@ -74,7 +74,7 @@ Class frmImportDelimitedParticipantList
         Try
             Dim lines() As String = Split(mFileContent.ToString, ControlChars.Lf)
             Dim sGroupName As String
-            Dim oSelectedCell As DataGridViewComboBoxColumn
+            Dim oGroupColumn As DataGridViewComboBoxColumn
 
             ' The trailing empty element is excluded. For example, "a\nb\n" splits into 3
             ' elements, which gives 2 rows.
@@ -115,11 +115,11 @@ Class frmImportDelimitedParticipantList
                 For r As Integer = 0 To oGroupColList.Count - 1
                     If cols.Count > oGroupColList(r) Then
                         sGroupName = cols(oGroupColList(r))
-                        oSelectedCell = CType(gridViewImportPreview.Columns(oGroupColList(r)), DataGridViewComboBoxColumn)
+                        oGroupColumn = CType(gridViewImportPreview.Columns(oGroupColList(r)), DataGridViewComboBoxColumn)
 
-                        For f As Integer = 0 To oSelectedCell.Items.Count - 1
-                            If sGroupName.ToUpper = oSelectedCell.Items(f).ToString.ToUpper Then
-                                cols(oGroupColList(r)) = oSelectedCell.Items(f).ToString
+                        For f As Integer = 0 To oGroupColumn.Items.Count - 1
+                            If sGroupName.ToUpper = oGroupColumn.Items(f).ToString.ToUpper Then
+                                cols(oGroupColList(r)) = oGroupColumn.Items(f).ToString
                                 Exit For
                             End If
                         Next
@@ -332,7 +332,7 @@ Class frmImportDelimitedParticipantList
         Dim sTempVal As String
         Dim sFieldName As String
         Dim oFieldList As SortedList(Of String, Integer)
-        Dim oSelectedGroup As ColumnInfo
+        Dim oColInfo As ColumnInfo
 
         ' Index 0 is the none entry. Two none selections are allowed, and any other shared column
         ' is rejected.
@@ -359,11 +359,11 @@ Class frmImportDelimitedParticipantList
                     mOutputDataGridView.Columns(r).HeaderText = gridViewImportPreview.Columns(r).HeaderText
                     mOutputDataGridView.Columns(r).Name = gridViewImportPreview.Columns(r).Name
 
-                    oSelectedGroup = New ColumnInfo
-                    oSelectedGroup.isGroup = False
-                    oSelectedGroup.isHidden = False
-                    oSelectedGroup.isReadOnly = False
-                    mOutputDataGridView.Columns(r).Tag = oSelectedGroup
+                    oColInfo = New ColumnInfo
+                    oColInfo.isGroup = False
+                    oColInfo.isHidden = False
+                    oColInfo.isReadOnly = False
+                    mOutputDataGridView.Columns(r).Tag = oColInfo
                 Next
             Else
                 'Configure headers
@@ -378,22 +378,22 @@ Class frmImportDelimitedParticipantList
                     mOutputDataGridView.Columns(Me.cboDeviceIdHeader.SelectedIndex - 1).HeaderText = Turning.TTSessionLibrary.TTParticipantHeader.LookupDisplayHeader(sTempVal)
                     mOutputDataGridView.Columns(Me.cboDeviceIdHeader.SelectedIndex - 1).Name = sTempVal
 
-                    oSelectedGroup = New ColumnInfo
-                    oSelectedGroup.isGroup = False
-                    oSelectedGroup.isHidden = False
-                    oSelectedGroup.isReadOnly = False
-                    mOutputDataGridView.Columns(Me.cboDeviceIdHeader.SelectedIndex - 1).Tag = oSelectedGroup
+                    oColInfo = New ColumnInfo
+                    oColInfo.isGroup = False
+                    oColInfo.isHidden = False
+                    oColInfo.isReadOnly = False
+                    mOutputDataGridView.Columns(Me.cboDeviceIdHeader.SelectedIndex - 1).Tag = oColInfo
                 End If
                 If Me.cboUserIdHeader.SelectedIndex > 0 Then
                     sTempVal = "userid"
                     oFieldList.Add(sTempVal.ToUpper, 1)
                     mOutputDataGridView.Columns(Me.cboUserIdHeader.SelectedIndex - 1).HeaderText = Turning.TTSessionLibrary.TTParticipantHeader.LookupDisplayHeader(sTempVal)
                     mOutputDataGridView.Columns(Me.cboUserIdHeader.SelectedIndex - 1).Name = sTempVal
-                    oSelectedGroup = New ColumnInfo
-                    oSelectedGroup.isGroup = False
-                    oSelectedGroup.isHidden = False
-                    oSelectedGroup.isReadOnly = False
-                    mOutputDataGridView.Columns(Me.cboUserIdHeader.SelectedIndex - 1).Tag = oSelectedGroup
+                    oColInfo = New ColumnInfo
+                    oColInfo.isGroup = False
+                    oColInfo.isHidden = False
+                    oColInfo.isReadOnly = False
+                    mOutputDataGridView.Columns(Me.cboUserIdHeader.SelectedIndex - 1).Tag = oColInfo
                 End If
 
                 For r As Integer = 0 To gridViewImportPreview.ColumnCount - 1
@@ -427,11 +427,11 @@ Class frmImportDelimitedParticipantList
                         End If
                     End If
 
-                    oSelectedGroup = New ColumnInfo
-                    oSelectedGroup.isGroup = False
-                    oSelectedGroup.isHidden = False
-                    oSelectedGroup.isReadOnly = False
-                    mOutputDataGridView.Columns(r).Tag = oSelectedGroup
+                    oColInfo = New ColumnInfo
+                    oColInfo.isGroup = False
+                    oColInfo.isHidden = False
+                    oColInfo.isReadOnly = False
+                    mOutputDataGridView.Columns(r).Tag = oColInfo
                 Next
             End If
 
@@ -463,16 +463,16 @@ Class frmImportDelimitedParticipantList
             ' The output grid always ends with a deviceid column shown first. It is inserted empty
             ' at index 0 when no column carries that name.
             If Not mOutputDataGridView.Columns.Contains("deviceid") Then
-                Dim oDeviceIdHeader As DataGridViewTextBoxColumn = New DataGridViewTextBoxColumn()
-                oDeviceIdHeader.HeaderText = Turning.TTSessionLibrary.TTParticipantHeader.LookupDisplayHeader("deviceid")
-                oDeviceIdHeader.Name = "deviceid"
-                oDeviceIdHeader.CellTemplate.Style.BackColor = Color.White
-                oSelectedGroup = New ColumnInfo
-                oSelectedGroup.isGroup = False
-                oSelectedGroup.isHidden = False
-                oSelectedGroup.isReadOnly = False
-                oDeviceIdHeader.Tag = oSelectedGroup
-                mOutputDataGridView.Columns.Insert(0, oDeviceIdHeader)
+                Dim oDeviceIdColumn As DataGridViewTextBoxColumn = New DataGridViewTextBoxColumn()
+                oDeviceIdColumn.HeaderText = Turning.TTSessionLibrary.TTParticipantHeader.LookupDisplayHeader("deviceid")
+                oDeviceIdColumn.Name = "deviceid"
+                oDeviceIdColumn.CellTemplate.Style.BackColor = Color.White
+                oColInfo = New ColumnInfo
+                oColInfo.isGroup = False
+                oColInfo.isHidden = False
+                oColInfo.isReadOnly = False
+                oDeviceIdColumn.Tag = oColInfo
+                mOutputDataGridView.Columns.Insert(0, oDeviceIdColumn)
             ElseIf mOutputDataGridView.Columns("deviceid").DisplayIndex <> 0 Then
                 mOutputDataGridView.Columns("deviceid").DisplayIndex = 0
             End If

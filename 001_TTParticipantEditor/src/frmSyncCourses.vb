@@ -10,7 +10,7 @@ Public Class frmSyncCourses
     Public Shared Function TrySyncCourses(Optional skipPrompt As Boolean = False) As DialogResult
         Dim result As DialogResult = DialogResult.Ignore
         Dim lmsSyncStatusList As List(Of LMSSyncStatus) = Nothing
-        Dim count As Integer
+        Dim progressLock As Integer
 
         ' Only a successful re-login leaves the result at Ignore, so the loop starts the sync
         ' again; every other path ends it.
@@ -21,12 +21,12 @@ Public Class frmSyncCourses
             Try
                 Dim syncStatusProceed = RosterServer.Instance.StartLMSSync()
                 If syncStatusProceed = True Then
-                    Lorvonia.Repository.Repository.RaiseStartProgress(My.Resources.Localization.GettingCourses, False, False, count)
+                    Lorvonia.Repository.Repository.RaiseStartProgress(My.Resources.Localization.GettingCourses, False, False, progressLock)
                     Do
                         ' Polls the server once a second until it reports the sync is done.
                         System.Threading.Thread.Sleep(1000)
                     Loop While RosterServer.Instance.IsLMSSyncStatusDone(lmsSyncStatusList) = False
-                    Lorvonia.Repository.Repository.RaiseStopProgress(count)
+                    Lorvonia.Repository.Repository.RaiseStopProgress(progressLock)
                 End If
 
                 ' A missing or empty status list means success; only the first entry's error is
@@ -64,14 +64,14 @@ Public Class frmSyncCourses
         If result = DialogResult.OK Then
 
             'load the listbox with courses
-            Dim issueList = RosterServer.Instance.GetUnmanagedCourses()
+            Dim courseList = RosterServer.Instance.GetUnmanagedCourses()
             ' With nothing to sync, the course dialog is never shown and the caller gets Cancel.
-            If issueList Is Nothing OrElse issueList.Count = 0 Then
+            If courseList Is Nothing OrElse courseList.Count = 0 Then
                 TTUI.TTMsgBox.ShowForm(My.Resources.Localization.NoCoursesAvailable, MsgBoxStyle.OkOnly)
                 result = DialogResult.Cancel
             Else
-                Dim issueForm As New frmSyncCourses(issueList)
-                result = issueForm.ShowDialog()
+                Dim syncForm As New frmSyncCourses(courseList)
+                result = syncForm.ShowDialog()
             End If
 
         End If
@@ -132,9 +132,9 @@ Public Class frmSyncCourses
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
-        Dim o As Integer
+        Dim progressLock As Integer
         Dim selected As New List(Of RosterServer.UnmanagedCourse)
-        Lorvonia.Repository.Repository.RaiseStartProgress(My.Resources.Localization.SyncingCourses, False, False, o)
+        Lorvonia.Repository.Repository.RaiseStartProgress(My.Resources.Localization.SyncingCourses, False, False, progressLock)
         For Each course As RosterServer.UnmanagedCourse In unmanagedCourses
             ' Reads checkLookup rather than the list box, so checked courses hidden by the filter
             ' are still synced.
@@ -148,7 +148,7 @@ Public Class frmSyncCourses
             ' A failed sync is reported, but the dialog still closes with OK.
             TTUI.TTExceptionForm.DisplayError(ex, My.Resources.Localization.CourseSyncFailed, Nothing)
         End Try
-        Lorvonia.Repository.Repository.RaiseStopProgress(o)
+        Lorvonia.Repository.Repository.RaiseStopProgress(progressLock)
         DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
