@@ -708,14 +708,11 @@ Partial Public Class TTParticipantEditor
         If _bIsNewCourse = False AndAlso _Course IsNot Nothing AndAlso _Course.SessionCount > 0 Then
 
 
-            Dim result As System.Windows.Forms.DialogResult = TTUI.TTMsgBox.ShowForm(My.Resources.Localization.ChangeMadeToPList,
-                                                                                 MsgBoxStyle.OkCancel,
-                                                                                 My.Application.Info.ProductName,
-                                                                                 Nothing,
-                                                                                 My.Resources.Localization.SaveChanges)
-
-
-            Return result
+            Return TTUI.TTMsgBox.ShowForm(My.Resources.Localization.ChangeMadeToPList,
+                                          MsgBoxStyle.OkCancel,
+                                          My.Application.Info.ProductName,
+                                          Nothing,
+                                          My.Resources.Localization.SaveChanges)
 
 
         End If

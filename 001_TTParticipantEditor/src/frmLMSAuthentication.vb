@@ -74,9 +74,8 @@ Public Class frmLMSAuthentication
 
 	Private Sub ValidateCookies(ByVal location As String)
 		Dim myWebCookies = New webviewCookies()
-		Dim myCookieVisitor = myWebCookies
 
-		CefSharp.Cef.GetGlobalCookieManager(Nothing).VisitUrlCookies(location, True, myCookieVisitor)
+		CefSharp.Cef.GetGlobalCookieManager(Nothing).VisitUrlCookies(location, True, myWebCookies)
 
 		' IsDone is set only from Visit. If no visit completes, the wait ends after 5 seconds and
 		' TurningId may still be Nothing.
