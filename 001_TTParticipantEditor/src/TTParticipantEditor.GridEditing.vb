@@ -23,7 +23,7 @@ Partial Public Class TTParticipantEditor
                     displayHeaderList.Add(TtDataGridView1.Columns(oCell.ColumnIndex).HeaderText)
                 End If
             Next
-            If TTUI.TTMsgBox.ShowForm(DisplayString(My.Resources.Localization.DeleteColumnWarning, Join(displayHeaderList.ToArray, My.Resources.Localization.ListSeperator).ToString), MsgBoxStyle.YesNo, My.Resources.Localization.DeleteColumn, Nothing, "OK") = DialogResult.Yes Then
+            If TTUI.TTMsgBox.ShowForm(DisplayString(My.Resources.Localization.DeleteColumnWarning, Join(displayHeaderList.ToArray, My.Resources.Localization.ListSeperator)), MsgBoxStyle.YesNo, My.Resources.Localization.DeleteColumn, Nothing, "OK") = DialogResult.Yes Then
                 For i As Integer = 0 To deleteList.Count - 1
                     ' The deviceid column is never removed, even when it was selected and listed
                     ' in the prompt.

@@ -636,7 +636,7 @@ Partial Public Class TTParticipantEditor
             Dim swFile As IO.StreamWriter
             ' Encoding.UTF8 writes a byte-order mark, and spreadsheet programs use it to detect
             ' UTF-8.
-            swFile = New IO.StreamWriter(sdFileSave.FileName.ToString, False, System.Text.Encoding.UTF8)
+            swFile = New IO.StreamWriter(sdFileSave.FileName, False, System.Text.Encoding.UTF8)
             swFile.Write(sline.ToString)
             swFile.Flush()
             swFile.Close()
@@ -690,7 +690,7 @@ Partial Public Class TTParticipantEditor
             sline.AppendLine("</html>")
 
             'C. write the stringbuilder to the file and save it.
-            Dim swFile As New IO.StreamWriter(sdFileSave.FileName.ToString)
+            Dim swFile As New IO.StreamWriter(sdFileSave.FileName)
             swFile.Write(sline.ToString)
             swFile.Flush()
             swFile.Close()

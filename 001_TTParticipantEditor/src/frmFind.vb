@@ -172,7 +172,7 @@ Public Class frmFind
                     ' The Tag is late bound. It must be Nothing or expose isReadOnly and isHidden,
                     ' or the checks below fail at run time.
                     col = PLGridView.Columns(colCounter).Tag
-                    If PLGridView(colCounter, rowCounter).GetType IsNot GetType(DataGridViewCheckBoxCell) AndAlso PLGridView(colCounter, rowCounter).Value <> String.Empty AndAlso (PLGridView(colCounter, rowCounter).Value.ToString.ToUpper.Contains(sVal.ToString.ToUpper)) Then
+                    If PLGridView(colCounter, rowCounter).GetType IsNot GetType(DataGridViewCheckBoxCell) AndAlso PLGridView(colCounter, rowCounter).Value <> String.Empty AndAlso (PLGridView(colCounter, rowCounter).Value.ToString.ToUpper.Contains(sVal.ToUpper)) Then
 
                         PLGridView.SelectionMode = DataGridViewSelectionMode.FullRowSelect
                         PLGridView.SelectionMode = DataGridViewSelectionMode.CellSelect
@@ -209,7 +209,7 @@ Public Class frmFind
                     For colCounter = 0 To PLGridView.ColumnCount - 1
                         col = PLGridView.Columns(colCounter).Tag
 
-                        If PLGridView(colCounter, rowCounter).GetType IsNot GetType(DataGridViewCheckBoxCell) AndAlso PLGridView(colCounter, rowCounter).Value <> String.Empty AndAlso (PLGridView(colCounter, rowCounter).Value.ToString.ToUpper.Contains(sVal.ToString.ToUpper)) Then
+                        If PLGridView(colCounter, rowCounter).GetType IsNot GetType(DataGridViewCheckBoxCell) AndAlso PLGridView(colCounter, rowCounter).Value <> String.Empty AndAlso (PLGridView(colCounter, rowCounter).Value.ToString.ToUpper.Contains(sVal.ToUpper)) Then
                             PLGridView.SelectionMode = DataGridViewSelectionMode.FullRowSelect
                             PLGridView.SelectionMode = DataGridViewSelectionMode.CellSelect
                             If Replace AndAlso col IsNot Nothing AndAlso col.isReadOnly = False AndAlso col.isHidden = False Then
@@ -247,7 +247,7 @@ Public Class frmFind
                     ' With nothing selected, a cell counts as a match only if its whole value
                     ' equals the search text, ignoring case. Checkbox columns are skipped here by
                     ' column type rather than by cell type.
-                    If PLGridView.Columns(colCounter).GetType IsNot GetType(DataGridViewCheckBoxColumn) AndAlso PLGridView(colCounter, rowCounter).Value <> String.Empty AndAlso PLGridView(colCounter, rowCounter).Value.ToString.ToUpper = sVal.ToString.ToUpper Then
+                    If PLGridView.Columns(colCounter).GetType IsNot GetType(DataGridViewCheckBoxColumn) AndAlso PLGridView(colCounter, rowCounter).Value <> String.Empty AndAlso PLGridView(colCounter, rowCounter).Value.ToString.ToUpper = sVal.ToUpper Then
                         PLGridView.SelectionMode = DataGridViewSelectionMode.FullRowSelect
                         PLGridView.SelectionMode = DataGridViewSelectionMode.CellSelect
                         If Replace AndAlso col IsNot Nothing AndAlso col.isReadOnly = False AndAlso col.isHidden = False Then

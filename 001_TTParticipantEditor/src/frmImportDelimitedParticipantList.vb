@@ -72,7 +72,7 @@ Class frmImportDelimitedParticipantList
     Private Sub ParseFile()
         Dim i As Integer = mStartingRow
         Try
-            Dim lines() As String = Split(mFileContent.ToString, ControlChars.Lf)
+            Dim lines() As String = Split(mFileContent, ControlChars.Lf)
             Dim sGroupName As String
             Dim oGroupColumn As DataGridViewComboBoxColumn
 
