@@ -444,7 +444,7 @@ Public Class TTChart
 
             If bChartLabels Then
                 ''''Make sure the labels are in view
-                dAngledAxisLabelLength = Math.Sqrt(CDbl(CDbl(dTextBlockHeight ^ 2) / 2)) 'a + b = c where a = Height = Width
+                dAngledAxisLabelLength = Math.Sqrt(dTextBlockHeight ^ 2 / 2) 'a + b = c where a = Height = Width
 
                 If Common.m_bRightToLeft Then
                     ptOrigin = Me.TranslatePoint(Me.oZeroPoint, 90, dTextBlockWidth)
@@ -518,11 +518,11 @@ Public Class TTChart
 
                 If bFlip = True Then
                     dGraphHeight = dGraphHeight - Math.Abs(ptOrigin.Y)
-                    ptZero.Y = CInt(ptZero.Y + ptOrigin.Y)
+                    ptZero.Y = ptZero.Y + ptOrigin.Y
 
                 Else
                     dGraphHeight = dGraphHeight - ptOrigin.Y
-                    ptZero.Y = CInt(ptZero.Y + ptOrigin.Y)
+                    ptZero.Y = ptZero.Y + ptOrigin.Y
                 End If
 
             Else
@@ -650,8 +650,8 @@ Public Class TTChart
                 ' COUNT: both series share one scale taken from the larger maximum, so equal
                 ' counts draw equal heights.
                 If Common.m_oSettings.AWChartValueFormat = ITTChartSettings.DataValueFormat.COUNT Then
-                    dDiv = dGraphHeight / CDbl(dHighestElementValue)
-                    dDiv2 = dGraphHeight / CDbl(dHighestElementValue)
+                    dDiv = dGraphHeight / dHighestElementValue
+                    dDiv2 = dGraphHeight / dHighestElementValue
                 Else
                     ' Percent formats: the series whose tallest bar is the larger share of its own
                     ' divisor fills the height, and the other series is scaled by the ratio of the
@@ -801,7 +801,7 @@ Public Class TTChart
                             oMatrix.Reset()
                             sTextRect = New RectangleF(ptZero.X + (i * 2 * dBarWidth) + (i * 2 * dSpace) + dSpace + dXOffsetForAngledText + dAngledAxisLabelLength, ptZero.Y, dTextBlockWidth, dTextBlockHeight)
                             oPath.AddString(m_oAxisLabels(i), oChartFont.FontFamily, CInt(oChartFont.Style), oChartFont.Size, sTextRect, objectStringFormat)
-                            oMatrix.RotateAt(-45, New Point(CInt(ptZero.X + (i * 2 * dBarWidth) + (i * 2 * dSpace) + dSpace + dXOffsetForAngledText + dAngledAxisLabelLength), CInt(ptZero.Y)))
+                            oMatrix.RotateAt(-45, New Point(CInt(ptZero.X + (i * 2 * dBarWidth) + (i * 2 * dSpace) + dSpace + dXOffsetForAngledText + dAngledAxisLabelLength), ptZero.Y))
                             oPath.Transform(oMatrix)
                             e.Graphics.FillPath(Brushes.Black, oPath)
                         Next
@@ -823,7 +823,7 @@ Public Class TTChart
                             oMatrix.Reset()
                             sTextRect = New RectangleF(ptZero.X + (i * 2 * dBarWidth) + (i * 2 * dSpace) + dSpace + dXOffsetForAngledText + dAngledAxisLabelLength, ptZero.Y, dTextBlockWidth, dTextBlockHeight / 2)
                             oPath.AddString(m_oAxisLabels(i), oChartFont.FontFamily, CInt(oChartFont.Style), oChartFont.Size, sTextRect, objectStringFormat)
-                            oMatrix.RotateAt(-45, New Point(CInt(ptZero.X + (i * 2 * dBarWidth) + (i * 2 * dSpace) + dSpace + dXOffsetForAngledText + dAngledAxisLabelLength), CInt(ptZero.Y)))
+                            oMatrix.RotateAt(-45, New Point(CInt(ptZero.X + (i * 2 * dBarWidth) + (i * 2 * dSpace) + dSpace + dXOffsetForAngledText + dAngledAxisLabelLength), ptZero.Y))
                             oPath.Transform(oMatrix)
                             e.Graphics.FillPath(Brushes.Black, oPath)
                         Next
@@ -1134,7 +1134,7 @@ Public Class TTChart
             ' block up and inward.
             If bChartLabels Then
                 ''''Make sure the labels are in view
-                dAngledAxisLabelLength = Math.Sqrt(CDbl(CDbl(dTextBlockHeight ^ 2) / 2)) 'a + b = c where a = Height = Width
+                dAngledAxisLabelLength = Math.Sqrt(dTextBlockHeight ^ 2 / 2) 'a + b = c where a = Height = Width
 
                 ' Right-to-left labels measure the block's reach at 90 degrees, straight up by its
                 ' full width. Left-to-right labels use 45 degrees, where the reach is about 0.707
@@ -1229,11 +1229,11 @@ Public Class TTChart
                 ' leaves room for the labels below the bars.
                 If bFlip = True Then
                     dGraphHeight = dGraphHeight - Math.Abs(ptOrigin.Y)
-                    ptZero.Y = CInt(ptZero.Y + ptOrigin.Y)
+                    ptZero.Y = ptZero.Y + ptOrigin.Y
 
                 Else
                     dGraphHeight = dGraphHeight - ptOrigin.Y
-                    ptZero.Y = CInt(ptZero.Y + ptOrigin.Y)
+                    ptZero.Y = ptZero.Y + ptOrigin.Y
                 End If
 
             Else
@@ -1370,7 +1370,7 @@ Public Class TTChart
             ' 250 px with a top count of 25 gives 10 px per response. With no responses dDiv is 0
             ' and every bar is flat.
             If dElementMax > 0 Then
-                dDiv = dGraphHeight / CDbl(dElementMax)
+                dDiv = dGraphHeight / dElementMax
             Else
                 dDiv = 0
             End If
@@ -1484,7 +1484,7 @@ Public Class TTChart
                     ptOrigin = Me.TranslatePoint(Me.oZeroPoint, 45, dTextBlockWidth)
                 End If
                 If bFlip = True Then
-                    ptZero.Y = CInt(ptZero.Y - ptOrigin.Y)
+                    ptZero.Y = ptZero.Y - ptOrigin.Y
                 End If
 
                 Dim objectStringFormat As StringFormat
@@ -1523,7 +1523,7 @@ Public Class TTChart
                             oMatrix.Reset()
                             sTextRect = New RectangleF(ptZero.X - (dBarWidth * 0.5) + (i * dBarWidth) + (i * 2 * dSpace) + dSpace + dXOffsetForAngledText + dAngledAxisLabelLength, ptZero.Y, dTextBlockWidth, dTextBlockHeight)
                             oPath.AddString(m_oAxisLabels(i), oChartFont.FontFamily, CInt(oChartFont.Style), oChartFont.Size, sTextRect, objectStringFormat)
-                            oMatrix.RotateAt(-45, New Point(CInt(ptZero.X - (dBarWidth * 0.5) + (i * dBarWidth) + (i * 2 * dSpace) + dSpace + dXOffsetForAngledText + dAngledAxisLabelLength), CInt(ptZero.Y)))
+                            oMatrix.RotateAt(-45, New Point(CInt(ptZero.X - (dBarWidth * 0.5) + (i * dBarWidth) + (i * 2 * dSpace) + dSpace + dXOffsetForAngledText + dAngledAxisLabelLength), ptZero.Y))
                             oPath.Transform(oMatrix)
                             e.Graphics.FillPath(Brushes.Black, oPath)
                         Next
@@ -1545,7 +1545,7 @@ Public Class TTChart
                             oMatrix.Reset()
                             sTextRect = New RectangleF(ptZero.X - (dBarWidth * 0.5) + (i * dBarWidth) + (i * 2 * dSpace) + dSpace + dXOffsetForAngledText + dAngledAxisLabelLength, ptZero.Y, dTextBlockWidth, dTextBlockHeight / 2)
                             oPath.AddString(m_oAxisLabels(i), oChartFont.FontFamily, CInt(oChartFont.Style), oChartFont.Size, sTextRect, objectStringFormat)
-                            oMatrix.RotateAt(-45, New Point(CInt(ptZero.X - (dBarWidth * 0.5) + (i * dBarWidth) + (i * 2 * dSpace) + dSpace + dXOffsetForAngledText + dAngledAxisLabelLength), CInt(ptZero.Y)))
+                            oMatrix.RotateAt(-45, New Point(CInt(ptZero.X - (dBarWidth * 0.5) + (i * dBarWidth) + (i * 2 * dSpace) + dSpace + dXOffsetForAngledText + dAngledAxisLabelLength), ptZero.Y))
                             oPath.Transform(oMatrix)
                             e.Graphics.FillPath(Brushes.Black, oPath)
                         Next
@@ -1660,13 +1660,13 @@ Public Class TTChart
                 ' rectangle with zero height. So the bar is only outlined, in its own colour,
                 ' which still leaves a mark on the baseline.
                 If lgbRect.Height = 0 Then
-                    Dim oPoints() As PointF = {New Point(CInt(Me.pnlChartDisplay.Width - oOrigin.X), oOrigin.Y), ptTopLeft, ptTopRight, ptBottomRight, New Point(CInt(Me.pnlChartDisplay.Width - oOrigin.X), oOrigin.Y)}
+                    Dim oPoints() As PointF = {New Point(Me.pnlChartDisplay.Width - oOrigin.X, oOrigin.Y), ptTopLeft, ptTopRight, ptBottomRight, New Point(Me.pnlChartDisplay.Width - oOrigin.X, oOrigin.Y)}
                     oPath.AddLines(oPoints)
                     Dim oPen As New Pen(oColor, 2)
                     e.Graphics.DrawPath(oPen, oPath)
                 Else
                     lgbBrush = New LinearGradientBrush(lgbRect, oColor, oColor, LinearGradientMode.Vertical)
-                    Dim oPoints() As PointF = {New Point(CInt(Me.pnlChartDisplay.Width - oOrigin.X), oOrigin.Y), ptTopLeft, ptTopRight, ptBottomRight, New Point(CInt(Me.pnlChartDisplay.Width - oOrigin.X), oOrigin.Y)}
+                    Dim oPoints() As PointF = {New Point(Me.pnlChartDisplay.Width - oOrigin.X, oOrigin.Y), ptTopLeft, ptTopRight, ptBottomRight, New Point(Me.pnlChartDisplay.Width - oOrigin.X, oOrigin.Y)}
                     oPath.AddLines(oPoints)
                     Dim oPen As New Pen(Color.Black, 2)
                     e.Graphics.DrawPath(oPen, oPath)
@@ -1729,8 +1729,8 @@ Public Class TTChart
                     ptTopLeft = New Point(CInt(Me.pnlChartDisplay.Width - (oOrigin.X + dWidth)), oOrigin.Y)
                     ptBottomLeft = New Point(CInt(Me.pnlChartDisplay.Width - (ptOriginOffset2.X + dWidth)), ptOriginOffset2.Y)
                     ptTopLeft2 = New Point(CInt(Me.pnlChartDisplay.Width - (ptOriginOffset2.X + dWidth)), CInt(ptOriginOffset2.Y - dHeight))
-                    ptTopRight2 = New Point(CInt(Me.pnlChartDisplay.Width - ptOriginOffset2.X), CInt(ptOriginOffset2.Y - dHeight))
-                    ptBottomRight = New Point(CInt(Me.pnlChartDisplay.Width - oOrigin.X), CInt(oOrigin.Y - dHeight))
+                    ptTopRight2 = New Point(Me.pnlChartDisplay.Width - ptOriginOffset2.X, CInt(ptOriginOffset2.Y - dHeight))
+                    ptBottomRight = New Point(Me.pnlChartDisplay.Width - oOrigin.X, CInt(oOrigin.Y - dHeight))
                     ptTopRight = New Point(CInt(Me.pnlChartDisplay.Width - (oOrigin.X + dWidth)), CInt(oOrigin.Y - dHeight))
 
                 Else
@@ -1988,7 +1988,7 @@ Public Class TTChart
                                 Else
                                     ' In right-to-left layout the menu position is mirrored
                                     ' against the control width.
-                                    Me.cmsRightClick.Show(Me, New Point(CInt(Me.Width - e.X), e.Y))
+                                    Me.cmsRightClick.Show(Me, New Point(Me.Width - e.X, e.Y))
                                 End If
                             End If
                         Case Else
@@ -2060,7 +2060,7 @@ Public Class TTChart
                     oPanel.BackColor = Color.WhiteSmoke
                     oPanel.Dock = DockStyle.Fill
                     aLabel = New Label
-                    aLabel.Anchor = CType(((AnchorStyles.Left Or AnchorStyles.Right) Or AnchorStyles.Top) Or AnchorStyles.Bottom, System.Windows.Forms.AnchorStyles)
+                    aLabel.Anchor = ((AnchorStyles.Left Or AnchorStyles.Right) Or AnchorStyles.Top) Or AnchorStyles.Bottom
                     aLabel.Dock = DockStyle.Fill
 
                     If iColumn Mod 2 = 0 Then

@@ -533,7 +533,7 @@ Public Class TTChartGenerator
                 path.AddLine(x + width, y + k, x, y + k)
 
                 path.CloseFigure()
-                _graphic.FillPath(New LinearGradientBrush(New Point(CInt(x), CInt(y)), New Point(CInt(x), y + height + k), color, TTChartData.DarkenColor(color, 20)), path)
+                _graphic.FillPath(New LinearGradientBrush(New Point(x, y), New Point(x, y + height + k), color, TTChartData.DarkenColor(color, 20)), path)
                 _graphic.DrawPath(New Pen(TTChartData.DarkenColor(color, 60)), path)
 
                 path.Reset()
@@ -541,7 +541,7 @@ Public Class TTChartGenerator
                 path.AddLine(x + width + h, y, x + width, y + k)
 
                 path.CloseFigure()
-                _graphic.FillPath(New LinearGradientBrush(New Point(CInt(x), CInt(y)), New Point(CInt(x), y + height + k), color, TTChartData.DarkenColor(color, 20)), path)
+                _graphic.FillPath(New LinearGradientBrush(New Point(x, y), New Point(x, y + height + k), color, TTChartData.DarkenColor(color, 20)), path)
                 _graphic.DrawPath(New Pen(TTChartData.DarkenColor(color, 60)), path)
             End If
         Else
@@ -582,7 +582,7 @@ Public Class TTChartGenerator
                     _graphic.DrawLine(Pens.Gray, right, y1, right - 5, y1)
                     _graphic.DrawLine(Pens.Gray, x + width, y2, x + width + _chartWidth, y2)
 
-                    _graphic.DrawString(scale, _displayFont, New SolidBrush(Color.Black), CInt(right - 5), CInt(y1), format)
+                    _graphic.DrawString(scale, _displayFont, New SolidBrush(Color.Black), right - 5, y1, format)
                     i += 1
                 Next
             End If
@@ -605,7 +605,7 @@ Public Class TTChartGenerator
                     Dim y1 = CInt(y + (height / (_scaleLabels.Length - 1)) * i)
 
                     _graphic.DrawLine(Pens.Black, x + width - 5, y1, x + width + _chartWidth, y1)
-                    _graphic.DrawString(scale, _displayFont, New SolidBrush(Color.Black), CInt(x + width - 5), CInt(y1), format)
+                    _graphic.DrawString(scale, _displayFont, New SolidBrush(Color.Black), x + width - 5, y1, format)
 
                     i += 1
                 Next

@@ -259,7 +259,7 @@ Public Class TTSimpleLineChart
         dPointWidth = (CSng(iEnd - iStart) / oGraphics.ClipBounds.Width)
         ' Moves the window so it ends at the last point of the first dataset in name order; with
         ' 500 points and a span of 60, drawing starts at index 440.
-        iStart = CInt(oDataSets.Values(0).DataPoints.Count - (iEnd - iStart))
+        iStart = oDataSets.Values(0).DataPoints.Count - (iEnd - iStart)
         Dim tag As DataTag
         For Each tag In oTags
             ' Tags before the window are skipped.
@@ -332,7 +332,7 @@ Public Class TTSimpleLineChart
                 dValueHeight = 3
                 Return False
             Else
-                dValueHeight = oData.DataPoints(CInt(iStart - 1))
+                dValueHeight = oData.DataPoints(iStart - 1)
             End If
         End If
         ' The passed end is ignored; drawing always runs to the last data point.

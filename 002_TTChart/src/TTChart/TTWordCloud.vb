@@ -281,8 +281,8 @@ Public Class TTWordCloud
                         angle += direction
                         ' The x offset is stretched by the width-to-height ratio so the spiral
                         ' follows the image's shape.
-                        Dim newx As Double = (_width / 2.0) + (ratio * (radius * System.Math.Cos(angle))) - (CSng(s.Width) / 2.0)
-                        Dim newy As Double = (_height / 2.0) + (radius * System.Math.Sin(angle)) - (CSng(s.Height) / 2.0)
+                        Dim newx As Double = (_width / 2.0) + (ratio * (radius * System.Math.Cos(angle))) - (s.Width / 2.0)
+                        Dim newy As Double = (_height / 2.0) + (radius * System.Math.Sin(angle)) - (s.Height / 2.0)
                         bound = New System.Drawing.Rectangle(CInt(newx), CInt(newy), CInt(s.Width), CInt(s.Height))
                         Exit For
                     End If
@@ -294,8 +294,8 @@ Public Class TTWordCloud
 
                     angle += direction
 
-                    Dim newx As Double = (_width / 2.0) + (ratio * (radius * System.Math.Cos(angle))) - (CSng(s.Width) / 2.0)
-                    Dim newy As Double = (_height / 2.0) + (radius * System.Math.Sin(angle)) - (CSng(s.Height) / 2.0)
+                    Dim newx As Double = (_width / 2.0) + (ratio * (radius * System.Math.Cos(angle))) - (s.Width / 2.0)
+                    Dim newy As Double = (_height / 2.0) + (radius * System.Math.Sin(angle)) - (s.Height / 2.0)
                     bound = New System.Drawing.Rectangle(CInt(newx), CInt(newy), CInt(s.Width), CInt(s.Height))
 
                     ' Once the spiral passes the half-diagonal, this word and all remaining ones
