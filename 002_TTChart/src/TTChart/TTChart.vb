@@ -132,10 +132,10 @@ Public Class TTChart
     ''' </summary>
     Public Sub UpdateData(oQuestion As TTQuestion)
         m_oQuestion = oQuestion
-        Dim m_oResults As TTResults = oQuestion.GetResults()
-        Me.m_oAxisLabels = m_oResults.GetAnswers()
-        Me.m_oElements = m_oResults.GetCounts()
-        m_oDivisor = m_oResults.Responders
+        Dim oResults As TTResults = oQuestion.GetResults()
+        Me.m_oAxisLabels = oResults.GetAnswers()
+        Me.m_oElements = oResults.GetCounts()
+        m_oDivisor = oResults.Responders
         ' A responder count of 0 becomes 1, so percent labels never divide by zero and read 0%
         ' when nobody answered.
         If m_oDivisor = 0 Then
@@ -632,7 +632,7 @@ Public Class TTChart
             End If
 
             ' Span of all pairs and gaps: 2n bars plus 2n halves of a gap.
-            Dim iTotalWidth As Double = (dBarWidth * 2) * iElements + dSpace * 2 + (iOffset * 2 * dSpace)
+            Dim dTotalWidth As Double = (dBarWidth * 2) * iElements + dSpace * 2 + (iOffset * 2 * dSpace)
 
             If b3DChart Then
                 dGraphHeight -= Math.Abs(yTranslationForAngle(dAngle, dWidth) + 2)
@@ -679,27 +679,27 @@ Public Class TTChart
             If bDataLabels Then
                 If Common.m_bRightToLeft Then
                     If b3DChart Then
-                        oPath.AddLine(New Point(Me.pnlChartDisplay.Width - ptZero.X, ptZero.Y), New Point(CInt(Me.pnlChartDisplay.Width - (ptZero.X + iTotalWidth)), ptZero.Y))
-                        oPath.AddLine(New Point(CInt(Me.pnlChartDisplay.Width - (ptDepth.X + iTotalWidth)), ptDepth.Y), New Point(Me.pnlChartDisplay.Width - ptDepth.X, ptDepth.Y))
+                        oPath.AddLine(New Point(Me.pnlChartDisplay.Width - ptZero.X, ptZero.Y), New Point(CInt(Me.pnlChartDisplay.Width - (ptZero.X + dTotalWidth)), ptZero.Y))
+                        oPath.AddLine(New Point(CInt(Me.pnlChartDisplay.Width - (ptDepth.X + dTotalWidth)), ptDepth.Y), New Point(Me.pnlChartDisplay.Width - ptDepth.X, ptDepth.Y))
                         oPath.AddLine(New Point(Me.pnlChartDisplay.Width - ptZero.X, ptZero.Y), New Point(Me.pnlChartDisplay.Width - ptDepth.X, ptDepth.Y))
                         Dim oPen As New Pen(Color.Black, 2)
                         e.Graphics.DrawPath(oPen, oPath)
                         e.Graphics.FillPath(New SolidBrush(Color.LightGray), oPath)
                     Else
-                        oPath.AddLine(ptZero, New Point(CInt(Me.pnlChartDisplay.Width - (ptZero.X + iTotalWidth)), ptZero.Y))
+                        oPath.AddLine(ptZero, New Point(CInt(Me.pnlChartDisplay.Width - (ptZero.X + dTotalWidth)), ptZero.Y))
                         Dim oPen As New Pen(Color.Black, 2)
                         e.Graphics.DrawPath(oPen, oPath)
                     End If
                 Else
                     If b3DChart Then
-                        oPath.AddLine(ptZero, New Point(CInt(ptZero.X + iTotalWidth), ptZero.Y))
-                        oPath.AddLine(New Point(CInt(ptDepth.X + iTotalWidth), ptDepth.Y), ptDepth)
+                        oPath.AddLine(ptZero, New Point(CInt(ptZero.X + dTotalWidth), ptZero.Y))
+                        oPath.AddLine(New Point(CInt(ptDepth.X + dTotalWidth), ptDepth.Y), ptDepth)
                         oPath.AddLine(ptZero, ptDepth)
                         Dim oPen As New Pen(Color.Black, 2)
                         e.Graphics.DrawPath(oPen, oPath)
                         e.Graphics.FillPath(New SolidBrush(Color.LightGray), oPath)
                     Else
-                        oPath.AddLine(ptZero, New Point(CInt(ptZero.X + iTotalWidth), ptZero.Y))
+                        oPath.AddLine(ptZero, New Point(CInt(ptZero.X + dTotalWidth), ptZero.Y))
                         Dim oPen As New Pen(Color.Black, 2)
                         e.Graphics.DrawPath(oPen, oPath)
                     End If
@@ -1351,7 +1351,7 @@ Public Class TTChart
             ' Total span of the bars and their gaps: n bars plus 2n halves of a gap, since iOffset
             ' is n - 1 for any n ≥ 1. Example: 4 bars of 115.9 and a dSpace of 29.2 give 463.6 +
             ' 233.6 = 697.2, the graph width.
-            Dim iTotalWidth As Double = (dBarWidth * iElements) + (dSpace * 2) + (iOffset * 2 * dSpace)
+            Dim dTotalWidth As Double = (dBarWidth * iElements) + (dSpace * 2) + (iOffset * 2 * dSpace)
 
             ' In 3D the back face rises above the front top, so its vertical shift plus 2 comes
             ' off the usable height.
@@ -1383,32 +1383,32 @@ Public Class TTChart
 
                 ' ptDepth, the base's back corner, sits 4 px deeper than the bars' side faces, so
                 ' the gray floor reaches past them. The base runs from the front baseline to that
-                ' back line across iTotalWidth, and in right-to-left layout every X is mirrored as
+                ' back line across dTotalWidth, and in right-to-left layout every X is mirrored as
                 ' panel width minus X.
                 If Common.m_bRightToLeft Then
                     If b3DChart Then
-                        oPath.AddLine(New Point(Me.pnlChartDisplay.Width - ptZero.X, ptZero.Y), New Point(CInt(Me.pnlChartDisplay.Width - (ptZero.X + iTotalWidth)), ptZero.Y))
-                        oPath.AddLine(New Point(CInt(Me.pnlChartDisplay.Width - (ptDepth.X + iTotalWidth)), ptDepth.Y), New Point(Me.pnlChartDisplay.Width - ptDepth.X, ptDepth.Y))
+                        oPath.AddLine(New Point(Me.pnlChartDisplay.Width - ptZero.X, ptZero.Y), New Point(CInt(Me.pnlChartDisplay.Width - (ptZero.X + dTotalWidth)), ptZero.Y))
+                        oPath.AddLine(New Point(CInt(Me.pnlChartDisplay.Width - (ptDepth.X + dTotalWidth)), ptDepth.Y), New Point(Me.pnlChartDisplay.Width - ptDepth.X, ptDepth.Y))
                         oPath.AddLine(New Point(Me.pnlChartDisplay.Width - ptZero.X, ptZero.Y), New Point(Me.pnlChartDisplay.Width - ptDepth.X, ptDepth.Y))
                         Dim oPen As New Pen(Color.Black, 2)
                         e.Graphics.DrawPath(oPen, oPath)
                         e.Graphics.FillPath(New SolidBrush(Color.LightGray), oPath)
                     Else
-                        oPath.AddLine(ptZero, New Point(CInt(Me.pnlChartDisplay.Width - (ptZero.X + iTotalWidth)), ptZero.Y))
+                        oPath.AddLine(ptZero, New Point(CInt(Me.pnlChartDisplay.Width - (ptZero.X + dTotalWidth)), ptZero.Y))
                         Dim oPen As New Pen(Color.Black, 2)
                         e.Graphics.DrawPath(oPen, oPath)
                     End If
 
                 Else
                     If b3DChart Then
-                        oPath.AddLine(ptZero, New Point(CInt(ptZero.X + iTotalWidth), ptZero.Y))
-                        oPath.AddLine(New Point(CInt(ptDepth.X + iTotalWidth), ptDepth.Y), ptDepth)
+                        oPath.AddLine(ptZero, New Point(CInt(ptZero.X + dTotalWidth), ptZero.Y))
+                        oPath.AddLine(New Point(CInt(ptDepth.X + dTotalWidth), ptDepth.Y), ptDepth)
                         oPath.AddLine(ptZero, ptDepth)
                         Dim oPen As New Pen(Color.Black, 2)
                         e.Graphics.DrawPath(oPen, oPath)
                         e.Graphics.FillPath(New SolidBrush(Color.LightGray), oPath)
                     Else
-                        oPath.AddLine(ptZero, New Point(CInt(ptZero.X + iTotalWidth), ptZero.Y))
+                        oPath.AddLine(ptZero, New Point(CInt(ptZero.X + dTotalWidth), ptZero.Y))
                         Dim oPen As New Pen(Color.Black, 2)
                         e.Graphics.DrawPath(oPen, oPath)
                     End If

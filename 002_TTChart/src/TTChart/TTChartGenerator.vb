@@ -296,7 +296,7 @@ Public Class TTChartGenerator
 
         Dim minFit As Double = _maxResult * 2
 
-        Dim numGraphs As Integer
+        Dim numSteps As Integer
         Dim scaleValue As Double
         Dim bestScaleValue As Double
 
@@ -308,7 +308,7 @@ Public Class TTChartGenerator
             scaleValue = CalcStepSize(scaleValue)
 
             If (scaleValue * possibleScale < minFit) AndAlso (scaleValue * possibleScale >= canvasMax) Then
-                numGraphs = possibleScale
+                numSteps = possibleScale
                 bestScaleValue = scaleValue
                 minFit = scaleValue * possibleScale
             End If
@@ -316,14 +316,14 @@ Public Class TTChartGenerator
 
         ' Bars are scaled against the top scale label, so a bar of that value reaches the top of
         ' the plot.
-        _maxResult = bestScaleValue * numGraphs
+        _maxResult = bestScaleValue * numSteps
 
-        ReDim _scaleLabels(numGraphs)
-        For i = 0 To numGraphs
+        ReDim _scaleLabels(numSteps)
+        For i = 0 To numSteps
             If (_valueFormat <> ITTChartSettings.DataValueFormat.COUNT) Then
-                _scaleLabels(numGraphs - i) = Common.DisplayString(My.Resources.Localization.XPercent, CStr(Math.Round(i * bestScaleValue, 4)))
+                _scaleLabels(numSteps - i) = Common.DisplayString(My.Resources.Localization.XPercent, CStr(Math.Round(i * bestScaleValue, 4)))
             Else
-                _scaleLabels(numGraphs - i) = CStr(Math.Round(i * bestScaleValue, 4))
+                _scaleLabels(numSteps - i) = CStr(Math.Round(i * bestScaleValue, 4))
             End If
         Next
     End Sub
@@ -589,12 +589,12 @@ Public Class TTChartGenerator
 
             ' The floor is drawn in 3D even without a scale, inside the _scaleheight reserved
             ' below the plot.
-            Dim yy = y + height + k
-            Dim yyy = yy - k
+            Dim floorFront = y + height + k
+            Dim floorBack = floorFront - k
             path.Reset()
-            path.AddLine(right + _chartWidth, yy, right, yy)
-            path.AddLine(right, yy, x + width, yyy)
-            path.AddLine(x + width, yyy, x + width + _chartWidth, yyy)
+            path.AddLine(right + _chartWidth, floorFront, right, floorFront)
+            path.AddLine(right, floorFront, x + width, floorBack)
+            path.AddLine(x + width, floorBack, x + width + _chartWidth, floorBack)
             path.CloseFigure()
             _graphic.FillPath(New SolidBrush(Color.LightGray), path)
             _graphic.DrawPath(Pens.Gray, path)
@@ -612,8 +612,8 @@ Public Class TTChartGenerator
                 ' draw section separation lines
                 For i = 0 To _sectionCount
                     ' One tick per answer group, dividing the plot width evenly.
-                    Dim xx1 = CInt(x + width + _chartWidth / _sectionCount * i)
-                    _graphic.DrawLine(Pens.Black, xx1, y + height, xx1, y + height + 5)
+                    Dim tickX = CInt(x + width + _chartWidth / _sectionCount * i)
+                    _graphic.DrawLine(Pens.Black, tickX, y + height, tickX, y + height + 5)
                 Next
             End If
         End If

@@ -200,7 +200,7 @@ Public Class TTWordCloud
     Public Function GenerateWordCloud(words As List(Of WordCount)) As Image
         Dim minweight As Integer = 0
         ' A fixed seed gives the same layout for the same input.
-        Dim seed As Random = New Random(0)
+        Dim placementRandom As Random = New Random(0)
         ' Sorts the caller's list in place, highest count first. The placement and drawing loops
         ' rely on this order.
         words.Sort()
@@ -267,7 +267,7 @@ Public Class TTWordCloud
             ' Even-indexed words spiral one way and odd-indexed words the other.
             Dim direction As Double = IIf(i Mod 2 = 0, scalefactor, -scalefactor)
             Dim radius As Double = 0
-            Dim angle As Double = seed.NextDouble * 10
+            Dim angle As Double = placementRandom.NextDouble * 10
             Dim dobreak As Boolean = True
             Do
                 overlap = False
