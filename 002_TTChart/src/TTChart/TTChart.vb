@@ -1871,7 +1871,7 @@ Public Class TTChart
     ''' For numeric questions UpdateText needs the labels that DrawText creates, so DrawText must
     ''' run first.
     ''' </summary>
-    Private Sub frmResults_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub TTChart_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.SetStyle(ControlStyles.UserPaint, True)
         Me.SetStyle(ControlStyles.AllPaintingInWmPaint, True)
         Me.SetStyle(ControlStyles.DoubleBuffer, True)
@@ -1884,7 +1884,7 @@ Public Class TTChart
         m_bCaptureChartSize = True
     End Sub
 
-    Private Sub frmResults_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+    Private Sub TTChart_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         Dim i As Integer
         Dim bBarSelected As Boolean = False
 

@@ -374,7 +374,7 @@ Public Class TTSimpleLineChart
         RaiseEvent HighlightedData(iData)
     End Sub
 
-    Private Sub SimpleChart_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+    Private Sub TTSimpleLineChart_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         Dim p As Point
         p = PointToClient(Control.MousePosition)
         'If not inside the control client area
@@ -412,15 +412,15 @@ Public Class TTSimpleLineChart
 
     End Sub
 
-    Private Sub SimpleChart_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
+    Private Sub TTSimpleLineChart_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
         CheckMousePosition()
     End Sub
 
-    Private Sub SimpleChart_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseHover
+    Private Sub TTSimpleLineChart_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseHover
         CheckMousePosition()
     End Sub
 
-    Private Sub SimpleChart_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub TTSimpleLineChart_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         DrawBackground()
     End Sub
 
