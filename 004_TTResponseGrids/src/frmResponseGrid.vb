@@ -639,8 +639,8 @@ Partial Public Class frmResponseGrid
 
         ' Positions use the fixed kMINSPACE gap of 5 and a 2.5 pixel margin, which matches the
         ' size SnapBackSize gives the form, not the stretched spacers used during a drag.
-        iX = (iNum Mod iColumns) * (iCellWidth + 5) + 2.5
-        iY = (iNum \ iColumns) * (iCellHeight + 5) + 2.5
+        iX = (iNum Mod iColumns) * (iCellWidth + kMINSPACE) + 2.5
+        iY = (iNum \ iColumns) * (iCellHeight + kMINSPACE) + 2.5
 
         ' In the non-responder view, answered cells are filled with a transparent brush over the
         ' white background. Their slot stays empty, so the other cells do not shift.
