@@ -587,7 +587,7 @@ Public Class frmResponseDisplay
         If oldPD IsNot Nothing Then
             ' The lookup entry is dropped only if the row was actually in the list.
             If _responseDisplayData.Remove(oldPD) Then
-                ParticipantData.RemoveRollParticipantDataFromLookup(oldParticipant.Key)
+                ParticipantData.RemoveParticipantDataFromLookup(oldParticipant.Key)
                 _needsSorted = True
                 ' Re-reads every participant's current response and flags a redraw.
                 UpdateAllResponses()
@@ -627,7 +627,7 @@ Public Class frmResponseDisplay
     ''' <summary>
     ''' The first location change is not saved; every later move is written to settings.
     ''' </summary>
-    Private Sub frmRollCallGrid_LocationChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.LocationChanged
+    Private Sub frmResponseDisplay_LocationChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.LocationChanged
         If _formLoaded Then
             _settings.SaveFormLocation(Me)
         Else
@@ -635,11 +635,11 @@ Public Class frmResponseDisplay
         End If
     End Sub
 
-    Private Sub frmRollCallGrid_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
+    Private Sub frmResponseDisplay_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
         _needsResized = True
     End Sub
 
-    Private Sub frmRollCallGrid_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+    Private Sub frmResponseDisplay_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
         If Visible Then
             _settings.LoadFormLocation(Me)
 
@@ -649,13 +649,13 @@ Public Class frmResponseDisplay
         End If
     End Sub
 
-    Private Sub frmRollCallGrid_Activated(sender As Object, e As EventArgs) Handles MyBase.Activated
+    Private Sub frmResponseDisplay_Activated(sender As Object, e As EventArgs) Handles MyBase.Activated
         If ControllerObject IsNot Nothing Then
             ControllerObject.FormVisibilityChanged(Me, Visible)
         End If
     End Sub
 
-    Private Sub frmRollCallGrid_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub frmResponseDisplay_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Detaches from the controller before the data below is cleared; every callback in this
         ' form reads _responseDisplayData.
         If ControllerObject IsNot Nothing Then
@@ -783,7 +783,7 @@ Public Class frmResponseDisplay
             Return PD
         End Function
 
-        Public Shared Sub RemoveRollParticipantDataFromLookup(ByVal key As Integer)
+        Public Shared Sub RemoveParticipantDataFromLookup(ByVal key As Integer)
             If _participantLookup.ContainsKey(key) Then
                 _participantLookup.Remove(key)
             End If

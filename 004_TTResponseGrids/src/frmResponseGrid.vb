@@ -629,7 +629,7 @@ Partial Public Class frmResponseGrid
         Dim iY As Integer
         Dim iNum As Integer
         Dim oBrush As Brush
-        Dim oCellFont As Brush
+        Dim oTextBrush As Brush
         Dim oPen As Pen
 
         If oData.Index < iStart Then Exit Sub
@@ -647,28 +647,28 @@ Partial Public Class frmResponseGrid
         If type <> TTQuestion.TTResponseGrid.NonResponders Then
             If oData.State = 0 Then
                 oBrush = oBaseBrush
-                oCellFont = New SolidBrush(oBaseFore)
+                oTextBrush = New SolidBrush(oBaseFore)
                 oPen = New Pen(oBaseFore)
             Else
                 ' Answer states cycle through the three answer brushes: state 1 uses oBrushes(0),
                 ' state 3 uses oBrushes(2), and state 4 wraps back to oBrushes(0) because (4 - 1)
                 ' Mod 3 = 0.
                 oBrush = oBrushes(((oData.State - 1) Mod oBrushes.Length))
-                oCellFont = New SolidBrush(oCellFore(((oData.State - 1) Mod oBrushes.Length)))
+                oTextBrush = New SolidBrush(oCellFore(((oData.State - 1) Mod oBrushes.Length)))
                 oPen = New Pen(oCellFore(((oData.State - 1) Mod oBrushes.Length)))
             End If
 
             oGraphics.FillRectangle(oBrush, iX, iY, iCellWidth, iCellHeight)
-            oGraphics.DrawString(GetDisplay(oData), oFont, oCellFont, New RectangleF(iX, iY, iCellWidth, iCellHeight), oFormat)
+            oGraphics.DrawString(GetDisplay(oData), oFont, oTextBrush, New RectangleF(iX, iY, iCellWidth, iCellHeight), oFormat)
             oGraphics.DrawRectangle(oPen, iX, iY, iCellWidth, iCellHeight)
         Else
             If oData.State = 0 Then
                 oBrush = oBaseBrush
-                oCellFont = New SolidBrush(oBaseFore)
+                oTextBrush = New SolidBrush(oBaseFore)
                 oPen = New Pen(oBaseFore)
 
                 oGraphics.FillRectangle(oBrush, iX, iY, iCellWidth, iCellHeight)
-                oGraphics.DrawString(GetDisplay(oData), oFont, oCellFont, New RectangleF(iX, iY, iCellWidth, iCellHeight), oFormat)
+                oGraphics.DrawString(GetDisplay(oData), oFont, oTextBrush, New RectangleF(iX, iY, iCellWidth, iCellHeight), oFormat)
                 oGraphics.DrawRectangle(oPen, iX, iY, iCellWidth, iCellHeight)
             Else
                 oBrush = New SolidBrush(Color.Transparent)
