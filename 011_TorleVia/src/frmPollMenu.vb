@@ -112,7 +112,7 @@ Public Class frmPollMenu
         cboTestMessage.SelectedIndex = g_oSettings.TestComplete
         ' The custom message is limited to printable ASCII characters and space.
         txtCustom.ValidCharacters = "!""#$%&'()*+,-./0123456789:;<=>?@ABCDEFGHIJKLMNOPQRSTUVWXYZ[\]^_`abcdefghijklmnopqrstuvwxyz{|}~ "
-        If g_oSettings.TestComplete = 4 Then
+        If g_oSettings.TestComplete = ITTTKSettings.NXTTestComplete.Custom Then
             txtCustom.Text = g_oSettings.CustomTestCompleteMessage
         End If
         chkPrompt.Checked = g_oSettings.PromptDisplayMessage
@@ -220,7 +220,7 @@ Public Class frmPollMenu
             g_oSettings.TKTimeLimit = cboTimeLimit.SelectedIndex
             ' Hours and minutes become defaults only when a duration is chosen, so other choices
             ' keep the earlier defaults.
-            If g_oSettings.TKTimeLimit = 1 Then
+            If g_oSettings.TKTimeLimit = ITTTKSettings.TimeLimit.SetDuration Then
                 g_oSettings.TKHours = CType(tbHours.Text, Integer)
                 g_oSettings.TKMinutes = CType(tbMinutes.Text, Integer)
             End If

@@ -111,22 +111,22 @@ Public Class frmTimer
             txtHours.Text = m_LocalSettings.Hours
             txtMinutes.Text = m_LocalSettings.Minutes
             Select Case m_LocalSettings.TimeLimit
-                Case 0
+                Case ITTTKSettings.TimeLimit.None
                     rdoNoTimer.Checked = True
-                Case 1
+                Case ITTTKSettings.TimeLimit.SetDuration
                     rdoDuration.Checked = True
-                Case 2
+                Case ITTTKSettings.TimeLimit.SetEndTime
                     rdoEndTime.Checked = True
             End Select
         Else
             txtHours.Text = g_oSettings.TKHours
             txtMinutes.Text = g_oSettings.TKMinutes
             Select Case g_oSettings.TKTimeLimit
-                Case 0
+                Case ITTTKSettings.TimeLimit.None
                     rdoNoTimer.Checked = True
-                Case 1
+                Case ITTTKSettings.TimeLimit.SetDuration
                     rdoDuration.Checked = True
-                Case 2
+                Case ITTTKSettings.TimeLimit.SetEndTime
                     rdoEndTime.Checked = True
             End Select
         End If
