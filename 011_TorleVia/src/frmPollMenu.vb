@@ -178,7 +178,7 @@ Public Class frmPollMenu
         If (e.KeyCode = Windows.Forms.Keys.Enter) Or (e.KeyCode = Windows.Forms.Keys.Return) Then
             HasLoggedIn = True
             bUserCommitted = True
-            DialogResult = CType(System.Windows.Forms.DialogResult.OK, System.Windows.Forms.DialogResult)
+            DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         End If
     End Sub
@@ -278,7 +278,7 @@ Public Class frmPollMenu
 
     Private Sub Panel1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Panel1.SizeChanged
         ' The form's height follows the bottom edge of Panel1 plus a fixed margin.
-        Me.Height = CType((Panel1.Top + Panel1.Height + 149), Integer)
+        Me.Height = Panel1.Top + Panel1.Height + 149
     End Sub
 
 End Class
