@@ -480,7 +480,7 @@ Public Class frmProgressMonitor
     End Sub
 
 
-    Private Sub btnFeedback_ButtonClicked() Handles btnMessages.ButtonClicked
+    Private Sub btnMessages_ButtonClicked() Handles btnMessages.ButtonClicked
         Me.DisplayPanel(ActivePanel.Feedback)
     End Sub
 #End Region

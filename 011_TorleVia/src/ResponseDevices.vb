@@ -457,7 +457,7 @@ Module ResponseDevices
             End If
         End If
     End Sub
-    Private Sub m_oResponseSource_TestData(ByVal ReceiverID As String, ByVal DeviceID As String, ByVal Control As String, ByVal Data() As String) Handles m_oResponseSource.NewTestData
+    Private Sub m_oResponseSource_NewTestData(ByVal ReceiverID As String, ByVal DeviceID As String, ByVal Control As String, ByVal Data() As String) Handles m_oResponseSource.NewTestData
         If oTest Is Nothing Then Return
         If IsPolling() Then
             oTest.MakeDirty()

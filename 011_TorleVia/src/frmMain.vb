@@ -649,7 +649,7 @@ Public Class frmMain
         ContinueSession()
     End Sub
 
-    Private Sub mnuTimerOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSetTimer.Click
+    Private Sub mnuSetTimer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSetTimer.Click
         SetTimer()
 
     End Sub

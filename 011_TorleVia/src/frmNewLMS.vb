@@ -58,7 +58,7 @@ Partial Friend Class frmNewLMS
 
 #Region "Form Events"
 
-    Private Sub frmLMS_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmNewLMS_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Clears the shared reference to this form when it closes.
         LMSCommon.m_ofrmLMS = Nothing
     End Sub
@@ -67,7 +67,7 @@ Partial Friend Class frmNewLMS
 
 #Region "Load"
 
-    Private Sub frmLMS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmNewLMS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         cboLMS.Items.Clear()
         cboLMS.Items.Add("Acuity")
         cboLMS.Items.Add("BRIRERA")
