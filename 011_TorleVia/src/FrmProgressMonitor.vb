@@ -1065,7 +1065,7 @@ Public Class frmProgressMonitor
     End Sub
 
     Private Sub AddFeedback(ByVal sDeviceID As String, ByVal sFeedback As String, ByVal oTimeStamp As DateTime)
-        Dim eFeedbackType As TTUserFeedback.FeedbackDisplay = 0
+        Dim eFeedbackType As TTUserFeedback.FeedbackDisplay = TTUserFeedback.FeedbackDisplay.Normal
         Dim oParticipant As TTParticipant = m_oSession.ParticipantList.Participants(sDeviceID)
         If m_oSession.IsAnonymous Then
             oParticipant = Nothing

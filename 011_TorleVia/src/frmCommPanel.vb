@@ -106,25 +106,25 @@ Public Class frmCommPanel
 
         ' Each phase runs for every device before the next phase starts.
         For i As Integer = 100000 To MaxDeviceId
-            ResponseDevices.m_oResponseSource_NewTestMessage(New NXTTestResponseEventArgs("SIM", CStr(i), Data, &HF1, 1))
+            ResponseDevices.m_oResponseSource_NewTestMessage(New NXTTestResponseEventArgs("SIM", CStr(i), Data, NXTTestSend.ClickerCheckIn, 1))
             Application.DoEvents()
         Next
 
         oTime = Now()
         For i As Integer = 100000 To MaxDeviceId
-            ResponseDevices.m_oResponseSource_NewTestMessage(New NXTTestResponseEventArgs("SIM", CStr(i), System.Text.Encoding.ASCII.GetBytes(CStr(i)), &HF3, 1))
+            ResponseDevices.m_oResponseSource_NewTestMessage(New NXTTestResponseEventArgs("SIM", CStr(i), System.Text.Encoding.ASCII.GetBytes(CStr(i)), NXTTestSend.SendResponseStudentID, 1))
             Application.DoEvents()
         Next
 
         oTime = Now()
         For i As Integer = 100000 To MaxDeviceId
-            ResponseDevices.m_oResponseSource_NewTestMessage(New NXTTestResponseEventArgs("SIM", CStr(i), System.Text.Encoding.ASCII.GetBytes(CStr(i)), &HF4, 1))
+            ResponseDevices.m_oResponseSource_NewTestMessage(New NXTTestResponseEventArgs("SIM", CStr(i), System.Text.Encoding.ASCII.GetBytes(CStr(i)), NXTTestSend.SendQuestionCount, 1))
             Application.DoEvents()
         Next
 
         oTime = Now()
         For i As Integer = 100000 To MaxDeviceId
-            ResponseDevices.m_oResponseSource_NewTestMessage(New NXTTestResponseEventArgs("SIM", CStr(i), System.Text.Encoding.ASCII.GetBytes(CStr(i)), &HF5, 1))
+            ResponseDevices.m_oResponseSource_NewTestMessage(New NXTTestResponseEventArgs("SIM", CStr(i), System.Text.Encoding.ASCII.GetBytes(CStr(i)), NXTTestSend.SendClickerQuestionsOpen, 1))
             Application.DoEvents()
         Next
 
