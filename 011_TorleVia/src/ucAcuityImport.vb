@@ -1029,7 +1029,7 @@ Friend Class ucAcuityImport
                 Return False
             End Try
             intTimeoutCheck += 1
-            If intTimeoutCheck = 10 * 10 Then
+            If intTimeoutCheck = kTimeOutLength * 10 Then
                 'we are giving up
                 bWorkCompleted = True
                 oCallbackContainer = Nothing
@@ -1071,7 +1071,7 @@ Friend Class ucAcuityImport
             End Try
 
             intTimeoutCheck += 1
-            If intTimeoutCheck = 10 * 10 Then
+            If intTimeoutCheck = kTimeOutLength * 10 Then
                 'we are giving up
                 bWorkCompleted = True
                 oCallbackContainer = Nothing
@@ -1113,7 +1113,7 @@ Friend Class ucAcuityImport
             End Try
 
             intTimeoutCheck += 1
-            If intTimeoutCheck = 10 * 10 Then
+            If intTimeoutCheck = kTimeOutLength * 10 Then
                 'we are giving up
                 bWorkCompleted = True
                 oCallbackContainer = Nothing
@@ -1155,7 +1155,7 @@ Friend Class ucAcuityImport
             End Try
 
             intTimeoutCheck += 1
-            If intTimeoutCheck = 10 * 10 Then
+            If intTimeoutCheck = kTimeOutLength * 10 Then
                 'we are giving up
                 bWorkCompleted = True
                 oCallbackContainer = Nothing
@@ -1199,7 +1199,7 @@ Friend Class ucAcuityImport
             End Try
 
             intTimeoutCheck += 1
-            If intTimeoutCheck = 10 * 10 Then
+            If intTimeoutCheck = kTimeOutLength * 10 Then
                 'we are giving up
                 bWorkCompleted = True
                 oCallbackContainer = Nothing
@@ -1240,7 +1240,7 @@ Friend Class ucAcuityImport
             End Try
 
             intTimeoutCheck += 1
-            If intTimeoutCheck = 10 * 10 Then
+            If intTimeoutCheck = kTimeOutLength * 10 Then
                 'we are giving up
                 bWorkCompleted = True
                 oCallbackContainer = Nothing
@@ -1285,7 +1285,7 @@ Friend Class ucAcuityImport
             End Try
 
             intTimeoutCheck += 1
-            If intTimeoutCheck = 10 * 10 Then
+            If intTimeoutCheck = kTimeOutLength * 10 Then
                 'we are giving up
                 bWorkCompleted = True
                 oCallbackTestSession = Nothing
