@@ -740,7 +740,7 @@ Public Class frmProgressMonitor
         Dim dAvgScore As Double
         Dim dSessionAvgScore As Double
         Dim iSessionTestCount As Integer
-        Dim lAvgAnswered As Double
+        Dim dAvgAnswered As Double
 
         Dim oAvgData As New List(Of Double)
         Dim oWeightData As New List(Of Integer)
@@ -793,24 +793,24 @@ Public Class frmProgressMonitor
             dSessionAvgScore = dSessionAvgScore / iSessionTestCount
         End If
         If m_oSession.RespondedVersionCount = 0 Then
-            lAvgAnswered = 0
+            dAvgAnswered = 0
         Else
             ' This divides the summed per-version answered counts by the number of versions that
             ' have responses. With no responded versions, it is 0.
-            lAvgAnswered = iAnsweredCount / (m_oSession.RespondedVersionCount)
+            dAvgAnswered = iAnsweredCount / (m_oSession.RespondedVersionCount)
         End If
         ' During construction the labels are set directly. Otherwise the text goes through Invoke
         ' so the labels are updated on the form's thread.
         If Me.bInitializing Then
             Me.UpdateAverageScore(DisplayString(My.Resources.Localization.AverageScoreNumber, Math.Round(dSessionAvgScore * 100, 2)))
-            Me.UpdateAverageAnswered(DisplayString(My.Resources.Localization.AvgNumberAnsQuestionsColon, lAvgAnswered & " / " & m_oSession.HighestQuestionCount))
+            Me.UpdateAverageAnswered(DisplayString(My.Resources.Localization.AvgNumberAnsQuestionsColon, dAvgAnswered & " / " & m_oSession.HighestQuestionCount))
         Else
-            Dim objArray1(0) As Object
-            Dim objArray2(0) As Object
-            objArray1(0) = DisplayString(My.Resources.Localization.AverageScoreNumber, Math.Round(dSessionAvgScore * 100, 2))
-            Me.Invoke(oUpdateAverageScore, objArray1)
-            objArray2(0) = DisplayString(My.Resources.Localization.AvgNumberAnsQuestionsColon, lAvgAnswered & " / " & m_oSession.HighestQuestionCount)
-            Me.Invoke(oUpdateAverageAnswered, objArray2)
+            Dim oScoreArgs(0) As Object
+            Dim oAnsweredArgs(0) As Object
+            oScoreArgs(0) = DisplayString(My.Resources.Localization.AverageScoreNumber, Math.Round(dSessionAvgScore * 100, 2))
+            Me.Invoke(oUpdateAverageScore, oScoreArgs)
+            oAnsweredArgs(0) = DisplayString(My.Resources.Localization.AvgNumberAnsQuestionsColon, dAvgAnswered & " / " & m_oSession.HighestQuestionCount)
+            Me.Invoke(oUpdateAverageAnswered, oAnsweredArgs)
         End If
     End Sub
 

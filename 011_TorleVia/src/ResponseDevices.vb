@@ -651,9 +651,9 @@ Module ResponseDevices
                     ' least 14 bytes long. Status carries the test index the device last held, and
                     ' 0 means none.
                     Case NXTTestSend.ClickerCheckIn
-                        Dim SerialNumber As String = System.Text.Encoding.ASCII.GetString(e.Data, 11, 3)
+                        Dim LanguageCode As String = System.Text.Encoding.ASCII.GetString(e.Data, 11, 3)
                         Dim ClickerVersion As New Version(e.Data(8), e.Data(9), e.Data(10))
-                        m_oResponseSource.SetLanguage(e.DeviceId, SerialNumber)
+                        m_oResponseSource.SetLanguage(e.DeviceId, LanguageCode)
                         frmInvalidResponse.RemoveInvalid(e.DeviceId)
                         Dim oResponder As TTResponder = oTest.Responder(sNewID)
                         ' A responder marked DeviceMissing is dropped, and its participant is

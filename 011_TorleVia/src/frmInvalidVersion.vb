@@ -29,11 +29,11 @@ Public Class frmInvalidVersion
 
     End Sub
     Private Sub AddItem(ByVal DeviceID As String, ByVal oPart As TTParticipant)
-        Dim i As ListViewItem = lstvUsers.Items.Add(DeviceID)
+        Dim oItem As ListViewItem = lstvUsers.Items.Add(DeviceID)
         If oPart IsNot Nothing Then
-            i.SubItems.Add(Trim(oPart.FirstName & " " & oPart.LastName))
+            oItem.SubItems.Add(Trim(oPart.FirstName & " " & oPart.LastName))
         Else
-            i.SubItems.Add("")
+            oItem.SubItems.Add("")
         End If
     End Sub
 

@@ -393,13 +393,13 @@ Partial Friend Class frmNewLMS
         ''' </summary>
         Public Shared Function DoWork(ByVal oHandler As WorkHandler) As LMSWorker
             Dim oWorker As New LMSWorker
-            oWorker.oWorker = oHandler
+            oWorker.oWorkHandler = oHandler
             Return oWorker
         End Function
 
-        Protected oWorker As WorkHandler
+        Protected oWorkHandler As WorkHandler
         Protected Overrides Sub Work()
-            oWorker.Invoke()
+            oWorkHandler.Invoke()
         End Sub
 
         Public Delegate Sub WorkHandler()

@@ -98,7 +98,7 @@ Public Class frmValidateVersion
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
-        Dim aryRests As New List(Of String)
+        Dim aryResponses As New List(Of String)
         Dim sCode As String
 
         Dim oRespTemp As TTResponse
@@ -110,7 +110,7 @@ Public Class frmValidateVersion
 
         'Add the responses to the list
         For Each oRespTemp In oParticipant.Responses
-            aryRests.Add(oRespTemp.Response)
+            aryResponses.Add(oRespTemp.Response)
         Next
 
         Me.Close()
