@@ -112,7 +112,7 @@ Public Class frmPollMenu
         cboTestMessage.SelectedIndex = g_oSettings.TestComplete
         ' The custom message is limited to printable ASCII characters and space.
         txtCustom.ValidCharacters = "!""#$%&'()*+,-./0123456789:;<=>?@ABCDEFGHIJKLMNOPQRSTUVWXYZ[\]^_`abcdefghijklmnopqrstuvwxyz{|}~ "
-        If g_oSettings.TestComplete = 4 Then
+        If g_oSettings.TestComplete = ITTTKSettings.NXTTestComplete.Custom Then
             txtCustom.Text = g_oSettings.CustomTestCompleteMessage
         End If
         chkPrompt.Checked = g_oSettings.PromptDisplayMessage
@@ -178,7 +178,7 @@ Public Class frmPollMenu
         If (e.KeyCode = Windows.Forms.Keys.Enter) Or (e.KeyCode = Windows.Forms.Keys.Return) Then
             HasLoggedIn = True
             bUserCommitted = True
-            DialogResult = CType(System.Windows.Forms.DialogResult.OK, System.Windows.Forms.DialogResult)
+            DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         End If
     End Sub
@@ -220,7 +220,7 @@ Public Class frmPollMenu
             g_oSettings.TKTimeLimit = cboTimeLimit.SelectedIndex
             ' Hours and minutes become defaults only when a duration is chosen, so other choices
             ' keep the earlier defaults.
-            If g_oSettings.TKTimeLimit = 1 Then
+            If g_oSettings.TKTimeLimit = ITTTKSettings.TimeLimit.SetDuration Then
                 g_oSettings.TKHours = CType(tbHours.Text, Integer)
                 g_oSettings.TKMinutes = CType(tbMinutes.Text, Integer)
             End If
@@ -278,7 +278,7 @@ Public Class frmPollMenu
 
     Private Sub Panel1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Panel1.SizeChanged
         ' The form's height follows the bottom edge of Panel1 plus a fixed margin.
-        Me.Height = CType((Panel1.Top + Panel1.Height + 149), Integer)
+        Me.Height = Panel1.Top + Panel1.Height + 149
     End Sub
 
 End Class

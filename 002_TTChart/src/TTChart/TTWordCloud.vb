@@ -200,7 +200,7 @@ Public Class TTWordCloud
     Public Function GenerateWordCloud(words As List(Of WordCount)) As Image
         Dim minweight As Integer = 0
         ' A fixed seed gives the same layout for the same input.
-        Dim seed As Random = New Random(0)
+        Dim placementRandom As Random = New Random(0)
         ' Sorts the caller's list in place, highest count first. The placement and drawing loops
         ' rely on this order.
         words.Sort()
@@ -267,7 +267,7 @@ Public Class TTWordCloud
             ' Even-indexed words spiral one way and odd-indexed words the other.
             Dim direction As Double = IIf(i Mod 2 = 0, scalefactor, -scalefactor)
             Dim radius As Double = 0
-            Dim angle As Double = seed.NextDouble * 10
+            Dim angle As Double = placementRandom.NextDouble * 10
             Dim dobreak As Boolean = True
             Do
                 overlap = False
@@ -281,8 +281,8 @@ Public Class TTWordCloud
                         angle += direction
                         ' The x offset is stretched by the width-to-height ratio so the spiral
                         ' follows the image's shape.
-                        Dim newx As Double = (_width / 2.0) + (ratio * (radius * System.Math.Cos(angle))) - (CSng(s.Width) / 2.0)
-                        Dim newy As Double = (_height / 2.0) + (radius * System.Math.Sin(angle)) - (CSng(s.Height) / 2.0)
+                        Dim newx As Double = (_width / 2.0) + (ratio * (radius * System.Math.Cos(angle))) - (s.Width / 2.0)
+                        Dim newy As Double = (_height / 2.0) + (radius * System.Math.Sin(angle)) - (s.Height / 2.0)
                         bound = New System.Drawing.Rectangle(CInt(newx), CInt(newy), CInt(s.Width), CInt(s.Height))
                         Exit For
                     End If
@@ -294,8 +294,8 @@ Public Class TTWordCloud
 
                     angle += direction
 
-                    Dim newx As Double = (_width / 2.0) + (ratio * (radius * System.Math.Cos(angle))) - (CSng(s.Width) / 2.0)
-                    Dim newy As Double = (_height / 2.0) + (radius * System.Math.Sin(angle)) - (CSng(s.Height) / 2.0)
+                    Dim newx As Double = (_width / 2.0) + (ratio * (radius * System.Math.Cos(angle))) - (s.Width / 2.0)
+                    Dim newy As Double = (_height / 2.0) + (radius * System.Math.Sin(angle)) - (s.Height / 2.0)
                     bound = New System.Drawing.Rectangle(CInt(newx), CInt(newy), CInt(s.Width), CInt(s.Height))
 
                     ' Once the spiral passes the half-diagonal, this word and all remaining ones

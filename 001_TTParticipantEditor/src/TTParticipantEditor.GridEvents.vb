@@ -435,7 +435,7 @@ Partial Public Class TTParticipantEditor
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub tbDropTarget_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles _
+    Private Sub TtDataGridView1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles _
     TtDataGridView1.DragDrop
 
         Dim fileList() As String
@@ -454,7 +454,7 @@ Partial Public Class TTParticipantEditor
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub tbDropTarget_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles _
+    Private Sub TtDataGridView1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles _
         TtDataGridView1.DragEnter
         If _bDisplayControls = True Then
             ' With _bDisplayControls off, Effect is not set here.
@@ -708,14 +708,11 @@ Partial Public Class TTParticipantEditor
         If _bIsNewCourse = False AndAlso _Course IsNot Nothing AndAlso _Course.SessionCount > 0 Then
 
 
-            Dim result As System.Windows.Forms.DialogResult = TTUI.TTMsgBox.ShowForm(My.Resources.Localization.ChangeMadeToPList,
-                                                                                 MsgBoxStyle.OkCancel,
-                                                                                 My.Application.Info.ProductName,
-                                                                                 Nothing,
-                                                                                 My.Resources.Localization.SaveChanges)
-
-
-            Return result
+            Return TTUI.TTMsgBox.ShowForm(My.Resources.Localization.ChangeMadeToPList,
+                                          MsgBoxStyle.OkCancel,
+                                          My.Application.Info.ProductName,
+                                          Nothing,
+                                          My.Resources.Localization.SaveChanges)
 
 
         End If
@@ -730,9 +727,9 @@ Partial Public Class TTParticipantEditor
 
         ' Validation runs before the prompt, so the user is asked only about a list that can
         ' be saved.
-        Dim bSuccess As SaveParticipantListResult = AbleToSaveParticipantList()
+        Dim eSaveResult As SaveParticipantListResult = AbleToSaveParticipantList()
 
-        Select Case bSuccess
+        Select Case eSaveResult
             Case SaveParticipantListResult.Success
                 'Save the current Course and Sessions
                 Dim result As DialogResult = ShowChangesWarning()
