@@ -93,7 +93,7 @@ namespace DalveRix
             }
         }
 
-        private void qv()
+        private void CloseDevice()
         {
             _Connected = false;
             Device.Close();

@@ -1234,7 +1234,7 @@ namespace DalveRix
         {
             if (disposing)
             {
-                this.qv();
+                this.CloseDevice();
                 return;
             }
         }
