@@ -23,7 +23,7 @@ namespace DalveRix
             productId = device.ProductId;
             oLargePackets = new SortedList<string, PacketData>();
             oLastLargeSend = new SortedList<string, DateTime>();
-            CommandResponse = new byte[65];
+            CommandResponse = new byte[HIDDevice.ReportLength];
             LineIndex = new List<int>(); FileImageIndex = new List<int>(); FileData = new List<byte[]>();
             _Connected = IsConnected = true;
             MainThread = new Thread(ReadLoop) { IsBackground = true, Name = "HID read " + serialNumber };
@@ -71,7 +71,7 @@ namespace DalveRix
                     case KindChannel: BuildChannelMessage(p); break;
                     case KindUserArea: BuildUserAreaMessage(p); break;
                     case KindAck:
-                        Array.Copy(report, CommandResponse, 65);
+                        Array.Copy(report, CommandResponse, HIDDevice.ReportLength);
                         FirmwareResponse = report[3] != 0;
                         _WaitingForAck = false;
                         break;

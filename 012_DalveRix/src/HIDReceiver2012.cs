@@ -120,7 +120,7 @@ namespace DalveRix
 
         public unsafe override bool ReadResponse(byte* StateVar)
         {
-            for(int iCount = 0; iCount < 65; iCount++)
+            for(int iCount = 0; iCount < HIDDevice.ReportLength; iCount++)
             {
                 StateVar[iCount] = CommandResponse[iCount];
             }
@@ -327,7 +327,7 @@ namespace DalveRix
                     string cChoice = MakeString(cChoiceBuffer, 0, 15, caNXTMap);
                     HIDResponseEventArgs myCardData = new HIDResponseEventArgs(serialNumber, cCardID, cChoice);
                     IDDataData(myCardData);
-                    if (iDataType == 132)//Enhanced Digits
+                    if (iDataType == KindEnhancedDigits)//Enhanced Digits
                     {
                         cBuffer[0] = cChoiceBuffer[15];
                         string choicevalue = ASCIIEncoding.ASCII.GetString(cBuffer, 0, 1);
@@ -1138,13 +1138,13 @@ namespace DalveRix
 
                 switch (Type)
                 {
-                    case 0x6D:
+                    case KindMultiDigitTest:
                         MultiDigitTestData(myCardData);
                         break;
-                    case 0x80:
+                    case KindQuestionData:
                         QuestionDataData(myCardData);
                         break;
-                    case 0x86:
+                    case KindAlphaData:
                         AlphaDataData(myCardData);
                         break;
                     default:
