@@ -1190,7 +1190,7 @@ namespace DalveRix
             byte[] Data = new byte[Length];
 
             for (iCount = 0; iCount < Length; iCount++)
-                Data[iCount] = ((byte*)(Buffer + 2))[iCount];
+                Data[iCount] = (Buffer + 2)[iCount];
 
             return Data;
         }
@@ -1202,7 +1202,7 @@ namespace DalveRix
             byte[] Data = new byte[Length];
 
             for (iCount = 0; iCount < Length; iCount++)
-                Data[iCount] = ((byte*)(Buffer + 2))[iCount];
+                Data[iCount] = (Buffer + 2)[iCount];
 
             return Data;
         }
@@ -1222,7 +1222,7 @@ namespace DalveRix
             {
                 for (iLoop = 0; iLoop < iCount; iLoop++)
                 {
-                    TempData[iLoop] = (char)(Map[(int)Data[iLoop + iStart]]);
+                    TempData[iLoop] = Map[(int)Data[iLoop + iStart]];
                 }
             }
             return new string(TempData);
