@@ -34,7 +34,7 @@ Friend Interface IFileUtilities
     Sub ExtractZipFile(zipFile As String, output As String)
 
     Sub DeleteIfExists(filename As String)
-    Sub SecureFileWrite(v As String, baBuffer() As Byte)
+    Sub SecureFileWrite(filename As String, baBuffer() As Byte)
 
     Function GetTurningPointEXEVersion(path As String) As Version
 End Interface
