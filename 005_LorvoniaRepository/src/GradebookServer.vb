@@ -293,7 +293,7 @@ Public Class GradebookServer
     End Sub
 
     Private Sub taskCheckWorker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles taskCheckWorker.DoWork
-        Dim errorMsg As String
+        Dim ackBody As String
 
         ' This is a placeholder for the list of transactions we'll be acknowledging.
         Dim toAck As New GradebookServerClasses.AcknowledgeTransactionsRequest
@@ -374,8 +374,8 @@ Public Class GradebookServer
                 Try
                     ' Acknowledge and delete these transactions
 
-                    errorMsg = Json.JsonConvert.SerializeObject(toAck)
-                    requestHandler.Request(LorvoniaApi.ConstructUri(_url, CLEAR_TRANSACTIONS_URI), "DELETE", "01", errorMsg, 10000, "YOUR_APP_ID", True)
+                    ackBody = Json.JsonConvert.SerializeObject(toAck)
+                    requestHandler.Request(LorvoniaApi.ConstructUri(_url, CLEAR_TRANSACTIONS_URI), "DELETE", "01", ackBody, 10000, "YOUR_APP_ID", True)
 
                     ' Empty the list of transactions to acknowledge
                     toAck.transactionIds.Clear()
