@@ -251,7 +251,7 @@ Public Class RosterServer
         ' True when the download failed or the course has no lmsType. The lmsid and
         ' lmsusername columns and values are added only when this is False, so the header
         ' setup and the participant loop must test the same flag.
-        Dim hasManagedLms As Boolean = info Is Nothing OrElse String.IsNullOrEmpty(info.course.lmsType)
+        Dim noManagedLms As Boolean = info Is Nothing OrElse String.IsNullOrEmpty(info.course.lmsType)
         If Not info Is Nothing Then
             ' A non-empty error yields an error marker and no participant list. errorHandled
             ' is True only for authentication errors.
@@ -275,7 +275,7 @@ Public Class RosterServer
                 list.Header("lastname").IsReadOnly = True
                 list.AddHeader("userid")
                 list.Header("userid").IsReadOnly = True
-                If Not hasManagedLms Then
+                If Not noManagedLms Then
                     list.AddHeader("lmsid")
                     list.Header("lmsid").IsHidden = True
                     list.AddHeader("lmsusername")
@@ -352,7 +352,7 @@ Public Class RosterServer
                     newParticipant.FirstName = item.firstName
                     newParticipant.LastName = item.lastName
                     newParticipant.Email = item.email
-                    If Not hasManagedLms Then
+                    If Not noManagedLms Then
                         newParticipant.LmsId = item.lmsUserId
                         newParticipant.Header("lmsusername") = item.lmsUsername
                     End If
