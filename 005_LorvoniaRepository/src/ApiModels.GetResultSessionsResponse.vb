@@ -32,10 +32,10 @@ Friend Class GetResultSessionsResponse
     ''' already be non-null; only maxResults is taken from the page's paging info.
     ''' </summary>
     Public Overrides Sub Load(additionalData As String)
-        Dim ob As GetResultSessionsResponse = JsonConvert.DeserializeObject(Of GetResultSessionsResponse)(additionalData, LorvoniaApi.jsonDateConverter)
-        For Each session As ResultSessionInfo In ob.sessions
+        Dim page As GetResultSessionsResponse = JsonConvert.DeserializeObject(Of GetResultSessionsResponse)(additionalData, LorvoniaApi.jsonDateConverter)
+        For Each session As ResultSessionInfo In page.sessions
             Me.sessions.Add(session)
         Next
-        Me.paginginfo.maxResults = ob.paginginfo.maxResults
+        Me.paginginfo.maxResults = page.paginginfo.maxResults
     End Sub
 End Class

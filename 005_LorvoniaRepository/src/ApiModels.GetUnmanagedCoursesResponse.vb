@@ -13,10 +13,10 @@ Friend Class GetUnmanagedCoursesResponse
     Public Overrides Sub Load(additionalData As String)
         ' No date converter is passed here, unlike the result sessions page. Courses are appended,
         ' so unmanagedCourses must already exist before Load runs.
-        Dim ob As GetUnmanagedCoursesResponse = JsonConvert.DeserializeObject(Of GetUnmanagedCoursesResponse)(additionalData)
-        For Each course As RosterServer.UnmanagedCourse In ob.unmanagedCourses
+        Dim page As GetUnmanagedCoursesResponse = JsonConvert.DeserializeObject(Of GetUnmanagedCoursesResponse)(additionalData)
+        For Each course As RosterServer.UnmanagedCourse In page.unmanagedCourses
             Me.unmanagedCourses.Add(course)
         Next
-        Me.paginginfo.maxResults = ob.paginginfo.maxResults
+        Me.paginginfo.maxResults = page.paginginfo.maxResults
     End Sub
 End Class
