@@ -145,8 +145,7 @@ Friend Class LorvoniaApi
         End Try
 
 		' Return the string value of the response body.
-		body = ReadResponseStream(webResponse)
-		Return body
+		Return ReadResponseStream(webResponse)
 	End Function
 
 	Private Function GetSecret(Optional appKey As String = APPLICATION_KEY) As String

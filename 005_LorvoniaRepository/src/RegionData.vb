@@ -111,22 +111,15 @@ Class Region
             .regionIdentifier = id,
             .displayName = displayName
         }
-        Dim tmp = GetUrl("LORVONIA_ACCOUNT")
-        config.accountServerUrl = tmp
+        config.accountServerUrl = GetUrl("LORVONIA_ACCOUNT")
         ' POLLING_SERVER maps to responsewareUrl and RESPONSEWARE maps to oldResponsewareUrl.
-        tmp = GetUrl("POLLING_SERVER")
-        config.responsewareUrl = tmp
-        tmp = GetUrl("RESPONSEWARE")
-        config.oldResponsewareUrl = tmp
-        tmp = GetUrl("SESSION_ANALYTICS")
-        config.sessionUploadUrl = tmp
-        tmp = GetUrl("GLOBAL_LORVONIA_API")
-        config.gatewayUrl = tmp
+        config.responsewareUrl = GetUrl("POLLING_SERVER")
+        config.oldResponsewareUrl = GetUrl("RESPONSEWARE")
+        config.sessionUploadUrl = GetUrl("SESSION_ANALYTICS")
+        config.gatewayUrl = GetUrl("GLOBAL_LORVONIA_API")
         ' CreateRegion adds no CDN_CONTENT entry, so regions built there get Nothing here.
-        tmp = GetUrl("CDN_CONTENT")
-        config.cdnContentUrl = tmp
-        tmp = GetUrl("POLLING")
-        config.pollingUrl = tmp
+        config.cdnContentUrl = GetUrl("CDN_CONTENT")
+        config.pollingUrl = GetUrl("POLLING")
         config.examviewConverterUrl = GetUrl("EXAMVIEW_CONVERTER")
         Return config
     End Function

@@ -205,8 +205,7 @@ Public Class TurningUserAccount
   Public Function GetKeySet(encryptionId As String) As EncryptionKeySet Implements IUserAccount.GetKeySet
     If TurningAccount.IsOfflineLogin Then _
       Throw TurningAccountException.CreateException(Net.HttpStatusCode.BadRequest, New Uri("http://nothing.com"))
-    Dim keySet As EncryptionKeySet = TurningAccount.GetEncryptionKeySet(New Guid(encryptionId))
-    Return keySet
+    Return TurningAccount.GetEncryptionKeySet(New Guid(encryptionId))
   End Function
 #End Region
 
