@@ -1630,7 +1630,7 @@ Public Class MivoRia
 #Region "AddToStandards"
     ' Add a selected standard to the selected question or questions.
     Private Sub AddToStandardsList(ByRef tn As TreeNode)
-        Dim itemExists As Boolean
+        Dim itemIsNew As Boolean
         Dim s As String = ""
         Dim thisObject As System.Windows.Forms.ListViewItem
         Dim standardGUID As System.Guid
@@ -1642,14 +1642,14 @@ Public Class MivoRia
 
             ' Check whether the item already exists in the listview so we don't add duplicate items.
 
-            itemExists = True
+            itemIsNew = True
             For Each thisObject In lstvStandards.Items
                 If (tn.Text.Equals(thisObject.Text)) Then
-                    itemExists = False
+                    itemIsNew = False
                 End If
             Next
             Dim oStandard As TTStandard
-            If itemExists Then
+            If itemIsNew Then
                 Try
 
                     lstvStandards.BeginUpdate()
@@ -1686,7 +1686,7 @@ Public Class MivoRia
                     Else
                         If Not m_oQuestionList Is Nothing Then
                             For i As Integer = 0 To m_oQuestionList.Count - 1
-                                itemExists = True
+                                itemIsNew = True
 
                                 ' Each question gets the standard only if it doesn't already have
                                 ' it. The check compares IDs when the standard has an ID, and
@@ -1695,7 +1695,7 @@ Public Class MivoRia
                                     For j As Integer = 0 To m_oQuestionList(i).Standards.Count - 1
                                         If (oStandard.ID.ToUpper = _
                                              m_oQuestionList(i).Standards(j).ID.ToUpper) Then
-                                            itemExists = False
+                                            itemIsNew = False
                                             Exit For
                                         End If
                                     Next
@@ -1703,14 +1703,14 @@ Public Class MivoRia
                                     For j As Integer = 0 To m_oQuestionList(i).Standards.Count - 1
                                         If (oStandard.Text.ToUpper = _
                                              m_oQuestionList(i).Standards(j).Text.ToUpper) Then
-                                            itemExists = False
+                                            itemIsNew = False
                                             Exit For
                                         End If
                                     Next
                                 End If
 
 
-                                If itemExists Then
+                                If itemIsNew Then
                                     m_oQuestionList(i).Standards.Add(oStandard)
                                     m_oQuestionList(i).Parent.MakeDirty()
                                 End If
