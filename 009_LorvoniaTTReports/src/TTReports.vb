@@ -708,9 +708,9 @@ Public Class TTReports
     End Sub
 
     ''' <summary>
-    ''' Handles KeyDown despite its name, because Enter needs the key code.
+    ''' Handles KeyDown, because Enter needs the key code.
     ''' </summary>
-    Private Sub cboZoom_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cboZoom.KeyDown
+    Private Sub cboZoom_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cboZoom.KeyDown
         If e.KeyCode = Keys.Enter Then
             UpdateZoom()
         End If
@@ -822,7 +822,7 @@ Public Class TTReports
         browser.WebBrowserShortcutsEnabled = False
     End Sub
 
-    Private Sub cmnuTest_Opening(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles cmnuReportOptions.Opening
+    Private Sub cmnuReportOptions_Opening(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles cmnuReportOptions.Opening
         ' Copy is enabled when the page script returns Nothing or a non-empty selection.
         Dim sel = GetCurrentBrowser().Document.InvokeScript("getSelectedText", New Object() {})
         CopyToolStripMenuItem.Enabled = IsNothing(sel) OrElse Not String.IsNullOrEmpty(sel)

@@ -22,7 +22,7 @@ Public Class frmPDFView
         End Set
     End Property
 
-    Private Sub frmQuestionListPDFView_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmPDFView_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Runs on Load, after the designer set the toolbar Visible, so these values take effect.
         Me.pdfViewerControl.SetShowToolbar(False)
         Me.pdfViewerControl.CanPrint = True
