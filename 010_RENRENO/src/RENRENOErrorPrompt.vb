@@ -2,7 +2,7 @@ Public Class RENRENOErrorPrompt
     ''' <summary>
     ''' Init title text and icon.
     ''' </summary>
-    Private Sub frmPDFErrorPrompt_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub RENRENOErrorPrompt_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' Title comes from the running application's assembly product name, so the dialog matches
         ' its host.
         Me.Text = My.Application.Info.ProductName
