@@ -467,8 +467,8 @@ Public Class TTReports
     ''' </summary>
     Private Sub GenerateAndSaveFile(ByVal filterType As String)
         Dim reportType As Repository.Analytics.ReportType = Repository.Analytics.ReportType.ResultsByQuestion
-        Dim htmlDirectoryPath As String = ""
         Dim htmlFilePath As String = ""
+        Dim xlsFilePath As String = ""
         Dim filePath As String = ""
         Dim ResultGraphPath As String = ""
         Dim DemoGraphPath As String = ""
@@ -509,11 +509,11 @@ Public Class TTReports
             ' Make sure a supported version of java is installed on the machine
             If JavaLibrary.IsJavaInstalled() Then
                 ' Get a "pageless" version of the report's data.
-                Dim newhtmlstring As String = sessionInfoBrowser.DocumentText
-                Dim newhtmlstring2 As String = oBrowser.DocumentText
-                Dim sessioninfo As String = ReturnHTML(newhtmlstring, "<body>", "</body>")
-                Dim finalinfo As String = ReturnHTML(newhtmlstring2, "<body>", "</body>")
-                Dim font As String = ReturnHTML(newhtmlstring2, "<head class=""heading"" id=""headtag"">", "</head>")
+                Dim sessionInfoHtml As String = sessionInfoBrowser.DocumentText
+                Dim reportPageHtml As String = oBrowser.DocumentText
+                Dim sessioninfo As String = ReturnHTML(sessionInfoHtml, "<body>", "</body>")
+                Dim finalinfo As String = ReturnHTML(reportPageHtml, "<body>", "</body>")
+                Dim font As String = ReturnHTML(reportPageHtml, "<head class=""heading"" id=""headtag"">", "</head>")
                 Dim reportExportTitle As String = Nothing
                 Select Case _reports(cboAvailableReports.SelectedIndex).ReportType
                     Case TTBaseReport.ReportTypes.COMPARATIVE_RESULTS : reportExportTitle = "Comparative Results"
@@ -527,7 +527,7 @@ Public Class TTReports
                 ' Builds one document: the report's head content, then the header, then the
                 ' report inside a single-cell table. The report head must start with exactly
                 ' <head class="heading" id="headtag">, or ReturnHTML cannot find it.
-                Dim newhtmlstring3 As String = ("<!doctype html><html><head class=""heading"" id=""headtag"">" + font + "</head>" +
+                Dim exportHtml As String = ("<!doctype html><html><head class=""heading"" id=""headtag"">" + font + "</head>" +
                     "<body><div style=""width: 100%; float: left"">" + sessioninfo + "<table style=""width: 100%"" class='sessionInfoTable' border=""0""><tr><td>" + finalinfo + "</td></tr></table></div></body></html>").ToString()
 
 
@@ -536,8 +536,8 @@ Public Class TTReports
                 ' The working names are the title without spaces. Example: "Results By
                 ' Question" gives ResultsByQuestion.html, ResultsByQuestion.xls and later
                 ' ResultsByQuestion.csv.
-                htmlDirectoryPath = directoryPath & (Replace(reportExportTitle, " ", "")) & ".html"
-                htmlFilePath = directoryPath & (Replace(reportExportTitle, " ", "")) & ".xls"
+                htmlFilePath = directoryPath & (Replace(reportExportTitle, " ", "")) & ".html"
+                xlsFilePath = directoryPath & (Replace(reportExportTitle, " ", "")) & ".xls"
                 reportExportReportTitle = Replace(reportExportTitle, " ", "")
                 ResultGraphPath = directoryPath & "ResultGraph.xls"
                 DemoGraphPath = directoryPath & "DemoGraph.xls"
@@ -563,14 +563,14 @@ Public Class TTReports
                 File.Copy(AppDomain.CurrentDomain.BaseDirectory & "ComparativeGraph.xls", ComparativeGraphPath)
 
                 ' if java is there then save the page (html file) are embed table
-                Dim htmlwriter As New StreamWriter(htmlDirectoryPath, False, System.Text.Encoding.UTF8)
-                Dim fileExists As Boolean = File.Exists(htmlDirectoryPath)
+                Dim htmlwriter As New StreamWriter(htmlFilePath, False, System.Text.Encoding.UTF8)
+                Dim fileExists As Boolean = File.Exists(htmlFilePath)
                 If fileExists = True Then
-                    htmlwriter.Write(newhtmlstring3)
+                    htmlwriter.Write(exportHtml)
                     htmlwriter.Close()
                 Else
-                    MkDir(htmlDirectoryPath)
-                    htmlwriter.Write(newhtmlstring3)
+                    MkDir(htmlFilePath)
+                    htmlwriter.Write(exportHtml)
                     htmlwriter.Close()
                 End If
                 ' Run the Integrate Program to add all the pretty stuff.
@@ -580,12 +580,12 @@ Public Class TTReports
 
                 intFrmProgress = frmProgress.StartProgress(My.Resources.Localization.XlsxExportProgressTitle, False, False, False)
                 'Run xlsx exporter
-                JavaLibrary.IntegrateGraph(htmlDirectoryPath)
+                JavaLibrary.IntegrateGraph(htmlFilePath)
 
                 'If we are exporting CSV and not XLS
                 If Not statusFromjava AndAlso filterType = ".csv" Then
                     'Run CSV exporter
-                    JavaLibrary.IntegrateCSV(htmlFilePath)
+                    JavaLibrary.IntegrateCSV(xlsFilePath)
                 End If
 
                 frmProgress.StopProgress(intFrmProgress)
@@ -625,14 +625,14 @@ Public Class TTReports
                                 ' File.Move throws if the destination exists, which is why
                                 ' TryToDelete clears it first.
                                 File.Move(filePath, saveFileDialog.FileName)
-                                File.Delete(htmlFilePath)
+                                File.Delete(xlsFilePath)
                                 Repository.Analytics.AddReport(reportType, Repository.Analytics.OutputType.CSV, ExportDuration.TotalMilliseconds, _session.ParticipantCount, _session.QuestionCount)
                             Else
                                 MsgBox(DisplayString(My.Resources.Localization.ErrorGeneratingExport, My.Application.Info.ProductName), MsgBoxStyle.Critical, My.Application.Info.ProductName)
                             End If
                         ElseIf filterType = ".xls" Then
-                            If File.Exists(htmlFilePath) Then
-                                File.Move(htmlFilePath, saveFileDialog.FileName)
+                            If File.Exists(xlsFilePath) Then
+                                File.Move(xlsFilePath, saveFileDialog.FileName)
                                 Repository.Analytics.AddReport(reportType, Repository.Analytics.OutputType.Excel, ExportDuration.TotalMilliseconds, _session.ParticipantCount, _session.QuestionCount)
                             Else
                                 MsgBox(DisplayString(My.Resources.Localization.ErrorGeneratingExport, My.Application.Info.ProductName), MsgBoxStyle.Critical, My.Application.Info.ProductName)
@@ -653,11 +653,11 @@ Public Class TTReports
             ' The working html, xls and csv files are always removed. Their paths stay empty
             ' when Java is missing, so nothing is deleted then. The template copies are kept.
             btnData.Enabled = True
-            If Not htmlDirectoryPath = "" Then
-                TryToDelete(htmlDirectoryPath)
-            End If
             If Not htmlFilePath = "" Then
                 TryToDelete(htmlFilePath)
+            End If
+            If Not xlsFilePath = "" Then
+                TryToDelete(xlsFilePath)
             End If
             If Not filePath = "" Then
                 TryToDelete(filePath)
