@@ -44,13 +44,13 @@ Module Common
 
             ' Open report in new process
             If OpenOnExportChecked OrElse g_oSettings.OpenReportExportValue Then
-                Dim g_hViewReportExport = New Process
-                g_hViewReportExport.StartInfo.FileName = File
+                Dim hViewReportExport = New Process
+                hViewReportExport.StartInfo.FileName = File
                 ' Shell execute opens the file in its associated application.
-                g_hViewReportExport.StartInfo.UseShellExecute = True
-                g_hViewReportExport.StartInfo.RedirectStandardOutput = False
-                g_hViewReportExport.Start()
-                g_hViewReportExport.Dispose()
+                hViewReportExport.StartInfo.UseShellExecute = True
+                hViewReportExport.StartInfo.RedirectStandardOutput = False
+                hViewReportExport.Start()
+                hViewReportExport.Dispose()
             End If
 
         End If

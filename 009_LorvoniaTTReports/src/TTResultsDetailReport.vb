@@ -1124,8 +1124,8 @@ Public Class TTResultsDetailReport
 		' a benchmark of 70 gives a difference of -8.00. Zero or positive differences get a "+",
 		' and negative ones carry their own minus sign.
 		Dim diff As Double = percentage * 100 - _course.Benchmark
-		Dim string1 As String = If(diff >= 0, "+", "")
-		Return string1 & DisplayString(Localization.XPercent, Format(diff, DOUBLE_FORMAT_TWO_DECIMALS))
+		Dim sign As String = If(diff >= 0, "+", "")
+		Return sign & DisplayString(Localization.XPercent, Format(diff, DOUBLE_FORMAT_TWO_DECIMALS))
 	End Function
 
 	Public Overrides Function GetOptions(ByVal browser As WebBrowser) As BaseReportOptions

@@ -49,7 +49,7 @@ Public Class TTSessionInfoReport
 
             ' The cast requires ActiveParticipants to be a List(Of TTParticipant) at run time.
             ' Otherwise it throws, and the base report shows its error message.
-            Dim AL As List(Of TTParticipant) = CType(Me._session.ActiveParticipants, List(Of TTParticipant))
+            Dim activeParticipantList As List(Of TTParticipant) = CType(Me._session.ActiveParticipants, List(Of TTParticipant))
 
             _htmlString?.Append("<div style='float: left; padding-bottom: 20px;'>")
 
@@ -81,7 +81,7 @@ Public Class TTSessionInfoReport
             ' Shows active over all participants: 12 active out of 30 passes "12" and "30" to
             ' XofY.
             _htmlString?.Append("<td style='padding-bottom: 2px; padding-right: 50px;' nowrap>" & _
-                                Common.DisplayString(My.Resources.Localization.XofY, CStr(AL.Count), CStr(_session.ParticipantCount)) & "</td>")
+                                Common.DisplayString(My.Resources.Localization.XofY, CStr(activeParticipantList.Count), CStr(_session.ParticipantCount)) & "</td>")
 
             _htmlString?.Append("</tr>")
             _htmlString?.Append("<tr>")
@@ -90,7 +90,7 @@ Public Class TTSessionInfoReport
             _htmlString?.Append("<td style='padding-right: 50px;' nowrap>")
             ' With no active participants, a dash replaces the percentage. Otherwise
             ' FormatPercent(0.8567, 2) gives 85.67%.
-            If AL.Count > 0 Then
+            If activeParticipantList.Count > 0 Then
                 If Not IsNothing(_sessionInfo) AndAlso _session.QuestionListType <> QuestionListTypes.Poll Then
                     _htmlString?.Append(FormatPercent(_sessionInfo.AverageScore, 2))
                 Else

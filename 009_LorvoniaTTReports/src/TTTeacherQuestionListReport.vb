@@ -426,15 +426,15 @@ Public Class TTTeacherQuestionListReport
     ''' 0, joined by ", ".
     ''' </summary>
     Private Sub AddCorrectMatches(ByVal question As TTSessionLibrary.ITTMultiChoiceQuestion)
-        Dim MCQ As TTSessionLibrary.MatchingQuestion = CType(question.Base, TTSessionLibrary.MatchingQuestion)
-        Dim matches(MCQ.MatchCount - 1) As String
-        For i As Integer = 0 To MCQ.MatchCount - 1
+        Dim matchingQuestion As TTSessionLibrary.MatchingQuestion = CType(question.Base, TTSessionLibrary.MatchingQuestion)
+        Dim matches(matchingQuestion.MatchCount - 1) As String
+        For i As Integer = 0 To matchingQuestion.MatchCount - 1
             For j As Integer = 0 To question.AnswerCount - 1
                 ' Uses reference identity, so the match must hold the same answer object found in
                 ' question.Answers. With no identical object, that entry stays Nothing and shows
                 ' as an empty item.
-                If question.Answers(j) Is MCQ.Match(i).Answer Then
-                    matches(i) = CType(MCQ, TTSessionLibrary.MultiChoiceQuestion).GetBullet(j)
+                If question.Answers(j) Is matchingQuestion.Match(i).Answer Then
+                    matches(i) = CType(matchingQuestion, TTSessionLibrary.MultiChoiceQuestion).GetBullet(j)
                     Exit For
                 End If
             Next
