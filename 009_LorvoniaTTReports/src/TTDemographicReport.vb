@@ -52,7 +52,7 @@ Public Class TTDemographicReport
                 If demographicGroupOption.IsSelected Then
                     ' Names are HTML-encoded here, and the export list receives these same encoded
                     ' strings.
-                    tempList.Add(CStr(HTMLEncode(CStr(demographicGroupOption.DisplayName))))
+                    tempList.Add(CStr(HTMLEncode(demographicGroupOption.DisplayName)))
                 End If
             Next
         Next

@@ -421,7 +421,7 @@ Public Class TTResultsByQuestionReport
 
     Protected Sub AddResponseChart_MultipleChoice(multipleChoiceQuestion As ITTMultiChoiceQuestion)
         Dim results As TTResults = multipleChoiceQuestion.GetResults(_participants)
-        Dim counts() As Double = CType(results.GetCounts, Double())
+        Dim counts() As Double = results.GetCounts
 
         If Not IsNothing(_currentQuestionData) Then
             _currentQuestionData.results = New TTJavaLibrary.ResultsData
@@ -521,7 +521,7 @@ Public Class TTResultsByQuestionReport
     Private Sub AddResponseChart_Matching(question As ITTMultiChoiceQuestion)
         Dim matchingQuestion As MatchingQuestion = CType(question.Base, MatchingQuestion)
         Dim results As TTResults = matchingQuestion.GetResults(_participants)
-        Dim counts() As Double = CType(results.GetCounts, Double())
+        Dim counts() As Double = results.GetCounts
 
         If Not IsNothing(_currentQuestionData) Then
             _currentQuestionData.results = New TTJavaLibrary.ResultsData
@@ -952,9 +952,8 @@ Public Class TTResultsByQuestionReport
 
         If shortAnswerQuestion.KeywordCount > 0 Then
             Dim totalMatches As Integer = shortAnswerQuestion.GetMatchCount(results)
-            ' Keywords must be a List(Of String) for this cast. They are joined with "; " and
-            ' HTML-encoded.
-            keywords = CStr(HTMLEncode(Join(CType(shortAnswerQuestion.Keywords, List(Of String)).ToArray(), "; ")))
+            ' The keywords are joined with "; " and HTML-encoded.
+            keywords = CStr(HTMLEncode(Join(shortAnswerQuestion.Keywords.ToArray(), "; ")))
             keywordMatchCount = CStr(totalMatches)
 
             If Not IsNothing(_currentQuestionData) Then
@@ -1511,7 +1510,7 @@ Public Class TTResultsByQuestionReport
         Dim mean As Double = 0.0
 
         Dim results As TTResults = question.GetResults(_participants)
-        Dim counts() As Double = CType(results.GetCounts, Double())
+        Dim counts() As Double = results.GetCounts
         Dim totalHits As Integer = 0
         Dim decrement As Integer = 1
 
@@ -1547,7 +1546,7 @@ Public Class TTResultsByQuestionReport
         Dim average As Double
         Dim responses As New List(Of Double)
         Dim results As TTResults = question.GetResults(_participants)
-        Dim counts() As Double = CType(results.GetCounts, Double())
+        Dim counts() As Double = results.GetCounts
 
         If question.TPQuestionType = TTQuestionType.Numeric Then
             For i As Integer = 0 To counts.Length - 1 Step 1
@@ -1593,7 +1592,7 @@ Public Class TTResultsByQuestionReport
         Dim mean As Double = CalculateMean(question)
 
         Dim results As TTResults = question.GetResults(_participants)
-        Dim counts() As Double = CType(results.GetCounts, Double())
+        Dim counts() As Double = results.GetCounts
         Dim totalHits As Integer = 0
         Dim decrement As Integer = 1
 
@@ -1702,10 +1701,9 @@ Public Class TTResultsByQuestionReport
         For Each question As ITTQuestion In _session.Questions
             If question.Base.HasStandard(standard) = True Then
                 For Each participant As TTParticipant In participants
-                    ' question.Key must convert to an Integer, since it indexes the
-                    ' participant's responses.
-                    If Not IsNothing(participant.Responses(CInt(question.Key))) Then
-                        responseTotal += participant.Responses(CInt(question.Key)).Points
+                    ' question.Key indexes the participant's responses.
+                    If Not IsNothing(participant.Responses(question.Key)) Then
+                        responseTotal += participant.Responses(question.Key).Points
                         ' Points and possible points are added only for participants who
                         ' answered. Non-responders do not lower the figure. Example: scores 7
                         ' and 4 on a 10-point question give 11 / 20 = 55%.

@@ -556,7 +556,7 @@ Public Class TTResultsDetailReport
 	End Sub
 	Private Function GetCorrectAnswer(ByVal question As ITTQuestion) As String
 		Dim correctAnswer As String
-		If CBool(question.TPQuestionType = TTQuestionType.QUESTION_MULTIPLE_RESPONSE) OrElse CBool(question.TPQuestionType = TTQuestionType.QUESTION_MULTIPLE_CHOICE) OrElse CBool(question.TPQuestionType = TTQuestionType.QUESTION_MATCHING) Then
+		If question.TPQuestionType = TTQuestionType.QUESTION_MULTIPLE_RESPONSE OrElse question.TPQuestionType = TTQuestionType.QUESTION_MULTIPLE_CHOICE OrElse question.TPQuestionType = TTQuestionType.QUESTION_MATCHING Then
 			correctAnswer = GetCorrectAnswer(DirectCast(question, ITTMultiChoiceQuestion))
 		ElseIf question.TPQuestionType = TTQuestionType.QUESTION_SHORTANSWER Then
 			correctAnswer = GetCorrectAnswer(DirectCast(question.Base, ShortAnswerQuestion))
@@ -660,7 +660,7 @@ Public Class TTResultsDetailReport
 			_currentQuestionData = _exportData.questions.Item(ShowGUID(question.GUID))
 			_currentQuestionData.keywords = New List(Of String)
 			_currentQuestionData.keywords.AddRange(question.Keywords)
-			correctAnswer = CType(HTMLEncode(Join(CType(question.Keywords, List(Of String)).ToArray, ", ")), String)
+			correctAnswer = CType(HTMLEncode(Join(question.Keywords.ToArray, ", ")), String)
 		Else
 			correctAnswer = ""
 		End If
@@ -713,7 +713,7 @@ Public Class TTResultsDetailReport
 			For questionIndex As Integer = _setStart To _setEnd
 
 				' Add response records for every provided question
-				AddQuestionResult(participant.Responses.Item(CType(_session.Question(questionIndex).Key, Integer)), _session.Question(questionIndex), participant.IsViewable)
+				AddQuestionResult(participant.Responses.Item(_session.Question(questionIndex).Key), _session.Question(questionIndex), participant.IsViewable)
 			Next
 		End If
 

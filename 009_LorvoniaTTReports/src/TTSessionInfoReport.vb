@@ -47,9 +47,7 @@ Public Class TTSessionInfoReport
         'Get the list of active participants from the session
         If Not IsNothing(_session) Then
 
-            ' The cast requires ActiveParticipants to be a List(Of TTParticipant) at run time.
-            ' Otherwise it throws, and the base report shows its error message.
-            Dim activeParticipantList As List(Of TTParticipant) = CType(Me._session.ActiveParticipants, List(Of TTParticipant))
+            Dim activeParticipantList As List(Of TTParticipant) = Me._session.ActiveParticipants
 
             _htmlString?.Append("<div style='float: left; padding-bottom: 20px;'>")
 
