@@ -180,7 +180,7 @@ Public Class AttendanceOptions
         'see refect#4125 - if user added second attendance and then selected All then removed second attendance, set the Any option to the new default as it was set as the current setting when there were 2
         If _report.Calculation = TTAttendanceReport.AttendanceCalculationType.ANY_ATTENDANCE AndAlso g_oSettings.AttendanceCalculationType = TTAttendanceReport.AttendanceCalculationType.ALL_ATTENDANCE AndAlso cboCalculation.Items.Count = 2 Then
             'do nothing
-        ElseIf _report.Calculation <= 2 Then
+        ElseIf _report.Calculation <= TTAttendanceReport.AttendanceCalculationType.ALL_ATTENDANCE Then
             ' Only the fixed choices 0 to 2 are saved; picking a single poll leaves the earlier
             ' saved choice in place, so that poll is not restored next time.
             g_oSettings.AttendanceCalculationType = cboCalculation.SelectedIndex

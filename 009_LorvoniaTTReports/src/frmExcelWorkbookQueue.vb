@@ -510,7 +510,7 @@ Public Class frmExcelWorkbookQueue
           reportType = Repository.Analytics.ReportType.Session
 
         Case TTJavaLibrary.TTBaseReportExportData.ReportType.SessionAssessment
-          If (sheet.actualReportType = 14) Then
+          If (sheet.actualReportType = TTBaseReport.ReportTypes.ATTENDANCE) Then
             reportType = Repository.Analytics.ReportType.SLTSessionDetail
           Else
             reportType = Repository.Analytics.ReportType.Assessment
