@@ -500,10 +500,9 @@ Public Class TTAttendanceReport : Inherits TTBaseSessionReport
 
 
     Public Overrides Function GetOptions(browser As WebBrowser) As BaseReportOptions
-        Dim options As AttendanceOptions = New AttendanceOptions(Me, browser, _session) With {
+        Return New AttendanceOptions(Me, browser, _session) With {
             .Name = "pnlReportOptions"
         }
-        Return options
     End Function
 
     Public Overrides ReadOnly Property CanPrint As Boolean
