@@ -239,9 +239,9 @@ Public Class TTTeamPointsReport
     Protected Overrides Sub DisplayReport()
         'Set the Teams list and sort it
         Select Case _sortType
-            Case 0
+            Case SortType.NAME
                 _teams = GetTeamsAlphabetical()
-            Case 1
+            Case SortType.POINTS
                 'Sort the list of teams based on number of points
                 _teams = GetTeamsByPoints()
             Case Else
@@ -330,9 +330,9 @@ Public Class TTTeamPointsReport
 
             Dim sortedParticipants As List(Of TTParticipant)
             Select Case _sortType
-                Case 0
+                Case SortType.NAME
                     sortedParticipants = OrderTeamParticipantsByName(currentTeam)
-                Case 1
+                Case SortType.POINTS
                     sortedParticipants = OrderTeamParticipantsByScore(currentTeam)
                 Case Else
                     sortedParticipants = OrderTeamParticipantsByName(currentTeam)
