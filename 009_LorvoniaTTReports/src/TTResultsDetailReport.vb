@@ -556,7 +556,7 @@ Public Class TTResultsDetailReport
 	End Sub
 	Private Function GetCorrectAnswer(ByVal question As ITTQuestion) As String
 		Dim correctAnswer As String
-		If CBool(question.TPQuestionType = TTQuestionType.QUESTION_MULTIPLE_RESPONSE) OrElse CBool(question.TPQuestionType = TTQuestionType.QUESTION_MULTIPLE_CHOICE) OrElse CBool(question.TPQuestionType = TTQuestionType.QUESTION_MATCHING) Then
+		If question.TPQuestionType = TTQuestionType.QUESTION_MULTIPLE_RESPONSE OrElse question.TPQuestionType = TTQuestionType.QUESTION_MULTIPLE_CHOICE OrElse question.TPQuestionType = TTQuestionType.QUESTION_MATCHING Then
 			correctAnswer = GetCorrectAnswer(DirectCast(question, ITTMultiChoiceQuestion))
 		ElseIf question.TPQuestionType = TTQuestionType.QUESTION_SHORTANSWER Then
 			correctAnswer = GetCorrectAnswer(DirectCast(question.Base, ShortAnswerQuestion))
@@ -660,7 +660,7 @@ Public Class TTResultsDetailReport
 			_currentQuestionData = _exportData.questions.Item(ShowGUID(question.GUID))
 			_currentQuestionData.keywords = New List(Of String)
 			_currentQuestionData.keywords.AddRange(question.Keywords)
-			correctAnswer = CType(HTMLEncode(Join(CType(question.Keywords, List(Of String)).ToArray, ", ")), String)
+			correctAnswer = CType(HTMLEncode(Join(question.Keywords.ToArray, ", ")), String)
 		Else
 			correctAnswer = ""
 		End If
@@ -713,7 +713,7 @@ Public Class TTResultsDetailReport
 			For questionIndex As Integer = _setStart To _setEnd
 
 				' Add response records for every provided question
-				AddQuestionResult(participant.Responses.Item(CType(_session.Question(questionIndex).Key, Integer)), _session.Question(questionIndex), participant.IsViewable)
+				AddQuestionResult(participant.Responses.Item(_session.Question(questionIndex).Key), _session.Question(questionIndex), participant.IsViewable)
 			Next
 		End If
 
@@ -1124,8 +1124,8 @@ Public Class TTResultsDetailReport
 		' a benchmark of 70 gives a difference of -8.00. Zero or positive differences get a "+",
 		' and negative ones carry their own minus sign.
 		Dim diff As Double = percentage * 100 - _course.Benchmark
-		Dim string1 As String = If(diff >= 0, "+", "")
-		Return string1 & DisplayString(Localization.XPercent, Format(diff, DOUBLE_FORMAT_TWO_DECIMALS))
+		Dim sign As String = If(diff >= 0, "+", "")
+		Return sign & DisplayString(Localization.XPercent, Format(diff, DOUBLE_FORMAT_TWO_DECIMALS))
 	End Function
 
 	Public Overrides Function GetOptions(ByVal browser As WebBrowser) As BaseReportOptions
