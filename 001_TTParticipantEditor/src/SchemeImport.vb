@@ -57,6 +57,9 @@ Public Class SchemeImport
         End If
 
         ParseFile()
+        If _participantList Is Nothing Then
+            Return Nothing
+        End If
         ' Duplicates can only be found once every line has registered its devices, so this runs
         ' after ParseFile.
         RemovedDuplicates = _participantList.RemoveDuplicateDeviceRegistrations() ' Save any removed duplicates to be saved in log
@@ -121,7 +124,7 @@ Public Class SchemeImport
         Try
             ' Any open or read failure, such as the file being locked by another program, returns
             ' False. The caller reports this as file in use.
-            Dim _fileReader As New StreamReader(fileName)
+            Using _fileReader As New StreamReader(fileName)
             _fileContent = New List(Of String)
             Do
                 _currentLine = _fileReader.ReadLine()
@@ -130,7 +133,7 @@ Public Class SchemeImport
                 End If
             Loop Until IsNothing(_currentLine)
 
-            _fileReader.Close()
+            End Using
         Catch ex As Exception
             Return False
         End Try
@@ -155,6 +158,7 @@ Public Class SchemeImport
             Next
         Catch ex As Exception
             TTMsgBox.ShowForm(My.Resources.Localization.ImportFailed, MsgBoxStyle.OkOnly, "", Nothing, "OK")
+            _participantList = Nothing
             Exit Sub
         End Try
     End Sub
@@ -305,8 +309,8 @@ Public Class SchemeImport
                             _participant.Userinfo = _value
                         Case ExportType.VotingWeight
                             ' CInt and CDbl throw on non-numeric text. ParseFile catches this and
-                            ' stops at that line, but participants already added stay in the list
-                            ' and the course is still created.
+                            ' stops at that line, and the import is abandoned so no course is
+                            ' created.
                             _participant.VotingWeight = CInt(_value)
                         Case ExportType.InitialPoints
                             _participant.InitialPoints = CDbl(_value)
