@@ -170,10 +170,16 @@ Partial Public Class TTParticipantEditor
         If TtDataGridView1(e.ColumnIndex, e.RowIndex).Selected Then
             ' Text is placed 1 pixel right and 4 pixels down from the cell's top-left corner.
             ' It is white on the selection colour and black otherwise.
-            e.Graphics.DrawString(e.Value.ToString, e.CellStyle.Font, Brushes.White, e.CellBounds.X + 1, e.CellBounds.Y + 4, StringFormat.GenericDefault)
+            e.Graphics.DrawString(Convert.ToString(e.Value), e.CellStyle.Font, Brushes.White, e.CellBounds.X + 1, e.CellBounds.Y + 4, StringFormat.GenericDefault)
         Else
-            e.Graphics.DrawString(e.Value.ToString, e.CellStyle.Font, Brushes.Black, e.CellBounds.X + 1, e.CellBounds.Y + 4, StringFormat.GenericDefault)
+            e.Graphics.DrawString(Convert.ToString(e.Value), e.CellStyle.Font, Brushes.Black, e.CellBounds.X + 1, e.CellBounds.Y + 4, StringFormat.GenericDefault)
         End If
+
+        myPen.Dispose()
+        myBrush3.Dispose()
+        myBrush2.Dispose()
+        myBrush.Dispose()
+        myPath.Dispose()
 
         ' Handled stops the grid's own painting, which would otherwise draw over the marker.
         ' That is also why the background, borders and text are all drawn here.
