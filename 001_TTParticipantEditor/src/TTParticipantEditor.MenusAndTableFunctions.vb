@@ -488,9 +488,9 @@ Partial Public Class TTParticipantEditor
 
             ' Recognized aliases are added under their standard name with the standard display
             ' header. Unrecognized names are added as typed, with an empty standard name.
-            sStandardHeader = FindStandardName(oForm.HeaderName)
+            sStandardHeader = FindStandardName(sHeaderName)
             If sStandardHeader IsNot Nothing Then
-                Dim sStandardName As String = FindStandardName(oForm.HeaderName)
+                Dim sStandardName As String = FindStandardName(sHeaderName)
                 ' The column is refused when IsReservedHeader matches the standard name.
                 If IsReservedHeader(sStandardName) Then
                     TTMsgBox.ShowForm(DisplayString(My.Resources.Localization.ReservedColumnName, oForm.HeaderName), MsgBoxStyle.OkOnly, My.Resources.Localization.ReserverdNameTitle)
@@ -499,7 +499,7 @@ Partial Public Class TTParticipantEditor
                     newIndex = AddTextBoxColumn(TTParticipantHeader.LookupDisplayHeader(sStandardName), False, False, sStandardName)
                 End If
             Else
-                newIndex = AddTextBoxColumn(oForm.HeaderName, False, False, "")
+                newIndex = AddTextBoxColumn(sHeaderName, False, False, "")
             End If
         Else
             Return False
@@ -619,8 +619,8 @@ Partial Public Class TTParticipantEditor
         oForm.Text = My.Resources.Localization.EditDemographic
         oForm.ShowDialog(Me)
         If oForm.DialogResult = DialogResult.OK Then
-            RemoveControlChars(lInfo.HeaderName)
             lInfo.HeaderName = oForm.HeaderName
+            RemoveControlChars(lInfo.HeaderName)
             If FindStandardName(lInfo.HeaderName) IsNot Nothing Then
                 TTMsgBox.ShowForm(My.Resources.Localization.NonDemographicHeaderMessage, MsgBoxStyle.OkOnly, My.Resources.Localization.InvalidDemographicName)
                 Exit Sub
