@@ -68,11 +68,11 @@ Partial Public Class TTParticipantEditor
                     RemoveControlChars(temporaryHeaderName)
 
 
-                    If Not FindStandardName(frm.HeaderName) Is Nothing Then    'if this is a standard header
+                    If Not FindStandardName(temporaryHeaderName) Is Nothing Then    'if this is a standard header
 
                         ' The rename is refused when another column already carries this standard
                         ' name.
-                        Dim sStandardColName As String = FindStandardName(frm.HeaderName)
+                        Dim sStandardColName As String = FindStandardName(temporaryHeaderName)
 
                         'if the standard header already exists, don't allow the rename
                         If TtDataGridView1.Columns.Contains(sStandardColName) Then
@@ -106,7 +106,7 @@ Partial Public Class TTParticipantEditor
                         TtDataGridView1.InvalidateColumn(iColIndex)
                     Else 'this is a custom column 
                         'if the custom name already exists
-                        If TtDataGridView1.Columns.Contains("GRP" + frm.HeaderName.ToUpper) OrElse (TtDataGridView1.Columns.Contains("COL" + frm.HeaderName.ToUpper) AndAlso TtDataGridView1.Columns("COL" + frm.HeaderName.ToUpper).Index <> iColIndex) Then
+                        If TtDataGridView1.Columns.Contains("GRP" + temporaryHeaderName.ToUpper) OrElse (TtDataGridView1.Columns.Contains("COL" + temporaryHeaderName.ToUpper) AndAlso TtDataGridView1.Columns("COL" + temporaryHeaderName.ToUpper).Index <> iColIndex) Then
                             ' A GRP column with the same name, or another column with the same COL
                             ' name, blocks the rename. The column's own index is excluded, so a
                             ' change of case alone is allowed.
@@ -115,8 +115,8 @@ Partial Public Class TTParticipantEditor
                         End If
                         ' Names are stored in upper case, so the check above ignores case.
                         ' Example: "Team" gives the Name COLTEAM and the header text Team.
-                        TtDataGridView1.Columns(iColIndex).Name = "COL" + frm.HeaderName.ToUpper 'make header name the same as the custom display name so we don't get ambiguous custom names 
-                        TtDataGridView1.Columns(iColIndex).HeaderText = frm.HeaderName 'must reset display name
+                        TtDataGridView1.Columns(iColIndex).Name = "COL" + temporaryHeaderName.ToUpper 'make header name the same as the custom display name so we don't get ambiguous custom names 
+                        TtDataGridView1.Columns(iColIndex).HeaderText = temporaryHeaderName 'must reset display name
 
                         'force the column header to redraw
                         TtDataGridView1.InvalidateColumn(iColIndex)
@@ -345,6 +345,7 @@ Partial Public Class TTParticipantEditor
             If TtDataGridView1.EditingControl IsNot Nothing Then
                 Try
                     CType(TtDataGridView1.EditingControl, DataGridViewTextBoxEditingControl).Cut()
+                    Exit Sub
                 Catch ex As Exception
 
                 End Try
@@ -352,7 +353,7 @@ Partial Public Class TTParticipantEditor
             If TtDataGridView1.GetClipboardContent IsNot Nothing Then
                 Clipboard.SetDataObject(TtDataGridView1.GetClipboardContent, True)
             End If
-            ' Every selected cell is cleared after the copy, including after the editor's own cut.
+            ' Every selected cell is cleared after the copy.
             For i As Integer = 0 To TtDataGridView1.SelectedCells.Count - 1
                 TtDataGridView1(TtDataGridView1.SelectedCells(i).ColumnIndex, TtDataGridView1.SelectedCells(i).RowIndex).Value = Nothing
             Next
