@@ -89,7 +89,7 @@ Partial Public Class TTParticipantEditor
                 Return _isGroup
             End Get
             Set(value As Boolean)
-                _isGroup = False
+                _isGroup = value
             End Set
         End Property
 
@@ -279,6 +279,7 @@ Partial Public Class TTParticipantEditor
                         ' a non-Nothing result does not mean the file was saved.
                         If pf.ShowDialog(Me) = DialogResult.Cancel Then
                             _bDirty = True
+                            pf.Dispose()
                             Return pl
                         Else
                             PListPassword = pf.Password
@@ -288,6 +289,7 @@ Partial Public Class TTParticipantEditor
                     Else
                         If pf.ShowDialog(Me) = DialogResult.Cancel Then
                             _bDirty = True
+                            pf.Dispose()
                             Return pl
                         Else
                             PListPassword = pf.Password
@@ -314,6 +316,7 @@ Partial Public Class TTParticipantEditor
                                     _bDirty = False
                                 End If
                             End If
+                            sfd.Dispose()
                         End If
                     End If
                 End If
@@ -322,6 +325,7 @@ Partial Public Class TTParticipantEditor
                 TTMsgBox.ShowForm(My.Resources.Localization.UnabledToSavePList, MsgBoxStyle.OkOnly, "", Nothing, "OK")
         End Select
 
+        pf.Dispose()
         Return pl
 
     End Function
