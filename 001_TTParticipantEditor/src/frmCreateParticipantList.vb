@@ -148,11 +148,11 @@ Public Class frmCreateParticipantList
         ' when there are no schemes.
         GetImportSchemes()
         ' The default choice prefers Web, then LMS, and falls back to manual entry.
-        If rdoWeb.Visible AndAlso rdoWeb.Enabled Then
+        If (options And CreateParticipantListMethods.Web) <> 0 AndAlso rdoWeb.Enabled Then
             rdoWeb.Checked = True
-        ElseIf rdoLMS.Visible AndAlso rdoLMS.Enabled Then
+        ElseIf (options And CreateParticipantListMethods.LMSDownload) <> 0 AndAlso rdoLMS.Enabled Then
             rdoLMS.Checked = True
-        Else
+        ElseIf (options And CreateParticipantListMethods.Editor) <> 0 Then
             rdoCreateNew.Checked = True
         End If
     End Sub
