@@ -27,6 +27,7 @@ Public Class frmDuplicatesRemoved
 
     LogTrace(LogEventType.Trace)
     f.ShowDialog()
+    f.Dispose()
   End Sub
 
 
