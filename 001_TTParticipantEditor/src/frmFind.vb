@@ -198,7 +198,7 @@ Public Class frmFind
                         End If
                     End If
                 Next
-                iStartColumn = 0
+                iStartColumn = If(Replace, 0, -1)
             Next
 
             ' This is the wrap-around pass, rescanning from the first row through the start row.
