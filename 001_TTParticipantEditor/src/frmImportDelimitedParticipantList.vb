@@ -498,6 +498,9 @@ Class frmImportDelimitedParticipantList
                     column = New DataGridViewColumn
                     column = source.Columns(u).Clone
                     destination.Columns.Add(column)
+                    If TypeOf column Is DataGridViewComboBoxColumn Then
+                        oGroupColList.Add(destination.Columns.Count - 1)
+                    End If
 
                     Exit For
                 End If
