@@ -33,22 +33,24 @@ Public Class frmLMSAuthentication
 	''' account's TurningId.
 	''' </summary>
 	Public Shared Function DisplayLMS(ByVal url As String) As DialogResult
-		Dim frmLogin As New frmLMSAuthentication
+		Using frmLogin As New frmLMSAuthentication
 		frmLogin.url = url
     frmLogin.watchForLogin = True
 		Lorvonia.Repository.TTLog.LogTrace(Lorvonia.Repository.TTLog.LogEventType.Verbose, "Redirect Url", url)
 		Return frmLogin.ShowDialog()
+		End Using
 	End Function
   ''' <summary>
   ''' url must already carry a query string, since the callback is appended with "&amp;". The dialog
   ''' closes with OK on a redirect ending in "authenticate/success".
   ''' </summary>
   Public Shared Function Display(url As String) As DialogResult
-    Dim frmLogin As New frmLMSAuthentication
+    Using frmLogin As New frmLMSAuthentication
     Dim callback As String = Lorvonia.Repository.TTConfig.AccountServerUrl & "/authenticate/success"
     frmLogin.url = Lorvonia.Repository.AccountServer.RequestUrl(url & "&callback=" & HttpUtility.UrlEncode(callback))
     Lorvonia.Repository.TTLog.LogTrace(Lorvonia.Repository.TTLog.LogEventType.Verbose, "Redirect Url", frmLogin.url)
     Return frmLogin.ShowDialog()
+    End Using
   End Function
 
 	Private Sub frmLMSAuthentication_Load(sender As Object, e As EventArgs) Handles MyBase.Load
