@@ -3,8 +3,9 @@ Imports Lorvonia.Repository
 Public Class frmLTILink
 
     Public Shared Function Display() As MsgBoxResult
-        Dim frm As New frmLTILink
-        Return frm.ShowDialog()
+        Using frm As New frmLTILink
+            Return frm.ShowDialog()
+        End Using
     End Function
 
     Public Sub New()
