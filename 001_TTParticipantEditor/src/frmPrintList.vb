@@ -43,7 +43,7 @@ Public Class frmPrintList
 
         lvPListFields.BeginUpdate()
 
-        Dim iList() As ListViewItem = Nothing
+        Dim iList() As ListViewItem = New ListViewItem() {}
 
         For m = 0 To mPListGrid.ColumnCount - 1
             hd = mPListGrid.Columns(m).Tag
