@@ -21,6 +21,7 @@ Public Class TTSimpleLineChart
         Public PointWidth As Double
         Public PointHeight As Double
         Public OffsetHeight As Double
+        Public WindowStart As Integer
     End Class
 
     ''' <summary>
@@ -193,7 +194,7 @@ Public Class TTSimpleLineChart
         End While
         oSet.Max = dMax
         oSet.Min = dMin
-        oSet.Average = dTotal
+        oSet.Average = dTotal / oSet.DataPoints.Count
         DrawBackground()
         Return True
     End Function
@@ -229,11 +230,14 @@ Public Class TTSimpleLineChart
         If Me.Width = 0 Or Me.Height = 0 Then Return
         Dim BackgroundImage As Bitmap = New Bitmap(Me.Width, Me.Height, Imaging.PixelFormat.Format24bppRgb)
         Dim GrBackground As Graphics = Graphics.FromImage(BackgroundImage)
+        Dim oOldImage As Image = Me.BackgroundImage
         Me.BackgroundImage = BackgroundImage
         Me.BackgroundImageLayout = ImageLayout.Stretch
-        ' Only shrinks the span to DisplayPeriods; a shorter span is left as is.
-        If iEnd - iStart > iDisplayPeriods Then iEnd = iStart + iDisplayPeriods
+        If oOldImage IsNot Nothing Then oOldImage.Dispose()
+        ' Sets the span to DisplayPeriods.
+        iEnd = iStart + iDisplayPeriods
         DrawImage(GrBackground, oDataSets, oTags, iStart, iEnd)
+        GrBackground.Dispose()
     End Sub
 
     Private Shared Sub DrawImage(ByVal oGraphics As Graphics, ByVal oDataSets As SortedList(Of String, DataSet), ByVal oTags As List(Of DataTag), ByVal iStart As Integer, ByVal iEnd As Integer)
@@ -316,12 +320,14 @@ Public Class TTSimpleLineChart
         ' Value units per pixel, with the top 5 pixels kept free to match the top guide line. Max
         ' 100, Min 0 and height 205 give 0.5.
         dPointHeight = CSng((oData.Max - oData.Min) / (oGraphics.ClipBounds.Height - 5))
+        If dPointHeight = 0 Then dPointHeight = 1
         dZeroHeight = CSng(-oData.Min / dPointHeight)
 
         Dim oPen As New Pen(oData.ChartColor, 3)
         'Store so that tags can find their value later if they need it
         oData.PointWidth = dPointWidth
         oData.PointHeight = dPointHeight
+        oData.WindowStart = iStart
         ' The point before the window seeds the first segment; a window starting below 1 uses 3
         ' instead.
         If iStart < 1 Then
@@ -330,6 +336,7 @@ Public Class TTSimpleLineChart
             ' A window that starts past the data draws nothing for this set.
             If iStart > oData.DataPoints.Count Then
                 dValueHeight = 3
+                oPen.Dispose()
                 Return False
             Else
                 dValueHeight = oData.DataPoints(iStart - 1)
@@ -337,36 +344,46 @@ Public Class TTSimpleLineChart
         End If
         ' The passed end is ignored; drawing always runs to the last data point.
         iEnd = oData.DataPoints.Count - 1
-        For iCounter = iStart To iEnd - 1
+        For iCounter = Max(iStart, 0) To iEnd - 1
             ValueAtColumn = oData.DataPoints(iCounter)
             ' Screen y grows downward, so Min lands on the bottom edge and Max 5 pixels below the
             ' top, before the offset is added.
             oGraphics.DrawLine(oPen, CInt((iCounter - iStart) / dPointWidth), CInt(oGraphics.ClipBounds.Height + Offset - (dValueHeight - oData.Min) / dPointHeight), CInt((iCounter - iStart + 1) / dPointWidth), CInt(oGraphics.ClipBounds.Height + Offset - (ValueAtColumn - oData.Min) / dPointHeight))
             dValueHeight = ValueAtColumn
         Next
-        ' A single point skips the loop and draws nothing.
-        If oData.DataPoints.Count = 1 Then
+        ' A single point, or none, skips the loop and draws nothing.
+        If oData.DataPoints.Count <= 1 Then
+            oPen.Dispose()
             Return False
         Else
             ' After the loop the counter equals the last index, so this adds the final segment to
             ' the last point.
             oGraphics.DrawLine(oPen, CInt((iCounter - iStart) / dPointWidth), CInt(oGraphics.ClipBounds.Height + Offset - (dValueHeight - oData.Min) / dPointHeight), CInt((iCounter - iStart + 1) / dPointWidth), CInt(oGraphics.ClipBounds.Height + Offset - (oData.DataPoints(iCounter) - oData.Min) / dPointHeight))
+            oPen.Dispose()
             Return True
         End If
+    End Function
+
+    ''' <summary>
+    ''' Period under a client x position, using the scale and window from the last draw.
+    ''' </summary>
+    Private Function PeriodAt(ByVal x As Integer) As Integer
+        If oDataSets.Count = 0 Then Return CInt(x * dPointWidth + iStart)
+        Return CInt(x * oDataSets.Values(0).PointWidth + oDataSets.Values(0).WindowStart)
     End Function
 
     Private Sub CheckMousePosition()
         Dim p As Point
         p = PointToClient(Control.MousePosition)
         ' A pointer outside the control is treated as the right edge.
-        If p.Y > Bottom OrElse p.Y < 0 Then
+        If p.Y >= Height OrElse p.Y < 0 Then
             p.X = Width
         Else
-            If p.X > Right OrElse p.X < 0 Then
+            If p.X >= Width OrElse p.X < 0 Then
                 p.X = Width
             End If
         End If
-        Dim iData As Integer = CInt(p.X * dPointWidth + iStart)
+        Dim iData As Integer = PeriodAt(p.X)
         If iData <> iHighLightPeriod Then
             iHighLightPeriod = iData
         End If
@@ -385,7 +402,7 @@ Public Class TTSimpleLineChart
                 Exit Sub
             End If
         End If
-        Dim Period = CInt(p.X * dPointWidth + iStart)
+        Dim Period = PeriodAt(p.X)
         If e.Button = MouseButtons.Left Then
             Dim index As Integer
             For index = 0 To oTags.Count - 1
