@@ -193,6 +193,8 @@ Public Class TTM2MChart
                 If iMax < 1 Then
                     iMax = 1
                     scrPeriod.Enabled = False
+                Else
+                    scrPeriod.Enabled = chkFreeze.Checked
                 End If
                 scrPeriod.Maximum = iMax
                 ' When not frozen, the view is pinned to the newest data. Setting Value moves
@@ -233,8 +235,8 @@ Public Class TTM2MChart
             End Select
         Next
 
-        ' Index is shown as whole seconds.
-        lblTime.Text = New TimeSpan(0, 0, Index).ToString
+        ' Index is shown as elapsed time, with PeriodLength treated as milliseconds.
+        lblTime.Text = New TimeSpan(0, 0, 0, 0, Index * oM2MQuestion.PeriodLength).ToString
     End Sub
 
     Private Sub chkFreeze_CheckedChanged(sender As Object, e As EventArgs) Handles chkFreeze.CheckedChanged
