@@ -165,7 +165,10 @@ Public Class TTWordCloud
 
         Dim majorfrequency As Double = CDbl(largestword.Count) / CDbl(totalweight)
 
-        Dim majorword As SizeF = graphics.MeasureString(largestword.Text, New Font("Segoe UI", MaxFontSize))
+        Dim majorword As SizeF
+        Using mf As New Font("Segoe UI", MaxFontSize)
+            majorword = graphics.MeasureString(largestword.Text, mf)
+        End Using
         ' Shrinks the measured box by 20% of the font size in each dimension, 19.2 pixels at 96
         ' points, so words pack closer.
         majorword.Width += WORDBORDER_PERCENT * MaxFontSize
@@ -221,6 +224,7 @@ Public Class TTWordCloud
         If bestfit < 4 Then
             g.Clear(BackgroundColor)
             g.Flush()
+            g.Dispose()
 
             Return b
         End If
@@ -258,6 +262,7 @@ Public Class TTWordCloud
             Dim f As New Font("Segoe UI", CSng(fontSize))
 
             Dim s As SizeF = g.MeasureString(w.Text, f)
+            f.Dispose()
             s.Width += WORDBORDER_PERCENT * fontSize
             s.Height += WORDBORDER_PERCENT * fontSize
 
@@ -358,12 +363,16 @@ Public Class TTWordCloud
                 Dim f As New Font("Segoe UI", CSng(fontSize))
                 Dim p As New Point(CInt(rectstack(i).X * finalscale - finalborder_x), CInt(rectstack(i).Y * finalscale - finalborder_y))
                 ' GenericTypographic draws without the padding the default format adds.
-                g.DrawString(words(i).Text, f, New SolidBrush(c), p.X, p.Y, StringFormat.GenericTypographic)
+                Dim br As New SolidBrush(c)
+                g.DrawString(words(i).Text, f, br, p.X, p.Y, StringFormat.GenericTypographic)
+                br.Dispose()
+                f.Dispose()
             Next
 
         End If
 
         g.Flush()
+        g.Dispose()
 
         Return b
     End Function
