@@ -39,19 +39,19 @@ Public Class TestForm
         SetChartData(TTChartGenerator.GenerateFakeData())
 
         ' SetChartData must run first so the generator sees the new data, size and options.
-        PictureBox1.Image = chartGeneratorAdmin.GenerateImage(chartData_admin)
+        ShowChart()
     End Sub
 
     Private Sub btnData2_Click(sender As Object, e As EventArgs) Handles btnData2.Click
         SetChartData(TTChartGenerator.GenerateFakeData2())
 
-        PictureBox1.Image = chartGeneratorAdmin.GenerateImage(chartData_admin)
+        ShowChart()
     End Sub
 
     Private Sub btnRandom_Click(sender As Object, e As EventArgs) Handles btnRandom.Click
         SetChartData(TTChartGenerator.GenerateFakeDataRandom())
 
-        PictureBox1.Image = chartGeneratorAdmin.GenerateImage(chartData_admin)
+        ShowChart()
     End Sub
 
     Public Sub New()
@@ -68,16 +68,22 @@ Public Class TestForm
     ''' </summary>
     Private Sub chkUsePercenages_CheckedChanged(sender As Object, e As EventArgs) Handles chkUsePercenages.CheckedChanged
         If chkUsePercenages.Checked Then
-            chartData_admin.DataValueFormat = ITTChartSettings.DataValueFormat.PERCENT_1
+            chartData_admin.DataValueFormat = ITTChartSettings.DataValueFormat.PERCENT_2
         Else
             chartData_admin.DataValueFormat = ITTChartSettings.DataValueFormat.COUNT
         End If
-        PictureBox1.Image = chartGeneratorAdmin.GenerateImage(chartData_admin)
+        ShowChart()
     End Sub
 
     Private Sub chkUse3D_CheckedChanged(sender As Object, e As EventArgs) Handles chkUse3D.CheckedChanged
         chartData_admin.ThreeDimensional = chkUse3D.Checked
+        ShowChart()
+    End Sub
+
+    Private Sub ShowChart()
+        Dim oldImage As Image = PictureBox1.Image
         PictureBox1.Image = chartGeneratorAdmin.GenerateImage(chartData_admin)
+        If oldImage IsNot Nothing AndAlso oldImage IsNot PictureBox1.Image Then oldImage.Dispose()
     End Sub
 End Class
 End Namespace
