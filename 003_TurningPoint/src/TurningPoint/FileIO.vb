@@ -29,22 +29,25 @@ Module FileIO
             Dim oZipFile As New ZipFile
             Dim oEntry As ZipEntry
             oZipFile = ZipFile.Read(sFile)
-            For Each oEntry In oZipFile
-                ' The entry name is matched without regard to case, and only the first
-                ' TPSession.xml is read.
-                If (UCase(oEntry.FileName) = UCase("TPSession.xml")) Then
-                    oStream = New MemoryStream
-                    oEntry.Extract(oStream)
-                    oStream.Seek(0, SeekOrigin.Begin)
-                    Exit For
-                End If
-            Next
+            Try
+                For Each oEntry In oZipFile
+                    ' The entry name is matched without regard to case, and only the first
+                    ' TPSession.xml is read.
+                    If (UCase(oEntry.FileName) = UCase("TPSession.xml")) Then
+                        oStream = New MemoryStream
+                        oEntry.Extract(oStream)
+                        oStream.Seek(0, SeekOrigin.Begin)
+                        Exit For
+                    End If
+                Next
 
-            If oStream IsNot Nothing Then
-                oDoc = New XmlDocument()
-                oDoc.Load(oStream)
-            End If
-            oZipFile.Dispose()
+                If oStream IsNot Nothing Then
+                    oDoc = New XmlDocument()
+                    oDoc.Load(oStream)
+                End If
+            Finally
+                oZipFile.Dispose()
+            End Try
         Else
             sData = File.ReadAllText(sFile)
             oDoc = New XmlDocument()
@@ -546,23 +549,26 @@ Module FileIO
                         ' catch turns that into an error message and Nothing.
                         oZipFile = ZipFile.Read(sFile)
 
-                        For Each oEntry In oZipFile
-                            If oEntry.FileName = "TPSession.xml" Then
-                                oStream = New MemoryStream
-                                oEntry.Extract(oStream)
-                                oStream.Seek(0, SeekOrigin.Begin)
-                                Exit For
+                        Try
+                            For Each oEntry In oZipFile
+                                If oEntry.FileName = "TPSession.xml" Then
+                                    oStream = New MemoryStream
+                                    oEntry.Extract(oStream)
+                                    oStream.Seek(0, SeekOrigin.Begin)
+                                    Exit For
+                                End If
+                            Next
+
+                            If oStream IsNot Nothing Then
+                                oDoc = New XmlDocument()
+                                oDoc.Load(oStream)
+                                sessionXML = True
+                                Common.DeleteIfExists(sWorkingDirectory + "TPSession.xml")
                             End If
-                        Next
 
-                        If oStream IsNot Nothing Then
-                            oDoc = New XmlDocument()
-                            oDoc.Load(oStream)
-                            sessionXML = True
-                            Common.DeleteIfExists(sWorkingDirectory + "TPSession.xml")
-                        End If
-
-                        oZipFile.Dispose()
+                        Finally
+                            oZipFile.Dispose()
+                        End Try
                     End Try
 
                     Dim oImport As New Turning.TTCore.TTImport.TTImportTPQ
@@ -677,44 +683,47 @@ Module FileIO
 
         oZipFile = New ZipFile
         oZipFile = ZipFile.Read(sFile)
-        For Each oEntry In oZipFile
-            If oEntry.FileName = "QuestionData.xml" Then
-                oStream = New MemoryStream
-                oEntry.Extract(oStream)
-                oStream.Seek(0, SeekOrigin.Begin)
-                Exit For
-            End If
-        Next
-        ' GetParent of a path ending in "\" returns that same folder, e.g. "C:\Tmp\QL\" gives
-        ' "C:\Tmp\QL". With a trailing backslash, this creates the working folder itself.
-        If Not IO.Directory.Exists(IO.Directory.GetParent(WorkingPath).FullName) Then
-            IO.Directory.CreateDirectory(IO.Directory.GetParent(WorkingPath).FullName)
-        End If
-        ' Every entry is extracted to WorkingPath except those that would land outside it.
-        ExtractEntriesWithin(oZipFile, WorkingPath)
-        If oStream IsNot Nothing Then
-            oDoc = New XmlDocument()
-            oDoc.Load(oStream)
-
-            'Get rid of the outermost element temporarily and save it's attributes
-            oElement = oDoc.SelectSingleNode("securefile")
-
-            ' Only a securefile root whose type matches exactly is decrypted and parsed; any other
-            ' document yields Nothing. A root without a type attribute throws to the caller.
-            If oElement IsNot Nothing Then
-                Dim strType As String = oElement.Attributes("type").Value
-                If strType = "DraleZa Question File" Then
-                    Dim import As New Turning.TTCore.TTImport.TTImportTQZ
-                    oDoc.LoadXml(import.DecryptSecureFile(oElement.InnerText))
-                    oSession = import.LoadQuestionListXML(oDoc)
+        Try
+            For Each oEntry In oZipFile
+                If oEntry.FileName = "QuestionData.xml" Then
+                    oStream = New MemoryStream
+                    oEntry.Extract(oStream)
+                    oStream.Seek(0, SeekOrigin.Begin)
+                    Exit For
                 End If
+            Next
+            ' GetParent of a path ending in "\" returns that same folder, e.g. "C:\Tmp\QL\" gives
+            ' "C:\Tmp\QL". With a trailing backslash, this creates the working folder itself.
+            If Not IO.Directory.Exists(IO.Directory.GetParent(WorkingPath).FullName) Then
+                IO.Directory.CreateDirectory(IO.Directory.GetParent(WorkingPath).FullName)
             End If
+            ' Every entry is extracted to WorkingPath except those that would land outside it.
+            ExtractEntriesWithin(oZipFile, WorkingPath)
+            If oStream IsNot Nothing Then
+                oDoc = New XmlDocument()
+                oDoc.Load(oStream)
 
-            ' The extracted copy of QuestionData.xml is removed once parsed, and other entries
-            ' stay in the working folder. WorkingPath must end in "\" for this path to match.
-            Common.DeleteIfExists(WorkingPath & "QuestionData.xml")
-        End If
-        oZipFile.Dispose()
+                'Get rid of the outermost element temporarily and save it's attributes
+                oElement = oDoc.SelectSingleNode("securefile")
+
+                ' Only a securefile root whose type matches exactly is decrypted and parsed; any other
+                ' document yields Nothing. A root without a type attribute throws to the caller.
+                If oElement IsNot Nothing Then
+                    Dim strType As String = oElement.Attributes("type").Value
+                    If strType = "DraleZa Question File" Then
+                        Dim import As New Turning.TTCore.TTImport.TTImportTQZ
+                        oDoc.LoadXml(import.DecryptSecureFile(oElement.InnerText))
+                        oSession = import.LoadQuestionListXML(oDoc)
+                    End If
+                End If
+
+                ' The extracted copy of QuestionData.xml is removed once parsed, and other entries
+                ' stay in the working folder. WorkingPath must end in "\" for this path to match.
+                Common.DeleteIfExists(WorkingPath & "QuestionData.xml")
+            End If
+        Finally
+            oZipFile.Dispose()
+        End Try
         If oSession IsNot Nothing Then
             oSession.WorkingDirectory = WorkingPath
         End If
