@@ -82,7 +82,7 @@ Namespace TurningPoint
         <PreserveSig()>
         Function SetClientSite(<[In](), MarshalAs(UnmanagedType.Interface)> ByVal pClientSite As iOLEClientSite) As Integer
         <PreserveSig()>
-        Function GetClientSite(<Out(), MarshalAs(UnmanagedType.Interface)> ByVal pClientSite As iOLEClientSite) As Integer
+        Function GetClientSite(<Out(), MarshalAs(UnmanagedType.Interface)> ByRef pClientSite As iOLEClientSite) As Integer
         <PreserveSig()>
         Function SetHostNames(<[In](), MarshalAs(UnmanagedType.LPWStr)> ByVal szContainerApp As String, <[In](), MarshalAs(UnmanagedType.LPWStr)> ByVal szContainerObj As String) As Integer
         <PreserveSig()>
@@ -107,7 +107,7 @@ Namespace TurningPoint
         <PreserveSig()>
         Function IsUpToDate() As Integer
         <PreserveSig()>
-        Function GetUserClassID(<Out()> ByVal pClsid As Guid) As Integer
+        Function GetUserClassID(<Out()> ByRef pClsid As Guid) As Integer
         <PreserveSig()>
         Function GetUserType(<[In]()> ByVal dwFormOfType As UInteger, <[In]()> ByVal pszUserType As IntPtr) As Integer
         <PreserveSig()>
@@ -115,13 +115,13 @@ Namespace TurningPoint
         <PreserveSig()>
         Function GetExtent(<[In]()> ByVal dwDrawAspect As UInteger, <Out(), MarshalAs(UnmanagedType.LPArray)> ByVal pSizel As SIZEL()) As Integer
         <PreserveSig()>
-        Function Advise(<[In](), MarshalAs(UnmanagedType.Interface)> ByVal pAdvSink As ComTypes.IAdviseSink, <Out()> ByVal pdwConnection As UInteger) As Integer
+        Function Advise(<[In](), MarshalAs(UnmanagedType.Interface)> ByVal pAdvSink As ComTypes.IAdviseSink, <Out()> ByRef pdwConnection As UInteger) As Integer
         <PreserveSig()>
         Function Unadvise(<[In]()> ByVal dwConnection As UInteger) As Integer
         <PreserveSig()>
         Function EnumAdvise(<MarshalAs(UnmanagedType.Interface)> ByVal ppenumAdvise As ComTypes.IEnumSTATDATA) As Integer
         <PreserveSig()>
-        Function GetMiscStatus(<[In]()> ByVal dwAspect As UInteger, <Out()> ByVal pdwStatus As UInteger) As Integer
+        Function GetMiscStatus(<[In]()> ByVal dwAspect As UInteger, <Out()> ByRef pdwStatus As UInteger) As Integer
         <PreserveSig()>
         Function SetColorScheme(<[In](), MarshalAs(UnmanagedType.LPArray)> ByVal pLogPal As LOGPALETTE) As Integer
     End Interface
