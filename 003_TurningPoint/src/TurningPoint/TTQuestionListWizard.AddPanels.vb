@@ -116,6 +116,7 @@ Friend Partial Class TTQuestionListWizard
 
     Private Sub btnAddRandom_Click(sender As System.Object, e As System.EventArgs) Handles btnQuestionInformationAddRandom.Click, btnAddRandom.Click
         ' Folders are created before either random panel loads.
+        RemoveHandler dgvAddRandom.CellValueChanged, AddressOf dgvAddRandom_CellValueChanged
         createDirectoriesToQuestionList(CStr(_workingQuestionListPathTempToImages))
 
         If CType(sender, TTUI.TTButton).Name.ToString = "btnAddRandom" Then
@@ -178,7 +179,7 @@ Friend Partial Class TTQuestionListWizard
                     If col = .RowCount Then col = 0
                     ' From column 2, moving forward goes to the next row's column 1.
                     If .CurrentCell.ColumnIndex = 2 Then
-                        col += 1
+                        col = (col + 1) Mod .RowCount
                     End If
                     .CurrentCell = .Rows(col).Cells(1)
                 Else
