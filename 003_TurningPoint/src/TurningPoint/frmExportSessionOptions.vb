@@ -27,9 +27,10 @@ Public Class frmExportSessionOptions
             ' _selectedSession is the backing field of SelectedSession; when it is unset, the
             ' export window's selection is left as is.
             If Not IsNothing(_selectedSession) Then
-                newExportSession.SelectedSessions = TTSessionInfo.AllSelected
+                newExportSession.SelectedSessions = New List(Of TTSessionInfo) From {_selectedSession}
             End If
             Dim result = newExportSession.ShowDialog()
+            newExportSession.Dispose()
             ' Only a cancelled export brings this dialog back; any other result leaves it hidden.
             If result = Windows.Forms.DialogResult.Cancel Then
                 Me.Visible = True
