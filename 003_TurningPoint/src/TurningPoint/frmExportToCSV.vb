@@ -183,7 +183,7 @@ Public Class frmExportToCSV
             Dim strRowData As String = ""
 
             'Fill Report Info
-            Dim tw As New IO.StreamWriter(strFileName, False, New System.Text.UTF8Encoding(True))
+            Using tw As New IO.StreamWriter(strFileName, False, New System.Text.UTF8Encoding(True))
 
             ' First line is a summary of list name, column count, participant count, max points
             ' and average score. Values are not quoted, so embedded commas become spaces to keep
@@ -321,7 +321,7 @@ Public Class frmExportToCSV
                 End If
             Next
 
-            tw.Close()
+            End Using
             ' The form closes only after a complete write. Any exception shows the error message
             ' and leaves the form open.
             Me.Close()
@@ -382,23 +382,23 @@ Public Class frmExportToCSV
             strParticipantDeviceID = String.Empty
         End If
 
-        strParticipantLastName = participant.LastName
+        strParticipantLastName = If(participant.LastName, String.Empty).Replace(",", " ")
         If String.IsNullOrEmpty(strParticipantLastName) Then
             strParticipantLastName = String.Empty
         End If
 
-        strParticipantFirstName = participant.FirstName
+        strParticipantFirstName = If(participant.FirstName, String.Empty).Replace(",", " ")
         If String.IsNullOrEmpty(strParticipantFirstName) Then
             strParticipantFirstName = String.Empty
         End If
 
-        strParticipantUserID = participant.Userinfo
+        strParticipantUserID = If(participant.Userinfo, String.Empty).Replace(",", " ")
         If String.IsNullOrEmpty(strParticipantUserID) Then
             strParticipantUserID = String.Empty
         End If
 
         If (chkIncludeEmail.Checked) Then
-            strParticipantEmail = participant.Email
+            strParticipantEmail = If(participant.Email, String.Empty).Replace(",", " ")
             If String.IsNullOrEmpty(strParticipantEmail) Then
                 strParticipantEmail = String.Empty
             End If
@@ -490,20 +490,22 @@ Public Class frmExportToCSV
             Else
                 Exit Sub
             End If
-            g_oSettings.RMExportPath = _SavePath
+            g_oSettings.RMExportPath = System.IO.Path.GetDirectoryName(sfdSaveFile.FileName)
 
             'Fill Report Info
             Dim tw As New IO.StreamWriter(strFileName, False, New System.Text.UTF8Encoding(True))
 
-            If IsNothing(_Participant) Then
-                For Each oPart As TTParticipant In _Course.MasterList.Participants
-                    AddParticipantToExport(oPart, tw)
-                Next
-            Else
-                AddParticipantToExport(_Participant, tw)
-            End If
-
-            tw.Close()
+            Try
+                If IsNothing(_Participant) Then
+                    For Each oPart As TTParticipant In _Course.MasterList.Participants
+                        AddParticipantToExport(oPart, tw)
+                    Next
+                Else
+                    AddParticipantToExport(_Participant, tw)
+                End If
+            Finally
+                tw.Close()
+            End Try
         Catch ex As Exception
             TTMsgBox.ShowForm(Common.DisplayString( _
                     My.Resources.Localization.ErrorExportingParticipants, _
@@ -619,19 +621,19 @@ Public Class frmExportToCSV
                 End If
                 ' The running totals add Score and participation points for every non-excluded
                 ' session, whether or not HasScore is set. Only the displayed cell changes to "-".
-                Score = GradeEntry.Score
+                Score = If(GradeEntry IsNot Nothing, GradeEntry.Score, 0.0)
                 iTotalPoints = iTotalPoints + Score
                 If _ShowPerformancePoints Then
-                    If GradeEntry.HasScore Then
+                    If GradeEntry IsNot Nothing AndAlso GradeEntry.HasScore Then
                         RowString &= Format(Score, DOUBLE_FORMAT_TWO_DECIMALS) & ","
                     Else
                         RowString &= "- ,"
                     End If
                 End If
-                ParticipationPoints = GradeEntry.ParticipationPoints
+                ParticipationPoints = If(GradeEntry IsNot Nothing, GradeEntry.ParticipationPoints, 0.0)
                 iTotalParticipation = iTotalParticipation + ParticipationPoints
                 If _ShowParticipationPoints Then
-                    If GradeEntry.HasScore Then
+                    If GradeEntry IsNot Nothing AndAlso GradeEntry.HasScore Then
                         RowString &= Format(ParticipationPoints, DOUBLE_FORMAT_TWO_DECIMALS) & ","
                     Else
                         RowString &= "- ,"
@@ -648,8 +650,11 @@ Public Class frmExportToCSV
             End If
         Next
         ''add the totals row
-        RowString = ","
-        RowString &= ","
+        RowString = ""
+        If _SessionDetails = TTReports.TTParticipantReport.SessionDetailsType.DateOnly OrElse _
+            _SessionDetails = TTReports.TTParticipantReport.SessionDetailsType.Both Then RowString &= ","
+        If _SessionDetails = TTReports.TTParticipantReport.SessionDetailsType.SessionNameOnly OrElse _
+            _SessionDetails = TTReports.TTParticipantReport.SessionDetailsType.Both Then RowString &= ","
         If _ShowPerformancePoints Then
             RowString &= Format(iTotalPoints, DOUBLE_FORMAT_TWO_DECIMALS) & ","
         End If
@@ -658,6 +663,9 @@ Public Class frmExportToCSV
         End If
         RowString &= Format(_Course.TotalPoints, DOUBLE_FORMAT_TWO_DECIMALS) & ","
         Percentage = (iTotalPoints + iTotalParticipation) / _Course.TotalPoints
+        If _Course.TotalPoints = 0 Then
+            Percentage = 0.0
+        End If
         RowString &= FormatPercent(Percentage, 2)
         tw.WriteLine(RowString)
     End Sub
