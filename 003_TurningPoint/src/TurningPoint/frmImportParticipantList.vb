@@ -106,6 +106,9 @@ Public Class frmImportParticipantList
         End If
         ParseFile()
         'done parsing
+        If _participantList Is Nothing Then
+            Exit Sub 'parsing failed, no course is created
+        End If
 
         Dim duplicates As SortedList(Of String, List(Of Turning.TTSessionLibrary.TTParticipant)) =   _
         _participantList.RemoveDuplicateDeviceRegistrations()
@@ -200,6 +203,7 @@ Public Class frmImportParticipantList
 
         Catch ex As Exception
             Call TTUI.TTMsgBox.ShowForm(My.Resources.Localization.ImportFailed, MsgBoxStyle.OkOnly, "DraleZa", Nothing, "OK")
+            _participantList = Nothing
         End Try
     End Sub
 
@@ -342,7 +346,7 @@ Public Class frmImportParticipantList
                         Case CStr(Turning.TTCore.TTImport.TTSchemeColumn.eColumnBuiltInValue.VotingWeight)
                             ' Empty or non-numeric text throws here. ParseFile catches the
                             ' exception, shows ImportFailed and skips every remaining line. The
-                            ' import still goes on and saves the rows read so far.
+                            ' import then stops and no course is created.
                             newparticipant.VotingWeight = CType(value, Integer)
                         Case CStr(Turning.TTCore.TTImport.TTSchemeColumn.eColumnBuiltInValue.InitialPoints)
                             newparticipant.InitialPoints = CType(value, Double)
