@@ -409,7 +409,9 @@ Public Class frmMain
             _resultsManager.Name = "frmResultsManager"
         End If
 
-        PreShowFormOnTab(_resultsManager, tpDataManager, rememberCurrentForm)
+        If PreShowFormOnTab(_resultsManager, tpDataManager, rememberCurrentForm) = False AndAlso _currentChildFormMap(tpDataManager.Name) IsNot _resultsManager Then
+            Return
+        End If
 
         Dim ProgressId As Integer = ProgressForm.StartProgress(My.Resources.Localization.LoadingResults, False, False, False)
         _resultsManager.Enabled = False
@@ -431,7 +433,9 @@ Public Class frmMain
             _resultsManager2.Name = "frmResultsManager2"
         End If
 
-        PreShowFormOnTab(_resultsManager2, tpDataManager, rememberCurrentForm)
+        If PreShowFormOnTab(_resultsManager2, tpDataManager, rememberCurrentForm) = False AndAlso _currentChildFormMap(tpDataManager.Name) IsNot _resultsManager2 Then
+            Return
+        End If
 
         Dim ProgressId As Integer = ProgressForm.StartProgress(My.Resources.Localization.LoadingResults, False, False, False)
         _resultsManager2.Enabled = False
@@ -1279,10 +1283,11 @@ Public Class frmMain
         ' circle at (2, 2).
         e.Graphics.FillEllipse(bgColor, New RectangleF(2, 2, lblUpdateCount.Width - 5, lblUpdateCount.Height - 5))
 
-        Dim sf As New StringFormat
-        sf.Alignment = StringAlignment.Center
-        sf.LineAlignment = StringAlignment.Center
-        e.Graphics.DrawString(lblUpdateCount.Text, lblUpdateCount.Font, New SolidBrush(lblUpdateCount.ForeColor), lblUpdateCount.ClientRectangle, sf)
+        Using sf As New StringFormat, textBrush As New SolidBrush(lblUpdateCount.ForeColor)
+            sf.Alignment = StringAlignment.Center
+            sf.LineAlignment = StringAlignment.Center
+            e.Graphics.DrawString(lblUpdateCount.Text, lblUpdateCount.Font, textBrush, lblUpdateCount.ClientRectangle, sf)
+        End Using
 
     End Sub
 
