@@ -375,7 +375,10 @@ Public Class frmPrintQuestionList
             ' Dropping the collected files keeps a part-built All Versions set from being merged
             ' on a later pass.
             _pdfs.Clear()
+            _currentVersion = 0
             Return False
+        Finally
+            pdfFont.Dispose()
         End Try
 
         If pdfFile <> "" Then
@@ -396,6 +399,9 @@ Public Class frmPrintQuestionList
                 MergeQuestionListPDFs("MergedQuestionLists.pdf")
                 ' Resetting here makes the next All Versions run start again at the first version.
                 _currentVersion = 0
+                If _pdfs.Count = 0 Then
+                    Return False
+                End If
             End If
         End If
 
@@ -416,6 +422,7 @@ Public Class frmPrintQuestionList
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            _pdfs.Clear()
             Exit Sub
         End Try
         _pdfs.Clear()
