@@ -149,6 +149,7 @@ Partial Public Class frmQuestionListView
                 ShowOverview(filename)
             End If
         Else
+            currentQuestionList = Nothing
             ShowFileNotFound()
         End If
 
@@ -189,6 +190,7 @@ Partial Public Class frmQuestionListView
     Private Sub oTTDirectoryListing_PPTFileSelected(filename As String)
         _currentDirectory = filename.Substring(0, filename.LastIndexOf("\") + 1)
         _currentOverview = QuestionView.PPT_FILE_OVERVIEW
+        currentQuestionList = Nothing
 
         If File.Exists(filename) Then
             ShowOverview(filename)
@@ -202,12 +204,13 @@ Partial Public Class frmQuestionListView
 
     Private Sub oTTDirectoryList_DeleteQuestionList(filename As String)
         Try
-            ' Failures are swallowed. The listing is refreshed whether the user confirmed,
+            ' Failures are reported. The listing is refreshed whether the user confirmed,
             ' cancelled, or the recycle threw.
             If TTMsgBox.ShowForm(QuestionList_DeleteConfirm, vbOKCancel, DeleteQuestionList, Nothing, _Delete) = DialogResult.OK Then
                 Repository.RecycleFile(filename)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         oTTDirectoryListing.Update()
         ' With no items left in the tree, the right pane is cleared so it does not show the
@@ -224,7 +227,7 @@ Partial Public Class frmQuestionListView
                 Repository.RecycleDirectory(path)
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
         oTTDirectoryListing.Update()
         If oTTDirectoryListing.tvwDirectoryListing.Items.Count = 0 Then
@@ -823,7 +826,7 @@ Partial Public Class frmQuestionListView
         Dim pos As Integer
 
         For i = 1 To 8
-            pos = Random.Next(0, 35)
+            pos = Random.Next(0, _chars.Length)
             HTMLName.Append(_chars.Substring(pos, 1))
         Next i
 
