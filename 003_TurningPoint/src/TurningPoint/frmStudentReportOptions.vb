@@ -226,7 +226,7 @@ Public Class frmStudentReportOptions
 
         ' The zoom and the page width both use the form's scale factor so the layout keeps its
         ' proportions; a factor of 1.5 gives zoom 1.5 and PageWidth 1200.
-        Dim modifiedHtml As String = _reportHtml.Replace("<html>", "<html style='zoom: " & CStr(scaleFactor.Width) & ";'>")
+        Dim modifiedHtml As String = _reportHtml.Replace("<html>", "<html style='zoom: " & scaleFactor.Width.ToString(System.Globalization.CultureInfo.InvariantCulture) & ";'>")
         htmlToPdfConverter.PageWidth = CInt(800 * scaleFactor.Width)
 
         htmlToPdfConverter.PdfDocumentOptions.FitWidth = False
@@ -276,6 +276,8 @@ Public Class frmStudentReportOptions
         Catch ex As Exception
             TTUI.TTMsgBox.ShowForm(ex.Message, MsgBoxStyle.OkOnly, "", Nothing, "OK")
             Return False
+        Finally
+            font.Dispose()
         End Try
 
         Return True
@@ -284,6 +286,7 @@ Public Class frmStudentReportOptions
     Private Sub DisplayAdobeReaderPrompt()
         Dim pdfError As New TTUI.frmPDFErrorPrompt()
         pdfError.ShowDialog()
+        pdfError.Dispose()
     End Sub
 
     Private Sub btnExport_Click(sender As Object, e As EventArgs) Handles btnExport.Click
