@@ -142,13 +142,21 @@ Public Class frmVersionAdd
     End Function
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        If chkLimitAnswer.Checked AndAlso Trim(txtLimitAnswers.Text) = "" Then
+            txtLimitAnswers.Focus()
+            Return
+        End If
         ' Declining the limit confirmation leaves the dialog open with nothing changed.
         If chkLimitAnswer.Checked AndAlso TTMsgBox.ShowForm(Common.DisplayString(My.Resources.Localization.LimitMCAnswers, txtLimitAnswers.Text), MsgBoxStyle.YesNo, My.Resources.Localization.VersionCaption, Nothing, "OK") <> DialogResult.Yes Then
             Return
         End If
         ' OK is enabled only for a non-blank code. Leading zeros are kept in the box, so "000"
         ' reaches the zero check, and "007" is stored as "7".
-        Dim versionCode As Integer = CInt(Trim(txtCode.Text))
+        Dim versionCode As Integer
+        If Not Integer.TryParse(Trim(txtCode.Text), versionCode) Then
+            txtCode.Focus()
+            Return
+        End If
 
         'Version can not be only zeros
         If versionCode = 0 Then
@@ -260,7 +268,8 @@ Public Class frmVersionAdd
         ' Every non-digit is turned into a "0" rather than removed, and the result is clamped to
         ' 2..9. For example, "1a" becomes "10" and then 9, and "0" becomes 2. The clamped text
         ' raises this event again, but it is then in range, so it stops there.
-        Dim limit As Integer = CInt(number.Replace(txtLimitAnswers.Text, "0"))
+        Dim limit As Integer
+        If Not Integer.TryParse(number.Replace(txtLimitAnswers.Text, "0"), limit) Then limit = Integer.MaxValue
         If limit < 2 Then
             txtLimitAnswers.Text = 2
         ElseIf limit > 9
