@@ -53,8 +53,9 @@ Partial Public Class TTDirectoryListing
         Function Compare(ByVal x As SelectionInfo, ByVal y As SelectionInfo) As Integer Implements IComparer(Of SelectionInfo).Compare
             Select Case _Sort
                 Case eDirectorySortType.ByName
+                    If x.isNone = True AndAlso y.isNone = True Then Return 0
                     If x.isNone = True Then Return 1
-                    If y.isNone = True Then Return 0
+                    If y.isNone = True Then Return -1
                     If x.isDirectory = True AndAlso y.isDirectory = False Then
                         Return -1
                     ElseIf y.isDirectory = True AndAlso x.isDirectory = False Then
@@ -262,6 +263,8 @@ Partial Public Class TTDirectoryListing
                             System.Windows.DragDrop.DoDragDrop(treeViewItem, tvwDirectoryListing.SelectedItem, System.Windows.DragDropEffects.Move)
                         Catch ex As Exception
                         End Try
+                        ' The drag has ended, so a flag its Drop did not use is not left for a later drop.
+                        m_PreventDrag = False
                     End If
                 End If
             End If
@@ -621,6 +624,7 @@ Partial Public Class TTDirectoryListing
 
     Private Sub tvwDirectoryListing_PreviewMouseLeftButtonDown(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles tvwDirectoryListing.PreviewMouseLeftButtonDown
         pStartPoint = e.GetPosition(Nothing)
+        m_PreventDrag = False
     End Sub
 
     Private Sub tvwDirectoryListing_SelectedItemChanged(ByVal sender As Object, ByVal e As System.Windows.RoutedPropertyChangedEventArgs(Of Object)) Handles tvwDirectoryListing.SelectedItemChanged
@@ -950,18 +954,21 @@ Partial Public Class TTDirectoryListing
         _Sort = eDirectorySortType.ByName
 
         CreateActiveSet()
+        UpdateDisplay()
     End Sub
 
     Public Sub SortByDateCreated()
         _Sort = eDirectorySortType.ByDateCreated
 
         CreateActiveSet()
+        UpdateDisplay()
     End Sub
 
     Public Sub SortByDateModified()
         _Sort = eDirectorySortType.ByDateModified
 
         CreateActiveSet()
+        UpdateDisplay()
     End Sub
 #End Region
 
