@@ -16,7 +16,7 @@ Module Language
         ' Execute Language Load
         Dim p_xmlDOC As New Xml.XmlDocument
         Dim p_Assembly As System.Reflection.Assembly = Reflection.Assembly.GetExecutingAssembly()
-        Dim p_Input As System.IO.Stream = p_Assembly.GetManifestResourceStream("SelfExtractor.lang_en.xml")
+        Dim p_Input As System.IO.Stream = Nothing
         ' A culture such as "de-AT" yields "de". Languages not listed fall back to English.
         Select Case Globalization.CultureInfo.CurrentCulture.TwoLetterISOLanguageName
             Case "de"
@@ -51,7 +51,11 @@ Module Language
         ' If the resource is missing, the table stays empty and every lookup returns an empty
         ' string.
         If p_Input IsNot Nothing Then
-            p_xmlDOC.Load(p_Input)
+            Try
+                p_xmlDOC.Load(p_Input)
+            Finally
+                p_Input.Close()
+            End Try
             For Each langText As Xml.XmlElement In p_xmlDOC.DocumentElement
                 ' Hashtable.Add throws on a duplicate key, so a repeated key in a language file
                 ' stops loading partway through. Every child of the root must be an element, or
