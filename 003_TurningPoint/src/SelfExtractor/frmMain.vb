@@ -39,7 +39,7 @@ Public Class frmMain
         Dim stream As UnmanagedMemoryStream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(resourceName)
 
         ' Read in the unmanaged memory
-        Dim fileData() As Byte = New Byte(stream.Length) {}
+        Dim fileData() As Byte = New Byte(stream.Length - 1) {}
         stream.Read(fileData, 0, stream.Length)
         File.WriteAllBytes(Path.Combine(sLibFolder, filename), fileData)
     End Sub
@@ -87,7 +87,7 @@ Public Class frmMain
             ' This is reset so a retry after a failure does not report the earlier error.
             oError = Nothing
 
-            Dim outputfolder As String = txtFolder.Text
+            Dim outputfolder As String = If(txtFolder.InvokeRequired, CStr(txtFolder.Invoke(New Func(Of String)(Function() txtFolder.Text))), txtFolder.Text)
             Dim outputfile = outputfolder & "\TurningPoint.exe"
 
             ' The overwrite prompt is only shown when running interactively without /replace; /s
@@ -119,7 +119,7 @@ Public Class frmMain
             Dim stream As UnmanagedMemoryStream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("SelfExtractor.TurningPoint.zip")
 
             ' Read in the unmanaged memory
-            Dim fileData() As Byte = New Byte(stream.Length) {}
+            Dim fileData() As Byte = New Byte(stream.Length - 1) {}
             stream.Read(fileData, 0, stream.Length)
 
             ' Open the zip from memory
