@@ -92,8 +92,8 @@ Module Common
     Friend Declare Function ShowWindow Lib "user32" (ByVal hWnd As IntPtr, ByVal nCmdShow As Int32) As Int64
 
     ''' <summary>
-    ''' Starts PowerPoint for polling. Returns False when no executable is chosen or when the
-    ''' current user already runs PowerPoint. Otherwise it returns True after trying the start, with
+    ''' Starts PowerPoint for polling. Returns False when no executable is chosen, when the
+    ''' current user already runs PowerPoint or when the start fails. Otherwise it returns True, with
     ''' a 30 second timer (30000 ms) left to watch for the add-in connecting through the pipe.
     ''' </summary>
     Public Function LaunchPPT(Optional ByVal sQuestionList As String = Nothing, Optional ByVal oCourseInfo As TTCourseInfo = Nothing) As Boolean
@@ -163,6 +163,10 @@ Module Common
 
         If ppt_Processes IsNot Nothing AndAlso ppt_Processes.Length > 0 AndAlso bIsLoggedOnUser <> False Then
             TTUI.TTMsgBox.ShowForm(DisplayString(My.Resources.Localization.PowerPointAlreadyOpenPrompt, My.Application.Info.ProductName))
+            If oldAddinList.Count > 0 Then
+                Call TTRegisterAddIn.RegisterAddIn.RestorePreviousAddins(oldAddinList)
+                oldAddinList.Clear()
+            End If
             ' The running instance's path is saved so the next launch uses the same executable.
             ' Reading MainModule can throw, for example for a process of different bitness, and
             ' then the path is simply not saved.
@@ -217,7 +221,11 @@ Module Common
         Try
             g_oPPTProcess.Start()
         Catch ex As Exception
-
+            g_oPPTProcess_Exited(g_oPPTProcess, EventArgs.Empty)
+            TTRegisterAddIn.RegisterAddIn.RestoreTurningPointWeb()
+            g_oPPTProcess.Dispose()
+            g_oPPTProcess = Nothing
+            Return False
         End Try
 
         PPTAddInShowbar.TPShowBar.DisplayProgressForm(My.Resources.Localization.OpeningPowerPointPolling)
@@ -250,7 +258,9 @@ Module Common
         If myKey IsNot Nothing Then
             myKey.SetValue("", "TurningPoint.Session", RegistryValueKind.String)
             ' Stored as REG_EXPAND_SZ. The shell replaces "%1" with the path of the opened file.
-            myKey.CreateSubKey("shell\open\command").SetValue("", Application.ExecutablePath & " ""%1"" ", RegistryValueKind.ExpandString)
+            Using cmdKey As RegistryKey = myKey.CreateSubKey("shell\open\command")
+                cmdKey.SetValue("", Application.ExecutablePath & " ""%1"" ", RegistryValueKind.ExpandString)
+            End Using
             myKey.Close()
         End If
 
@@ -263,7 +273,9 @@ Module Common
         myKey = Registry.CurrentUser.CreateSubKey("Software\Classes\TurningPoint.QuestionList")
         If myKey IsNot Nothing Then
             myKey.SetValue("", "TurningPoint.QuestionList", RegistryValueKind.String)
-            myKey.CreateSubKey("shell\open\command").SetValue("", Application.ExecutablePath & " ""%1"" ", RegistryValueKind.ExpandString)
+            Using cmdKey As RegistryKey = myKey.CreateSubKey("shell\open\command")
+                cmdKey.SetValue("", Application.ExecutablePath & " ""%1"" ", RegistryValueKind.ExpandString)
+            End Using
             myKey.Close()
         End If
 
@@ -276,7 +288,9 @@ Module Common
         myKey = Registry.CurrentUser.CreateSubKey("Software\Classes\TurningPoint.ParticipantList")
         If myKey IsNot Nothing Then
             myKey.SetValue("", "TurningPoint.ParticipantList", RegistryValueKind.String)
-            myKey.CreateSubKey("shell\open\command").SetValue("", Application.ExecutablePath & " ""%1"" ", RegistryValueKind.ExpandString)
+            Using cmdKey As RegistryKey = myKey.CreateSubKey("shell\open\command")
+                cmdKey.SetValue("", Application.ExecutablePath & " ""%1"" ", RegistryValueKind.ExpandString)
+            End Using
             myKey.Close()
         End If
 
@@ -289,7 +303,9 @@ Module Common
         myKey = Registry.CurrentUser.CreateSubKey("Software\Classes\TurningPoint.ParticipantListTemplate")
         If myKey IsNot Nothing Then
             myKey.SetValue("", "TurningPoint.ParticipantListTemplate", RegistryValueKind.String)
-            myKey.CreateSubKey("shell\open\command").SetValue("", Application.ExecutablePath & " ""%1"" ", RegistryValueKind.ExpandString)
+            Using cmdKey As RegistryKey = myKey.CreateSubKey("shell\open\command")
+                cmdKey.SetValue("", Application.ExecutablePath & " ""%1"" ", RegistryValueKind.ExpandString)
+            End Using
             myKey.Close()
         End If
 
@@ -302,7 +318,9 @@ Module Common
         myKey = Registry.CurrentUser.CreateSubKey("Software\Classes\TurningPoint.Schemes")
         If myKey IsNot Nothing Then
             myKey.SetValue("", "TurningPoint.Schemes", RegistryValueKind.String)
-            myKey.CreateSubKey("shell\open\command").SetValue("", Application.ExecutablePath & " ""%1"" ", RegistryValueKind.ExpandString)
+            Using cmdKey As RegistryKey = myKey.CreateSubKey("shell\open\command")
+                cmdKey.SetValue("", Application.ExecutablePath & " ""%1"" ", RegistryValueKind.ExpandString)
+            End Using
             myKey.Close()
         End If
     End Sub
@@ -908,10 +926,10 @@ Module Common
             Repository.Repository.SetInstallPaths()
             g_oSettings.Load()
 
-            ' When QuestionListDirectory is missing or holds no files directly, the "Question
+            ' When QuestionListDirectory is missing or empty, the "Question
             ' Lists" folder under MasterDirectory is moved into its place. The existing target is
             ' deleted first because Directory.Move fails when the destination exists.
-            If (Not System.IO.Directory.Exists(Repository.Repository.QuestionListDirectory)) OrElse (System.IO.Directory.GetFiles(Repository.Repository.QuestionListDirectory).Length = 0) Then
+            If (Not System.IO.Directory.Exists(Repository.Repository.QuestionListDirectory)) OrElse (System.IO.Directory.GetFileSystemEntries(Repository.Repository.QuestionListDirectory).Length = 0) Then
                 If System.IO.Directory.Exists(Repository.Repository.MasterDirectory & "Question Lists") Then
                     If System.IO.Directory.Exists(Repository.Repository.QuestionListDirectory) Then
                         System.IO.Directory.Delete(Repository.Repository.QuestionListDirectory)
