@@ -576,7 +576,7 @@ Public Class EditorBrowser
                 ' Dropping "amp;" turns "&amp;lt;" back into "&lt;" before rendering.
                 formula = formula.Replace("amp;", "")
                 'found an equations. Get the image and store it.
-                Dim imagesDir As String = System.IO.Path.Combine(_question.Parent.BaseSession.WorkingDirectory, IMAGES_DIRECTORY_NAME)
+                Dim imagesDir As String = System.IO.Path.Combine(If(obj Is _narrative, questionList.WorkingDirectory, _question.Parent.BaseSession.WorkingDirectory), IMAGES_DIRECTORY_NAME)
                 If Not System.IO.Directory.Exists(imagesDir) Then
                     System.IO.Directory.CreateDirectory(imagesDir)
                 End If
@@ -648,12 +648,11 @@ Public Class EditorBrowser
                          If textChanged Then
                              oBrowser.ExecuteScriptAsync("applyHTMLChanges()")
                              BeginInvoke(RaiseQuestionTextChangedDelegate)
-                             RaiseQuestionTextChanged()
                          End If
                      End Sub).Wait()
 
         Catch ex As Exception
-
+            DisplayMessage(ex.GetBaseException().Message)
         End Try
     End Sub
 
@@ -684,7 +683,7 @@ Public Class EditorBrowser
             Dim rText As String = rTask.Result
             If rText Is Nothing Then rText = ""
             rText = FixOuterParagraphNode(rText)
-            rText = MakeSaveFriendly(ConvertEquationsToImages(rText, _question.Base))
+            rText = ConvertEquationsToImages(rText, _question.Base)
             oBrowser.ExecuteScriptAsync("myUpdateRationale", rText, False)
             rText = ConvertImagePathsToRelative(rText)
             strings.Add(rText)
