@@ -288,7 +288,7 @@ Namespace TurningPoint
             narrativeMetadata = addNarrative(q.QuestionListParent, questionrtfwithimagepaths, url, pathFile)
           End If
           Dim questionHtml As String = questionrtfwithimagepaths.HTMLWithFullImagePaths
-          HtmlShredder(questionHtml, url, pathFile)
+          HtmlShredder(questionHtml.Insert(PositionInsertCardinal(questionHtml), CStr(count) & ". "), url, pathFile)
 
           Dim threshold As Integer
           ' Always ten labels, a to j. A question with more than ten matches or answers throws out
@@ -312,19 +312,19 @@ Namespace TurningPoint
           Next
           'Converting Index for answer
           threshold = 1
-          ' The number is the match's position counting from 1. The letter is the index of the
+          ' The letter is the match's label. The number is the position, counting from 1, of the
           ' answer whose HTML equals the match's answer. For example, if match 2's answer equals
-          ' Answers(0), the line is "2. ANS: a". With no equal answer the letter stays empty, and
+          ' Answers(0), the line is "b. ANS: 1". With no equal answer the number stays empty, and
           ' with several equal answers the last one wins.
           For Each answer As MatchingQuestion.MatchAnswer In questionrtfwithimagepaths.Matches
             Dim responseMessage As String = "ANS: "
             Dim matchAnswer As String = ""
             For letter As Integer = 0 To CType(questionrtfwithimagepaths, MultiChoiceQuestion).Answers.Count - 1
               If answer.Answer.HTML = CType(questionrtfwithimagepaths, MultiChoiceQuestion).Answers(letter).HTML Then
-                matchAnswer = letters(letter)
+                matchAnswer = CStr(letter + 1)
               End If
             Next
-            writteHTMLOnRTFFile("<div>" & threshold & ". " & responseMessage & matchAnswer & "</div>", url, pathFile)
+            writteHTMLOnRTFFile("<div>" & letters(threshold - 1) & ". " & responseMessage & matchAnswer & "</div>", url, pathFile)
             threshold += 1
           Next
           ' Passing Nothing as the answer leaves out the ANS line.
