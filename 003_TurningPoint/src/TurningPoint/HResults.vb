@@ -2,7 +2,7 @@ Namespace TurningPoint
     Public Module HResults
         Public Const NOERROR As Integer = 0
         Public Const S_OK As Integer = 0
-        Public Const S_FALSE As Integer = -1
+        Public Const S_FALSE As Integer = 1
         Public Const E_ As Integer = 0
         ''' <summary>
         ''' E_NOTIMPL and E_NOINTERFACE are the HRESULTs 0x80004001 and 0x80004002 written as signed
