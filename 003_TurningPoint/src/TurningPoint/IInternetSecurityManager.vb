@@ -15,7 +15,7 @@ Namespace TurningPoint
         Function GetSiteSecurity(<Out()> pSite As IntPtr) As <MarshalAs(UnmanagedType.I4)> Integer
 
         <PreserveSig()>
-        Function MapUrlToZone(<[In](), MarshalAs(UnmanagedType.LPWStr)> pwszUrl As String, <Out()> pdwZone As UInteger, <[In]()> dwFlags As UInteger) As <MarshalAs(UnmanagedType.I4)> Integer
+        Function MapUrlToZone(<[In](), MarshalAs(UnmanagedType.LPWStr)> pwszUrl As String, <Out()> ByRef pdwZone As UInteger, <[In]()> dwFlags As UInteger) As <MarshalAs(UnmanagedType.I4)> Integer
 
         <PreserveSig()>
         Function GetSecurityID(<[In](), MarshalAs(UnmanagedType.LPWStr)> pwszUrl As String, <Out()> pbSecurityId As IntPtr, <[In](), Out()> ByRef pcbSecurityID As UInteger, <[In]()> ByRef dwReserved As UInteger) As <MarshalAs(UnmanagedType.I4)> Integer
@@ -27,7 +27,7 @@ Namespace TurningPoint
         Function ProcessUrlAction(<[In](), MarshalAs(UnmanagedType.LPWStr)> pwszUrl As String, dwAction As UInteger, pPolicy As IntPtr, cbPolicy As UInteger, pContext As IntPtr, cbContext As UInteger, dwFlags As UInteger, dwReserved As UInteger) As <MarshalAs(UnmanagedType.I4)> Integer
 
         <PreserveSig()>
-        Function QueryCustomPolicy(<[In](), MarshalAs(UnmanagedType.LPWStr)> pwszUrl As String, ByRef guidKey As Guid, <Out()> ppPolicy As IntPtr, <Out()> pcbPolicy As UInteger, pContext As IntPtr, cbContext As UInteger, dwReserved As UInteger) As <MarshalAs(UnmanagedType.I4)> Integer
+        Function QueryCustomPolicy(<[In](), MarshalAs(UnmanagedType.LPWStr)> pwszUrl As String, ByRef guidKey As Guid, <Out()> ByRef ppPolicy As IntPtr, <Out()> ByRef pcbPolicy As UInteger, pContext As IntPtr, cbContext As UInteger, dwReserved As UInteger) As <MarshalAs(UnmanagedType.I4)> Integer
 
         <PreserveSig()>
         Function SetZoneMapping(dwZone As UInteger, <[In](), MarshalAs(UnmanagedType.LPWStr)> lpszPattern As String, dwFlags As UInteger) As <MarshalAs(UnmanagedType.I4)> Integer

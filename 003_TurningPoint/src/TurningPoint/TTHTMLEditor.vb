@@ -652,7 +652,7 @@ Public Class TTHTMLEditor
         Return CInt(INET_E_DEFAULT_ACTION)
     End Function
 
-    Public Function MapUrlToZone(ByVal pwszUrl As String, ByVal pdwZone As UInteger, ByVal dwFlags As UInteger) As Integer Implements IInternetSecurityManager.MapUrlToZone
+    Public Function MapUrlToZone(ByVal pwszUrl As String, ByRef pdwZone As UInteger, ByVal dwFlags As UInteger) As Integer Implements IInternetSecurityManager.MapUrlToZone
         pdwZone = 0
         Return CInt(CType(S_OK, UInt32))
     End Function
@@ -677,7 +677,7 @@ Public Class TTHTMLEditor
         End Try
     End Function
 
-    Public Function QueryCustomPolicy(ByVal pwszUrl As String, ByRef guidKey As Guid, ByVal ppPolicy As System.IntPtr, ByVal pcbPolicy As UInteger, ByVal pContext As System.IntPtr, ByVal cbContext As UInteger, ByVal dwReserved As UInteger) As Integer Implements IInternetSecurityManager.QueryCustomPolicy
+    Public Function QueryCustomPolicy(ByVal pwszUrl As String, ByRef guidKey As Guid, ByRef ppPolicy As System.IntPtr, ByRef pcbPolicy As UInteger, ByVal pContext As System.IntPtr, ByVal cbContext As UInteger, ByVal dwReserved As UInteger) As Integer Implements IInternetSecurityManager.QueryCustomPolicy
         ppPolicy = IntPtr.Zero
         pcbPolicy = 0
         Return CInt(INET_E_DEFAULT_ACTION)
