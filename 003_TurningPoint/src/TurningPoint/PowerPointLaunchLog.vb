@@ -135,14 +135,20 @@ Public Module PowerPointLaunchLog
 
         ' IntPtr.Zero queries the local server. The byte count includes the terminating null, so
         ' strLen > 1 skips empty names.
-        If WTSQuerySessionInformation(IntPtr.Zero, sessionId, WtsInfoClass.WTSUserName, buffer, strLen) AndAlso strLen > 1 Then
+        If WTSQuerySessionInformation(IntPtr.Zero, sessionId, WtsInfoClass.WTSUserName, buffer, strLen) Then
+            If strLen <= 1 Then
+                WTSFreeMemory(buffer)
+                Return username
+            End If
             ' DllImport's default ANSI charset binds the ANSI export, so the buffer is read as
             ' ANSI.
             username = Marshal.PtrToStringAnsi(buffer)
             WTSFreeMemory(buffer)
 
-            If prependDomain AndAlso WTSQuerySessionInformation(IntPtr.Zero, sessionId, WtsInfoClass.WTSDomainName, buffer, strLen) AndAlso strLen > 1 Then
-                username = Marshal.PtrToStringAnsi(buffer) & "\" & username
+            If prependDomain AndAlso WTSQuerySessionInformation(IntPtr.Zero, sessionId, WtsInfoClass.WTSDomainName, buffer, strLen) Then
+                If strLen > 1 Then
+                    username = Marshal.PtrToStringAnsi(buffer) & "\" & username
+                End If
                 WTSFreeMemory(buffer)
             End If
         End If
