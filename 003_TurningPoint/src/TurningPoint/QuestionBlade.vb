@@ -600,9 +600,9 @@ Public Class QuestionBlade
         ' Each character is followed by a space, so letters typed together such as "AC" become
         ' separate tokens.
         For i As Integer = 0 To value.Length - 1
-            If value.IndexOf(CStr(i)) = "1" Then
+            If value.Chars(i) = "1"c Then
                 If i < value.Length - 1 Then
-                    If value.IndexOf(CStr((i + 1))) <> "0" Then
+                    If value.Chars(i + 1) <> "0"c Then
                         correctText = correctText & value.Chars(i) & " "
                     End If
                 Else
@@ -791,7 +791,7 @@ Public Class QuestionBlade
 
         Select Case bulletStyle
             Case TTBulletStyle.Number_Zero_Based
-                index = CInt(matchIndex)
+                If Not Integer.TryParse(matchIndex, index) Then index = -1
             Case TTBulletStyle.Letter_Lowercase, TTBulletStyle.Letter_Uppercase
                 Select Case matchIndex
                     Case "A"
@@ -816,7 +816,7 @@ Public Class QuestionBlade
                         index = 9
                 End Select
             Case TTBulletStyle.Number
-                index = CInt(matchIndex) - 1
+                If Integer.TryParse(matchIndex, index) Then index = index - 1 Else index = -1
         End Select
 
         Return index
@@ -853,7 +853,7 @@ Public Class QuestionBlade
                     NotifyPropertyChanged("CorrectText")
                     NotifyPropertyChanged("CorrectTextColor")
                 Case TTQuestionType.ShortAnswer
-                    DirectCast(_question, ShortAnswerQuestion).SetKeywords(Split(value, ";"))
+                    DirectCast(_question.Base, ShortAnswerQuestion).SetKeywords(Split(value, ";"))
                     _question.Base.QuestionListParent.MakeDirty()
                     NotifyPropertyChanged("CorrectText")
                 Case TTQuestionType.Matching
@@ -1220,6 +1220,7 @@ Public Class QuestionBlade
         Dim index As Integer = 0
 
         Dim oOldBaseQuestion As TTQuestion = _question.Base
+        Dim oOldParent As Object = _question.Parent
         Dim oSession As TTSession = _question.Base.Parent
 
         Dim oNewBaseQuestion As TTQuestion = AddQuestionBasedonBladeType(oSession, value, oOldBaseQuestion)
@@ -1258,7 +1259,7 @@ Public Class QuestionBlade
                         End If
                     End If
 
-                    If oVersion Is _question.Parent Then
+                    If oVersion Is oOldParent Then
                         _question = oVersion.Questions(index)
                     End If
                 End If
