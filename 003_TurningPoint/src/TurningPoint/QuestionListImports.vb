@@ -27,7 +27,7 @@ Module QuestionListImports
         Dim qlSess As TTSession = Nothing
         ' The extension, dot included, is uppercased so matching ignores case. For example,
         ' "quiz.tpqx" gives ".TPQX".
-        Dim sExt As String = UCase(filename.Substring(filename.LastIndexOf(".")))
+        Dim sExt As String = UCase(Path.GetExtension(filename))
         If sExt = ".TPQ" Then
             qlSess = FileIO.ImportQuestionList(filename, "", False, workingFolder, True)
         ElseIf sExt = ".TPQX" Then
@@ -128,7 +128,7 @@ Module QuestionListImports
             ' Each path is quoted so spaces survive. The helper writes its result to output.xml.
             javaInfo.Arguments = """" & filename & """ """ & tempOutputDir & "\output.xml" & """"
             javaInfo.WindowStyle = ProcessWindowStyle.Maximized
-            Dim javaProcess As Process = Process.Start(javaInfo)
+            Using javaProcess As Process = Process.Start(javaInfo)
             handle = frmProg.StartProgress(My.Resources.Localization.ImportingQuestions, False, False, False)
             ' The deadline is 60 seconds after launch. The loop keeps waiting after Kill until the
             ' process has exited.
@@ -140,6 +140,7 @@ Module QuestionListImports
                     javaProcess.Kill()
                 End If
             End While
+            End Using
             qlSess = New TTSession(TTSessionType.SessionFile)
             If IO.File.Exists(tempOutputDir + "\output.xml") Then
                 qlSess.WorkingDirectory = tempOutputDir
@@ -188,8 +189,10 @@ Module QuestionListImports
         Dim zipArchive As Ionic.Zip.ZipFile = New Ionic.Zip.ZipFile()
         zipArchive.AlternateEncoding = System.Text.Encoding.UTF8
         zipArchive.AlternateEncodingUsage = Ionic.Zip.ZipOption.AsNecessary
-        Dim sourceZip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(filename)
-        sourceZip.ExtractAll(workingPath)
+        Using sourceZip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(filename, New Ionic.Zip.ReadOptions With {.Encoding = zipArchive.AlternateEncoding})
+            sourceZip.ExtractAll(workingPath)
+        End Using
+        zipArchive.Dispose()
 
         Return True
     End Function
