@@ -274,7 +274,7 @@ Module ResponseDevices
 
         ' Simulation works only in debug mode. "-simulate" must be followed by the file path as
         ' the next argument.
-        If ExecutionCommandLine.Contains("-simulate") AndAlso TTConfig.DebugMode Then
+        If ExecutionCommandLine.Contains("-simulate") AndAlso TTConfig.DebugMode AndAlso ExecutionCommandLine.IndexOf("-simulate") + 1 < ExecutionCommandLine.Count Then
             Dim filePath As String = ExecutionCommandLine(ExecutionCommandLine.IndexOf("-simulate") + 1)
             m_oResponseSource.WatchSimulationFile(filePath)
         End If
@@ -290,6 +290,7 @@ Module ResponseDevices
     ''' Shuts down the pulse clickers via the response source.
     ''' </summary>
     Public Sub Terminate()
+        ResponseSourceTimer.Stop()
         ' The Pulse clickers are shut down before Dispose releases the response source.
         m_oResponseSource.ShutdownPulseClickers()
         m_oResponseSource.Dispose()
