@@ -171,7 +171,9 @@ Partial Friend Class ResultsManagerPane
     Private Sub txtSessionThreshold_LostFocus(sender As Object, e As EventArgs) Handles txtSessionThreshold.LostFocus
         If _Meta Is Nothing Then Exit Sub
         ' The box holds a percentage and the session stores a fraction, so "75" is stored as 0.75.
-        _Meta.ParticipationThreshold = txtSessionThreshold.Text / 100
+        Dim dThreshold As Double
+        If Not Double.TryParse(txtSessionThreshold.Text, dThreshold) Then Exit Sub
+        _Meta.ParticipationThreshold = dThreshold / 100
         _ResultsManager.UpdateSession(_Meta, False)
     End Sub
 
@@ -203,8 +205,9 @@ Partial Friend Class ResultsManagerPane
     Private Sub txtFirstName_LostFocus(sender As Object, e As EventArgs) Handles txtFirstName.LostFocus
         If _Participant Is Nothing Then Exit Sub
 
+        Dim sOldFirstName As String = _Participant.FirstName
         _Participant.FirstName = txtFirstName.Text
-        If txtFirstName.Text <> _Participant.Userinfo Then
+        If txtFirstName.Text <> sOldFirstName Then
             _ResultsManager.MakeAllSessionsDirty()
             _ResultsManager.UpdateName(_Participant)
         End If
@@ -218,8 +221,9 @@ Partial Friend Class ResultsManagerPane
     '----------------------------------------------------------------------------------------------
     Private Sub txtLastName_LostFocus(sender As Object, e As EventArgs) Handles txtLastName.LostFocus
         If _Participant Is Nothing Then Exit Sub
+        Dim sOldLastName As String = _Participant.LastName
         _Participant.LastName = txtLastName.Text
-        If txtLastName.Text <> _Participant.Userinfo Then
+        If txtLastName.Text <> sOldLastName Then
             _ResultsManager.MakeAllSessionsDirty()
             _ResultsManager.UpdateName(_Participant)
         End If
@@ -542,7 +546,10 @@ Partial Friend Class ResultsManagerPane
                     targetGradeEntry.Parent.AssignDeviceToParticipant(_GradeEntry, targetGradeEntry)
                     _ResultsManager._Course.UpdateSessionFromMetadata(_GradeEntry.Parent, SessionInfo.Session)
 
-                    TurningFileIO.SilentSaveSessionFile(SessionInfo.Session, _GradeEntry.Parent, SessionInfo.Session.FileName, False)
+                    If Not TurningFileIO.SilentSaveSessionFile(SessionInfo.Session, _GradeEntry.Parent, SessionInfo.Session.FileName, False) Then
+                        TTUI.TTMsgBox.ShowForm(DisplayString(Localization.SessionSaveErrorAlertMessage, My.Application.Info.ProductName), MsgBoxStyle.OkOnly, Localization.SessionSaveErrorAlertTitle, Me.ParentForm)
+                        Return
+                    End If
 
                     ' Clean up.
 
@@ -717,7 +724,10 @@ Partial Friend Class ResultsManagerPane
         Next
 
         dr = d.ShowDialog()
-        If dr <> Windows.Forms.DialogResult.OK Then Exit Sub
+        If dr <> Windows.Forms.DialogResult.OK Then
+            d.Dispose()
+            Exit Sub
+        End If
 
         oPart = _ResultsManager._Course.MasterList.AddParticipant
         ' Each new participant gets a fresh GUID as its ID.
@@ -726,6 +736,7 @@ Partial Friend Class ResultsManagerPane
         oPart.FirstName = d.FirstName
         oPart.LastName = d.LastName
         oPart.Email = d.Email
+        d.Dispose()
 
         ' The row goes in at MasterList.Count - 1 because AddParticipant put the participant last.
         ' AssignDevice then moves the device's results onto it.
