@@ -81,13 +81,15 @@ Partial Class ResultsManagerPane
 
     Private Sub txtThreshold_LostFocus(sender As Object, e As System.EventArgs) Handles txtThreshold.LostFocus
         ' The box shows a percentage and the course stores a fraction: 75 becomes 0.75, and
-        ' ShowCourse multiplies by 100 to show it again. CDbl throws if the text is not a number.
-        If _Course IsNot Nothing Then _Course.DefParticipationThreshold = CDbl(txtThreshold.Text) / 100
+        ' ShowCourse multiplies by 100 to show it again. Text that is not a number is ignored.
+        Dim nThreshold As Double
+        If _Course IsNot Nothing AndAlso Double.TryParse(txtThreshold.Text, nThreshold) Then _Course.DefParticipationThreshold = nThreshold / 100
     End Sub
 
     Private Sub txtBenchmark_LostFocus(sender As Object, e As System.EventArgs) Handles txtBenchmark.LostFocus
-        If _Course IsNot Nothing Then
-            _Course.Benchmark = CDbl(txtBenchmark.Text)
+        Dim nBenchmark As Double
+        If _Course IsNot Nothing AndAlso Double.TryParse(txtBenchmark.Text, nBenchmark) Then
+            _Course.Benchmark = nBenchmark
             ' Called after the new value is stored on the course.
             _ResultsManager.BenchmarkChanged()
         End If
