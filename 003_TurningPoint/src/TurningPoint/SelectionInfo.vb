@@ -156,7 +156,7 @@ Public Class SelectionInfo
             Else
                 accName += " Collapsed"
             End If
-            Return _Name
+            Return accName
         End Get
     End Property
 
