@@ -186,6 +186,7 @@ Friend Class SessionBlade
             Me.Controls.Add(Me.btnUpload)
             Me.Controls.Add(Me.btnReports)
             Me.Controls.Add(Me.btnSessionOverflow)
+            Me.ResumeLayout()
 
             hasSelectedState = True
         End If
@@ -197,6 +198,10 @@ Friend Class SessionBlade
             ' Removes every child control. Setting the WithEvents fields to Nothing also detaches
             ' their Click handlers.
             Me.Controls.Clear()
+            Me.btnSessionOverflow.Dispose()
+            Me.btnUpload.Dispose()
+            Me.btnReports.Dispose()
+            Me.tips.Dispose()
             Me.btnSessionOverflow = Nothing
             Me.btnUpload = Nothing
             Me.btnReports = Nothing
@@ -274,9 +279,9 @@ Friend Class SessionBlade
                 If Repository.TTSessionInfo.AllSelected.Count = 1 Then
                     CreateSelectedState()
                     ' CreateSelectedState must run first, because btnUpload is Nothing until it
-                    ' does. Upload is hidden for special courses and for account courses that are
-                    ' not LMS courses.
-                    If _session.Course.IsSpecialCourse Then
+                    ' does. Upload is hidden for special courses, NX courses, and account courses
+                    ' that are not LMS courses.
+                    If _session.Course.IsSpecialCourse OrElse _session.Course.CourseType = Repository.TTCourseInfo.TTCourseType.TurningNX Then
                         btnUpload.Visible = False
                     ElseIf _session.Course.CourseType = Repository.TTCourseInfo.TTCourseType.TurningAccount Then
                         If Not _session.Course.OpenCourse.IsLMSCourse Then
@@ -343,26 +348,31 @@ Friend Class SessionBlade
             ' sides use xScale, so it stays a circle, 8x8 at 96 DPI.
             If _session.Metadata.LastUpload.HasValue AndAlso _session.Metadata.UpdateableScores > 0 Then
                 e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
-                e.Graphics.FillEllipse(New SolidBrush(Branding.SecondaryRed), New Rectangle(8 * xScale, (Me.Height - 8 * yScale) / 2, 8 * xScale, 8 * xScale))
+                Using dotBrush As New SolidBrush(Branding.SecondaryRed)
+                    e.Graphics.FillEllipse(dotBrush, New Rectangle(8 * xScale, (Me.Height - 8 * yScale) / 2, 8 * xScale, 8 * xScale))
+                End Using
             End If
         End If
 
+        Using textBrush As New SolidBrush(Me.ForeColor)
         If _session.IsSelected Then
             ' While selected, the text stops 150 units short of the right edge so it clears the
             ' three buttons, which start at Width-126. Otherwise it keeps a 48-unit margin.
-            e.Graphics.DrawString(Me.Text, font, New SolidBrush(Me.ForeColor), New Rectangle(24 * xScale, 8 * yScale, Me.Width - 150 * xScale, Me.Height - (16 * yScale)), Branding.ImageButtonStringFormat)
+            e.Graphics.DrawString(Me.Text, font, textBrush, New Rectangle(24 * xScale, 8 * yScale, Me.Width - 150 * xScale, Me.Height - (16 * yScale)), Branding.ImageButtonStringFormat)
         Else
-            e.Graphics.DrawString(Me.Text, font, New SolidBrush(Me.ForeColor), New Rectangle(24 * xScale, 8 * yScale, Me.Width - (48 * xScale), Me.Height - (16 * yScale)), Branding.ImageButtonStringFormat)
+            e.Graphics.DrawString(Me.Text, font, textBrush, New Rectangle(24 * xScale, 8 * yScale, Me.Width - (48 * xScale), Me.Height - (16 * yScale)), Branding.ImageButtonStringFormat)
         End If
+        End Using
 
         If Me.Focused Then
             Dim r As Rectangle = Me.ClientRectangle
             ' Dotted focus rectangle drawn 2 pixels inside the client area.
             r.Inflate(-2, -2)
-            Dim pen As Pen = New Pen(Me.ForeColor)
-            pen.DashStyle = Drawing2D.DashStyle.Dot
-            e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.None
-            e.Graphics.DrawRectangle(pen, r)
+            Using pen As Pen = New Pen(Me.ForeColor)
+                pen.DashStyle = Drawing2D.DashStyle.Dot
+                e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.None
+                e.Graphics.DrawRectangle(pen, r)
+            End Using
         End If
     End Sub
 
@@ -496,7 +506,7 @@ Friend Class SessionBlade
                 Case AccessibleNavigation.Left, AccessibleNavigation.Right
                     Return MyBase.Navigate(navdir)
                 Case Else
-                    Return Parent.Navigate(navdir)
+                    Return myBlade.Parent.AccessibilityObject.Navigate(navdir)
             End Select
         End Function
     End Class
