@@ -123,6 +123,7 @@ Class TTConnectionSettings
         chkEnableRemotePollSupport.Checked = settings.EnableRemotePoll
         txtRemotePollIP.Text = GetIPAddress()
         txtRemotePollPort.Text = CStr(settings.RemotePollPort)
+        g_oSettings.RemotePollPort = settings.RemotePollPort
         ' Covers the case where Checked did not change, so CheckedChanged did not run. The port is
         ' editable only while remote polling is off.
         txtRemotePollPort.Enabled = Not chkEnableRemotePollSupport.Checked
@@ -234,6 +235,7 @@ Class TTConnectionSettings
     Private Sub btnEditDeviceId_Click(sender As Object, e As EventArgs) Handles btnEditDeviceId.Click
         Dim oPresenterCardParing As New PresenterCardPair
         oPresenterCardParing.ShowDialog(Me)
+        oPresenterCardParing.Dispose()
 
         ' The pairing is read back from g_oSettings whatever the dialog result.
         If String.IsNullOrEmpty(g_oSettings.PresentationCardPairedDeviceId) Then
@@ -338,6 +340,7 @@ Class TTConnectionSettings
         ResponseDevices.m_oResponseSource.SetPollingObject(DirectCast(oPollingtest, iTTPollingObject))
         oPollingtest.ShowDialog()
         ResponseDevices.m_oResponseSource.SetPollingObject(Nothing)
+        oPollingtest.Dispose()
     End Sub
 
 #End Region
@@ -350,6 +353,7 @@ Class TTConnectionSettings
     Private Sub btnConfirmPresenterWareConnection_Click(sender As Object, e As EventArgs) Handles btnConfirmPresenterWareConnection.Click
         Dim oAuthForm As New frmAuthentication(ResponseDevices.m_oResponseSource.PresenterWare)
         oAuthForm.ShowDialog(g_frmMain)
+        oAuthForm.Dispose()
     End Sub
 
     Private Sub txtPresenterWarePort_LostFocus(sender As Object, e As EventArgs) Handles txtPresenterWarePort.LostFocus
