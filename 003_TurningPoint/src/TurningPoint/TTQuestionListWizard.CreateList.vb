@@ -12,7 +12,10 @@ Namespace TurningPoint
         btnQuestionInformationStateStandard.Click, btnQuestionInformationLocationStandard.Click, btnQuestionInformationTopic.Click, btnQuestionInformationKeywords.Click, btnlQuestionInformationMiscellaneous.Click, _
         btnQuestionInformationOtherStandards.Click
 
-            ' Obj is replaced by a new form on every click.
+            ' Obj is replaced by a new form on every click; the previous one is disposed first.
+            If Obj IsNot Nothing Then
+                Obj.Dispose()
+            End If
             Obj = New Form
             Dim standardsGrid As New DataGridView
             Dim checkboxcolumn As New DataGridViewCheckBoxColumn
@@ -198,7 +201,11 @@ Namespace TurningPoint
                     Dim treeImages As New ImageList
                     treeImages.Images.Add(My.Resources.Resources.new_document16)
                     treeImages.Images.Add(My.Resources.Resources.folder_closed16)
+                    Dim oldTreeImages As ImageList = .ImageList
                     .ImageList = treeImages
+                    If oldTreeImages IsNot Nothing Then
+                        oldTreeImages.Dispose()
+                    End If
                     ' Redraw is held off while the tree is rebuilt.
                     .BeginUpdate()
                     .Nodes.Clear()
