@@ -17,9 +17,12 @@ Partial Class TTQuestionListWizard
     Private Sub getValuesToDataTableRandomFiltered(Optional ByVal type As Integer = 0)
         Dim oSession As New TTSession(TTSessionType.None)
 
-        ' With no filtered questions only the label changes to "0/0"; the grid rows and the
-        ' counters keep their previous values.
+        ' With no filtered questions the grid rows and the counters are cleared and the label
+        ' shows "0/0".
         If _questionFiltered.Count = 0 Then
+            Me.dgvAddRandom.Rows.Clear()
+            totalQuestions = 0
+            partialQuestions = 0
             lblAddRandomTotalQuestionNumber.Text = DisplayString(My.Resources.Localization.TotalQuestionsX, "0/0")
             Exit Sub
         End If
