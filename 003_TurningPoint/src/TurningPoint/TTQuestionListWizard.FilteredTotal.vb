@@ -66,11 +66,12 @@ Partial Class TTQuestionListWizard
         Dim stdNotesL As List(Of TTStandard) = (From std In Me.listOfStandarsToFilter
                                                 Where std.Source = "notes").ToList
 
-        ' With all types and no usable standard selected, every question is taken as is. The view
-        ' filter is not checked on this path.
+        ' With all types, no usable standard selected and no Matching view filter, every question
+        ' is taken as is.
         If checkIfQuestionIsTypeAll = True And stdDifficultyL.Count = 0 And stdReferenceL.Count = 0 And stdLearningObjectiveL.Count = 0 _
             And stdNationalStandardL.Count = 0 And stdStatestandardL.Count = 0 And stdLocalStandardL.Count = 0 And stdOtherStandardL.Count = 0 _
-            And stdTopicL.Count = 0 And stdKeyWordsL.Count = 0 And stdMiscellaneousL.Count = 0 And stdNotesL.Count = 0 Then
+            And stdTopicL.Count = 0 And stdKeyWordsL.Count = 0 And stdMiscellaneousL.Count = 0 And stdNotesL.Count = 0 _
+            And Me.cmbAddViewFilter.SelectedItem <> My.Resources.Localization.QT_Matching Then
 
             For Each qst In _questionListToCountStandardsAndType
                 _questionFiltered.Add(qst)
