@@ -263,7 +263,7 @@ Friend Class TTSoftwareSettings
     End Sub
 
     Private Sub btnDefaultSaveLocation_Click(sender As Object, e As EventArgs) Handles btnDefaultSaveLocation.Click
-        Dim foldBrowse As New FolderBrowserDialog
+        Using foldBrowse As New FolderBrowserDialog
         Dim result As DialogResult = foldBrowse.ShowDialog
 
         ' Cancel leaves both the textbox and the setting unchanged.
@@ -271,6 +271,7 @@ Friend Class TTSoftwareSettings
             txtDefaultSaveLocation.Text = foldBrowse.SelectedPath
             g_oSettings.DefaultSaveLocation = txtDefaultSaveLocation.Text
         End If
+        End Using
     End Sub
 
     Private Sub chkAllowUserMessaging_CheckedChanged(sender As Object, e As EventArgs) Handles chkAllowUserMessaging.CheckedChanged
@@ -416,13 +417,14 @@ Friend Class TTSoftwareSettings
             End If
         End If
 
-        Dim frmEditShortcuts As New frmShortCutKey(lstExistingShortcuts, key, keyShortcut.CTRL, keyShortcut.SHIFT, keyShortcut.ALT)
+        Using frmEditShortcuts As New frmShortCutKey(lstExistingShortcuts, key, keyShortcut.CTRL, keyShortcut.SHIFT, keyShortcut.ALT)
         ' Only OK assigns the argument. Every caller passes a g_oSettings property ByRef, and VB
         ' copies that property back when the call returns, so the setter runs even on cancel, with
         ' the unchanged value.
         If frmEditShortcuts.ShowDialog(Me) = DialogResult.OK Then
             shortcutKeySetting = frmEditShortcuts.ShortcutString
         End If
+        End Using
     End Sub
 
     Public Sub RestoreDefaults() Implements iTTSettingsControl.RestoreDefaults
@@ -450,7 +452,7 @@ Friend Class TTSoftwareSettings
     End Sub
 
     Private Sub btnBrowseSecondary_Click(sender As Object, e As EventArgs) Handles btnBrowseSecondary.Click
-        Dim foldBrowse As New FolderBrowserDialog
+        Using foldBrowse As New FolderBrowserDialog
         Dim result As DialogResult = foldBrowse.ShowDialog
 
         If result = DialogResult.OK Then
@@ -458,12 +460,14 @@ Friend Class TTSoftwareSettings
             g_oSettings.SecondarySaveLocation = txtSecondarySaveLocation.Text
             btnClearSecondary.Enabled = True
         End If
+        End Using
 
     End Sub
 
     Private Sub btnSetPassword_Click(sender As Object, e As EventArgs) Handles btnSetPassword.Click
 
-        With New frmOfflinePassword()
+        Using frmPassword As New frmOfflinePassword()
+        With frmPassword
             If .ShowDialog = DialogResult.OK Then
                 'Store the offline password
                 TurningAccountLib.TurningAccount.WriteUserDataToStore(.Password)
@@ -472,6 +476,7 @@ Friend Class TTSoftwareSettings
                 DisplayofflinePassword()
             End If
         End With
+        End Using
 
 
     End Sub
