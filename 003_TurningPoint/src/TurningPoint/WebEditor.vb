@@ -173,9 +173,9 @@ Public MustInherit Class WebEditor
         data = Replace(data, "&lt;", "<")
         data = Replace(data, "&gt;", ">")
         data = Replace(data, "&apos;", "'")
-        data = Replace(data, "&amp;", "&")
-        data = Replace(data, "&quot;", "'")
+        data = Replace(data, "&quot;", """")
         data = Replace(data, "&nbsp;", " ")
+        data = Replace(data, "&amp;", "&")
         Return Trim(data)
     End Function
 
