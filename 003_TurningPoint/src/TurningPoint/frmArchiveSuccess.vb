@@ -34,7 +34,9 @@ Public Class frmArchiveSuccess
         Success.lblPrompt.Text = failedSessionText
 
         Call Success.ShowDialog()
-        Return Success._Action
+        Dim result As Action = Success._Action
+        Success.Dispose()
+        Return result
     End Function
 #End Region
 
