@@ -88,7 +88,7 @@ Partial Class frmBenchmark
         '
         'frmBenchmark
         '
-        Me.AcceptButton = Me.btnCancel
+        Me.AcceptButton = Me.btnOk
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.CancelButton = Me.btnCancel
