@@ -2,6 +2,7 @@ Imports Turning.TTSessionLibrary
 Namespace TurningPoint
 Public Class frmCharts
     Private _question As ITTQuestion = Nothing
+    Private _lastWindowState As FormWindowState = FormWindowState.Normal
 
     Public Property Question As ITTQuestion
         Get
@@ -20,20 +21,26 @@ Public Class frmCharts
         End If
 
         If IsNothing(_question) Then
+            Dim previousImage As Image = pbChart.Image
             pbChart.Image = Nothing
+            If previousImage IsNot Nothing Then previousImage.Dispose()
             Return
         End If
 
         Dim chart As New TTUI.TTChart()
-        chart.DisplayFont = New Font("Segoe UI", 12)
+        Dim chartFont As New Font("Segoe UI", 12)
+        chart.DisplayFont = chartFont
         chart.ShowAxisLabels = True
         chart.AngleAxisLabels = True
 
         ' The bitmap is drawn at the picture box's current size, so it must be rebuilt whenever
         ' that size changes.
         Dim bm As Bitmap = chart.GetChartBitmap(_question, pbChart.Width, pbChart.Height)
+        chartFont.Dispose()
 
+        Dim oldImage As Image = pbChart.Image
         pbChart.Image = bm
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     ''' <summary>
@@ -41,6 +48,13 @@ Public Class frmCharts
     ''' </summary>
     Private Sub frmCharts_ResizeEnd(sender As Object, e As EventArgs) Handles Me.ResizeEnd
         UpdateChart()
+    End Sub
+
+    Private Sub frmCharts_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+        If Me.WindowState <> _lastWindowState Then
+            _lastWindowState = Me.WindowState
+            If Me.WindowState <> FormWindowState.Minimized Then UpdateChart()
+        End If
     End Sub
 
     Private Sub frmCharts_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
