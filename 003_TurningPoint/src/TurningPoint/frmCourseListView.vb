@@ -472,11 +472,12 @@ Partial Friend Class frmCourseListView
     End Sub
 
     Private Sub btnEditSessionName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditSessionName.Click
-        Dim EditSessionDialog As New frmEditSession(currentSessionInfo)
-        If EditSessionDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            'The Session Name was changed so set it in the repository
-            PopulateSessionOverview(currentSessionInfo)
-        End If
+        Using EditSessionDialog As New frmEditSession(currentSessionInfo)
+            If EditSessionDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                'The Session Name was changed so set it in the repository
+                PopulateSessionOverview(currentSessionInfo)
+            End If
+        End Using
     End Sub
 
     Private Sub mnuExtract_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExtract.Click
@@ -668,7 +669,7 @@ Partial Friend Class frmCourseListView
             Case EResultViews.SessionOverview
                 TTUserControls.frmHelp.DisplayHelp(TTUserControls.frmHelp.eHelpType.LIBSessionOverview)
             Case EResultViews.CourseOverview
-                If Not currentCourseInfo.IsSpecialCourse Then
+                If currentCourseInfo Is Nothing OrElse Not currentCourseInfo.IsSpecialCourse Then
                     TTUserControls.frmHelp.DisplayHelp(TTUserControls.frmHelp.eHelpType.LIBCourseOverview)
                 Else
                     TTUserControls.frmHelp.DisplayHelp(TTUserControls.frmHelp.eHelpType.LIBSpecialCourseOverview)
