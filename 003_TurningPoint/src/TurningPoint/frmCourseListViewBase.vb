@@ -612,7 +612,7 @@ Friend Class frmCourseListViewBase
                         oRow.Cells(headerIndex + iSkipCount).Tag = Not String.IsNullOrEmpty(oStudent.TurningId)
                     Else
                         oRow.Cells(headerIndex + iSkipCount).Value = IIf(Not String.IsNullOrEmpty(oStudent.TurningId) AndAlso Not String.IsNullOrEmpty(oStudent.LmsId), img, noImg)
-                        oRow.Cells(headerIndex + iSkipCount).Tag = Not String.IsNullOrEmpty(oStudent.LmsId)
+                        oRow.Cells(headerIndex + iSkipCount).Tag = Not String.IsNullOrEmpty(oStudent.TurningId) AndAlso Not String.IsNullOrEmpty(oStudent.LmsId)
                     End If
                 Else
                     oRow.Cells.Add(New DataGridViewTextBoxCell)
