@@ -131,7 +131,7 @@ Partial Class frmCourseListViewV2
         'cmdFormOverflow
         '
         Me.cmdFormOverflow.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuImport, Me.mnuMergeSessions, Me.mnuRefresh})
-        Me.cmdFormOverflow.Name = "cmsCourseOverflow"
+        Me.cmdFormOverflow.Name = "cmdFormOverflow"
         resources.ApplyResources(Me.cmdFormOverflow, "cmdFormOverflow")
         '
         'mnuImport
