@@ -116,7 +116,7 @@ Partial Friend Class frmCourseListViewV2
                 End If
             End If
         Catch ex As Exception
-
+            TTLog.LogMessage(TTLog.LogEventType.Error, "Error refreshing courses", TTExceptionForm.RecursiveExceptionText(ex, 3))
         End Try
         Repository.RaiseStopProgress(tokenID)
     End Sub
@@ -459,17 +459,24 @@ Partial Friend Class frmCourseListViewV2
             End If
 
             If selectedItem Then
-                e.Graphics.FillRectangle(New SolidBrush(TurningControls.Branding.Primary), e.Bounds)
+                Using b As New SolidBrush(TurningControls.Branding.Primary)
+                    e.Graphics.FillRectangle(b, e.Bounds)
+                End Using
 
                 ' Add the hover, if needed (not selected)
             ElseIf e.Index = courseHoverIndex AndAlso e.State <> DrawItemState.Selected Then
-                e.Graphics.FillRectangle(New SolidBrush(TurningControls.Branding.LightPrimary), e.Bounds)
+                Using b As New SolidBrush(TurningControls.Branding.LightPrimary)
+                    e.Graphics.FillRectangle(b, e.Bounds)
+                End Using
 
             Else
-                e.Graphics.FillRectangle(New SolidBrush(Color.White), e.Bounds)
+                Using b As New SolidBrush(Color.White)
+                    e.Graphics.FillRectangle(b, e.Bounds)
+                End Using
             End If
 
             If e.Index = courseHoverIndex OrElse selectedItem Then
+                foreBrush.Dispose()
                 foreBrush = New SolidBrush(e.ForeColor)
                 font = cd
             End If
@@ -482,7 +489,9 @@ Partial Friend Class frmCourseListViewV2
 
                 ' The dot is one indent square, sitting one indent in from the left and vertically
                 ' centred. With a height of 40 and an indent of 8 its top is at (40 - 8) / 2 = 16.
-                e.Graphics.FillEllipse(New SolidBrush(Branding.SecondaryRed), New Rectangle(BORDER_INDENT, e.Bounds.Y + ((e.Bounds.Height - BORDER_INDENT) / 2), BORDER_INDENT, BORDER_INDENT))
+                Using b As New SolidBrush(Branding.SecondaryRed)
+                    e.Graphics.FillEllipse(b, New Rectangle(BORDER_INDENT, e.Bounds.Y + ((e.Bounds.Height - BORDER_INDENT) / 2), BORDER_INDENT, BORDER_INDENT))
+                End Using
 
             End If
 
@@ -518,13 +527,15 @@ Partial Friend Class frmCourseListViewV2
 
                     Dim rect As New Rectangle(e.Bounds.Left + 4, e.Bounds.Top + 4, e.Bounds.Width - 8, e.Bounds.Height - 8)
 
-                    Dim pn As New Pen(foreBrush.Color)
-                    pn.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
+                    Using pn As New Pen(foreBrush.Color)
+                        pn.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
 
-                    e.Graphics.SmoothingMode = SmoothingMode.None
-                    e.Graphics.DrawRectangle(pn, rect)
+                        e.Graphics.SmoothingMode = SmoothingMode.None
+                        e.Graphics.DrawRectangle(pn, rect)
+                    End Using
                 End If
             End If
+            foreBrush.Dispose()
         End If
     End Sub
 
