@@ -52,8 +52,8 @@ Public Class frmEditQuestionList
             Return False
         End If
 
-        ' Keeping the current name skips this check, since the file found would be the list's own.
-        If name <> _questionList.PlainFileName AndAlso System.IO.File.Exists(_questionList.Path & name & _questionList.Extension) Then
+        ' Keeping the current name, in any letter case, skips this check, since the file found would be the list's own.
+        If Not String.Equals(name, _questionList.PlainFileName, StringComparison.OrdinalIgnoreCase) AndAlso System.IO.File.Exists(_questionList.Path & name & _questionList.Extension) Then
             TTUI.TTMsgBox.ShowForm(My.Resources.Localization.QuestionList_Exists)
             Return False
         End If
