@@ -148,7 +148,7 @@ Public Class frmExportPList
             safeName = safeName.Replace(safeName.Substring(safeName.IndexOfAny(System.IO.Path.GetInvalidFileNameChars), 1), "_")
         End While
 
-        Dim filePath As String = Path.Combine(txtOutputDirectory.Text, safeName) & P_LIST_EXTENSION
+        Dim filePath As String = Path.Combine(Trim(txtOutputDirectory.Text), safeName) & P_LIST_EXTENSION
 
         If File.Exists(filePath) Then
             If TTMsgBox.ShowForm(Common.DisplayString(My.Resources.Localization.FileXExists_Overwrite, Path.GetFileName(filePath)), MsgBoxStyle.YesNo, My.Resources.Localization.FileAlreadyExists, Me, "OK") <> System.Windows.Forms.DialogResult.Yes Then
