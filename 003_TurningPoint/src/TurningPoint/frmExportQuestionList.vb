@@ -24,8 +24,9 @@ Public Class frmExportQuestionList
 
     Private Sub btnBrowse_Click(sender As Object, e As EventArgs) Handles btnBrowse.Click
         Dim FolderBrowserDialog1 As New FolderBrowserDialog
-        FolderBrowserDialog1.ShowDialog()
-        Me.txtOutputDirectory.Text = FolderBrowserDialog1.SelectedPath
+        If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            Me.txtOutputDirectory.Text = FolderBrowserDialog1.SelectedPath
+        End If
     End Sub
 
     Private Sub btnExport_Click(sender As Object, e As EventArgs) Handles btnExport.Click
