@@ -143,10 +143,11 @@ Public Class frmExportSession
         ' A session that cannot be loaded gets a retry dialog, and its result drives the caller's
         ' retry loop.
         If IsNothing(sessionInfo.Session) Then
-            Dim frm As New frmRetryDialog
-            frm.Text = My.Resources.Localization.FileNotFound
-            Dim message As String = Common.DisplayString(My.Resources.Localization.Session_DeletedOrMoved, sessionInfo.Name)
-            Return frm.ShowDialog(message)
+            Using frm As New frmRetryDialog
+                frm.Text = My.Resources.Localization.FileNotFound
+                Dim message As String = Common.DisplayString(My.Resources.Localization.Session_DeletedOrMoved, sessionInfo.Name)
+                Return frm.ShowDialog(message)
+            End Using
         End If
 
         Dim sessionName As String = sessionInfo.Name
