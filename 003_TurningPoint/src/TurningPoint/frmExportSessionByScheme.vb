@@ -137,6 +137,7 @@ Public Class frmExportSessionByScheme
         Dim sessionCount As Integer = 0
         Dim folderBrowserDialog As New FolderBrowserDialog()
         Dim moreSeatsNeeded As Boolean = False
+        Dim requiredHeaders As String = ""
 
         ' Groups failed session names by cause so each cause is reported once, with its sessions
         ' listed beneath it.
@@ -157,6 +158,7 @@ Public Class frmExportSessionByScheme
             ' Counted before the export, so a failed session still uses up its number, e.g. "quiz"
             ' gives quiz_1, quiz_2, quiz_3 in checked order.
             sessionCount = sessionCount + 1
+            exporter = Nothing
 
             Try
 
@@ -200,6 +202,10 @@ Public Class frmExportSessionByScheme
                 exportResult = SessionSchemeExporter.ExportResult.UnknownFailure
             End Try
 
+            If exportResult = SessionSchemeExporter.ExportResult.MissingHeaders AndAlso exporter IsNot Nothing Then
+                requiredHeaders = Join(exporter.RequiredHeaders, ", ")
+            End If
+
             If exportResult <> SessionSchemeExporter.ExportResult.Success Then
                 If Not failures.ContainsKey(exportResult) Then
                     failures.Add(exportResult, New List(Of String))
@@ -216,7 +222,7 @@ Public Class frmExportSessionByScheme
             AppendFailure(fmsg, failures, SessionSchemeExporter.ExportResult.SessionNotFound, My.Resources.Localization.ExportFailure_MissingSession)
             AppendFailure(fmsg, failures, SessionSchemeExporter.ExportResult.ManualNotSupported, My.Resources.Localization.ExportFailure_NoManual)
             AppendFailure(fmsg, failures, SessionSchemeExporter.ExportResult.NoParticipants, My.Resources.Localization.ExportFailure_NoParticipants)
-            AppendFailure(fmsg, failures, SessionSchemeExporter.ExportResult.MissingHeaders, Common.DisplayString(My.Resources.Localization.ExportFailure_MissingHeader, Join(exporter.RequiredHeaders, ", ")))
+            AppendFailure(fmsg, failures, SessionSchemeExporter.ExportResult.MissingHeaders, Common.DisplayString(My.Resources.Localization.ExportFailure_MissingHeader, requiredHeaders))
             AppendFailure(fmsg, failures, SessionSchemeExporter.ExportResult.UnknownFailure, My.Resources.Localization.ExportFailure_Unknown)
             AppendFailure(fmsg, failures, SessionSchemeExporter.ExportResult.NotDatawise, My.Resources.Localization.ExportFailure_NotDatawise)
 
