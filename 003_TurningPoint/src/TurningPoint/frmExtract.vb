@@ -73,8 +73,9 @@ Partial Public Class frmExtract
 
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
         ofdFolderBrowserDialog = New System.Windows.Forms.FolderBrowserDialog
-        ofdFolderBrowserDialog.ShowDialog()
-        txtOutputDirectory.Text = ofdFolderBrowserDialog.SelectedPath
+        If ofdFolderBrowserDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            txtOutputDirectory.Text = ofdFolderBrowserDialog.SelectedPath
+        End If
     End Sub
 
     ''' <summary>
