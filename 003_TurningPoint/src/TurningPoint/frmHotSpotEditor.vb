@@ -165,6 +165,7 @@ Partial Public Class frmHotSpotEditor
                 End If
             Catch ex As Exception
                 returnImage = Nothing
+                TTMsgBox.ShowForm(ex.Message, MsgBoxStyle.OkOnly, "", Nothing, "OK")
             End Try
         End If
 
