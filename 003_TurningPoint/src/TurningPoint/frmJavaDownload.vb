@@ -5,8 +5,9 @@ Public Class frmJavaDownload
     Const JAVA_DOWNLOAD_URL As String = "http://java.com/en/download/index.jsp"
 
     Public Shared Sub Display()
-        Dim form As New frmJavaDownload
-        form.ShowDialog()
+        Using form As New frmJavaDownload
+            form.ShowDialog()
+        End Using
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
@@ -60,15 +61,15 @@ Public Class frmJavaDownload
 
     Public NotInheritable Class RegistryWOW6432
         <System.Runtime.InteropServices.DllImport("Advapi32.dll")>
-        Private Shared Function RegOpenKeyEx(ByVal hKey As UIntPtr, ByVal lpSubKey As String, ByVal ulOptions As UInt32, ByVal samDesired As Integer, ByRef phkResult As Integer) As UInt32
+        Private Shared Function RegOpenKeyEx(ByVal hKey As UIntPtr, ByVal lpSubKey As String, ByVal ulOptions As UInt32, ByVal samDesired As Integer, ByRef phkResult As IntPtr) As UInt32
         End Function
 
         <System.Runtime.InteropServices.DllImport("Advapi32.dll")>
-        Private Shared Function RegCloseKey(ByVal hKey As Integer) As UInt32
+        Private Shared Function RegCloseKey(ByVal hKey As IntPtr) As UInt32
         End Function
 
         <System.Runtime.InteropServices.DllImport("advapi32.dll")>
-        Public Shared Function RegQueryValueEx(ByVal hKey As Integer, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As UInt32, ByVal lpData As System.Text.StringBuilder, ByRef lpcbData As UInt32) As Integer
+        Public Shared Function RegQueryValueEx(ByVal hKey As IntPtr, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As UInt32, ByVal lpData As System.Text.StringBuilder, ByRef lpcbData As UInt32) As Integer
         End Function
 
 
@@ -86,7 +87,7 @@ Public Class frmJavaDownload
         ''' the chosen view flag only.
         ''' </summary>
         Public Shared Function GetRegKey64(ByVal inHive As UIntPtr, ByVal inKeyName As String, ByVal in32or64key As RegSAM, ByVal inPropertyName As String) As String
-            Dim hkResult As Int32 = 0
+            Dim hkResult As IntPtr = IntPtr.Zero
 
             Try
                 Dim hkGetValueResult As UInt32 = RegOpenKeyEx(inHive, inKeyName, 0UI, CInt(RegSAM.QueryValue) Or CInt(in32or64key), hkResult)
@@ -109,7 +110,7 @@ Public Class frmJavaDownload
 
             Finally
                 ' A handle is set only when the open succeeded, so only then is it closed.
-                If hkResult <> 0 Then
+                If hkResult <> IntPtr.Zero Then
                     RegCloseKey(hkResult)
                 End If
             End Try
