@@ -471,9 +471,12 @@ Partial Friend Class frmLogin
     End Sub
 
     Private Sub pnlTitle_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlTitle.Paint
-        Dim txtBrush As Brush = New SolidBrush(Color.FromArgb(172, 219, 240))
-        e.Graphics.DrawString("Turning", New Font("Segoe UI", 10, FontStyle.Bold), txtBrush, New Point(21 * ScaleFactor.Width, 3 * ScaleFactor.Height))
-        e.Graphics.DrawString("Point", New Font("Segoe UI", 10), txtBrush, New Point(73 * ScaleFactor.Width, 3 * ScaleFactor.Height))
+        Using txtBrush As Brush = New SolidBrush(Color.FromArgb(172, 219, 240)),
+              boldFont As New Font("Segoe UI", 10, FontStyle.Bold),
+              regularFont As New Font("Segoe UI", 10)
+            e.Graphics.DrawString("Turning", boldFont, txtBrush, New Point(21 * ScaleFactor.Width, 3 * ScaleFactor.Height))
+            e.Graphics.DrawString("Point", regularFont, txtBrush, New Point(73 * ScaleFactor.Width, 3 * ScaleFactor.Height))
+        End Using
     End Sub
 
 
@@ -750,6 +753,9 @@ Partial Friend Class frmLogin
                               Brushes.White,
                               pageRect,
                               strFormat)
+        strFormat.Dispose()
+        myBrush.Dispose()
+        myPen.Dispose()
 
         If sender.Focused Then
             Dim rect As Rectangle = sender.ClientRectangle
