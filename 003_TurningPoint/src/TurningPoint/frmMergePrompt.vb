@@ -2,7 +2,7 @@ Namespace TurningPoint
 Public Class frmMergePrompt
 
     Public Shared Function ShowMergePrompt(ByVal sCourse As String) As EMergePromptResult
-        Dim mergePrompt As New frmMergePrompt()
+        Using mergePrompt As New frmMergePrompt()
 
         mergePrompt.lblMessage.Text = Common.DisplayString(My.Resources.Localization.AddMergedPrompt, sCourse)
 
@@ -13,6 +13,7 @@ Public Class frmMergePrompt
             ' dialog.
             Return mergePrompt.Result()
         End If
+        End Using
 
 
     End Function
