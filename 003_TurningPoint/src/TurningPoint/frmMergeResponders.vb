@@ -26,6 +26,8 @@ Public Class frmMergeResponders
     Public Sub Populate(Data As List(Of List(Of TTParticipant)))
         _runningTop = 0
         Me.pnlMain.Controls.Clear()
+        _mainParticipants.Clear()
+        _mergeParticipants.Clear()
 
         SuspendLayout()
         For Each participantList In Data
