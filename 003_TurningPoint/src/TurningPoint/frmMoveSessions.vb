@@ -3,7 +3,7 @@ Imports Lorvonia.Repository
 Namespace TurningPoint
 Public Class frmMoveSessions
     Public Shared Function DisplayForm(ByVal parentCourse As TTCourseInfo) As TTCourseInfo
-        Dim frm As New frmMoveSessions()
+        Using frm As New frmMoveSessions()
         For Each ttBase As TTCourseInfo In Repository.ActiveCourses
             ' Is compares references, so only the same course object is skipped, not a copy with
             ' the same data.
@@ -32,6 +32,7 @@ Public Class frmMoveSessions
         End If
         ' cancel or closing the window returns Nothing.
         Return Nothing
+        End Using
     End Function
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles btnOK.Click
