@@ -299,7 +299,7 @@ Public Class frmNarratives
 
 
     Private Sub btnCopyNarrative_Click(sender As Object, e As EventArgs) Handles btnCopyNarrative.Click
-        If activeNarrative IsNot Nothing Then
+        If activeNarrative IsNot Nothing AndAlso Not String.IsNullOrEmpty(activeNarrative.html) Then
             Clipboard.SetText(activeNarrative.html)
         End If
     End Sub
