@@ -100,7 +100,7 @@ Friend Class frmParticipantInfo
                     ' If this is the case, it has been "attended" but not yet graded.
                     ' So, if it has no score and is not attended (no quiz) it doesn't contribute
                     ' to the number of "sessions attended".
-                    If grade.HasScore AndAlso grade.Parent.SessionType <> TTSessionInfo.eTTSessionType.quiz Then sessionsAttended += 1
+                    If grade.HasScore Then sessionsAttended += 1
 
                     ' Quiz and non-quiz totals are kept apart here, but the performance label
                     ' shows them combined.
