@@ -105,7 +105,7 @@ Partial Class frmParticipation
         '
         'frmParticipation
         '
-        Me.AcceptButton = Me.btnCancel
+        Me.AcceptButton = Me.btnOk
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.CancelButton = Me.btnCancel
