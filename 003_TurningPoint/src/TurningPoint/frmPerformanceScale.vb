@@ -75,6 +75,7 @@ Public Class frmPerformanceScale
     Public Sub DeleteRange(ByVal index As Integer)
         _ranges.RemoveAt(index)
         Me.Controls.Remove(_rangeControls(index))
+        ReleaseRangeControl(_rangeControls(index), True)
         _rangeControls.RemoveAt(index)
 
         ' now reset the range positions and names
@@ -96,6 +97,17 @@ Public Class frmPerformanceScale
         _range.Miniumum = 0
         Me.Height = _range.Top + (150 * _scaleFactor.Height)
 
+    End Sub
+
+    Private Sub ReleaseRangeControl(ByVal oControl As ttcPerformanceRange, ByVal bDeferDispose As Boolean)
+        RemoveHandler oControl.MinimumChanged, AddressOf oRange_MinimumChanged
+        RemoveHandler oControl.TextChanged, AddressOf oRange_TextChanged
+        If bDeferDispose Then
+            ' The row may still be raising the event that led here.
+            Me.BeginInvoke(New MethodInvoker(AddressOf oControl.Dispose))
+        Else
+            oControl.Dispose()
+        End If
     End Sub
 
     Public Sub AddRange(ByVal dMin As Double, ByVal sText As String)
@@ -179,6 +191,7 @@ Public Class frmPerformanceScale
         Do While _ranges.Count > 0
             _ranges.RemoveAt(0)
             Me.Controls.Remove(_rangeControls(0))
+            ReleaseRangeControl(_rangeControls(0), False)
             _rangeControls.RemoveAt(0)
         Loop
 
