@@ -913,6 +913,7 @@ Public Class frmQuestionListEditor
 				Next
 			End If
 		End If
+		oForm.Dispose()
 	End Sub
 
 	Private Sub QuestionTextChanged() Handles oEditor.QuestionTextChanged
@@ -1180,7 +1181,7 @@ Public Class frmQuestionListEditor
 					session = QuestionListImports.ImportQuestionPoint(dlg.FileName)
 				Case ".rtf"
 					session = QuestionListImports.ImportRTFFile(dlg.FileName)
-				Case ".doc", ".docx"
+				Case ".doc", ".docx", ".docm"
 					session = QuestionListImports.ImportFile(dlg.FileName)
                 Case ".zip"
                     session = QuestionListImports.ImportFile(dlg.FileName)
@@ -1338,7 +1339,7 @@ Public Class frmQuestionListEditor
         allLines = File.ReadAllLines("C:\users\jdoe\downloads\lams545.csv")
 
         For Each line In allLines
-            Dim lineParts() As String = Split(line, ",", 6)
+            Dim lineParts() As String = Split(line, ",", 4 + g_oSession.QuestionCount)
 
             ' Fields 0 to 3 describe the responder, and responses follow from field 4, one per
             ' question in order.
