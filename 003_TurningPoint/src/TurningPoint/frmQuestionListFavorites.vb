@@ -124,6 +124,7 @@ Public Class frmQuestionListFavorites
 
         ' Save the repository
         Repository.Repository.SaveQuestionListTemplates()
+        _addedTemplates.Clear()
 
         ' Close the form
         DialogResult = System.Windows.Forms.DialogResult.OK
@@ -138,7 +139,8 @@ Public Class frmQuestionListFavorites
     ''' <remarks></remarks>
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         ' Records the result of AddTemplate in order, so the last entry is the most recent add.
-        _addedTemplates.Add(AddTemplate)
+        Dim added As TTQuestionListTemplate = AddTemplate()
+        If added IsNot Nothing Then _addedTemplates.Add(added)
     End Sub
 
     ''' <summary>
@@ -149,7 +151,8 @@ Public Class frmQuestionListFavorites
     ''' <remarks></remarks>
     Private Sub txtTemplateName_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTemplateName.KeyDown
         If e.KeyCode = Keys.Enter Then
-            _addedTemplates.Add(AddTemplate)
+            Dim added As TTQuestionListTemplate = AddTemplate()
+            If added IsNot Nothing Then _addedTemplates.Add(added)
         End If
     End Sub
 
