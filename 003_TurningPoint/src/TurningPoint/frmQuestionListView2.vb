@@ -368,7 +368,9 @@ Public Class frmQuestionListView2
         ' A list created elsewhere is selected once on return to this view, then forgotten.
         If g_NewQuestionList IsNot Nothing Then
             currentContent = FindContentNode(g_NewQuestionList.FileName)
-            tvContent.SelectedNode = currentContent.node
+            If currentContent IsNot Nothing Then
+                tvContent.SelectedNode = currentContent.node
+            End If
             g_NewQuestionList = Nothing
         End If
         UpdateContentDisplay()
@@ -550,21 +552,27 @@ Public Class frmQuestionListView2
         Else
             img = TurningControls.TurningIcon.getIcon(TurningControls.TurningIcon.TurningIconEnum.List, ScaleFactor.Width)
         End If
-        fColor = New SolidBrush(tvContent.ForeColor)
+        fColor.Color = tvContent.ForeColor
         ' Empty placeholders are drawn in italic with no background fill, no icon and no hover
         ' emphasis.
         If treeNodeContent.IsEmpty Then
             f = New Font(Me.Font.FontFamily, f.Size, FontStyle.Italic)
         ElseIf e.Node.IsSelected Then
-            e.Graphics.FillRectangle(New SolidBrush(TurningControls.Branding.Primary), e.Bounds)
-            fColor = New SolidBrush(Color.White)
+            Using fillBrush As New SolidBrush(TurningControls.Branding.Primary)
+                e.Graphics.FillRectangle(fillBrush, e.Bounds)
+            End Using
+            fColor.Color = Color.White
             img = DirectCast(TurningControls.DrawingCommon.LightenImage(img), Bitmap)
         ElseIf e.Node Is courseHoverNode AndAlso e.State <> TreeNodeStates.Selected Then
             'hover and not selected
-            e.Graphics.FillRectangle(New SolidBrush(TurningControls.Branding.LightPrimary), e.Bounds)
+            Using fillBrush As New SolidBrush(TurningControls.Branding.LightPrimary)
+                e.Graphics.FillRectangle(fillBrush, e.Bounds)
+            End Using
         Else
             'not selected, not hover
-            e.Graphics.FillRectangle(New SolidBrush(Color.White), e.Bounds)
+            Using fillBrush As New SolidBrush(Color.White)
+                e.Graphics.FillRectangle(fillBrush, e.Bounds)
+            End Using
         End If
 
         If treeNodeContent.IsEmpty = False Then
@@ -606,10 +614,15 @@ Public Class frmQuestionListView2
         If tvContent.Focused Then
             If e.Node.IsSelected Then
                 Dim newRect As Rectangle = New Rectangle(e.Bounds.Left + 4, e.Bounds.Top + 4, e.Bounds.Width - 8, e.Bounds.Height - 8)
-                Dim focusPen As Pen = New Pen(fColor.Color)
-                focusPen.DashStyle = Drawing2D.DashStyle.Dot
-                e.Graphics.DrawRectangle(focusPen, newRect)
+                Using focusPen As Pen = New Pen(fColor.Color)
+                    focusPen.DashStyle = Drawing2D.DashStyle.Dot
+                    e.Graphics.DrawRectangle(focusPen, newRect)
+                End Using
             End If
+        End If
+        fColor.Dispose()
+        If treeNodeContent.IsEmpty Then
+            f.Dispose()
         End If
     End Sub
 
@@ -725,7 +738,7 @@ Public Class frmQuestionListView2
                 If movedItem.IsFolder Then
                     ' A folder may not be dropped onto itself or anywhere beneath it, which a
                     ' prefix test on the target path detects.
-                    If dropLocation.path.StartsWith(movedItem.path) Then
+                    If dropLocation.path = movedItem.path OrElse dropLocation.path.StartsWith(movedItem.path & IO.Path.DirectorySeparatorChar) Then
                         Exit Sub
                     Else
                         e.Effect = DragDropEffects.Move
@@ -942,7 +955,7 @@ Public Class frmQuestionListView2
     End Sub
 
     Private Sub mnuDeleteQList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDeleteQuestionList.Click, mnuDeletePowerPoint.Click, mnuDeleteQList.Click
-        ' Errors are ignored, and the tree and details are refreshed whether or not anything was
+        ' Errors are reported, and the tree and details are refreshed whether or not anything was
         ' deleted.
         Try
             If currentContent.IsFolder = False Then
@@ -958,6 +971,7 @@ Public Class frmQuestionListView2
                 End If
             End If
         Catch ex As Exception
+            TTUI.TTMsgBox.ShowForm(ex.Message)
         End Try
 
         UpdateQuestionList(Nothing)
@@ -972,6 +986,7 @@ Public Class frmQuestionListView2
                 Repository.RecycleDirectory(_currentDirectory)
             End If
         Catch ex As Exception
+            TTUI.TTMsgBox.ShowForm(ex.Message)
         End Try
 
         UpdateQuestionList(Nothing)
@@ -1075,6 +1090,8 @@ Public Class frmQuestionListView2
                             ShowQuestionList()
                         End If
                     Else
+                        currentQuestionList = Nothing
+                        ShowNothing()
                         ShowFileNotFound()
                     End If
                 End If
@@ -1111,7 +1128,7 @@ Public Class frmQuestionListView2
     Private Sub ShowPowerPoint()
         lblName.Text = currentContent.Name
         btnEditName.Visible = False
-        lblCreated.Text = DisplayString(My.Resources.Localization.CreatedX, System.IO.File.GetLastWriteTime(currentContent.path))
+        lblCreated.Text = DisplayString(My.Resources.Localization.CreatedX, System.IO.File.GetCreationTime(currentContent.path))
         lblModified.Text = DisplayString(My.Resources.Localization.ModifiedX, System.IO.File.GetLastWriteTime(currentContent.path))
         lblQuestions.Visible = False
         lblVersions.Visible = False
