@@ -76,8 +76,8 @@ Public MustInherit Class frmQuestionListViewBase
     Private totalFiles As Integer = 0
     Private counter As Integer = 0
     ''' <summary>
-    ''' One summary row per file, keyed by its name without extension. Dictionary.Add throws when
-    ''' two files in a batch share that name, for example quiz.tst and quiz.bnk.
+    ''' One summary row per file, keyed by its name without extension. When two files in a batch
+    ''' share that name, for example quiz.tst and quiz.bnk, the later row replaces the earlier one.
     ''' </summary>
     Private importedQuestionsFromCRV As New Dictionary(Of String, String)
 
@@ -120,7 +120,7 @@ Public MustInherit Class frmQuestionListViewBase
                        My.Resources.Localization.ConversionFailed,
                        Nothing, "OK")
                 Analytics.ConversionFailure(ConversionData.ConversionErrors.FILE_TOO_BIG)
-                importedQuestionsFromCRV.Add(System.IO.Path.GetFileNameWithoutExtension(f), My.Resources.Localization.FileExceeds20MB)
+                importedQuestionsFromCRV(System.IO.Path.GetFileNameWithoutExtension(f)) = My.Resources.Localization.FileExceeds20MB
             End If
             ' Invoke runs the delegate on the form's thread. Called from that thread, it runs the
             ' delegate directly.
@@ -205,24 +205,27 @@ Public MustInherit Class frmQuestionListViewBase
             If statuserror <> "" Then
                 If statuserror = "UNKNOWN_IDENTIFIER" Then
                     Analytics.ConversionFailure(ConversionData.ConversionErrors.UNKNOWN_IDENTIFIER)
-                    importedQuestionsFromCRV.Add(System.IO.Path.GetFileNameWithoutExtension(filename), My.Resources.Localization.UnknownErrorConvert)
+                    importedQuestionsFromCRV(System.IO.Path.GetFileNameWithoutExtension(filename)) = My.Resources.Localization.UnknownErrorConvert
                 ElseIf statuserror = "NO_SUPPORTED_QUESTIONS" Then
                     Analytics.ConversionFailure(ConversionData.ConversionErrors.NO_SUPPORTED_QUESTIONS)
-                    importedQuestionsFromCRV.Add(System.IO.Path.GetFileNameWithoutExtension(filename), My.Resources.Localization.NoSupportedQuestions)
+                    importedQuestionsFromCRV(System.IO.Path.GetFileNameWithoutExtension(filename)) = My.Resources.Localization.NoSupportedQuestions
                 ElseIf statuserror = "CONVERSION_ERROR" Then
                     ' Additional info other than empty or "NONE" is reported as an unsupported
                     ' exam-bank version. "And" evaluates both sides; a Nothing string compares
                     ' equal to "", so neither side throws.
                     If Not String.IsNullOrEmpty(statusAdditionalInfo) And statusAdditionalInfo <> "NONE" Then
                         Analytics.ConversionFailure(ConversionData.ConversionErrors.EXAMVIEW_VERSION_UNSUPPORTED)
-                        importedQuestionsFromCRV.Add(System.IO.Path.GetFileNameWithoutExtension(filename), My.Resources.Localization.ExamviewVersionUnsupported)
+                        importedQuestionsFromCRV(System.IO.Path.GetFileNameWithoutExtension(filename)) = My.Resources.Localization.ExamviewVersionUnsupported
                     Else
                         Analytics.ConversionFailure(ConversionData.ConversionErrors.CONVERSION_ERROR)
-                        importedQuestionsFromCRV.Add(System.IO.Path.GetFileNameWithoutExtension(filename), My.Resources.Localization.ConversionFailedSpecific)
+                        importedQuestionsFromCRV(System.IO.Path.GetFileNameWithoutExtension(filename)) = My.Resources.Localization.ConversionFailedSpecific
                     End If
                 ElseIf statuserror = "NameResolutionFailure" Then
                     Analytics.ConversionFailure(ConversionData.ConversionErrors.CONVERSION_ERROR)
-                    importedQuestionsFromCRV.Add(System.IO.Path.GetFileNameWithoutExtension(filename), My.Resources.Localization.ConvertInternetRequired)
+                    importedQuestionsFromCRV(System.IO.Path.GetFileNameWithoutExtension(filename)) = My.Resources.Localization.ConvertInternetRequired
+                Else
+                    Analytics.ConversionFailure(ConversionData.ConversionErrors.CONVERSION_ERROR)
+                    importedQuestionsFromCRV(System.IO.Path.GetFileNameWithoutExtension(filename)) = My.Resources.Localization.UnknownErrorConvert
                 End If
             Else
                 ' Tried only when polling left no error. ".tpqx" is appended to the full original
@@ -230,13 +233,13 @@ Public MustInherit Class frmQuestionListViewBase
                 If Not DownloadRequest(IO.Path.GetFileName(filename) & ".tpqx", requestId, statuserror) Then
                     If statuserror = "UNKNOWN_IDENTIFIER" Then
                         Analytics.ConversionFailure(ConversionData.ConversionErrors.UNKNOWN_IDENTIFIER)
-                        importedQuestionsFromCRV.Add(System.IO.Path.GetFileNameWithoutExtension(filename), My.Resources.Localization.UnknownErrorConvert)
+                        importedQuestionsFromCRV(System.IO.Path.GetFileNameWithoutExtension(filename)) = My.Resources.Localization.UnknownErrorConvert
                     ElseIf statuserror = "CONVERSION_ERROR" Then
                         Analytics.ConversionFailure(ConversionData.ConversionErrors.CONVERSION_ERROR)
-                        importedQuestionsFromCRV.Add(System.IO.Path.GetFileNameWithoutExtension(filename), My.Resources.Localization.ConversionFailedSpecific)
+                        importedQuestionsFromCRV(System.IO.Path.GetFileNameWithoutExtension(filename)) = My.Resources.Localization.ConversionFailedSpecific
                     ElseIf statuserror = "NameResolutionFailure" Then
                         Analytics.ConversionFailure(ConversionData.ConversionErrors.CONVERSION_ERROR)
-                        importedQuestionsFromCRV.Add(System.IO.Path.GetFileNameWithoutExtension(filename), My.Resources.Localization.ConvertInternetRequired)
+                        importedQuestionsFromCRV(System.IO.Path.GetFileNameWithoutExtension(filename)) = My.Resources.Localization.ConvertInternetRequired
                     End If
                 End If
             End If
@@ -244,16 +247,16 @@ Public MustInherit Class frmQuestionListViewBase
             ' TIMEOUT here comes from UploadRequest's own 30-second wait for a response.
             If statuserror = "TIMEOUT" Then
                 Analytics.ConversionFailure(ConversionData.ConversionErrors.UNSUPPORTED_FILE)
-                importedQuestionsFromCRV.Add(System.IO.Path.GetFileNameWithoutExtension(filename), My.Resources.Localization.UnknownErrorConvert)
+                importedQuestionsFromCRV(System.IO.Path.GetFileNameWithoutExtension(filename)) = My.Resources.Localization.UnknownErrorConvert
             ElseIf statuserror = "UNSUPPORTED_FILE" Then
                 Analytics.ConversionFailure(ConversionData.ConversionErrors.UNSUPPORTED_FILE)
-                importedQuestionsFromCRV.Add(System.IO.Path.GetFileNameWithoutExtension(filename), My.Resources.Localization.FileNotSupported)
+                importedQuestionsFromCRV(System.IO.Path.GetFileNameWithoutExtension(filename)) = My.Resources.Localization.FileNotSupported
             ElseIf statuserror = "NameResolutionFailure" Then
                 Analytics.ConversionFailure(ConversionData.ConversionErrors.CONVERSION_ERROR)
-                importedQuestionsFromCRV.Add(System.IO.Path.GetFileNameWithoutExtension(filename), My.Resources.Localization.ConvertInternetRequired)
+                importedQuestionsFromCRV(System.IO.Path.GetFileNameWithoutExtension(filename)) = My.Resources.Localization.ConvertInternetRequired
             Else
                 Analytics.ConversionFailure(ConversionData.ConversionErrors.CONVERSION_ERROR)
-                importedQuestionsFromCRV.Add(System.IO.Path.GetFileNameWithoutExtension(filename), My.Resources.Localization.UnknownErrorConvert)
+                importedQuestionsFromCRV(System.IO.Path.GetFileNameWithoutExtension(filename)) = My.Resources.Localization.UnknownErrorConvert
             End If
         End If
         Return False
@@ -427,7 +430,7 @@ Public MustInherit Class frmQuestionListViewBase
             writer.Close()
         Catch webEx As WebException
             success = False
-            statuscode = webEx.Status.ToString
+            statuserror = webEx.Status.ToString
         Catch ex As Exception
             success = False
         End Try
@@ -485,6 +488,7 @@ Public MustInherit Class frmQuestionListViewBase
                     End If
                 End If
             Else
+                request.Abort()
                 success = False
                 statuscode = "TIMEOUT"
             End If
@@ -582,7 +586,7 @@ Public MustInherit Class frmQuestionListViewBase
                         ' this block makes the download report failure, even though the file is
                         ' already written.
                         openSess = LoadQuestionListObject(filename)
-                        importedQuestionsFromCRV.Add(item.Name, Common.DisplayString(My.Resources.Localization.AddedToFolderX, "") & " - " & Common.DisplayString(My.Resources.Localization.NumQuestionsX, CStr(openSess.QuestionCount)))
+                        importedQuestionsFromCRV(item.Name) = Common.DisplayString(My.Resources.Localization.AddedToFolderX, "") & " - " & Common.DisplayString(My.Resources.Localization.NumQuestionsX, CStr(openSess.QuestionCount))
                     Catch ex As Exception
                         success = False
                     End Try
@@ -781,10 +785,12 @@ Public MustInherit Class frmQuestionListViewBase
             If child.isDirectory Then
                 parentDirectory = Replace(child.Path, QuestionListDirectory, "")
                 frmShare.lvwQuestionLists.Groups.Add(parentDirectory, parentDirectory)
+                Dim restoreIsChecked As Boolean = isChecked
                 If selectedItem IsNot Nothing AndAlso selectedItem.Path = child.Path Then
                     isChecked = True
                 End If
                 DirectoryRecursion(child, frmShare, selectedItem, isChecked)
+                isChecked = restoreIsChecked
             Else
                 item = New ListViewItem
                 parentDirectory = Replace(child.ParentDirectory, QuestionListDirectory, "")
@@ -847,7 +853,7 @@ Public MustInherit Class frmQuestionListViewBase
             If UCase(sNewFolderName) <> UCase(sOldFolderName) Then
                 sParentPath = IO.Path.GetDirectoryName(path)
                 Try
-                    System.IO.Directory.Move(_currentDirectory, sParentPath & "\" & sNewFolderName)
+                    System.IO.Directory.Move(path, sParentPath & "\" & sNewFolderName)
                     sNewPath = sParentPath & "\" & sNewFolderName
                 Catch ex As Exception
                     TTUI.TTMsgBox.ShowForm(My.Resources.Localization.RenameError, MsgBoxStyle.OkOnly, "", Nothing, "OK")
