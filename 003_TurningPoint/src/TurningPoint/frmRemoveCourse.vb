@@ -26,9 +26,10 @@ Public Class frmRemoveCourse
     End Sub
 
     Public Shared Function ShowTTDialog() As ERemoveCourseAction
-        Dim dlg As New frmRemoveCourse
-        dlg.ShowDialog()
-        Return dlg._state
+        Using dlg As New frmRemoveCourse
+            dlg.ShowDialog()
+            Return dlg._state
+        End Using
     End Function
 #End Region
 
