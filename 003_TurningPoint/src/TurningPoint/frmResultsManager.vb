@@ -1497,7 +1497,8 @@ Friend Class frmResultsManager
         Dim dPointsPossible As Double = "1"
         Dim dtDate As Date = Now
         Dim parValue = _Course.DefParticipationPoints 'participation points.
-        With New frmAddManualSession()
+        Using manualDialog As New frmAddManualSession()
+        With manualDialog
             If .Display(True, sTitle, sDescription, dPointsPossible, parValue, dtDate) <> DialogResult.Cancel Then
                 newColumn = _Course.Info.AddManual(sTitle, sDescription, dPointsPossible, parValue, dtDate)
                 'Insert manual column after a column if selected.
@@ -1514,6 +1515,7 @@ Friend Class frmResultsManager
                 oColumnLookup(newColumn.RepositoryID).Selected = True
             End If
         End With
+        End Using
     End Sub
 #Region "Data Synchronization"
     ''' <summary>
@@ -1851,6 +1853,7 @@ Friend Class frmResultsManager
     ''' </summary>
     Private Sub frmResultsManager_Closed(sender As Object, e As EventArgs) Handles Me.Closed
         gradeChangeWatcher.Enabled = False
+        RemoveHandler Turning.TTSessionLibrary.TTSessionMetaData.UploadStatusChanged, AddressOf Metadata_UploadStatusChanged
     End Sub
 End Class
 End Namespace
