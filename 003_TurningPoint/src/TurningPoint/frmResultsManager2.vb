@@ -585,7 +585,11 @@ Friend Class frmResultsManager2
     End Sub
 
     Public Sub UpdateName(oParticipant As TTParticipant)
-        oRowLookup(oParticipant.ID).Cells("colName").Value = oParticipant.DisplayName
+        If (Common.g_oSettings.FlipNameDisplay) Then
+            oRowLookup(oParticipant.ID).Cells("colName").Value = oParticipant.FlippedDisplayName
+        Else
+            oRowLookup(oParticipant.ID).Cells("colName").Value = oParticipant.DisplayName
+        End If
     End Sub
     Public Sub ShowCourse(course As TTCourse, Optional ByVal session As TTSessionMetaData = Nothing)
         Dim oMeta As TTSessionMetaData
@@ -968,9 +972,9 @@ Friend Class frmResultsManager2
                     If Not oMeta Is Nothing Then
                         sText = Common.DisplayString(My.Resources.Localization.PointsX, oMeta.Points.ToString(Common.RM_POINT_DISPLAY))
                     ElseIf oColumn.Name = "colParticipation" Then
-                        sText = Common.DisplayString(My.Resources.Localization.PointsX, _Course.MaxPerformancePoints.ToString(Common.RM_POINT_DISPLAY))
-                    ElseIf oColumn.Name = "colPerformance" Then
                         sText = Common.DisplayString(My.Resources.Localization.PointsX, _Course.MaxParticipationPoints.ToString(Common.RM_POINT_DISPLAY))
+                    ElseIf oColumn.Name = "colPerformance" Then
+                        sText = Common.DisplayString(My.Resources.Localization.PointsX, _Course.MaxPerformancePoints.ToString(Common.RM_POINT_DISPLAY))
                     End If
                 Else
                     ' Participation columns get a dotted left edge so each session's score and
@@ -982,6 +986,7 @@ Friend Class frmResultsManager2
                 End If
             End If
             e.Graphics.DrawString(sText, oColumn.InheritedStyle.Font, oText, rcHeader, Branding.ImageButtonStringBottomFormat)
+            oText.Dispose()
             Dim bmpHeader As Image = sortImage(0)
             If lastSortColumn Is oColumn Then
                 If lastSortAscending Then
