@@ -33,8 +33,8 @@ Friend Class frmSessionInfo
         gradeColumn1.Selected = True
         _resultsManager.oRMGrid.CurrentCell = _resultsManager.oRMGrid.FirstDisplayedCell.OwningRow.Cells(gradeColumn1.Index)
 
-        ' Navigation is disabled only when the course master list holds exactly one entry.
-        If course.MasterList.Count = 1 Then
+        ' Navigation is disabled only when the course holds exactly one session.
+        If course.SessionCount = 1 Then
             btnPrevious.Enabled = False
             btnNext.Enabled = False
         End If
@@ -198,7 +198,7 @@ Friend Class frmSessionInfo
             TTUI.TTMsgBox.ShowForm(My.Resources.Localization.NoMatchesWarning, MsgBoxStyle.OkOnly, My.Resources.Localization.NoMatches, Nothing, "OK")
             Return
         End If
-        Dim merger As New frmMergeResponders(mergeSuggestions)
+        Using merger As New frmMergeResponders(mergeSuggestions)
         If merger.ShowDialog() <> DialogResult.Cancel Then
             Dim unassignedDevIDs As New List(Of String)
             Dim progress As TTUI.frmProgress = TTUI.frmProgress.GetForm
@@ -265,6 +265,7 @@ Friend Class frmSessionInfo
             RemoveHandler theSession.MergeProgress, AddressOf MergeProgressHandler
             progress.StopProgress(id)
         End If
+        End Using
     End Sub
 
     Private Sub chkExclude_CheckedChanged(sender As Object, e As EventArgs) Handles chkExclude.CheckedChanged
