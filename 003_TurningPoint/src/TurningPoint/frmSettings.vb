@@ -372,10 +372,16 @@ Public Class frmSettings
             ' Before Ctrl+Alt+U has been pressed, userSettingsStart is Date.MinValue, so the
             ' interval is far above five seconds.
             If (Now - userSettingsStart).TotalSeconds < 5 Then
-                If New frmEditSettings().ShowDialog = System.Windows.Forms.DialogResult.OK Then
+                Using editForm As New frmEditSettings()
+                If editForm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                     Dim tempSection As SettingSection = _currentSection
 
                     ' need to reinitialize all the settings
+                    If Not IsNothing(_softwareSettings) Then _softwareSettings.Dispose()
+                    If Not IsNothing(_connectionSettings) Then _connectionSettings.Dispose()
+                    If Not IsNothing(_ppSettings) Then _ppSettings.Dispose()
+                    If Not IsNothing(_awSettings) Then _awSettings.Dispose()
+                    If Not IsNothing(_spSettings) Then _spSettings.Dispose()
                     _softwareSettings = Nothing
                     _connectionSettings = Nothing
                     _ppSettings = Nothing
@@ -386,6 +392,7 @@ Public Class frmSettings
                     DisplaySettings(tempSection)
                     Application.DoEvents()
                 End If
+                End Using
             End If
         End If
     End Sub
