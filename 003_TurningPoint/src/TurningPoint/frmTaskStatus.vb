@@ -206,13 +206,23 @@ Public Class frmTaskStatus
             End If
         Next
 
+        Dim staleIds As New List(Of String)
         For Each item As TaskStatusControl In Me.taskItems.Values
             If item.Task.Status <> currentState Then
                 pnlTasks.Controls.Remove(item)
+                staleIds.Add(item.Task.Id)
             End If
+        Next
+        For Each id As String In staleIds
+            Me.taskItems.Remove(id)
         Next
 
 
+    End Sub
+
+    Private Sub frmTaskStatus_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        RemoveHandler Lorvonia.Repository.TurningTasks.TaskStateChange, AddressOf TaskStateChange
+        RemoveHandler Lorvonia.Repository.TurningTasks.ShowDetails, AddressOf ShowDetails
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
