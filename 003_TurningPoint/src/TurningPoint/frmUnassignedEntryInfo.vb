@@ -307,11 +307,17 @@ Friend Class frmUnassignedEntryInfo
             ' participant's empty entry.
             gradeEntry.Parent.AssignDeviceToParticipant(grade, gradeEntry)
             _resultsManager._Course.UpdateSessionFromMetadata(grade.Parent, ssInfo.Session)
-            TurningFileIO.SilentSaveSessionFile(ssInfo.Session, grade.Parent, ssInfo.Session.FileName, False)
+            If Not TurningFileIO.SilentSaveSessionFile(ssInfo.Session, grade.Parent, ssInfo.Session.FileName, False) Then
+                TTUI.TTMsgBox.ShowForm(DisplayString(My.Resources.Localization.SessionSaveErrorAlertMessage, My.Application.Info.ProductName), MsgBoxStyle.OkOnly,
+                               My.Resources.Localization.SessionSaveErrorAlertTitle, Me.ParentForm, "OK")
+                Return
+            End If
 
             ' The selected cell no longer holds an unassigned entry, so it is cleared to "-".
             _resultsManager.oRMGrid.SelectedCells(0).Tag = Nothing
             _resultsManager.oRMGrid.SelectedCells(0).Value = "-"
+
+            newColumn = _resultsManager.oRMGrid.SelectedCells(0).OwningColumn 'now this column is the column with the newly assigned grade
 
             If _resultsManager._Course.GradeEntriesByUnassignedDevice(participant.AssignedDeviceID).Count = 0 Then
                 _resultsManager.RemoveParticipant(participant)
@@ -322,7 +328,6 @@ Friend Class frmUnassignedEntryInfo
 
             'now find the row
             rowParticipant = _resultsManager.oRowLookup(gradeEntry.ParticipantID)
-            newColumn = _resultsManager.oRMGrid.SelectedCells(0).OwningColumn 'now this column is the column with the newly assigned grade
 
             existingCell = _resultsManager.oRMGrid.Item(newColumn.Index, rowParticipant.Index)
 
