@@ -26,14 +26,16 @@ Friend Class frmUnassignedInfo
         If keyData = Keys.PageDown Then
             If btnNext.Enabled Then
                 btnNext.PerformClick()
+                Return True
             End If
         ElseIf keyData = Keys.PageUp Then
             If btnPrevious.Enabled Then
                 btnPrevious.PerformClick()
+                Return True
             End If
         End If
-        ' Keys are still passed to the base class after paging, so PageUp/PageDown are not
-        ' swallowed.
+        ' Keys that did not page are passed to the base class, so PageUp/PageDown are only
+        ' swallowed after paging.
         Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
 
@@ -221,7 +223,10 @@ Friend Class frmUnassignedInfo
         Next
 
         Dim result As DialogResult = frm.ShowDialog
-        If result <> Windows.Forms.DialogResult.OK Then Exit Sub
+        If result <> Windows.Forms.DialogResult.OK Then
+            frm.Dispose()
+            Exit Sub
+        End If
 
         Dim newParticipant As TTParticipant = _resultsManager._Course.MasterList.AddParticipant
         newParticipant.ID = ShowGUID(System.Guid.NewGuid)
@@ -229,6 +234,7 @@ Friend Class frmUnassignedInfo
         newParticipant.FirstName = frm.FirstName
         newParticipant.LastName = frm.LastName
         newParticipant.Email = frm.Email
+        frm.Dispose()
 
         'Add participant and pass true to reorder the master list, pass the index equal to the new last.
         _resultsManager.AddParticipant(newParticipant, True, _resultsManager._Course.MasterList.Count - 1)
