@@ -18,13 +18,13 @@ Public Class frmUpdateQuestionListPreferences
     ''' Used on the action on all questions.
     ''' </summary>
     ''' <remarks></remarks>
-    Private FontFamilyPattern As String = "(?!font-family: Courier new, Courier, Monospace|font-family: Symbol, Euphemia UCAS, STIXIntegralsUp, Thonburi)font-family:[^;]*.;"
+    Private FontFamilyPattern As String = "(?!font-family: Courier new, Courier, Monospace|font-family: Symbol, Euphemia UCAS, STIXIntegralsUp, Thonburi)font-family:[^;""<>]*;?"
 
     ''' <summary>
     ''' Font-size pattern used on the action on all questions.
     ''' </summary>
     ''' <remarks></remarks>
-    Private FontSizePattern As String = "font-size:[^;]*.;"
+    Private FontSizePattern As String = "font-size:[^;""'<>]*;?"
 
     ''' <summary>
     ''' Gets a flag used to determine if the preferences have been saved.
