@@ -15,7 +15,7 @@ Public Class frmVersionEdit
   ''' </summary>
   Public Overloads Shared Function Display(ByVal questionList As TTSession, ByVal versionId As String) As DialogResult
 
-    Dim form As New frmVersionEdit
+    Using form As New frmVersionEdit
     form._questionList = questionList
 
     form.lblEditVersion.Text = Common.DisplayString(My.Resources.Localization.EditVersionX, versionId)
@@ -58,7 +58,7 @@ Public Class frmVersionEdit
         Dim questionId As Guid = form.lstvVersionList.Items(i).Tag
         ' A question already in the old version keeps its versioned entry; only newly added
         ' questions come from the master list. An id found in neither is skipped.
-        Dim versionedQuestion As TTVersionedQuestion = GetQuestionFromVersion(version, questionId)
+        Dim versionedQuestion As TTVersionedQuestion = If(version Is Nothing, Nothing, GetQuestionFromVersion(version, questionId))
         If versionedQuestion IsNot Nothing Then
           newVersion.AddQuestion(versionedQuestion)
         Else
@@ -75,6 +75,7 @@ Public Class frmVersionEdit
     Else
       Return DialogResult.Cancel
     End If
+    End Using
   End Function
 
   ''' <summary>
