@@ -32,9 +32,11 @@ Partial Public Class frmVersionRename
                 ' Versions order and rows are only edited, never added or moved.
                 questionList.RenameVersion(questionList.Version(i), frm.lstVersions.Items(i))
             Next
+            questionList.MakeDirty()
 
 
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub frmVersionRename_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
@@ -79,7 +81,6 @@ Partial Public Class frmVersionRename
             Next
             alreadyUsed.Add(lstVersions.Items(iIndex), lstVersions.Items(iIndex))
             _editBox.Text = lstVersions.Items(iIndex)
-            _questionList.MakeDirty()
             btnOK.Enabled = True
         Next
     End Sub
