@@ -126,6 +126,9 @@ Friend Class ucCourseItem
                 ' course. Me.Parent must be set for the second step.
                 If _sessions(_sessions.Keys(i)).Session.IsSelected Then
                     Dim sib As Control = Me.pnlSessions.GetNextControl(_sessions(_sessions.Keys(i)), True)
+                    While TypeOf sib Is ucSessionItem AndAlso Not activeSessionsByID.ContainsKey(CType(sib, ucSessionItem).Session.RepositoryID)
+                        sib = Me.pnlSessions.GetNextControl(sib, True)
+                    End While
                     If TypeOf sib Is ucSessionItem Then
                         sessionToSelect = CType(sib, ucSessionItem)
                     Else
@@ -139,6 +142,8 @@ Friend Class ucCourseItem
                 End If
                 pnlSessions.Controls.Remove(_sessions(_sessions.Keys(i)))
                 RemoveHandler _sessions(_sessions.Keys(i)).SessionAction, AddressOf SessionActionHandler
+                _sessions(_sessions.Keys(i)).Terminate()
+                _sessions(_sessions.Keys(i)).Dispose()
                 _sessions.Remove(_sessions.Keys(i))
             Else
                 i += 1
