@@ -82,7 +82,8 @@ Friend Class ucCourseListView
                 ' When the selected course disappears, selection passes to the next course item in
                 ' tab order, or to the previous one if the next is not a course item. If neither
                 ' is a course item, nothing is selected.
-                If _courses.Item(_courses.Keys.Item(intCount)).Course Is _selectedCourse Then
+                If _courses.Item(_courses.Keys.Item(intCount)) Is _selectedCourse Then
+                    _selectedCourse = Nothing
                     Dim c As Control = Me.Parent.GetNextControl(_courses.Item(_courses.Keys.Item(intCount)), True)
                     If TypeOf c Is ucCourseItem Then
                         DirectCast(c, ucCourseItem).Course.IsSelected = True
@@ -96,7 +97,12 @@ Friend Class ucCourseListView
                 Me.Controls.Remove(_courses.Item(_courses.Keys.Item(intCount)))
                 RemoveHandler _courses.Item(_courses.Keys.Item(intCount)).CourseAction, AddressOf CourseActionHandler
                 RemoveHandler _courses.Item(_courses.Keys.Item(intCount)).SessionAction, AddressOf SessionActionHandler
-                ' Removing the control and both handlers must come before this line: once the key
+                RemoveHandler _courses.Item(_courses.Keys.Item(intCount)).MoveSession, AddressOf MoveSessionHandler
+                RemoveHandler _courses.Item(_courses.Keys.Item(intCount)).DragOver, AddressOf Me.ucCourseListView_DragOver
+                RemoveHandler _courses.Item(_courses.Keys.Item(intCount)).DragDrop, AddressOf Me.ucCourseListView_DragDrop
+                _courses.Item(_courses.Keys.Item(intCount)).Terminate()
+                _courses.Item(_courses.Keys.Item(intCount)).Dispose()
+                ' Removing the control and its handlers must come before this line: once the key
                 ' is gone, Keys.Item(intCount) refers to the next course.
                 _courses.Remove(_courses.Keys.Item(intCount))
             Else
@@ -225,6 +231,8 @@ Friend Class ucCourseListView
         Select Case action
             Case CourseListViewAction.Selection
                 If _selectedCourse IsNot Nothing Then _selectedCourse.Course.IsSelected = False
+                _selectedCourse = Nothing
+                _selectedSession = sessionItem
                 ' SessionSelected carries a session only when exactly one is selected. With none
                 ' or several it carries Nothing.
                 If Repository.TTSessionInfo.AllSelected.Count = 1 Then
