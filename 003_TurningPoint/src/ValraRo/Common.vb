@@ -51,6 +51,14 @@ Module Common
                 End If
             End If
         End If
+        Dim PPTProcessArray() As System.Diagnostics.Process
+        ' Any running instance aborts the launch before the registry or the restore flags are
+        ' changed.
+        PPTProcessArray = System.Diagnostics.Process.GetProcessesByName("POWERPNT")
+        If PPTProcessArray.Length > 0 Then
+            TTUI.TTMsgBox.ShowForm("TurningPoint has detected an open version of PowerPoint. You must close out of PowerPoint before proceeding into 'PowerPoint Polling'")
+            Return False
+        End If
         ' Both flags are cleared before probing, so the Exited handler restores only what this
         ' launch removed.
         g_bRestoreTPReg = False
@@ -105,14 +113,6 @@ Module Common
             g_oPPTProcess.Dispose()
             g_oPPTProcess = Nothing
         End If
-        Dim PPTProcessArray() As System.Diagnostics.Process
-        ' Any running instance aborts the launch. The registry changes above have already been
-        ' made and stay in place.
-        PPTProcessArray = System.Diagnostics.Process.GetProcessesByName("POWERPNT")
-        If PPTProcessArray.Length > 0 Then
-            TTUI.TTMsgBox.ShowForm("TurningPoint has detected an open version of PowerPoint. You must close out of PowerPoint before proceeding into 'PowerPoint Polling'")
-            Return False
-        End If
         g_oPPTProcess = New System.Diagnostics.Process
         g_oPPTProcess.StartInfo.FileName = sPath
         ' Only the "/c" switch is passed. The question list itself reaches the add-in through
@@ -130,11 +130,11 @@ Module Common
         If bAmElevated = True AndAlso System.Environment.OSVersion.Version.Major >= 6 Then
             g_oPPTProcess.StartInfo.Verb = "runas"
         End If
-        ' A failed start is ignored; the progress form still shows and True is returned.
+        ' A failed start returns False without showing the progress form.
         Try
             g_oPPTProcess.Start()
         Catch ex As Exception
-
+            Return False
         End Try
         TurningPointShowbar.TPShowBar.DisplayProgressForm("Opening PowerPoint Polling...")
         Return True
@@ -155,7 +155,7 @@ Module Common
         RegKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Classes\TurningPoint.Session")
         If Not RegKey Is Nothing Then
             RegKey.SetValue("", "TurningPoint.Session", Microsoft.Win32.RegistryValueKind.String)
-            RegKey.CreateSubKey("shell\open\command").SetValue("", Windows.Forms.Application.ExecutablePath + " ""%1"" ", Microsoft.Win32.RegistryValueKind.ExpandString)
+            RegKey.CreateSubKey("shell\open\command").SetValue("", """" + Windows.Forms.Application.ExecutablePath + """ ""%1"" ", Microsoft.Win32.RegistryValueKind.ExpandString)
             RegKey.Close()
         End If
 
@@ -168,7 +168,7 @@ Module Common
         RegKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Classes\TurningPoint.QuestionList")
         If Not RegKey Is Nothing Then
             RegKey.SetValue("", "TurningPoint.QuestionList", Microsoft.Win32.RegistryValueKind.String)
-            RegKey.CreateSubKey("shell\open\command").SetValue("", Windows.Forms.Application.ExecutablePath + " ""%1"" ", Microsoft.Win32.RegistryValueKind.ExpandString)
+            RegKey.CreateSubKey("shell\open\command").SetValue("", """" + Windows.Forms.Application.ExecutablePath + """ ""%1"" ", Microsoft.Win32.RegistryValueKind.ExpandString)
             RegKey.Close()
         End If
 
@@ -181,7 +181,7 @@ Module Common
         RegKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Classes\TurningPoint.ParticipantList")
         If Not RegKey Is Nothing Then
             RegKey.SetValue("", "TurningPoint.ParticipantList", Microsoft.Win32.RegistryValueKind.String)
-            RegKey.CreateSubKey("shell\open\command").SetValue("", Windows.Forms.Application.ExecutablePath + " ""%1"" ", Microsoft.Win32.RegistryValueKind.ExpandString)
+            RegKey.CreateSubKey("shell\open\command").SetValue("", """" + Windows.Forms.Application.ExecutablePath + """ ""%1"" ", Microsoft.Win32.RegistryValueKind.ExpandString)
             RegKey.Close()
         End If
 
@@ -194,7 +194,7 @@ Module Common
         RegKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Classes\TurningPoint.ParticipantListTemplate")
         If Not RegKey Is Nothing Then
             RegKey.SetValue("", "TurningPoint.ParticipantListTemplate", Microsoft.Win32.RegistryValueKind.String)
-            RegKey.CreateSubKey("shell\open\command").SetValue("", Windows.Forms.Application.ExecutablePath + " ""%1"" ", Microsoft.Win32.RegistryValueKind.ExpandString)
+            RegKey.CreateSubKey("shell\open\command").SetValue("", """" + Windows.Forms.Application.ExecutablePath + """ ""%1"" ", Microsoft.Win32.RegistryValueKind.ExpandString)
             RegKey.Close()
         End If
 
@@ -207,7 +207,7 @@ Module Common
         RegKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Classes\TurningPoint.Standards")
         If Not RegKey Is Nothing Then
             RegKey.SetValue("", "TurningPoint.Standards", Microsoft.Win32.RegistryValueKind.String)
-            RegKey.CreateSubKey("shell\open\command").SetValue("", Windows.Forms.Application.ExecutablePath + " ""%1"" ", Microsoft.Win32.RegistryValueKind.ExpandString)
+            RegKey.CreateSubKey("shell\open\command").SetValue("", """" + Windows.Forms.Application.ExecutablePath + """ ""%1"" ", Microsoft.Win32.RegistryValueKind.ExpandString)
             RegKey.Close()
         End If
 
@@ -220,7 +220,7 @@ Module Common
         RegKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Classes\TurningPoint.Schemes")
         If Not RegKey Is Nothing Then
             RegKey.SetValue("", "TurningPoint.Schemes", Microsoft.Win32.RegistryValueKind.String)
-            RegKey.CreateSubKey("shell\open\command").SetValue("", Windows.Forms.Application.ExecutablePath + " ""%1"" ", Microsoft.Win32.RegistryValueKind.ExpandString)
+            RegKey.CreateSubKey("shell\open\command").SetValue("", """" + Windows.Forms.Application.ExecutablePath + """ ""%1"" ", Microsoft.Win32.RegistryValueKind.ExpandString)
             RegKey.Close()
         End If
     End Sub
