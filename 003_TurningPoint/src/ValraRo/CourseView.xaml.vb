@@ -332,7 +332,7 @@ Partial Public Class CourseView
             Next
         Next
 
-        RaiseEvent MergeStateChanged(True)
+        RaiseEvent MergeStateChanged(False)
     End Sub
 
     Public Sub ToggleMerge()
