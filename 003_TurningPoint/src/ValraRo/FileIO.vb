@@ -18,7 +18,7 @@ Module FileIO
     Public Function LoadSession(ByVal sFile As String, ByVal WorkingPath As String) As TTSession
         Dim sSession As String = ""
 
-        If sFile.EndsWith(".tpzx") Then
+        If sFile.EndsWith(".tpzx", StringComparison.OrdinalIgnoreCase) Then
             Return Lorvonia.Repository.Repository.LoadSessionFile(sFile, WorkingPath, Nothing)
         End If
 
@@ -28,7 +28,7 @@ Module FileIO
 
         System.IO.Directory.CreateDirectory(WorkingPath)
 
-        If sFile.EndsWith(".tpz") Then
+        If sFile.EndsWith(".tpz", StringComparison.OrdinalIgnoreCase) Then
 
             Using zipped As New Chilkat.Zip()
                 zipped.UnlockComponent("CHILKAT_UNLOCK_CODE")
@@ -65,7 +65,7 @@ Module FileIO
         If oDoc Is Nothing Then Return Nothing
 
         Dim oSession As TTSession
-        If sFile.EndsWith(".tpz") Then
+        If sFile.EndsWith(".tpz", StringComparison.OrdinalIgnoreCase) Then
             Dim importer As New TTCore.TTImport.TTImportTPZ()
 
             oSession = importer.LoadSessionXML(oDoc, Nothing)
@@ -134,7 +134,7 @@ Module FileIO
             If IsNumeric(sName.Substring(i + 1, sName.Length - i - 2)) Then
 
                 j = CInt(sName.Substring(i + 1, sName.Length - i - 2))
-                sName = sName.Substring(0, i)
+                sName = sName.Substring(0, i).TrimEnd()
             End If
         End If
 
@@ -408,7 +408,7 @@ Module FileIO
                 For Each sFile As String In oList
                     If iscancelled Then Exit For
                     result = ImportSession(sFile)
-                    If result Is Nothing Then
+                    If result Is Nothing OrElse result.ImportAction = frmSessionImport.ImportOptions.Cancel Then
                         'cancel was clicked
                         iscancelled = True
                     Else
@@ -609,10 +609,16 @@ Module FileIO
                 ze = zipped.GetEntryByName("TPSession.xml")
 
                 If Not ze Is Nothing Then
-                    Dim bytes As Byte() = ze.Inflate
-                    oDoc = New System.Xml.XmlDocument()
-                    oDoc.XmlResolver = Nothing
-                    oDoc.Load(New System.IO.MemoryStream(bytes))
+                    Try
+                        Dim bytes As Byte() = ze.Inflate
+                        oDoc = New System.Xml.XmlDocument()
+                        oDoc.XmlResolver = Nothing
+                        oDoc.Load(New System.IO.MemoryStream(bytes))
+                    Catch
+                        zipped.CloseZip()
+                        zipped.Dispose()
+                        Throw
+                    End Try
                     bFromSession = True
                     ' The XML has already been read into memory, so its extracted copy is removed
                     ' from the working folder.
@@ -721,7 +727,7 @@ Module FileIO
         Dim sSession As String = ""
         Dim oTemplate As TTSession = Nothing
 
-        If Not sFile.EndsWith(".tqz") Then Return Nothing
+        If Not sFile.EndsWith(".tqz", StringComparison.OrdinalIgnoreCase) Then Return Nothing
 
         Dim oDoc As System.Xml.XmlDocument = Nothing
 
@@ -739,26 +745,32 @@ Module FileIO
         ze = zipped.GetEntryByName("QuestionData.xml")
 
         If Not ze Is Nothing Then
-            Dim bytes As Byte() = ze.Inflate
-            oDoc = New System.Xml.XmlDocument()
-            oDoc.XmlResolver = Nothing
-            oDoc.Load(New System.IO.MemoryStream(bytes))
+            Try
+                Dim bytes As Byte() = ze.Inflate
+                oDoc = New System.Xml.XmlDocument()
+                oDoc.XmlResolver = Nothing
+                oDoc.Load(New System.IO.MemoryStream(bytes))
 
-            ' Only a "securefile" root of the question-file type is decrypted and loaded. Any
-            ' other content yields Nothing, though the archive has already been extracted into
-            ' WorkingPath.
-            Dim oNode As Xml.XmlElement = oDoc.SelectSingleNode("securefile")
+                ' Only a "securefile" root of the question-file type is decrypted and loaded. Any
+                ' other content yields Nothing, though the archive has already been extracted into
+                ' WorkingPath.
+                Dim oNode As Xml.XmlElement = oDoc.SelectSingleNode("securefile")
 
-            If Not oNode Is Nothing Then
-                Dim sType As String = oNode.Attributes("type").Value
-                Select Case sType
-                    Case "TurningPoint Question File"
-                        Dim oimporter As New TTImport.TTImportTQZ()
-                        oDoc.LoadXml(oimporter.DecryptSecureFile(oNode.InnerText))
-                        oTemplate = oimporter.LoadQuestionListXML(oDoc)
-                End Select
+                If Not oNode Is Nothing Then
+                    Dim sType As String = oNode.Attributes("type").Value
+                    Select Case sType
+                        Case "TurningPoint Question File"
+                            Dim oimporter As New TTImport.TTImportTQZ()
+                            oDoc.LoadXml(oimporter.DecryptSecureFile(oNode.InnerText))
+                            oTemplate = oimporter.LoadQuestionListXML(oDoc)
+                    End Select
 
-            End If
+                End If
+            Catch
+                zipped.CloseZip()
+                zipped.Dispose()
+                Throw
+            End Try
 
             DeleteIfExists(WorkingPath & "QuestionData.xml")
         End If
@@ -773,7 +785,7 @@ Module FileIO
     Private Function LoadDatawiseXML(ByVal sFile As String, ByVal WorkingPath As String) As TTSession
         Dim oTemplate As TTSession = Nothing
 
-        If Not sFile.EndsWith(".xml") Then Return Nothing
+        If Not sFile.EndsWith(".xml", StringComparison.OrdinalIgnoreCase) Then Return Nothing
         Dim oDoc As New System.Xml.XmlDocument
         oDoc.XmlResolver = Nothing
         Dim oImport As New TTImportXML()
