@@ -25,7 +25,7 @@ Public Class PresenterCardPair
 
         Dim sDeviceId As String = Common.g_oSettings.PresentationCardPairedDeviceId
         sCurrentDeviceId = sDeviceId
-        If sDeviceId Is String.Empty Then
+        If String.IsNullOrEmpty(sDeviceId) Then
             'empty string
             sDeviceId = kEmptyDeviceID
         End If
@@ -34,7 +34,7 @@ Public Class PresenterCardPair
         lblPresCardPairDeviceId.Text = sDeviceId
 
         'disable the Pair button if current DeviceId is blank
-        If sCurrentDeviceId Is String.Empty OrElse sCurrentDeviceId = kEmptyDeviceID Then
+        If String.IsNullOrEmpty(sCurrentDeviceId) OrElse sCurrentDeviceId = kEmptyDeviceID Then
             ' Clear stores kEmptyDeviceID itself, so a cleared pairing reads back as "[None]" and
             ' must count as unpaired here, not only the empty string. Save stays disabled until
             ' PairNewPresenterCard supplies an ID.
@@ -78,7 +78,7 @@ Public Class PresenterCardPair
     Public Sub PairNewPresenterCard(ByRef sNewDeviceId As String)
         ' An empty ID is ignored, so the last detected device stays shown and Save keeps its
         ' state.
-        If sNewDeviceId IsNot String.Empty Then
+        If Not String.IsNullOrEmpty(sNewDeviceId) Then
             'set the new DeviceId in our form
             lblPresCardPairDeviceId.Text = sNewDeviceId
 
