@@ -579,9 +579,9 @@ Public Class QuestionBlade
 
         'Need to builda string list so we can parse the numerical positions microsoft bullets to their numeric equivalent
         For i = 0 To sValue.Length() - 1
-            If sValue.IndexOf(CStr(i)) = "1" Then
+            If sValue(i) = "1" Then
                 If i < sValue.Length - 1 Then
-                    If Not sValue.IndexOf(CStr(i + 1)) = "0" Then
+                    If Not sValue(i + 1) = "0" Then
                         sCorrectAnswers += sValue(i) & " "
                     End If
                 Else
@@ -751,11 +751,10 @@ Public Class QuestionBlade
 
         Select Case bulletStyle
             Case eBulletStyle.AsciiN
-                ' CInt rounds numeric text, so "1.6" gives 2, and non-numeric text throws
-                ' InvalidCastException, which passes to the caller.
-                matchResult = CInt(matchIndex)
+                ' CInt rounds numeric text, so "1.6" gives 2, and non-numeric text gives -1.
+                If IsNumeric(matchIndex) Then matchResult = CInt(matchIndex)
             Case eBulletStyle.AsciiNBullets
-                matchResult = CInt(matchIndex) - 1
+                If IsNumeric(matchIndex) Then matchResult = CInt(matchIndex) - 1
             Case eBulletStyle.AsciiAUpper, eBulletStyle.AsciiALower
                 Select Case matchIndex
                     Case "A"
@@ -827,7 +826,7 @@ Public Class QuestionBlade
                     NotifyPropertyChanged("CorrectTextColor")
                 Case eQuestionType.Short_Answer_Question
                     ' Same split as the Keywords setter, but here KeywordValueType is not changed.
-                    Dim oSAQ As ShortAnswerQuestion = oQuestion
+                    Dim oSAQ As ShortAnswerQuestion = oQuestion.Base
                     oSAQ.SetKeywords(Split(value, ";"))
                     oQuestion.Base.QuestionListParent.MakeDirty()
                     NotifyPropertyChanged("CorrectText")
@@ -1209,6 +1208,7 @@ Public Class QuestionBlade
         ' lower until Remove.
         OldQuestion.Parent.MoveQuestion(OldQuestion.Parent.QuestionCount - 1, iIndex)
 
+        Dim oBladeParent As Object = oQuestion.Parent
         oQuestion = NewQuestion
 
         Dim oOldMC, oNewMC As TTVersionedMultiChoiceQuestion
@@ -1236,7 +1236,7 @@ Public Class QuestionBlade
 
                 ' When this version is the one the blade's question belongs to, the blade switches
                 ' to that version's wrapper, so later reads go through the version.
-                If oVersion Is oQuestion.Parent Then
+                If oVersion Is oBladeParent Then
                     oVersion = oVersion
                     oQuestion = oVersion.Questions(iIndex)
                 End If
