@@ -48,6 +48,7 @@ Partial Public Class ResultsManagerPane
                 If oGE.HasScore Then
                     If oGE.Parent.SessionType = Turning.TTSessionLibrary.eSessionType.Live Then
                         nLiveCorrect += 1
+                        nResponseCount += 1
                     Else
                         nResponseCount += 1
                     End If
@@ -92,7 +93,7 @@ Partial Public Class ResultsManagerPane
 
         pnlPartOverview.Visible = True
 
-        ' Counts only non-live sessions that have a score, shown against the course's included
+        ' Counts sessions of both types that have a score, shown against the course's included
         ' session count.
         lblSessionCount.Text = nResponseCount & " of " & oRM._Course.IncludedSessionCount
         lblAttendancePoints.Text = dLiveAttendance & " of " & dManualAttendance
@@ -180,7 +181,11 @@ Partial Public Class ResultsManagerPane
                 lblGradeQuestion.Text = "Question Count: " & oGE.ResponseCount & " of " & oGE.Parent.QuestionCount
 
                 ' Example: a total of 7 with 10 session points gives "Score: 70.00%".
-                lblPercentage.Text = "Score: " & FormatNumber(oGE.Total / oGE.Parent.TotalPoints * 100, 2) & "%"
+                If oGE.Parent.TotalPoints <> 0 Then
+                    lblPercentage.Text = "Score: " & FormatNumber(oGE.Total / oGE.Parent.TotalPoints * 100, 2) & "%"
+                Else
+                    lblPercentage.Text = "Score: " & FormatNumber(0, 2) & "%"
+                End If
             End If
         End If
     End Sub
@@ -210,12 +215,19 @@ Partial Public Class ResultsManagerPane
 
 
     Private Sub txtSessionAttendance_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSessionAttendance.LostFocus
-        _Meta.AttendancePoints = CDbl(txtSessionAttendance.Text)
-        oRM.UpdateSession(_Meta, False)
+        Dim dAttendance As Double
+        If Double.TryParse(txtSessionAttendance.Text, dAttendance) Then
+            _Meta.AttendancePoints = dAttendance
+            oRM.UpdateSession(_Meta, False)
+        Else
+            txtSessionAttendance.Text = CStr(_Meta.AttendancePoints)
+        End If
     End Sub
     Private Sub txtSessionThreshold_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSessionThreshold.LostFocus
         ' The threshold is entered as a percentage and stored as a fraction, so 75 becomes 0.75.
-        _Meta.AttendanceThreshold = CDbl(txtSessionThreshold.Text) / 100
+        Dim dThreshold As Double
+        If Not Double.TryParse(txtSessionThreshold.Text, dThreshold) Then Exit Sub
+        _Meta.AttendanceThreshold = dThreshold / 100
         oRM.UpdateSession(_Meta, False)
     End Sub
 
@@ -492,7 +504,7 @@ Partial Public Class ResultsManagerPane
     Private Sub btnCreateParticipant_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCreateParticipant.Click
         ' The device must not already belong to a master participant before the form opens.
         If oRM._Course.MasterList.CanAddParticipant(_Unassigned.AssignedDeviceID) Then
-            Dim oFrm As New frmCreateParticipant(oRM._Course.MasterList)
+            Using oFrm As New frmCreateParticipant(oRM._Course.MasterList)
             oFrm.DeviceID = _Unassigned.AssignedDeviceID
             Select Case oFrm.ShowDialog()
                 Case Windows.Forms.DialogResult.OK
@@ -508,6 +520,7 @@ Partial Public Class ResultsManagerPane
                     AssignDevice(oPart, _Unassigned)
                 Case Windows.Forms.DialogResult.Cancel
             End Select
+            End Using
         Else
             TTMsgBox.ShowForm("The DeviceID in question is already registered to a participant.", MsgBoxStyle.OkOnly, "DraleZa", Nothing, "OK")
         End If
