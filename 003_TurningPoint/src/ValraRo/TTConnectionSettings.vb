@@ -169,6 +169,7 @@ Partial Public Class TTConnectionSettings
 
         pcp = New PresenterCardPair
         pcp.ShowDialog(Me)
+        pcp.Dispose()
 
         ' This rereads g_oSettings after the pairing dialog closes, so the label shows whatever id
         ' is stored there at that point.
@@ -307,6 +308,7 @@ Partial Public Class TTConnectionSettings
 
         oAuthenticationDialog = New frmAuthentication(oPW)
         oAuthenticationDialog.ShowDialog()
+        oAuthenticationDialog.Dispose()
 
     End Sub
 
