@@ -150,7 +150,9 @@ Public Class TTCourseView
         If Not oSelectedNode Is Nothing Then
             If Not oCNode Is oSelectedNode Then
                 oSelectedNode.BackColor = trvCourseView.BackColor
+                Dim oOldFont As Font = oSelectedNode.NodeFont
                 oSelectedNode.NodeFont = trvCourseView.Font
+                If oOldFont IsNot Nothing AndAlso oOldFont IsNot trvCourseView.Font Then oOldFont.Dispose()
 
                 'all children back to normal
                 For Each oSNode In oSelectedNode.Nodes
