@@ -28,8 +28,8 @@ Partial Public Class TTDirectoryListing
         Public Function Compare(ByVal x As SelectionInfo, ByVal y As SelectionInfo) As Integer Implements IComparer(Of SelectionInfo).Compare
             Select Case _Sort
                 Case Is = eDirectorySortType.ByName
-                    If x.isNone = True Then Return 1
-                    If y.isNone = True Then Return 0
+                    If x.isNone = True Then Return If(y.isNone = True, 0, 1)
+                    If y.isNone = True Then Return -1
                     If x.isDirectory = True AndAlso y.isDirectory = False Then
                         Return -1
                     ElseIf y.isDirectory = True AndAlso x.isDirectory = False Then
@@ -263,6 +263,8 @@ Partial Public Class TTDirectoryListing
                     ' right-button handler selects the clicked row, and it is the selected item
                     ' that gets moved.
                     DragDrop.DoDragDrop(treeviewitem, tvwDirectoryListing.SelectedItem, DragDropEffects.Move)
+                    ' The drag has ended, so a flag its Drop did not use is not left for a later drop.
+                    m_PreventDrag = False
                 End If
             End If
         End If
@@ -281,7 +283,7 @@ Partial Public Class TTDirectoryListing
             e.Effects = DragDropEffects.Move
 
 
-        ElseIf e.Data.GetDataPresent("SelectionInfo") Then
+        ElseIf e.Data.GetDataPresent("ValraRo.SelectionInfo") Then
             e.Effects = DragDropEffects.Move
 
         Else
@@ -448,6 +450,7 @@ Partial Public Class TTDirectoryListing
                     System.IO.File.Move(sSourcePath, sDestinationPath)
                 Catch ex As System.Exception
                     MoveFile = False
+                    TTUI.TTMsgBox.ShowForm("Unable to move file", MsgBoxStyle.OkOnly, "DraleZa", Nothing, "OK")
                 End Try
             End If
         End If
@@ -482,7 +485,7 @@ Partial Public Class TTDirectoryListing
                 End If
             End If
         Catch ex As Exception
-
+            TTUI.TTMsgBox.ShowForm("Unable to move folder", MsgBoxStyle.OkOnly, "DraleZa", Nothing, "OK")
         End Try
     End Function
 
@@ -560,6 +563,7 @@ Partial Public Class TTDirectoryListing
     Private Sub tvwDirectoryListing_PreviewMouseLeftButtonDown(ByVal sender As System.Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles tvwDirectoryListing.PreviewMouseLeftButtonDown
         ' Saved relative to the window root, the same frame PreviewMouseMove uses for its offset.
         pStartPoint = e.GetPosition(Nothing)
+        m_PreventDrag = False
 
     End Sub
 
