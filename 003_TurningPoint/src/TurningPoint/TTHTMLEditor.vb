@@ -285,7 +285,7 @@ Public Class TTHTMLEditor
         For i = 0 To question.AnswerCount - 1
             If question.Answers(i).ID.ToString() = answerId Then
                 question.MoveAnswer(i, newIndex)
-                Exit Sub
+                Exit For
             End If
         Next
         RaiseAnswersChanged()
@@ -450,7 +450,7 @@ Public Class TTHTMLEditor
         sData = Regex.Replace(sData, "<[^<>]+>", "")
         sData = Replace(sData, "&lt;", "<", , , CompareMethod.Binary)
         sData = Replace(sData, "&gt;", ">", , , CompareMethod.Binary)
-        sData = Replace(sData, "&apos;", ";", , , CompareMethod.Binary)
+        sData = Replace(sData, "&apos;", "'", , , CompareMethod.Binary)
         sData = Replace(sData, "&amp;", "&", , , CompareMethod.Binary)
         sData = Replace(sData, "&quot;", "'", , , CompareMethod.Binary)
         'TTP-20994   The converted turdown is showing wrong in student device
