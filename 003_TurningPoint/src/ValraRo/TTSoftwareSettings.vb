@@ -118,13 +118,14 @@ Public Class TTSoftwareSettings
 #Region "Administration Event Handlers"
     Private Sub btnDefaultSaveLocation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDefaultSaveLocation.Click
 
-        Dim d As New FolderBrowserDialog
+        Using d As New FolderBrowserDialog
 
         ' Cancelling the dialog leaves both the text box and the setting unchanged.
         If d.ShowDialog = Windows.Forms.DialogResult.OK Then
             txtDefaultSaveLocation.Text = d.SelectedPath
             Common.g_oSettings.DefaultSaveLocation = txtDefaultSaveLocation.Text
         End If
+        End Using
 
     End Sub
 
@@ -264,11 +265,12 @@ Public Class TTSoftwareSettings
 
 
         ' Keypad and top-row digits both reach the dialog as the same digit text, such as "7".
-        Dim shortcutKeyForm = New frmShortCutKey(shortcutKeys, sKey, shortcutKey.CTRL, shortcutKey.SHIFT, shortcutKey.ALT)
+        Using shortcutKeyForm = New frmShortCutKey(shortcutKeys, sKey, shortcutKey.CTRL, shortcutKey.SHIFT, shortcutKey.ALT)
         ' Only OK changes the setting. On any other result the original string is written back.
         If shortcutKeyForm.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
             shortcutKeySetting = shortcutKeyForm.ShortcutString
         End If
+        End Using
 
 
     End Sub
