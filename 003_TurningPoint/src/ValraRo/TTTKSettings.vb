@@ -86,11 +86,11 @@ Public Class TTTKSettings
 
     Private Sub txtHours_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtHours.LostFocus
         ' Saved only when focus leaves, so a value typed without leaving the box is not stored.
-        Common.g_oSettings.TKHours = CType(txtHours.Text, Integer)
+        If IsNumeric(txtHours.Text) Then Common.g_oSettings.TKHours = CType(txtHours.Text, Integer)
     End Sub
 
     Private Sub txtMinutes_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMinutes.LostFocus
-        Common.g_oSettings.TKMinutes = CType(txtMinutes.Text, Integer)
+        If IsNumeric(txtMinutes.Text) Then Common.g_oSettings.TKMinutes = CType(txtMinutes.Text, Integer)
     End Sub
 
     Private Sub cboCompletedTestMsg_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboCompletedTestMsg.SelectedIndexChanged
