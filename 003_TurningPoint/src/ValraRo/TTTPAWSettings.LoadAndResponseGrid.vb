@@ -252,13 +252,17 @@ Partial Public Class TTTPAWSettings
             l_oBrush = Color.White
         End If
 
-        ControlPaint.DrawBorder(e.Graphics, e.ClipRectangle, Color.Black, ButtonBorderStyle.Solid)
+        Dim l_oRect As Rectangle = CType(sender, System.Windows.Forms.Panel).ClientRectangle
+        ControlPaint.DrawBorder(e.Graphics, l_oRect, Color.Black, ButtonBorderStyle.Solid)
         ' The label shows the channels as decimal values, e.g. orange shows as "255, 128, 0".
-        e.Graphics.DrawString(sender.BackColor.R & ", " & sender.BackColor.G & ", " & sender.BackColor.B, _
-                              New Font(CType(sender, System.Windows.Forms.Panel).Font.FontFamily, CType(sender, System.Windows.Forms.Panel).Font.Size, FontStyle.Bold), _
-                              New System.Drawing.SolidBrush(l_oBrush), _
-                              e.ClipRectangle, _
-                              l_oStringFormat)
+        Using l_oFont As New Font(CType(sender, System.Windows.Forms.Panel).Font.FontFamily, CType(sender, System.Windows.Forms.Panel).Font.Size, FontStyle.Bold), _
+              l_oTextBrush As New System.Drawing.SolidBrush(l_oBrush)
+            e.Graphics.DrawString(sender.BackColor.R & ", " & sender.BackColor.G & ", " & sender.BackColor.B, _
+                                  l_oFont, _
+                                  l_oTextBrush, _
+                                  l_oRect, _
+                                  l_oStringFormat)
+        End Using
         l_oStringFormat.Dispose()
     End Sub
 
