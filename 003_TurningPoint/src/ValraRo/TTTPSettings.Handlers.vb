@@ -171,17 +171,17 @@ Partial Public Class TTTPSettings
     ''' stores 4.
     ''' </summary>
     Private Sub txtCountdownTime_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCountdownTime.LostFocus
-        g_oSettings.DefaultCountdownTime = (CType(txtCountdownTime.Text, Integer))
+        If IsNumeric(txtCountdownTime.Text) Then g_oSettings.DefaultCountdownTime = (CType(txtCountdownTime.Text, Integer))
     End Sub
 
     Private Sub txtCorrectPointValue_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCorrectPointValue.LostFocus
         ' The text is parsed with the current culture, so the decimal separator follows the user's
         ' regional settings.
-        g_oSettings.DefaultCorrectPointValue = CType(txtCorrectPointValue.Text, Double)
+        If IsNumeric(txtCorrectPointValue.Text) Then g_oSettings.DefaultCorrectPointValue = CType(txtCorrectPointValue.Text, Double)
     End Sub
 
     Private Sub txtIncorrectPointValue_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtIncorrectPointValue.LostFocus
-        g_oSettings.DefaultIncorrectPointValue = CType(txtIncorrectPointValue.Text, Double)
+        If IsNumeric(txtIncorrectPointValue.Text) Then g_oSettings.DefaultIncorrectPointValue = CType(txtIncorrectPointValue.Text, Double)
     End Sub
 
     ''' <summary>
@@ -360,7 +360,7 @@ Partial Public Class TTTPSettings
 
     Private Sub txtThreshold_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtThreshold.LostFocus
         ' The text is parsed with CDbl under the current culture.
-        g_oSettings.Threshhold = CDbl(txtThreshold.Text)
+        If IsNumeric(txtThreshold.Text) Then g_oSettings.Threshhold = CDbl(txtThreshold.Text)
     End Sub
 
     ''' <summary>
