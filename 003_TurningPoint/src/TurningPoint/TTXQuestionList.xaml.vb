@@ -562,7 +562,7 @@ Dim oCopiedBlade As QuestionBlade = Nothing
             ' "-12.5" and back again. The caret shifts by one with the text.
             If oTB.Text.StartsWith("-") Then
                 oTB.Text = oTB.Text.Substring(1)
-                oTB.SelectionStart = istart - 1
+                oTB.SelectionStart = Math.Max(0, istart - 1)
             Else
                 oTB.Text = "-" + oTB.Text
                 oTB.SelectionStart = istart + 1
@@ -761,6 +761,10 @@ Dim oCopiedBlade As QuestionBlade = Nothing
     Dim DragStart As Point
     Dim oDragCursor As Windows.Forms.Cursor
 
+    <DllImport("user32.dll")> _
+    Private Shared Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
+    End Function
+
     Private Sub oQList_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Input.MouseEventArgs) Handles oQList.MouseMove
 
         Dim position As Point = e.GetPosition(oQList)
@@ -843,7 +847,8 @@ Dim oCopiedBlade As QuestionBlade = Nothing
                 Dim bitmap As System.Drawing.Bitmap = New System.Drawing.Bitmap(stream)
 
 
-                oDragCursor = New System.Windows.Forms.Cursor(bitmap.GetHicon())
+                Dim hIcon As IntPtr = bitmap.GetHicon()
+                oDragCursor = New System.Windows.Forms.Cursor(hIcon)
                 stream.Close()
                 ' ... and apply it
                 Dim handle As New SafeFileHandle(oDragCursor.Handle, True)
@@ -863,8 +868,10 @@ Dim oCopiedBlade As QuestionBlade = Nothing
 
 
                 item.Visibility = Windows.Visibility.Visible
+                RemoveHandler item.GiveFeedback, AddressOf oQList_GiveFeedback
                 Mouse.OverrideCursor = Cursor
                 bitmap.Dispose()
+                DestroyIcon(hIcon)
                 ' Resetting oDragCursor to Nothing marks that no drag is running, which
                 ' oQList_DragEnter checks.
                 oDragCursor = Nothing
