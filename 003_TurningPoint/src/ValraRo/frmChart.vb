@@ -19,11 +19,11 @@ Partial Public Class frmChart
             m_Chart = New frmChart
         End If
 
-        m_oQuestion = oQuestion.Base
-
         m_Chart.Show()
 
         m_Chart.UpdateData(oQuestion)
+
+        m_oQuestion = oQuestion.Base
 
     End Sub
 
