@@ -39,13 +39,17 @@ Partial Public Class frmCharts
 
         Else
             Dim chart As New TTChart
-            chart.DisplayFont = New Font("Tahoma", 12)
+            Dim fnt As New Font("Tahoma", 12)
+            chart.DisplayFont = fnt
             chart.ShowAxisLabels = True 'issue 2037
             chart.AngleAxisLabels = True
             ' The bitmap is drawn at the picture box's current size. The Zoom size mode scales it
             ' while the window is dragged, and ResizeEnd draws it again once at the final size.
             Dim bm As Bitmap = chart.GetChartBitmap(m_Question, pbChart.Width, pbChart.Height, Nothing)
+            fnt.Dispose()
+            Dim oldImage As Image = pbChart.Image
             pbChart.Image = bm
+            If oldImage IsNot Nothing Then oldImage.Dispose()
         End If
     End Sub
 
