@@ -576,7 +576,7 @@ Partial Public Class frmCourseListView
             End If
             extractForm.ShowDialog()
         Else
-            Repository.DisplayCorruptedSessionMessage(oSessionInfo)
+            Repository.DisplayCorruptedSessionMessage(sessionInfo)
         End If
     End Sub
 
