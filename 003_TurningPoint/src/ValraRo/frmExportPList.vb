@@ -69,11 +69,12 @@ Public Class frmExportPList
     End Sub
 
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
-        Dim myForm As New FolderBrowserDialog()
+        Using myForm As New FolderBrowserDialog()
 
-        If myForm.ShowDialog = Windows.Forms.DialogResult.OK Then
-            txtOutputDirectory.Text = myForm.SelectedPath
-        End If
+            If myForm.ShowDialog = Windows.Forms.DialogResult.OK Then
+                txtOutputDirectory.Text = myForm.SelectedPath
+            End If
+        End Using
     End Sub
 
     ''' <summary>
@@ -147,13 +148,14 @@ Public Class frmExportPList
             ' Returning the retry dialog's result lets the caller call this function again, which
             ' reopens the course from the start.
             Dim msgRetry As String = "Cannot find '" & courseInfo.Name & "'. This participant list may have been deleted or moved."
-            Dim retry As New frmRetryDialog
-            Return retry.ShowDialog(msgRetry)
+            Using retry As New frmRetryDialog
+                Return retry.ShowDialog(msgRetry)
+            End Using
         End If
 
         ' The file is named after the opened course plus the extension, e.g. a course named
         ' "Biology 101" becomes "Biology 101.tplx" in the chosen folder.
-        sFilePath = System.IO.Path.Combine(txtOutputDirectory.Text, ttc.Name) & kPListExtension
+        sFilePath = System.IO.Path.Combine(Trim(txtOutputDirectory.Text), ttc.Name) & kPListExtension
 
         If System.IO.File.Exists(sFilePath) Then
             ' Any answer other than Yes skips only this list; Ignore lets the caller go on with
@@ -175,8 +177,9 @@ Public Class frmExportPList
         If Not ttc.MasterList.SaveFile(sFilePath, False) Then
             Dim msgRetry As String = "Failed to export '" & ttc.Name & "'." & vbCrLf & vbCrLf & _
                 "Please make sure you have permission to write to the specified directory and try again."
-            Dim retry As New frmRetryDialog
-            Return retry.ShowDialog(msgRetry)
+            Using retry As New frmRetryDialog
+                Return retry.ShowDialog(msgRetry)
+            End Using
         End If
 
         Return Windows.Forms.DialogResult.OK
