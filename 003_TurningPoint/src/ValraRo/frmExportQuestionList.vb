@@ -52,8 +52,9 @@ Public Class frmExportQuestionList
     ''' <remarks></remarks>
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
         Dim browser As New FolderBrowserDialog
-        browser.ShowDialog()
-        txtOutputDirectory.Text = browser.SelectedPath
+        If browser.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            txtOutputDirectory.Text = browser.SelectedPath
+        End If
     End Sub
 
     ''' <summary>
@@ -137,16 +138,20 @@ Public Class frmExportQuestionList
 
             ' Create directory if needed
             If Not IO.Directory.Exists(dirName) Then
-                IO.Directory.CreateDirectory(dirName)
+                Try
+                    IO.Directory.CreateDirectory(dirName)
+                Catch ex As Exception
+                    Using retryDialog As New frmRetryDialog
+                        Return retryDialog.ShowDialog("Failed to export '" & saveFileName & "'." & vbCrLf & vbCrLf & "Please make sure you have permission to write to the specified directory and try again.")
+                    End Using
+                End Try
             End If
 
             ' Check if file exists
             If IO.File.Exists(dirName & "\" & saveFileName) Then
                 If TTUI.TTMsgBox.ShowForm("File " & dirName & saveFileName & " already exists. Would you like to overwrite?", MsgBoxStyle.YesNo, "TurningPoint", Nothing, "OK") = System.Windows.Forms.DialogResult.Yes Then
                     overWriteFile = True
-                    ' File.Copy without the overwrite flag throws if the target exists, so the old
-                    ' file is deleted first.
-                    IO.File.Delete(dirName & "\" & saveFileName)
+                    ' The copy below overwrites the existing file, which is kept if the copy fails.
                 Else
                     ' Ignore skips only this file, and the export continues.
                     Return System.Windows.Forms.DialogResult.Ignore
@@ -158,21 +163,23 @@ Public Class frmExportQuestionList
 
             If overWriteFile = True Then
                 Try
-                    IO.File.Copy(fileName, dirName & "\" & saveFileName)
+                    IO.File.Copy(fileName, dirName & "\" & saveFileName, True)
                 Catch ex As Exception
                     Dim errorMessage As String
-                    Dim retryDialog As New frmRetryDialog
                     errorMessage = "Failed to export '" & saveFileName & "'." & vbCrLf & vbCrLf & "Please make sure you have permission to write to the specified directory and try again."
 
-                    Return retryDialog.ShowDialog(errorMessage)
+                    Using retryDialog As New frmRetryDialog
+                        Return retryDialog.ShowDialog(errorMessage)
+                    End Using
                 End Try
             End If
 
         Else
             Dim errorMessage As String
-            Dim retryDialog As New frmRetryDialog
             errorMessage = "Cannot find '" & saveFileName & "'. This question list may have been deleted or moved."
-            Return retryDialog.ShowDialog(errorMessage)
+            Using retryDialog As New frmRetryDialog
+                Return retryDialog.ShowDialog(errorMessage)
+            End Using
         End If
 
         Return DialogResult.OK
