@@ -62,6 +62,9 @@ Public Class frmExportSessionByScheme
     ' Used to indicate a new line style (used in MC)
     ' =================================================================
     Private m_LineDelimiter As String = Nothing
+
+    ' Set once the Datawise header and data columns have been added to the scheme
+    Private m_DatawiseColumnsAdded As Boolean = False
 #End Region
 
 #Region "Properties"
@@ -163,7 +166,7 @@ Public Class frmExportSessionByScheme
         MakeFileName = Name.Trim
         MakeFileName = MakeFileName.Replace(" ", "-").ToLower
 
-        If MakeFileName.IndexOf("--") > 1 Then
+        If MakeFileName.IndexOf("--") > -1 Then
             Do While MakeFileName.IndexOf("--") > -1
                 MakeFileName = MakeFileName.Replace("--", "-")
             Loop
@@ -171,7 +174,7 @@ Public Class frmExportSessionByScheme
 
         ' Only lowercase letters, digits and the characters in this class survive. Everything else
         ' is dropped.
-        MakeFileName = System.Text.RegularExpressions.Regex.Replace(MakeFileName, "[^a-z0-9\\-]", "")
+        MakeFileName = System.Text.RegularExpressions.Regex.Replace(MakeFileName, "[^a-z0-9\-]", "")
 
         ' Names longer than 50 characters are cut to their first 49.
         If MakeFileName.Length > 50 Then
@@ -198,6 +201,8 @@ Public Class frmExportSessionByScheme
         ' The builder is recreated on every attempt, so output from a failed attempt never reaches
         ' the next file.
         m_ExportString = New StringBuilder("")
+        m_ParticipantSkipped = False
+        m_LineDelimiter = Nothing
 
         If Not m_SelectedScheme.Hardcoded Then
             If Not HandleSchemeFileExport() Then
@@ -559,6 +564,7 @@ Public Class frmExportSessionByScheme
         ' and 5 are first name, last name and ID in GetBuiltInParticipantField.
         m_SelectedScheme.Delimiter = ","
 
+        If Not m_DatawiseColumnsAdded Then
         ' Populate our headers
         m_SelectedScheme.AddHeaderColumn(TTSchemeColumn.eColumnType.Literal, "First Name")
         m_SelectedScheme.AddHeaderColumn(TTSchemeColumn.eColumnType.Literal, "Last Name")
@@ -572,6 +578,8 @@ Public Class frmExportSessionByScheme
         m_SelectedScheme.AddColumn(TTSchemeColumn.eColumnType.BuiltInParticipantField, CStr(4))
         m_SelectedScheme.AddColumn(TTSchemeColumn.eColumnType.BuiltInParticipantField, CStr(5))
         m_SelectedScheme.AddColumn(TTSchemeColumn.eColumnType.QuestionResponse, "")
+        m_DatawiseColumnsAdded = True
+        End If
 
         ' Get our session
         If m_SelectedScheme.RequiresSession AndAlso Not GetSession() Then
@@ -898,7 +906,7 @@ Public Class frmExportSessionByScheme
                     Dim combinedName As String = GetCombinedName(participant)
                     If Not String.IsNullOrEmpty(combinedName) Then
                         result = combinedName
-                    Else
+                    ElseIf m_SelectedScheme.AllExportFieldsRequired Then
                         m_ParticipantSkipped = True
                         Return False
                     End If
