@@ -44,7 +44,7 @@ Public Class frmExportSessionOptions
         ' dialog is cancelled.
         Me.Visible = False
         If Me.rbtnNormal.Checked Then
-            Dim frmSessionExport As New frmExportSession
+            Using frmSessionExport As New frmExportSession
             ' The session is passed on only when one was set. Otherwise the export dialog's
             ' property is left as it was.
             If Not IsNothing(Me.m_SelectedSession) Then
@@ -53,6 +53,7 @@ Public Class frmExportSessionOptions
             If frmSessionExport.ShowDialog = Windows.Forms.DialogResult.Cancel Then
                 Me.Visible = True
             End If
+            End Using
         ElseIf Me.rbtnCSV.Checked Then
 
         ElseIf Me.rbtnLMS.Checked Then
