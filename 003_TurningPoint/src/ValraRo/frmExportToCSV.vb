@@ -135,7 +135,7 @@ Public Class frmExportToCSV
 
             rowString = ""
 
-            Dim tw As StreamWriter = New StreamWriter(strName)
+            Using tw As StreamWriter = New StreamWriter(strName)
 
             'enter list info
             rowString = _pListName.Replace(","c, " "c) & ","c & _NumberOfColumns.Replace(","c, " "c) & ","c
@@ -265,7 +265,7 @@ Public Class frmExportToCSV
                 tw.WriteLine(rowString)
             Next
 
-            tw.Close()
+            End Using
             ' The dialog closes only after a full write; on an error the message is shown and the
             ' dialog stays open for another try.
             Me.Close()
@@ -315,7 +315,7 @@ Public Class frmExportToCSV
         End If
 
         'insert info into this row
-        RowString = sDeviceID + "," & sLastName + "," & sFirstName + "," & sUserID + "," & RowString
+        RowString = sDeviceID + "," & sLastName.Replace(","c, " "c) + "," & sFirstName.Replace(","c, " "c) + "," & sUserID.Replace(","c, " "c) + "," & RowString
     End Sub
 
     ''' <summary>
@@ -383,9 +383,9 @@ Public Class frmExportToCSV
             End If
 
             'save export path to backup settings
-            g_oSettings.RMExportPath = _SavePath
+            g_oSettings.RMExportPath = IO.Path.GetDirectoryName(SaveFile.FileName)
 
-            Dim tw As StreamWriter = New StreamWriter(strName)
+            Using tw As StreamWriter = New StreamWriter(strName)
 
             'does user want to output all participants?
             If IsNothing(_Participant) Then
@@ -398,7 +398,7 @@ Public Class frmExportToCSV
                 AddParticipantToExport(_Participant, tw)
             End If
 
-            tw.Close()
+            End Using
 
         Catch ex As Exception
             TTUI.TTMsgBox.ShowForm("An error occurred while exporting participants for list """ + _Course.Name + """.  Please re-try your export.", MsgBoxStyle.OkOnly, "DraleZa", Nothing, "OK")
@@ -506,10 +506,10 @@ Public Class frmExportToCSV
                 End If
 
                 'keep track for totals later
-                dEarnedPoints += oGE.Score
+                If Not IsNothing(oGE) Then dEarnedPoints += oGE.Score
 
                 If _ShowPerformancePoints Then
-                    If oGE.HasScore Then
+                    If Not IsNothing(oGE) AndAlso oGE.HasScore Then
                         str &= Format(oGE.Score, DOUBLE_FORMAT_TWO_DECIMALS) & ","
                     Else
                         str &= "- ,"
@@ -517,10 +517,10 @@ Public Class frmExportToCSV
                 End If
 
                 'keep track for totals later
-                dEarnedAttendancePoints += oGE.AttendancePoints
+                If Not IsNothing(oGE) Then dEarnedAttendancePoints += oGE.AttendancePoints
 
                 If _ShowAttendancePoints Then
-                    If oGE.HasScore Then
+                    If Not IsNothing(oGE) AndAlso oGE.HasScore Then
                         str &= Format(oGE.AttendancePoints, DOUBLE_FORMAT_TWO_DECIMALS) & ","
                     Else
                         str &= "- ,"
@@ -530,22 +530,27 @@ Public Class frmExportToCSV
                 str &= Format(oMD.TotalPoints, DOUBLE_FORMAT_TWO_DECIMALS) & ","
                 ' The per-session percentage always includes attendance points, even when their
                 ' column is hidden.
-                dOverallPercentage = (oGE.Score + oGE.AttendancePoints) / oMD.TotalPoints
+                dOverallPercentage = If(IsNothing(oGE), 0.0, (oGE.Score + oGE.AttendancePoints) / oMD.TotalPoints)
                 str &= FormatPercent(dOverallPercentage) & ","
 
                 tw.WriteLine(str)
             End If
         Next
 
-        ' The totals row always starts with two empty fields, whatever _SessionDetails selects.
-        str = ","
+        ' The totals row starts with one empty field for each date or name column in the header.
+        str = ""
+        If _SessionDetails = TTReports.TTParticipantReport.SessionDetailsType.DateAndNameInfo Or _SessionDetails = TTReports.TTParticipantReport.SessionDetailsType.ExtendedInfo Then
+            str &= ","
+        End If
         Dim startPercentageColumn As Integer = 1
 
         If _SessionDetails = TTReports.TTParticipantReport.SessionDetailsType.ExtendedInfo Then
             startPercentageColumn = 2
         End If
 
-        str &= ","
+        If _SessionDetails = TTReports.TTParticipantReport.SessionDetailsType.SessionNameInfo Or _SessionDetails = TTReports.TTParticipantReport.SessionDetailsType.ExtendedInfo Then
+            str &= ","
+        End If
 
         If _ShowPerformancePoints Then
             str &= Format(dEarnedPoints, DOUBLE_FORMAT_TWO_DECIMALS) & ","
