@@ -52,10 +52,11 @@ Public Class frmExtract
 
     Private Sub btnBrowse_Click(sender As Object, e As EventArgs) Handles btnBrowse.Click
 
-        ' A new dialog starts with an empty SelectedPath, so cancelling clears the text box.
+        ' A new dialog starts with an empty SelectedPath, so the text box is only updated on OK.
         Me.ofdFolderBrowserDialog = New FolderBrowserDialog()
-        ofdFolderBrowserDialog.ShowDialog()
-        txtOutputDirectory.Text = ofdFolderBrowserDialog.SelectedPath
+        If ofdFolderBrowserDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            txtOutputDirectory.Text = ofdFolderBrowserDialog.SelectedPath
+        End If
 
     End Sub
 
@@ -131,7 +132,7 @@ Public Class frmExtract
                     End If
                     System.IO.Directory.CreateDirectory(outputPath)
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
                 For Each dirPath As String In System.IO.Directory.GetDirectories(_ScreenShotsPath, "*", IO.SearchOption.AllDirectories)
@@ -149,10 +150,10 @@ Public Class frmExtract
                         Dim questionObj As TTQuestion
                         questionObj = _Session.FindQuestionByID(questionID)
                         ' A file whose name before the first dot is not a GUID, or whose question
-                        ' is not found, throws and is skipped. No overwrite here, so an existing
-                        ' target is also skipped. Index 0 with "abc.png" gives "Question 1.png".
+                        ' is not found, throws and is skipped. An existing target is
+                        ' overwritten. Index 0 with "abc.png" gives "Question 1.png".
                         ' Files from subfolders land in the top folder.
-                        System.IO.File.Copy(newPath, outputPath & "\" & "Question " & CStr(questionObj.Index + 1) & extenstion)
+                        System.IO.File.Copy(newPath, outputPath & "\" & "Question " & CStr(questionObj.Index + 1) & extenstion, True)
                     Catch ex As Exception
 
                     End Try
