@@ -36,7 +36,7 @@ Public Class frmImportParticipantList
                 cboImportScheme.SelectedItem = scheme
             End If
         Next scheme
-        If IsNothing(cboImportScheme.SelectedItem) Then
+        If IsNothing(cboImportScheme.SelectedItem) AndAlso cboImportScheme.Items.Count > 0 Then
             cboImportScheme.SelectedIndex = 0
         End If
         If cboImportScheme.Items.Count = 0 Then
@@ -101,6 +101,9 @@ Public Class frmImportParticipantList
             Exit Sub
         End If
         ParseFile()
+        If m_ParticipantList Is Nothing Then
+            Exit Sub
+        End If
         Lorvonia.Repository.Repository.CreateCourse(m_ParticipantList, False) 'Save course
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
@@ -183,8 +186,8 @@ Public Class frmImportParticipantList
                 AddParticipant(line)
             Next i
         Catch ex As Exception
-            ' Rows parsed before the failure stay in the list, and the caller still saves the
-            ' course after this message.
+            ' The list is discarded, so the caller saves no course after this message.
+            m_ParticipantList = Nothing
             TTUI.TTMsgBox.ShowForm("Failed to import file.", MsgBoxStyle.OkOnly, "TurningPoint", Nothing, "OK")
         End Try
     End Sub
@@ -385,12 +388,12 @@ Public Class frmImportParticipantList
             End Try
 
             Try
-                ' EndsWith here is case-sensitive. A name matching no branch leaves partList as
+                ' EndsWith here ignores case. A name matching no branch leaves partList as
                 ' the new empty list, which is still saved below.
-                If openFileDialog1.FileName.EndsWith(".tplx") Then
+                If openFileDialog1.FileName.EndsWith(".tplx", StringComparison.OrdinalIgnoreCase) Then
                     Dim reader As XmlReader = XmlReader.Create(New StringReader(result))
                     partList.Load(reader, "participantlist")
-                ElseIf openFileDialog1.FileName.EndsWith(".tpl") Then
+                ElseIf openFileDialog1.FileName.EndsWith(".tpl", StringComparison.OrdinalIgnoreCase) Then
                     Dim importTPZ As New TTImportTPZ
                     Dim doc As New XmlDocument
                     ' With no resolver, external DTDs or entities referenced by the file are not
@@ -402,7 +405,7 @@ Public Class frmImportParticipantList
                     If partList IsNot Nothing Then
                         partList.Name = System.IO.Path.GetFileNameWithoutExtension(openFileDialog1.FileName)
                     End If
-                ElseIf openFileDialog1.FileName.EndsWith(".tptx") Then
+                ElseIf openFileDialog1.FileName.EndsWith(".tptx", StringComparison.OrdinalIgnoreCase) Then
                     Dim reader As XmlReader = XmlReader.Create(New StringReader(result))
                     partList.Load(reader, "participantlist")
                 End If
