@@ -7,6 +7,7 @@ Public Class frmJavaDownload
     Public Shared Sub Display()
         Dim frm As New frmJavaDownload
         frm.ShowDialog()
+        frm.Dispose()
         frm = Nothing
     End Sub
 
