@@ -155,9 +155,9 @@ Partial Class frmLaunchpad
     'lstvParticipantList
     '
     Me.lstvParticipantList.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.hdrName, Me.hdrCount})
-    lvgRecent.Header = "lvgRecent"
+    lvgRecent.Header = "Recent Lists"
     lvgRecent.Name = "Recent Lists"
-    lvgRepository.Header = "lvgRepository"
+    lvgRepository.Header = "Repository"
     lvgRepository.Name = "Repository"
     Me.lstvParticipantList.Groups.AddRange(New System.Windows.Forms.ListViewGroup() {lvgRecent, lvgRepository})
     Me.lstvParticipantList.Location = New System.Drawing.Point(239, 62)
