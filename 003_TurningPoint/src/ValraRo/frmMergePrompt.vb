@@ -7,13 +7,14 @@ Public Class frmMergePrompt
     End Enum
 
     Public Shared Function ShowMergePrompt(ByVal sCourse As String) As eMergePromptResult
-        Dim frm As New frmMergePrompt
+        Using frm As New frmMergePrompt
         frm.lblMessage.Text = "Do you wish to add the newly merged session back to " & sCourse & "?"
         Dim DR As DialogResult = frm.ShowDialog()
         ' Closing the dialog without a button, such as with Alt+F4, gives Cancel, so Result is
         ' never read then.
         If (DR = Windows.Forms.DialogResult.Cancel) Then Return eMergePromptResult.Cancel
         Return frm.Result
+        End Using
     End Function
 
     ''' <summary>
