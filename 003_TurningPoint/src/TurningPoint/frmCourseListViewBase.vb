@@ -147,7 +147,7 @@ Friend Class frmCourseListViewBase
         Dim session As TTSession = sessionInfo.Session
 
         If session Is Nothing Then
-            Repository.DisplayCorruptedSessionMessage(currentSessionInfo)
+            Repository.DisplayCorruptedSessionMessage(sessionInfo)
             Exit Sub
         End If
 
