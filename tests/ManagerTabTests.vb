@@ -360,6 +360,28 @@ Public Class ManagerTabTests
         End Using
     End Sub
 
+    ''' <summary>A benchmark typed in the results manager's dialog and confirmed with Enter becomes the course's.</summary>
+    <Fact>
+    Public Sub BenchmarkConfirmedWithEnterIsKept()
+        Dim course = QuizCourse()
+        Dim enter As New Timer With {.Interval = 100}
+        AddHandler enter.Tick, Sub()
+                                   For Each f In Application.OpenForms.OfType(Of frmBenchmark)().ToList()
+                                       enter.Stop()
+                                       f.txtBenchmark.Focus()
+                                       f.txtBenchmark.SelectAll()
+                                       f.txtBenchmark.SelectedText = "85"
+                                       GetType(Form).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Keys.Enter})
+                                   Next
+                               End Sub
+        Using results As New frmResultsManager2 With {._Course = course, .ShowInTaskbar = False}
+            results.Show()
+            enter.Start()
+            results.btnBenchmark.PerformClick()
+        End Using
+        Assert.Equal(85.0, course.Benchmark)
+    End Sub
+
     ''' <summary>
     ''' The new look's session information on Quiz 1, opened on its column, reads its average in
     ''' whole percent (67); Next shows Quiz 2 and Previous Quiz 1 again.
