@@ -136,9 +136,10 @@ Public Class frmExportSession
     Private Function SaveSessionFile(ByVal sessionInfo As TTSessionInfo) As DialogResult
         ' A missing session goes to the retry dialog; Retry checks again.
         If IsNothing(sessionInfo.Session) Then
-            Dim dlg As New frmRetryDialog
             Dim strError As String = "Cannot find '" & sessionInfo.Name & "'. This session may have been deleted or moved."
-            Return dlg.ShowDialog(strError)
+            Using dlg As New frmRetryDialog
+                Return dlg.ShowDialog(strError)
+            End Using
         End If
 
         Dim strOutputDir As String = Trim(txtOutputDirectory.Text)
