@@ -93,11 +93,11 @@ Public Class frmExportQuestionList
             ' "D:\Out\Math\".
             subDirectory = Replace(subDirectory, Lorvonia.Repository.Repository.QuestionListDirectory, "")
 
-            If Me.txtOutputDirectory.Text.EndsWith("\") Then
-                subDirectory = Me.txtOutputDirectory.Text & subDirectory
+            If Trim(Me.txtOutputDirectory.Text).EndsWith("\") Then
+                subDirectory = Trim(Me.txtOutputDirectory.Text) & subDirectory
 
             Else
-                subDirectory = Me.txtOutputDirectory.Text & "\" & subDirectory
+                subDirectory = Trim(Me.txtOutputDirectory.Text) & "\" & subDirectory
 
             End If
 
