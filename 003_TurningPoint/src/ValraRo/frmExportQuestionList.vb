@@ -130,10 +130,10 @@ Public Class frmExportQuestionList
             ' Remove question list directory
             dirName = Replace(dirName, Lorvonia.Repository.Repository.QuestionListDirectory, "")
             ' Combine with save directory
-            If txtOutputDirectory.Text.EndsWith("\") Then
-                dirName = txtOutputDirectory.Text & dirName
+            If Trim(txtOutputDirectory.Text).EndsWith("\") Then
+                dirName = Trim(txtOutputDirectory.Text) & dirName
             Else
-                dirName = txtOutputDirectory.Text & "\" & dirName
+                dirName = Trim(txtOutputDirectory.Text) & "\" & dirName
             End If
 
             ' Create directory if needed
