@@ -110,7 +110,7 @@ Partial Public Class frmExtract
     ''' </summary>
     Private Function ExtractItems() As Boolean
         Dim i As Integer
-        Dim outputDir As String = txtOutputDirectory.Text
+        Dim outputDir As String = Trim(txtOutputDirectory.Text)
         If IO.Directory.Exists(outputDir) Then
             'copy ppt files 
             If chkPPT.Checked Then
