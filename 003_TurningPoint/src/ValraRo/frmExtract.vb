@@ -92,7 +92,7 @@ Public Class frmExtract
 
     Private Function ExtractItems() As Boolean
 
-        Dim outputPath As String = txtOutputDirectory.Text
+        Dim outputPath As String = Trim(txtOutputDirectory.Text)
 
         If System.IO.Directory.Exists(outputPath) Then
             If chkPPT.Checked Then
