@@ -294,6 +294,29 @@ Public Class ManagerTabTests
         Return course
     End Function
 
+    ''' <summary>
+    ''' Participant report to CSV with the date column: Dee, who joined after both quizzes, has no
+    ''' grade entry in them; her block is still written, and its totals row has the header's fields.
+    ''' </summary>
+    <Fact>
+    Public Sub ParticipantCsvCoversAStudentWithoutGradesAndItsTotalsLineUp()
+        Dim course = QuizCourse()
+        Dim dee = course.MasterList.AddParticipant()
+        dee.ID = Guid.NewGuid.ToString : dee.FirstName = "Dee" : dee.Register("0D4")
+        Dim lines As String()
+        Using frm As New frmExportToCSV(New DataGridView, course, "Mgr Course", "", "", "", "", "", 0, 0, TurningPoint.Common.g_oSettings),
+              buffer As New MemoryStream, writer As New StreamWriter(buffer)
+            Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            GetType(frmExportToCSV).GetField("_SessionDetails", flags).SetValue(frm, Lorvonia.TTReports.TTParticipantReport.SessionDetailsType.DateOnly)
+            GetType(frmExportToCSV).GetField("_ShowPerformancePoints", flags).SetValue(frm, True)
+            GetType(frmExportToCSV).GetMethod("AddParticipantToExport", flags).Invoke(frm, {dee, writer})
+            writer.Flush()
+            lines = Text.Encoding.UTF8.GetString(buffer.ToArray).TrimEnd().Split({vbCrLf, vbLf}, StringSplitOptions.None)
+        End Using
+        Assert.Equal(5, lines.Length)
+        Assert.Equal(lines(1).Split(","c).Length, lines(4).Split(","c).Length)
+    End Sub
+
     ''' <summary>The old look's course list, with the response source whose events its constructor takes.</summary>
     Private Shared Sub OldLook(act As Action(Of frmCourseListView))
         ResponseDevices.m_oResponseSource = Turning.TTResponseSources.TTResponseSource.Create("", Nothing, Nothing, Nothing)
