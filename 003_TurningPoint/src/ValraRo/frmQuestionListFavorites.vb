@@ -54,17 +54,20 @@ Public Class frmQuestionListFavorites
         Lorvonia.Repository.Repository.QuestionListTemplates.Clear()
         Lorvonia.Repository.Repository.QuestionListTemplates.AddRange(m_Templates)
         Lorvonia.Repository.Repository.SaveQuestionListTemplates()
+        m_AddedTemplates.Clear()
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        m_AddedTemplates.Add(AddTemplate())
+        Dim t As TTQuestionListTemplate = AddTemplate()
+        If t IsNot Nothing Then m_AddedTemplates.Add(t)
     End Sub
 
     Private Sub txtTemplateName_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTemplateName.KeyDown
         If e.KeyCode = Windows.Forms.Keys.Enter Then
-            m_AddedTemplates.Add(AddTemplate())
+            Dim t As TTQuestionListTemplate = AddTemplate()
+            If t IsNot Nothing Then m_AddedTemplates.Add(t)
         End If
     End Sub
 
