@@ -935,6 +935,7 @@ Public Class frmQuestionListEditor
                     End If
                 Next
             End If
+            form.Dispose()
         End If
     End Sub
 
@@ -1209,7 +1210,7 @@ Public Class frmQuestionListEditor
                     ImportQuestionPoint(oDialog.FileName)
                 Case ".rtf"
                     ImportRTFFile(oDialog.FileName)
-                Case ".doc", ".docx"
+                Case ".doc", ".docx", ".docm"
                     ImportFile(oDialog.FileName)
                 Case ".zip" 'zip file for qti file
                     ImportFile(oDialog.FileName)
@@ -1348,7 +1349,7 @@ Public Class frmQuestionListEditor
                         TTUI.TTMsgBox.ShowForm("The selected file does not appear to be a valid QTI file.", MsgBoxStyle.OkOnly, "Question List Import")
                         Exit Sub
                     End If
-                ElseIf ext = ".doc" OrElse ext = ".docx" Then
+                ElseIf ext = ".doc" OrElse ext = ".docx" OrElse ext = ".docm" Then
                     filename = filename
                 Else
                     'cannot read other file formats yet
