@@ -115,7 +115,7 @@ Module QuestionListImports
                         Return Nothing
                     End If
 
-                Case ".doc", ".docx"
+                Case ".doc", ".docx", ".docm"
                     filename = filename
 
                 Case Else
