@@ -36,6 +36,7 @@ Public Class frmPerformanceScale
     Public Sub DeleteRange(ByVal Index As Integer)
         oRanges.RemoveAt(Index)
         Me.Controls.Remove(oRangeControls(Index))
+        ReleaseRangeControl(oRangeControls(Index), True)
         oRangeControls.RemoveAt(Index)
 
         ' Later controls are renumbered, moved up and re-bound, because the event handlers look up
@@ -55,6 +56,17 @@ Public Class frmPerformanceScale
         Me.oRange = oRangeControls(oRanges.Count - 1)
         Me.oRange.Miniumum = 0
         Me.Height = Me.oRange.Top + 150
+    End Sub
+
+    Private Sub ReleaseRangeControl(ByVal oControl As ttcPerformanceRange, ByVal bDeferDispose As Boolean)
+        RemoveHandler oControl.MinimumChanged, AddressOf oRange_MinimumChanged
+        RemoveHandler oControl.TextChanged, AddressOf oRange_TextChanged
+        If bDeferDispose Then
+            ' The row may still be raising the event that led here.
+            Me.BeginInvoke(New MethodInvoker(AddressOf oControl.Dispose))
+        Else
+            oControl.Dispose()
+        End If
     End Sub
 
     Public Sub AddRange(ByVal dMin As Double, ByVal sText As String)
@@ -131,6 +143,7 @@ Public Class frmPerformanceScale
         Do While oRanges.Count > 0
             oRanges.RemoveAt(0)
             Me.Controls.Remove(oRangeControls(0))
+            ReleaseRangeControl(oRangeControls(0), False)
             oRangeControls.RemoveAt(0)
         Loop
         Dim oCurrentRanges As New List(Of Lorvonia.Repository.TTCourse.Range)
