@@ -405,6 +405,25 @@ Public Class ManagerTabTests
         Assert.Equal(85.0, course.Benchmark)
     End Sub
 
+    ''' <summary>A scored quiz counts as a session attended in the new look's participant information:
+    ''' Ann answered the lecture and the quiz (2 of 2), Bob only the lecture (1 of 2), Cid neither (0 of 2).</summary>
+    <Fact>
+    Public Sub ParticipantInformationCountsAScoredQuizAsAttended()
+        Dim course = NewCourse("Mixed Course")
+        AddSession(course, "Lecture", "1", "1")
+        AddSession(course, "Test", "1").Metadata.SessionType = TTSessionType.Quiz
+        Dim xOfY = Function(x As String, y As String) TurningPoint.Common.DisplayString(Global.My.Resources.Localization.XofX, x, y)
+        Using results As New frmResultsManager2, info As New frmParticipantInfo
+            results.ShowCourse(course)
+            Dim counts As New List(Of String)
+            For Each p In course.MasterList.Participants
+                info.ShowParticipant(p, course, results)
+                counts.Add(info.lblSessionCount.Text)
+            Next
+            Assert.Equal({xOfY("2", "2"), xOfY("1", "2"), xOfY("0", "2")}, counts)
+        End Using
+    End Sub
+
     ''' <summary>
     ''' The new look's session information on Quiz 1, opened on its column, reads its average in
     ''' whole percent (67); Next shows Quiz 2 and Previous Quiz 1 again.
