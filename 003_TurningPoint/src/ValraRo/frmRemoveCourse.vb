@@ -22,9 +22,10 @@ Public Class frmRemoveCourse
     ''' change.
     ''' </summary>
     Public Shared Function ShowTTDialog() As eRemoveCourseAction
-        Dim Dialog As New frmRemoveCourse()
-        Dialog.ShowDialog()
-        Return Dialog.oState
+        Using Dialog As New frmRemoveCourse()
+            Dialog.ShowDialog()
+            Return Dialog.oState
+        End Using
     End Function
 
     ''' <summary>
