@@ -1259,11 +1259,11 @@ Partial Friend Class frmResultsManager
 
         Dim nPoints As Double = _Course.DefAttendancePoints
 
-        Dim oFrm As New frmAddManualSession
-
-        If oFrm.Display(True, sName, sNotes, nQuestionNumbers, nPoints, oStartDate) = Windows.Forms.DialogResult.Cancel Then
-            Exit Sub
-        End If
+        Using oFrm As New frmAddManualSession
+            If oFrm.Display(True, sName, sNotes, nQuestionNumbers, nPoints, oStartDate) = Windows.Forms.DialogResult.Cancel Then
+                Exit Sub
+            End If
+        End Using
 
         oInfo = _Course.Info.AddManual(sName, sNotes, nQuestionNumbers, nPoints, oStartDate)
 
