@@ -307,6 +307,8 @@ Public Class frmStudentReportOptions
         Catch ex As Exception
             TTUI.TTMsgBox.ShowForm(ex.Message, MsgBoxStyle.OkOnly, "DraleZa", Nothing, "OK")
             Return False
+        Finally
+            k.Dispose()
         End Try
 
         Return True
@@ -318,6 +320,7 @@ Public Class frmStudentReportOptions
     Private Sub DisplayAdobeReaderPrompt()
         Dim frmError As New TTUI.frmPDFErrorPrompt
         frmError.ShowDialog()
+        frmError.Dispose()
     End Sub
     Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click
         Dim frmCSV As frmExportToCSV
