@@ -450,4 +450,30 @@ Public Class ManagerTabTests
             Assert.Equal("Quiz 1", info.lblName.Text)
         End Using
     End Sub
+
+    ''' <summary>
+    ''' A course of one student with two sessions: the new look's session information still steps
+    ''' from Quiz 1 to Quiz 2.
+    ''' </summary>
+    <Fact>
+    Public Sub SessionInformationStepsThroughTheSessionsOfALoneStudent()
+        Dim list As New TTParticipantList With {.Name = "Solo Course"}
+        list.AddHeader("deviceid") : list.AddHeader("firstname")
+        Dim p = list.AddParticipant()
+        p.Register("0A1") : p.FirstName = "Ann"
+        Dim course = Repository.CreateCourse(list, False)
+        AddSession(course, "Quiz 1", "1")
+        AddSession(course, "Quiz 2", "2")
+        Using results As New frmResultsManager2, info As New frmSessionInfo With {.ShowInTaskbar = False}
+            results.ShowCourse(course)
+            ' As above, for Mono: the first displayed cell is set, the grid's handler unhooked.
+            results.oRMGrid.FirstDisplayedCell = results.oRMGrid(0, 0)
+            Dim handler = GetType(frmResultsManager2).GetMethod("oRMGrid_CellValueChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            RemoveHandler results.oRMGrid.CellValueChanged, DirectCast([Delegate].CreateDelegate(GetType(DataGridViewCellEventHandler), results, handler), DataGridViewCellEventHandler)
+            info.ShowSession(course.Session(0), course, results)
+            info.Show()
+            info.btnNext.PerformClick()
+            Assert.Equal("Quiz 2", info.lblName.Text)
+        End Using
+    End Sub
 End Class
