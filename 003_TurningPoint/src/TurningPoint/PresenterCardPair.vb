@@ -51,7 +51,7 @@ Public Class PresenterCardPair
 
     Public Sub PairNewPresenterCard(ByRef sNewDeviceId As String)
 
-        If sNewDeviceId IsNot String.Empty Then
+        If Not String.IsNullOrEmpty(sNewDeviceId) Then
             lblPresCardPairDeviceId.Text = sNewDeviceId
             sCurrentDeviceId = sNewDeviceId
             btnPresPair.Enabled = True
