@@ -27,7 +27,9 @@ Public Class frmVersionRename
                 ' version i.
                 oQuestionList.RenameVersion(oQuestionList.Version(i), CStr(oVersionRename.lstVersions.Items(i)))
             Next
+            oQuestionList.MakeDirty()
         End If
+        oVersionRename.Dispose()
 
     End Sub
 
@@ -77,7 +79,6 @@ Public Class frmVersionRename
         Next
 
         ' Only reached when every code is non-blank and unique.
-        QuestionList.MakeDirty()
         btnOK.Enabled = True
 
     End Sub
