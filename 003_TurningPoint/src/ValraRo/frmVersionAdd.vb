@@ -138,7 +138,11 @@ Public Class frmVersionAdd
         Dim idealState As Boolean
 
         'the version code is now numerical for only the question list but alpha extended for polls
-        Dim iCode As Integer = Trim(txtCode.Text)
+        Dim iCode As Integer
+        If Not Integer.TryParse(Trim(txtCode.Text), iCode) Then
+            txtCode.Focus()
+            Return
+        End If
         ' The code box allows leading zeros, but the integer round trip drops them. For example,
         ' "007" becomes 7 and is stored as "7".
         Dim sCode As String = iCode
