@@ -12,7 +12,7 @@ Public Class frmVersionEdit
     ''' return value tells the caller which happened.
     ''' </summary>
     Public Shared Function Display(ByVal oQuestionList As TTSessionLibrary.TTSession, ByVal Version As String) As DialogResult
-        Dim oFrmVersionEdit As New frmVersionEdit()
+        Using oFrmVersionEdit As New frmVersionEdit()
 
         oFrmVersionEdit.QuestionList = oQuestionList
 
@@ -58,7 +58,7 @@ Public Class frmVersionEdit
                 ' A question that was already in this version keeps its existing
                 ' TTVersionedQuestion, and only newly added questions come from the session list.
                 ' A GUID found in neither place is dropped without notice.
-                Dim oVersionedQuestion As TTSessionLibrary.TTVersionedQuestion = GetQuestionFromVersion(oVersion, QuestionID)
+                Dim oVersionedQuestion As TTSessionLibrary.TTVersionedQuestion = If(oVersion Is Nothing, Nothing, GetQuestionFromVersion(oVersion, QuestionID))
 
                 If Not oVersionedQuestion Is Nothing Then
                     oTTVersion.AddQuestion(oVersionedQuestion)
@@ -75,6 +75,7 @@ Public Class frmVersionEdit
         Else
             Return DialogResult.Cancel
         End If
+        End Using
 
     End Function
 
