@@ -161,6 +161,31 @@ Public Class ContentTests
         Assert.DoesNotContain(-1, found)
         Assert.Equal(4, found.Distinct().Count())
     End Sub
+
+    <Fact>
+    Public Sub AnExportedMatchingQuestionHasItsNumberAndAKeyByItsLabels()
+        Dim folder = NewFolder()
+        Dim list As New TTSession(TTSessionType.QuestionList) With {.WorkingDirectory = folder, .FileName = folder & "pairs.tpqx"}
+        Dim q = DirectCast(list.AddQuestion(TTQuestionType.Matching), MatchingQuestion)
+        q.Text = "Pair the capitals"
+        Dim rome = q.AddAnswer("Rome"), paris = q.AddAnswer("Paris")
+        q.SetMatch(0, "France", "France", paris)
+        q.SetMatch(1, "Italy", "Italy", rome)
+        GemBoxRTFConverter.StartRTFExport(list, folder & "pairs.rtf")
+        Dim rtf = File.ReadAllText(folder & "pairs.rtf")
+        Assert.Contains("1. Pair the capitals", rtf)
+        Assert.Contains("a. ANS: 2", rtf)
+        Assert.Contains("b. ANS: 1", rtf)
+    End Sub
+
+    <Fact>
+    Public Sub NumberedCorrectAnswersUpToTenMarkOnlyTheAnswersTyped()
+        Dim list As New TTSession(TTSessionType.QuestionList)
+        Dim q = NewMultipleChoice(list, "Pick two", "a", "b", "c", "d", "e", "f", "g", "h", "i", "j")
+        q.BulletStyle = TTBulletStyle.Number
+        Dim blade As New QuestionBlade(q) With {.CorrectText = "2, 10"}
+        Assert.Equal({"b", "j"}, q.Answers.Cast(Of TTAnswer).Where(Function(a) a.IsCorrect).Select(Function(a) a.Text))
+    End Sub
     <Fact>
     Public Sub DeletingAQuestionInAVersionKeepsItInTheList()
         Dim s As New TTSession(TTSessionType.QuestionList)
