@@ -1226,7 +1226,7 @@ Public Class frmQuestionListEditor
     ''' </summary>
     Private Sub ImportTQL(ByVal filename As String)
         Dim oList As TTSession
-        Dim ext = UCase(filename.Substring(filename.LastIndexOf(".")))
+        Dim ext = UCase(Path.GetExtension(filename))
         If ext = ".TPQ" Then
             oList = ImportQuestionList(filename, "", False, Repository.WorkingQuestionListImportPath)
         ElseIf ext = ".TPQX" Then
@@ -1371,6 +1371,7 @@ Public Class frmQuestionListEditor
                     Application.DoEvents()
                     If Now > timeout Then proc.Kill()
                 End While
+                proc.Dispose()
                 oList = New TTSession(TTSessionType.Session)
 
 
