@@ -74,13 +74,16 @@ Partial Public Class ResultsManagerPane
   End Sub
 
   Private Sub txtThreshold_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtThreshold.LostFocus
-    ' The box holds a percent and the course stores a fraction, so 75 becomes 0.75. CDbl throws on
-    ' empty or non-numeric text. _Course is only set by ShowCourse.
-    _Course.DefAttendanceThreshold = CDbl(txtThreshold.Text) / 100
+    ' The box holds a percent and the course stores a fraction, so 75 becomes 0.75. Empty or
+    ' non-numeric text is ignored. _Course is only set by ShowCourse.
+    Dim nThreshold As Double
+    If Double.TryParse(txtThreshold.Text, nThreshold) Then _Course.DefAttendanceThreshold = nThreshold / 100
   End Sub
 
   Private Sub txtBenchmark_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBenchmark.LostFocus
-    _Course.Benchmark = CDbl(txtBenchmark.Text)
+    Dim nBenchmark As Double
+    If Not Double.TryParse(txtBenchmark.Text, nBenchmark) Then Exit Sub
+    _Course.Benchmark = nBenchmark
 
     ' This runs only after the new benchmark is stored on _Course.
     oRM.BenchmarkChanged()
