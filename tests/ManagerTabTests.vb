@@ -424,6 +424,20 @@ Public Class ManagerTabTests
         End Using
     End Sub
 
+    ''' <summary>Old look: the course's participation threshold box, cleared and left, keeps the
+    ''' course's threshold (the box allows a blank entry).</summary>
+    <Fact>
+    Public Sub ClearedThresholdBoxKeepsTheCourseThreshold()
+        Dim course = QuizCourse()
+        course.DefParticipationThreshold = 0.5
+        Using results As New frmResultsManager With {._Course = course}
+            results.oRMPane.ShowCourse(course)
+            results.oRMPane.txtThreshold.Text = ""
+            GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(results.oRMPane.txtThreshold, {EventArgs.Empty})
+            Assert.Equal(0.5, course.DefParticipationThreshold)
+        End Using
+    End Sub
+
     ''' <summary>
     ''' The new look's session information on Quiz 1, opened on its column, reads its average in
     ''' whole percent (67); Next shows Quiz 2 and Previous Quiz 1 again.
