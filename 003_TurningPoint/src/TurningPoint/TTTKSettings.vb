@@ -92,11 +92,11 @@ Partial Friend Class TTTKSettings
     End Sub
 
     Private Sub txtHours_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtHours.LostFocus
-        g_oSettings.TKHours = txtHours.Text
+        If IsNumeric(txtHours.Text) Then g_oSettings.TKHours = txtHours.Text
     End Sub
 
     Private Sub txtMinutes_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMinutes.LostFocus
-        g_oSettings.TKMinutes = txtMinutes.Text
+        If IsNumeric(txtMinutes.Text) Then g_oSettings.TKMinutes = txtMinutes.Text
     End Sub
 
     Private Sub cboCompletedTestMsg_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboCompletedTestMsg.SelectedIndexChanged
