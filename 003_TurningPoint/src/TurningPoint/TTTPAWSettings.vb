@@ -624,17 +624,17 @@ Partial Friend Class TTTPAWSettings
     Private Sub txtCountdownTime_LostFocus(sender As Object, e As EventArgs) Handles txtCountdownTime.LostFocus
         ' Saving happens only on LostFocus; typing alone does not change g_oSettings. CInt turns
         ' the text into whole seconds, and the box is set up with Minimum 1 and Maximum 999.
-        g_oSettings.DefaultCountdownTime = CInt(txtCountdownTime.Text)
+        If IsNumeric(txtCountdownTime.Text) Then g_oSettings.DefaultCountdownTime = CInt(txtCountdownTime.Text)
     End Sub
 
     Private Sub txtCorrectPointValue_LostFocus(sender As Object, e As EventArgs) Handles txtCorrectPointValue.LostFocus
         ' Point values keep decimals through CDbl, and both point boxes are set up for -10000 to
         ' 10000.
-        g_oSettings.DefaultCorrectPointValue = CDbl(txtCorrectPointValue.Text)
+        If IsNumeric(txtCorrectPointValue.Text) Then g_oSettings.DefaultCorrectPointValue = CDbl(txtCorrectPointValue.Text)
     End Sub
 
     Private Sub txtIncorrectPointValue_LostFocus(sender As Object, e As EventArgs) Handles txtIncorrectPointValue.LostFocus
-        g_oSettings.DefaultIncorrectPointValue = CDbl(txtIncorrectPointValue.Text)
+        If IsNumeric(txtIncorrectPointValue.Text) Then g_oSettings.DefaultIncorrectPointValue = CDbl(txtIncorrectPointValue.Text)
     End Sub
 
     Private Sub cboQuickPollAnswers_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboQuickPollAnswers.SelectedIndexChanged
