@@ -488,11 +488,11 @@ Partial Class TTTPSettings
     End Sub
 
     ''' <summary>
-    ''' CInt on the text throws InvalidCastException for empty or non-numeric text. A fractional
+    ''' Empty or non-numeric text leaves the setting unchanged. A fractional
     ''' entry is rounded to even, so "2.5" gives 2.
     ''' </summary>
     Private Sub txtCountdownTime_LostFocus(sender As Object, e As EventArgs) Handles txtCountdownTime.LostFocus
-        g_oSettings.DefaultCountdownTime = CInt(Me.txtCountdownTime.Text)
+        If IsNumeric(Me.txtCountdownTime.Text) Then g_oSettings.DefaultCountdownTime = CInt(Me.txtCountdownTime.Text)
     End Sub
 
     ''' <summary>
@@ -500,11 +500,11 @@ Partial Class TTTPSettings
     ''' decimal separator.
     ''' </summary>
     Private Sub txtCorrectPointValue_LostFocus(sender As Object, e As EventArgs) Handles txtCorrectPointValue.LostFocus
-        g_oSettings.DefaultCorrectPointValue = CDbl(Me.txtCorrectPointValue.Text)
+        If IsNumeric(Me.txtCorrectPointValue.Text) Then g_oSettings.DefaultCorrectPointValue = CDbl(Me.txtCorrectPointValue.Text)
     End Sub
 
     Private Sub txtIncorrectPointValue_LostFocus(sender As Object, e As EventArgs) Handles txtIncorrectPointValue.LostFocus
-        g_oSettings.DefaultIncorrectPointValue = CDbl(Me.txtIncorrectPointValue.Text)
+        If IsNumeric(Me.txtIncorrectPointValue.Text) Then g_oSettings.DefaultIncorrectPointValue = CDbl(Me.txtIncorrectPointValue.Text)
     End Sub
 
 
@@ -673,8 +673,8 @@ Partial Class TTTPSettings
 
     Private Sub txtThreshold_LostFocus(sender As Object, e As EventArgs) Handles txtThreshold.LostFocus
         ' The text is parsed as a Double first and then rounded to even. For example, "6.5" gives
-        ' 6 and "7.5" gives 8. Empty or non-numeric text makes CDbl throw.
-        g_oSettings.Threshhold = CInt(CDbl(Me.txtThreshold.Text))
+        ' 6 and "7.5" gives 8. Empty or non-numeric text leaves it unchanged.
+        If IsNumeric(Me.txtThreshold.Text) Then g_oSettings.Threshhold = CInt(CDbl(Me.txtThreshold.Text))
     End Sub
 
     Private Sub btnAnimatedImage_Click(sender As Object, e As EventArgs) Handles btnAnimatedImage.Click
