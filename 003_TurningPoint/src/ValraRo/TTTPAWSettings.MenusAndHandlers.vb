@@ -319,9 +319,9 @@ Partial Public Class TTTPAWSettings
                                            ByVal e As System.EventArgs) _
         Handles txtCountdownTime.LostFocus
         ' This runs on LostFocus, so typed text reaches the settings only when focus leaves the
-        ' box. The string-to-Integer conversion throws on empty or non-numeric text and rounds
+        ' box. Empty or non-numeric text leaves the setting unchanged; the conversion rounds
         ' fractions to even, so "30.5" gives 30 and "31.5" gives 32.
-        g_oSettings.DefaultCountdownTime = CType(txtCountdownTime.Text, Integer)
+        If IsNumeric(txtCountdownTime.Text) Then g_oSettings.DefaultCountdownTime = CType(txtCountdownTime.Text, Integer)
     End Sub
 #End Region
 #Region "Point Values"
@@ -329,8 +329,8 @@ Partial Public Class TTTPAWSettings
                                               ByVal e As System.EventArgs) _
         Handles txtCorrectPointValue.LostFocus
         ' The Double conversion uses the current culture, so whether "1,5" or "1.5" means one and
-        ' a half depends on the regional settings. Empty or non-numeric text makes it throw.
-        g_oSettings.DefaultCorrectPointValue = CType(txtCorrectPointValue.Text, Double)
+        ' a half depends on the regional settings. Empty or non-numeric text leaves it unchanged.
+        If IsNumeric(txtCorrectPointValue.Text) Then g_oSettings.DefaultCorrectPointValue = CType(txtCorrectPointValue.Text, Double)
     End Sub
 
     Private Sub txtIncorrectPointValue_LostFocus(ByVal sender As Object, _
@@ -338,7 +338,7 @@ Partial Public Class TTTPAWSettings
         Handles txtIncorrectPointValue.LostFocus
         ' Same parse as the correct value. This text is stored as typed, so a negative entry stays
         ' negative.
-        g_oSettings.DefaultIncorrectPointValue = CType(txtIncorrectPointValue.Text, Double)
+        If IsNumeric(txtIncorrectPointValue.Text) Then g_oSettings.DefaultIncorrectPointValue = CType(txtIncorrectPointValue.Text, Double)
     End Sub
 #End Region
 #Region "Quick Polls"
