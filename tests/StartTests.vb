@@ -467,6 +467,23 @@ Public Class StartTests
       End Try
     End Using
   End Sub
+
+  ''' <summary>The self-paced settings page: the hours box left empty keeps the stored duration (the box
+  ''' saves on LostFocus, which a click on the page raises).</summary>
+  <Fact>
+  Public Sub SelfPacedSettingsKeepTheHoursWhenTheBoxIsLeftEmpty()
+    Dim settings = TurningPoint.Common.g_oSettings
+    TurningPoint.Common.g_oSettings = New TurningPoint.TCSettings With {.TKHours = 2}
+    Try
+      Using page As New TurningPoint.TTTKSettings
+        page.txtHours.Text = ""
+        GetType(Control).GetMethod("OnLostFocus", Flags).Invoke(page.txtHours, {EventArgs.Empty})
+        Assert.Equal(2, TurningPoint.Common.g_oSettings.TKHours)
+      End Using
+    Finally
+      TurningPoint.Common.g_oSettings = settings
+    End Try
+  End Sub
 End Class
 
 ''' <summary>
