@@ -345,6 +345,19 @@ Public Class ManagerTabTests
                 End Sub)
     End Sub
 
+    ''' <summary>Old look: when the selected course leaves the repository, another course of the list
+    ''' takes the selection.</summary>
+    <Fact>
+    Public Sub OldLookSelectionMovesOnWhenTheSelectedCourseIsRemoved()
+        Dim first = NewCourse("Art A")
+        NewCourse("Art B")
+        OldLook(Sub(view)
+                    first.Info.IsSelected = True
+                    Repository.RemoveCourse(first.Info, False, False)
+                    Assert.Contains(view.clvCourses.Controls.OfType(Of ucCourseItem), Function(c) c.Course.IsSelected)
+                End Sub)
+    End Sub
+
     ''' <summary>Old look: Quiz 1's average reads 66.67% in its session overview and in the old results
     ''' manager's header.</summary>
     <Fact>
