@@ -255,6 +255,23 @@ Public Class ParticipantEditorTests
         Assert.Equal({"AB12", "Smith", "Ann", "3"}, {p.AssignedDeviceID, p.LastName, p.FirstName, p.Header("Period")})
     End Sub
 
+    ''' <summary>A scheme import whose file holds a voting weight that is not a number fails, and no course is made.</summary>
+    <Fact>
+    Public Sub SchemeImportWithABadVotingWeightMakesNoCourse()
+        Directory.CreateDirectory(Repository.SchemesDirectory)
+        File.WriteAllText(Path.Combine(Repository.SchemesDirectory, "vw.tpex"),
+            "<Schemes><ImportScheme Id=""vw"" Name=""VW"" Extension=""txt"" Delimiter="";"" Qualifier="""" NumHeaderLines=""1"">" &
+            "<Column Type=""0"" Value=""0"" /><Column Type=""0"" Value=""3"" /><Column Type=""0"" Value=""5"" /></ImportScheme></Schemes>")
+        Dim schemes As New TTSchemeList
+        schemes.LoadSchemes(TTSchemeList.eSchemeLoadType.ParticipantListScheme)
+        Dim target = Path.Combine(_dir, "vw.txt")
+        File.WriteAllText(target, "id;name;weight" & vbLf & "A1;Cole;2" & vbLf & "B2;Abel;heavy" & vbLf)
+        Dim seen As New List(Of String)
+        Assert.Null(Drive(Function() New SchemeImport(schemes.ImportSchemes.Single).ImportCourse(), FileDialog(target), Answer(seen)))
+        Assert.Contains(Loc.ImportFailed, Assert.Single(seen))
+        Assert.DoesNotContain(Repository.Courses, Function(c) c.Name = "vw")
+    End Sub
+
     <Fact>
     Public Sub TemplateExportAndImportKeepTheColumns()
         NewList("A1,Cole")
