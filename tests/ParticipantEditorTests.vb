@@ -342,6 +342,20 @@ Public Class ParticipantEditorTests
         Assert.Equal({"Jonesson", "Jones"}, {Grid(Col("lastname"), 0).Value, Grid(Col("lastname"), 1).Value})
     End Sub
 
+    ''' <summary>Find Next from a cell of the first row finds a match in the first column of the next row.</summary>
+    <Fact>
+    Public Sub FindNextReachesTheFirstColumnOfALaterRow()
+        NewList("A1,Cole", "B2,Abel")
+        Grid.ClearSelection()
+        Grid(Col("lastname"), 0).Selected = True
+        Dim f As New frmFind(Grid, New ArrayList, New ArrayList)
+        f.Show(_host)
+        Find(Of ComboBox)(f, "cboFind").Text = "b2"
+        Find(Of Button)(f, "btnFindNext").PerformClick()
+        f.Close()
+        Assert.True(Grid(Col("deviceid"), 1).Selected)
+    End Sub
+
     ' The preview (it needs an installed printer: CI makes a PDF printer the default) holds the
     ' list over two pages; its document, printed, holds the header on each page and every row.
     <Fact>
