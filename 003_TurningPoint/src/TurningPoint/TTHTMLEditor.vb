@@ -451,10 +451,10 @@ Public Class TTHTMLEditor
         sData = Replace(sData, "&lt;", "<", , , CompareMethod.Binary)
         sData = Replace(sData, "&gt;", ">", , , CompareMethod.Binary)
         sData = Replace(sData, "&apos;", "'", , , CompareMethod.Binary)
-        sData = Replace(sData, "&amp;", "&", , , CompareMethod.Binary)
-        sData = Replace(sData, "&quot;", "'", , , CompareMethod.Binary)
+        sData = Replace(sData, "&quot;", """", , , CompareMethod.Binary)
         'TTP-20994   The converted turdown is showing wrong in student device
         sData = Replace(sData, "&nbsp;", Chr(32), , , CompareMethod.Binary)
+        sData = Replace(sData, "&amp;", "&", , , CompareMethod.Binary)
         Return Trim(sData)
     End Function
 
