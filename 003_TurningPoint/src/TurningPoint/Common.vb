@@ -259,7 +259,7 @@ Module Common
             myKey.SetValue("", "TurningPoint.Session", RegistryValueKind.String)
             ' Stored as REG_EXPAND_SZ. The shell replaces "%1" with the path of the opened file.
             Using cmdKey As RegistryKey = myKey.CreateSubKey("shell\open\command")
-                cmdKey.SetValue("", Application.ExecutablePath & " ""%1"" ", RegistryValueKind.ExpandString)
+                cmdKey.SetValue("", """" & Application.ExecutablePath & """ ""%1"" ", RegistryValueKind.ExpandString)
             End Using
             myKey.Close()
         End If
@@ -274,7 +274,7 @@ Module Common
         If myKey IsNot Nothing Then
             myKey.SetValue("", "TurningPoint.QuestionList", RegistryValueKind.String)
             Using cmdKey As RegistryKey = myKey.CreateSubKey("shell\open\command")
-                cmdKey.SetValue("", Application.ExecutablePath & " ""%1"" ", RegistryValueKind.ExpandString)
+                cmdKey.SetValue("", """" & Application.ExecutablePath & """ ""%1"" ", RegistryValueKind.ExpandString)
             End Using
             myKey.Close()
         End If
@@ -289,7 +289,7 @@ Module Common
         If myKey IsNot Nothing Then
             myKey.SetValue("", "TurningPoint.ParticipantList", RegistryValueKind.String)
             Using cmdKey As RegistryKey = myKey.CreateSubKey("shell\open\command")
-                cmdKey.SetValue("", Application.ExecutablePath & " ""%1"" ", RegistryValueKind.ExpandString)
+                cmdKey.SetValue("", """" & Application.ExecutablePath & """ ""%1"" ", RegistryValueKind.ExpandString)
             End Using
             myKey.Close()
         End If
@@ -304,7 +304,7 @@ Module Common
         If myKey IsNot Nothing Then
             myKey.SetValue("", "TurningPoint.ParticipantListTemplate", RegistryValueKind.String)
             Using cmdKey As RegistryKey = myKey.CreateSubKey("shell\open\command")
-                cmdKey.SetValue("", Application.ExecutablePath & " ""%1"" ", RegistryValueKind.ExpandString)
+                cmdKey.SetValue("", """" & Application.ExecutablePath & """ ""%1"" ", RegistryValueKind.ExpandString)
             End Using
             myKey.Close()
         End If
@@ -319,7 +319,7 @@ Module Common
         If myKey IsNot Nothing Then
             myKey.SetValue("", "TurningPoint.Schemes", RegistryValueKind.String)
             Using cmdKey As RegistryKey = myKey.CreateSubKey("shell\open\command")
-                cmdKey.SetValue("", Application.ExecutablePath & " ""%1"" ", RegistryValueKind.ExpandString)
+                cmdKey.SetValue("", """" & Application.ExecutablePath & """ ""%1"" ", RegistryValueKind.ExpandString)
             End Using
             myKey.Close()
         End If
