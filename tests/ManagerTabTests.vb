@@ -294,6 +294,29 @@ Public Class ManagerTabTests
         Return course
     End Function
 
+    ''' <summary>
+    ''' Participant report to CSV with the date column: Dee, who joined after both quizzes, has no
+    ''' grade entry in them; her block is still written, and its totals row has the header's fields.
+    ''' </summary>
+    <Fact>
+    Public Sub ParticipantCsvCoversAStudentWithoutGradesAndItsTotalsLineUp()
+        Dim course = QuizCourse()
+        Dim dee = course.MasterList.AddParticipant()
+        dee.ID = Guid.NewGuid.ToString : dee.FirstName = "Dee" : dee.Register("0D4")
+        Dim lines As String()
+        Using frm As New frmExportToCSV(New DataGridView, course, "Mgr Course", "", "", "", "", "", 0, 0, TurningPoint.Common.g_oSettings),
+              buffer As New MemoryStream, writer As New StreamWriter(buffer)
+            Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            GetType(frmExportToCSV).GetField("_SessionDetails", flags).SetValue(frm, Lorvonia.TTReports.TTParticipantReport.SessionDetailsType.DateOnly)
+            GetType(frmExportToCSV).GetField("_ShowPerformancePoints", flags).SetValue(frm, True)
+            GetType(frmExportToCSV).GetMethod("AddParticipantToExport", flags).Invoke(frm, {dee, writer})
+            writer.Flush()
+            lines = Text.Encoding.UTF8.GetString(buffer.ToArray).TrimEnd().Split({vbCrLf, vbLf}, StringSplitOptions.None)
+        End Using
+        Assert.Equal(5, lines.Length)
+        Assert.Equal(lines(1).Split(","c).Length, lines(4).Split(","c).Length)
+    End Sub
+
     ''' <summary>The old look's course list, with the response source whose events its constructor takes.</summary>
     Private Shared Sub OldLook(act As Action(Of frmCourseListView))
         ResponseDevices.m_oResponseSource = Turning.TTResponseSources.TTResponseSource.Create("", Nothing, Nothing, Nothing)
@@ -319,6 +342,19 @@ Public Class ManagerTabTests
                     GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(item.pbExpand, {EventArgs.Empty})
                     Assert.True(item.pnlSessions.Visible)
                     Assert.Equal({"Quiz 1", "Quiz 2"}, item.pnlSessions.Controls.OfType(Of ucSessionItem).Select(Function(s) s.Session.Name).OrderBy(Function(n) n).ToArray)
+                End Sub)
+    End Sub
+
+    ''' <summary>Old look: when the selected course leaves the repository, another course of the list
+    ''' takes the selection.</summary>
+    <Fact>
+    Public Sub OldLookSelectionMovesOnWhenTheSelectedCourseIsRemoved()
+        Dim first = NewCourse("Art A")
+        NewCourse("Art B")
+        OldLook(Sub(view)
+                    first.Info.IsSelected = True
+                    Repository.RemoveCourse(first.Info, False, False)
+                    Assert.Contains(view.clvCourses.Controls.OfType(Of ucCourseItem), Function(c) c.Course.IsSelected)
                 End Sub)
     End Sub
 
@@ -360,6 +396,61 @@ Public Class ManagerTabTests
         End Using
     End Sub
 
+    ''' <summary>A benchmark typed in the results manager's dialog and confirmed with Enter becomes the course's.</summary>
+    <Fact>
+    Public Sub BenchmarkConfirmedWithEnterIsKept()
+        Dim course = QuizCourse()
+        Dim enter As New Timer With {.Interval = 100}
+        AddHandler enter.Tick, Sub()
+                                   For Each f In Application.OpenForms.OfType(Of frmBenchmark)().ToList()
+                                       enter.Stop()
+                                       f.txtBenchmark.Focus()
+                                       f.txtBenchmark.SelectAll()
+                                       f.txtBenchmark.SelectedText = "85"
+                                       GetType(Form).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Keys.Enter})
+                                   Next
+                               End Sub
+        Using results As New frmResultsManager2 With {._Course = course, .ShowInTaskbar = False}
+            results.Show()
+            enter.Start()
+            results.btnBenchmark.PerformClick()
+        End Using
+        Assert.Equal(85.0, course.Benchmark)
+    End Sub
+
+    ''' <summary>A scored quiz counts as a session attended in the new look's participant information:
+    ''' Ann answered the lecture and the quiz (2 of 2), Bob only the lecture (1 of 2), Cid neither (0 of 2).</summary>
+    <Fact>
+    Public Sub ParticipantInformationCountsAScoredQuizAsAttended()
+        Dim course = NewCourse("Mixed Course")
+        AddSession(course, "Lecture", "1", "1")
+        AddSession(course, "Test", "1").Metadata.SessionType = TTSessionType.Quiz
+        Dim xOfY = Function(x As String, y As String) TurningPoint.Common.DisplayString(Global.My.Resources.Localization.XofX, x, y)
+        Using results As New frmResultsManager2, info As New frmParticipantInfo
+            results.ShowCourse(course)
+            Dim counts As New List(Of String)
+            For Each p In course.MasterList.Participants
+                info.ShowParticipant(p, course, results)
+                counts.Add(info.lblSessionCount.Text)
+            Next
+            Assert.Equal({xOfY("2", "2"), xOfY("1", "2"), xOfY("0", "2")}, counts)
+        End Using
+    End Sub
+
+    ''' <summary>Old look: the course's participation threshold box, cleared and left, keeps the
+    ''' course's threshold (the box allows a blank entry).</summary>
+    <Fact>
+    Public Sub ClearedThresholdBoxKeepsTheCourseThreshold()
+        Dim course = QuizCourse()
+        course.DefParticipationThreshold = 0.5
+        Using results As New frmResultsManager With {._Course = course}
+            results.oRMPane.ShowCourse(course)
+            results.oRMPane.txtThreshold.Text = ""
+            GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(results.oRMPane.txtThreshold, {EventArgs.Empty})
+            Assert.Equal(0.5, course.DefParticipationThreshold)
+        End Using
+    End Sub
+
     ''' <summary>
     ''' The new look's session information on Quiz 1, opened on its column, reads its average in
     ''' whole percent (67); Next shows Quiz 2 and Previous Quiz 1 again.
@@ -384,6 +475,32 @@ Public Class ManagerTabTests
             Assert.Equal("Quiz 2", info.lblName.Text)
             info.btnPrevious.PerformClick()
             Assert.Equal("Quiz 1", info.lblName.Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A course of one student with two sessions: the new look's session information still steps
+    ''' from Quiz 1 to Quiz 2.
+    ''' </summary>
+    <Fact>
+    Public Sub SessionInformationStepsThroughTheSessionsOfALoneStudent()
+        Dim list As New TTParticipantList With {.Name = "Solo Course"}
+        list.AddHeader("deviceid") : list.AddHeader("firstname")
+        Dim p = list.AddParticipant()
+        p.Register("0A1") : p.FirstName = "Ann"
+        Dim course = Repository.CreateCourse(list, False)
+        AddSession(course, "Quiz 1", "1")
+        AddSession(course, "Quiz 2", "2")
+        Using results As New frmResultsManager2, info As New frmSessionInfo With {.ShowInTaskbar = False}
+            results.ShowCourse(course)
+            ' As above, for Mono: the first displayed cell is set, the grid's handler unhooked.
+            results.oRMGrid.FirstDisplayedCell = results.oRMGrid(0, 0)
+            Dim handler = GetType(frmResultsManager2).GetMethod("oRMGrid_CellValueChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            RemoveHandler results.oRMGrid.CellValueChanged, DirectCast([Delegate].CreateDelegate(GetType(DataGridViewCellEventHandler), results, handler), DataGridViewCellEventHandler)
+            info.ShowSession(course.Session(0), course, results)
+            info.Show()
+            info.btnNext.PerformClick()
+            Assert.Equal("Quiz 2", info.lblName.Text)
         End Using
     End Sub
 End Class

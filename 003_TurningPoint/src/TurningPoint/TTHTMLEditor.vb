@@ -285,7 +285,7 @@ Public Class TTHTMLEditor
         For i = 0 To question.AnswerCount - 1
             If question.Answers(i).ID.ToString() = answerId Then
                 question.MoveAnswer(i, newIndex)
-                Exit Sub
+                Exit For
             End If
         Next
         RaiseAnswersChanged()
@@ -450,11 +450,11 @@ Public Class TTHTMLEditor
         sData = Regex.Replace(sData, "<[^<>]+>", "")
         sData = Replace(sData, "&lt;", "<", , , CompareMethod.Binary)
         sData = Replace(sData, "&gt;", ">", , , CompareMethod.Binary)
-        sData = Replace(sData, "&apos;", ";", , , CompareMethod.Binary)
-        sData = Replace(sData, "&amp;", "&", , , CompareMethod.Binary)
-        sData = Replace(sData, "&quot;", "'", , , CompareMethod.Binary)
+        sData = Replace(sData, "&apos;", "'", , , CompareMethod.Binary)
+        sData = Replace(sData, "&quot;", """", , , CompareMethod.Binary)
         'TTP-20994   The converted turdown is showing wrong in student device
         sData = Replace(sData, "&nbsp;", Chr(32), , , CompareMethod.Binary)
+        sData = Replace(sData, "&amp;", "&", , , CompareMethod.Binary)
         Return Trim(sData)
     End Function
 
@@ -652,7 +652,7 @@ Public Class TTHTMLEditor
         Return CInt(INET_E_DEFAULT_ACTION)
     End Function
 
-    Public Function MapUrlToZone(ByVal pwszUrl As String, ByVal pdwZone As UInteger, ByVal dwFlags As UInteger) As Integer Implements IInternetSecurityManager.MapUrlToZone
+    Public Function MapUrlToZone(ByVal pwszUrl As String, ByRef pdwZone As UInteger, ByVal dwFlags As UInteger) As Integer Implements IInternetSecurityManager.MapUrlToZone
         pdwZone = 0
         Return CInt(CType(S_OK, UInt32))
     End Function
@@ -677,7 +677,7 @@ Public Class TTHTMLEditor
         End Try
     End Function
 
-    Public Function QueryCustomPolicy(ByVal pwszUrl As String, ByRef guidKey As Guid, ByVal ppPolicy As System.IntPtr, ByVal pcbPolicy As UInteger, ByVal pContext As System.IntPtr, ByVal cbContext As UInteger, ByVal dwReserved As UInteger) As Integer Implements IInternetSecurityManager.QueryCustomPolicy
+    Public Function QueryCustomPolicy(ByVal pwszUrl As String, ByRef guidKey As Guid, ByRef ppPolicy As System.IntPtr, ByRef pcbPolicy As UInteger, ByVal pContext As System.IntPtr, ByVal cbContext As UInteger, ByVal dwReserved As UInteger) As Integer Implements IInternetSecurityManager.QueryCustomPolicy
         ppPolicy = IntPtr.Zero
         pcbPolicy = 0
         Return CInt(INET_E_DEFAULT_ACTION)

@@ -24,8 +24,9 @@ Public Class frmExportQuestionList
 
     Private Sub btnBrowse_Click(sender As Object, e As EventArgs) Handles btnBrowse.Click
         Dim FolderBrowserDialog1 As New FolderBrowserDialog
-        FolderBrowserDialog1.ShowDialog()
-        Me.txtOutputDirectory.Text = FolderBrowserDialog1.SelectedPath
+        If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            Me.txtOutputDirectory.Text = FolderBrowserDialog1.SelectedPath
+        End If
     End Sub
 
     Private Sub btnExport_Click(sender As Object, e As EventArgs) Handles btnExport.Click
@@ -92,11 +93,11 @@ Public Class frmExportQuestionList
             ' "D:\Out\Math\".
             subDirectory = Replace(subDirectory, Lorvonia.Repository.Repository.QuestionListDirectory, "")
 
-            If Me.txtOutputDirectory.Text.EndsWith("\") Then
-                subDirectory = Me.txtOutputDirectory.Text & subDirectory
+            If Trim(Me.txtOutputDirectory.Text).EndsWith("\") Then
+                subDirectory = Trim(Me.txtOutputDirectory.Text) & subDirectory
 
             Else
-                subDirectory = Me.txtOutputDirectory.Text & "\" & subDirectory
+                subDirectory = Trim(Me.txtOutputDirectory.Text) & "\" & subDirectory
 
             End If
 
