@@ -186,13 +186,9 @@ Module QuestionListImports
     ''' the result is True.
     ''' </summary>
     Private Function UnzipFile(filename As String, workingPath As String) As Boolean
-        Dim zipArchive As Ionic.Zip.ZipFile = New Ionic.Zip.ZipFile()
-        zipArchive.AlternateEncoding = System.Text.Encoding.UTF8
-        zipArchive.AlternateEncodingUsage = Ionic.Zip.ZipOption.AsNecessary
-        Using sourceZip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(filename, New Ionic.Zip.ReadOptions With {.Encoding = zipArchive.AlternateEncoding})
+        Using sourceZip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(filename, New Ionic.Zip.ReadOptions With {.Encoding = System.Text.Encoding.UTF8})
             sourceZip.ExtractAll(workingPath)
         End Using
-        zipArchive.Dispose()
 
         Return True
     End Function
