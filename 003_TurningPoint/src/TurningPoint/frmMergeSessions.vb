@@ -107,6 +107,7 @@ Friend Class frmMergeSessions
         ' Unchecking raises ItemChecked, which disables Merge if fewer than two sessions remain
         ' checked.
         lstvSessions.CheckedItems(iIndex).Checked = False
+        TTDirectory.ClearFolder(sTempPath)
         Exit Sub
       End If
     Next
@@ -188,6 +189,8 @@ Friend Class frmMergeSessions
           oQuestion = oSession.CopyQuestion(oQuestion)
           oQuestion.ClearResponses()
           oQuestions.Add(oQuestion)
+        Else
+          oQuestions.Add(Nothing)
         End If
       Next
 
@@ -218,7 +221,11 @@ Friend Class frmMergeSessions
             oGenParticipant = oParticipantsNoID(oParticipant.ID)
             ' A later session may supply the device ID that the first occurrence lacked.
             If (oGenParticipant.AssignedDeviceID Is Nothing) OrElse (oGenParticipant.AssignedDeviceID = "") Then
-              oGenParticipant.AssignDeviceID(oParticipant.AssignedDeviceID)
+              If (oSession.ParticipantList.Participants(oParticipant.AssignedDeviceID) Is Nothing) Then
+                oGenParticipant.AssignDeviceID(oParticipant.AssignedDeviceID)
+              Else
+                oGenParticipant.AssignDeviceID(FindFreeDeviceID(oSession, oParticipant.AssignedDeviceID))
+              End If
             End If
           End If
         ElseIf (oParticipant.AssignedDeviceID IsNot Nothing) AndAlso (oParticipant.AssignedDeviceID <> "") Then
@@ -248,7 +255,7 @@ Friend Class frmMergeSessions
           For iCount = 0 To oSource.QuestionCount - 1
             oQuestion = oSource.Question(iCount)
             oResponse = oQuestion.Responses(oParticipant.AssignedDeviceID)
-            If oResponse IsNot Nothing Then
+            If oResponse IsNot Nothing AndAlso oQuestions(iCount) IsNot Nothing Then
               ' The offset is rebased from the source start to the copy's start. A response 4500
               ' ms after the source question started lands 4500 ms after the copy's StartTime.
               oQuestions(iCount).AddResponse(oGenParticipant.AssignedDeviceID, oResponse.Response, oQuestions(iCount).StartTime.AddMilliseconds((oResponse.Time - oQuestion.StartTime).TotalMilliseconds))
@@ -300,6 +307,8 @@ Friend Class frmMergeSessions
       Me.DialogResult = Windows.Forms.DialogResult.OK
       ' The form is hidden rather than closed so the caller can still call GetGenerated.
       Me.Hide()
+    Else
+      TTDirectory.ClearFolder(sTempPath)
     End If
 
   End Sub
@@ -427,6 +436,8 @@ Friend Class frmMergeSessions
       Me.oGenerated = Lorvonia.Repository.Repository.Merged.AddSession(oSession)
       Me.DialogResult = Windows.Forms.DialogResult.OK
       Me.Hide()
+    Else
+      TTDirectory.ClearFolder(sTempPath)
     End If
 
   End Sub
