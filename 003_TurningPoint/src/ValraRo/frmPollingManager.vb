@@ -367,6 +367,12 @@ Public Class frmPollingManager
 
         ' Cleared first so that repeated calls from DevicesChanged rebuild the labels instead of
         ' stacking them.
+        For iCtl As Integer = pnlChannels.Controls.Count - 1 To 0 Step -1
+            Dim oldControl As Control = pnlChannels.Controls(iCtl)
+            Dim oldFont As Font = oldControl.Font
+            oldControl.Dispose()
+            If oldFont IsNot pnlChannels.Font Then oldFont.Dispose()
+        Next
         pnlChannels.Controls.Clear()
 
         'if there are no receivers, write the word none
@@ -630,6 +636,7 @@ Public Class frmPollingManager
         ' The scroll extent is the widest item text plus 30 pixels of padding. For example, a
         ' widest item of 200 gives 230.
         list.HorizontalExtent = horizontalWidth + 30
+        g.Dispose()
 
     End Sub
 
@@ -744,9 +751,11 @@ Public Class frmPollingManager
             New RectangleF(20, 317, 186, 16))
 
         ' The registered-mark sign is drawn separately in a smaller font, just after "PowerPoint".
+        Dim _myRegisteredMark As New Font(Font.FontFamily, 7.0F, FontStyle.Bold)
         e.Graphics.DrawString("®", _
-            New Font(Font.FontFamily, 7.0F, FontStyle.Bold), System.Drawing.Brushes.Black, _
+            _myRegisteredMark, System.Drawing.Brushes.Black, _
             New RectangleF(98, 316, 16, 16))
+        _myRegisteredMark.Dispose()
 
         'DESCRIPTION
         e.Graphics.DrawString(kTPDescription, _
