@@ -443,7 +443,11 @@ Partial Friend Class frmResultsManager
             Dim oGrade As TTGradeEntry
 
             iSessionIndex += 1
-            oGrade = oSession.GradeEntry(oParticipant.ID)
+            If oParticipant.ID <> "" Then
+                oGrade = oSession.GradeEntry(oParticipant.ID)
+            Else
+                oGrade = oSession.FindUnassignedGradeEntry(oParticipant.AssignedDeviceID)
+            End If
 
             If Not (oGrade Is Nothing) AndAlso Not (oSession.IsExcluded) Then
                 dScore += oGrade.Score
@@ -904,6 +908,7 @@ Partial Friend Class frmResultsManager
                 e.Graphics.DrawLine(topBorder, e.CellBounds.X, e.CellBounds.Y, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height)
 
                 topBorder.Dispose()
+                e.Handled = True
             Else
                 e.Paint(e.ClipBounds, e.PaintParts)
 
@@ -913,6 +918,7 @@ Partial Friend Class frmResultsManager
                 e.Graphics.DrawLine(topBorder, e.CellBounds.X + e.CellBounds.Width, e.CellBounds.Y, e.CellBounds.X + e.CellBounds.Width, e.CellBounds.Y + e.CellBounds.Height)
 
                 topBorder.Dispose()
+                e.Handled = True
             End If
 
 
@@ -923,11 +929,11 @@ Partial Friend Class frmResultsManager
                 oGrade = CType(oCell.Tag, TTGradeEntry)
 
                 If oCell.OwningColumn.Name.StartsWith("sa") Then
-                    If Not oGrade Is Nothing AndAlso oGrade.IsAttendanceOverriden And oSession.SessionType <> eSessionType.Discussion Then
+                    If Not oGrade Is Nothing AndAlso oGrade.IsAttendanceOverriden AndAlso oSession.SessionType <> eSessionType.Discussion Then
                         isEditing = True
                     End If
                 Else
-                    If Not oGrade Is Nothing AndAlso oGrade.IsOverriden And oSession.SessionType <> eSessionType.Discussion Then
+                    If Not oGrade Is Nothing AndAlso oGrade.IsOverriden AndAlso oSession.SessionType <> eSessionType.Discussion Then
                         isEditing = True
                     End If
                 End If
@@ -1028,7 +1034,7 @@ Partial Friend Class frmResultsManager
 
             ' Typing "-" or clearing the cell removes the override. The cell then shows "-" when
             ' no device answered, or the computed score.
-            If CStr(oCell.Value) = "-" Then
+            If IsDBNull(oCell.Value) OrElse CStr(oCell.Value) = "-" Then
                 oGradeEntry.UnsetPointOverride()
                 If oGradeEntry.AssignedDevice = "" Then
                     oCell.Value = "-"
@@ -1127,7 +1133,7 @@ Partial Friend Class frmResultsManager
                 ' A header click on a different column only remembers it. Clicking the same header
                 ' again sorts, alternating ascending and descending. A header click then selects
                 ' the whole column.
-                If e.RowIndex = -1 Then
+                If e.RowIndex = -1 AndAlso e.ColumnIndex >= 0 Then
 
                     If oLastSort Is oRMGrid.Columns(e.ColumnIndex) Then
 
@@ -1147,7 +1153,7 @@ Partial Friend Class frmResultsManager
                         oRMGrid.SelectionMode = DataGridViewSelectionMode.FullColumnSelect
                     End If
                 Else
-                    oCell = oRMGrid(e.ColumnIndex, e.RowIndex)
+                    If e.ColumnIndex >= 0 Then oCell = oRMGrid(e.ColumnIndex, e.RowIndex)
 
                     oRMGrid.SelectionMode = DataGridViewSelectionMode.CellSelect
                 End If
