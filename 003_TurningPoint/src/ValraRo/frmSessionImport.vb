@@ -184,8 +184,7 @@ Friend Class frmSessionImport
                 lblConditionDescription.Text = "The session file at this location already exists. Would you like to create a copy of the file and import it again?"
 
                 oOption = ImportOptions.CopyAndAdd
-            Case ImportConditions.FilePathMatchWithoutGUID
-            Case ImportConditions.GUIDMatchOriginalExistsExternal
+            Case ImportConditions.FilePathMatchWithoutGUID, ImportConditions.GUIDMatchOriginalExistsExternal
                 ' When a default action is stored, no radios are shown. The option is preselected
                 ' so OK is already enabled, and the dialog acts as a yes/no question.
                 If (g_oSettings.DefaultImportAction = TCSettings.ImportAction.Prompt) Then
