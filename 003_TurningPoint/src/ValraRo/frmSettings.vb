@@ -161,7 +161,10 @@ Public Class frmSettings
 
     Private Sub btnRestoreCurrentDefaults_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRestoreCurrentDefaults.Click
         ' Every panel must implement iTTSettingsControl; before any section has been shown the
-        ' panel is Nothing and this call throws.
+        ' panel is Nothing and nothing is reset.
+        If IsNothing(m_CurrentSettings) Then
+            Exit Sub
+        End If
         CType(m_CurrentSettings, iTTSettingsControl).RestoreDefaults()
     End Sub
 End Class
