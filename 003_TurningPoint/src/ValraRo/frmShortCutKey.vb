@@ -179,7 +179,7 @@ Namespace ValraRo
             If Me.lblMiddle.Text = Keys.F4.ToString AndAlso chkAlt.Checked Then
                 chkAlt.Checked = False
                 TTUI.TTMsgBox.ShowForm("Invalid shortcut key", MsgBoxStyle.OkOnly, "TurningPoint", Nothing, "OK")
-            ElseIf (Me.lblMiddle.Text.StartsWith("F") AndAlso Me.lblMiddle.Text.Length > 1) OrElse chkAlt.Checked OrElse chkControl.Checked Then
+            ElseIf Me.lblMiddle.Text <> "" AndAlso ((Me.lblMiddle.Text.StartsWith("F") AndAlso Me.lblMiddle.Text.Length > 1) OrElse chkAlt.Checked OrElse chkControl.Checked) Then
                 Dim oNew As New Repository.TTKeystrokes.TPKeyShortCuts(GetKeyFromString(Me.lblMiddle.Text), chkControl.Checked, chkAlt.Checked, chkShift.Checked)
 
                 If Not oNew.SameShortcutAs(Me.oOriginalShortcut) AndAlso m_CurrentShortcuts.Contains(ShortcutString) Then
