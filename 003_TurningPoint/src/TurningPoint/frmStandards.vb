@@ -114,6 +114,13 @@ Namespace TurningPoint
             colQuestions.Width = (lstvQuestions.ClientRectangle.Width - colImages.Width)
         End Sub
 
+        Private Sub frmStandards_ReleaseImageList(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+            If oImageList IsNot Nothing Then
+                oImageList.Dispose()
+                oImageList = Nothing
+            End If
+        End Sub
+
         Private Sub lstvQuestions_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstvQuestions.SelectedIndexChanged
 
             ' Display the questions properties for the first selected question
