@@ -84,13 +84,14 @@ Public Class frmUpdates
     End Sub
 
     Public Shared Sub CheckForUpdates()
-        ' Waits at most one second for the previous form to finish cancelling, then replaces it
+        ' Waits at most one second for the previous form to finish cancelling, then closes and replaces it
         ' whether or not it has.
         If Not oForm Is Nothing Then 'the update thread hasn't closed from previous aborting, wait for it to close
             Dim tWaitTo As Date = Now.AddMilliseconds(1000)
             Do Until oForm.IsCanceled = True OrElse Now() >= tWaitTo
                 Application.DoEvents()
             Loop
+            CloseAll()
         End If
 
         oForm = New frmUpdates
@@ -149,7 +150,7 @@ Public Class frmUpdates
             Me.Hide()
         End If
         ShowMessage("Unable to communicate to update server.")
-        oForm.btnCancel.Text = "Close"
+        btnCancel.Text = "Close"
     End Sub
 
     Private Sub AutomaticUpdater1_DownloadingOrExtractingFailed(ByVal sender As System.Object, ByVal e As wyDay.Controls.FailArgs) Handles AutomaticUpdater1.DownloadingOrExtractingFailed
