@@ -65,29 +65,40 @@ Friend Class GridButton
             'Left Arrow
             Dim recCenter As New Rectangle(CInt(Me.Width * 0.5 - 2), CInt(Me.Height * 0.375), CInt(Me.Width * 0.25 + 2), CInt(Me.Height * 0.25))
             oGp.AddRectangle(recCenter)
-            oGraphics.FillPath(New SolidBrush(Me.ForeColor), oGp)
+            Using oBrush As New SolidBrush(Me.ForeColor)
+                oGraphics.FillPath(oBrush, oGp)
+            End Using
+            oGp.Dispose()
             oGp = New GraphicsPath
             Dim p1 As New PointF(CSng(Me.Width * 0.125), CSng(Me.Height * 0.5))
             Dim p2 As New PointF(CSng(Me.Width * 0.5), CSng(Me.Height * 0.25))
             Dim p3 As New PointF(CSng(Me.Width * 0.5), CSng(Me.Height * 0.75))
             Dim oP() As PointF = {p1, p2, p3}
             oGp.AddPolygon(oP)
-            oGraphics.FillPath(New SolidBrush(Me.ForeColor), oGp)
+            Using oBrush As New SolidBrush(Me.ForeColor)
+                oGraphics.FillPath(oBrush, oGp)
+            End Using
 
         ElseIf Me.eImageType = ImageType.RightArrow Then
             'Right arrow
             Dim recCenter As New Rectangle(CInt(Me.Width * 0.2), CInt(Me.Height * 0.375), CInt(Me.Width * 0.25 + 2), CInt(Me.Height * 0.25))
             oGp.AddRectangle(recCenter)
-            oGraphics.FillPath(New SolidBrush(Me.ForeColor), oGp)
+            Using oBrush As New SolidBrush(Me.ForeColor)
+                oGraphics.FillPath(oBrush, oGp)
+            End Using
+            oGp.Dispose()
             oGp = New GraphicsPath
             Dim p1 As New PointF(CSng(Me.Width * 0.85), CSng(Me.Height * 0.5))
             Dim p2 As New PointF(CSng(Me.Width * 0.45), CSng(Me.Height * 0.25))
             Dim p3 As New PointF(CSng(Me.Width * 0.45), CSng(Me.Height * 0.75))
             Dim oP() As PointF = {p1, p2, p3}
             oGp.AddPolygon(oP)
-            oGraphics.FillPath(New SolidBrush(Me.ForeColor), oGp)
+            Using oBrush As New SolidBrush(Me.ForeColor)
+                oGraphics.FillPath(oBrush, oGp)
+            End Using
 
         End If
+        oGp.Dispose()
     End Sub
 #End Region
 
