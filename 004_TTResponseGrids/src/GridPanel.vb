@@ -36,6 +36,7 @@ Friend Class GridPanel
         Dim ogb As Brush = New LinearGradientBrush(Me.ClientRectangle, oTransparentColor, oTransparentGradient, LinearGradientMode.Vertical)
         'Fill a rounded rectangle with the gradient
         DrawRoundRect(pevent.Graphics, ogb)
+        ogb.Dispose()
     End Sub
 
     Public Sub DrawRoundRect(ByVal oGraphics As Graphics, ByVal oBrush As Brush)
@@ -60,6 +61,7 @@ Friend Class GridPanel
         path.AddArc(x, y, cornerRadius, cornerRadius, 180, 90)
         path.CloseFigure()
         oGraphics.FillPath(oBrush, path)
+        path.Dispose()
     End Sub
 
     Public Property TransparentColor() As Color
