@@ -48,7 +48,7 @@ Public Class SortableBindingList(Of T)
 
 
     Private Sub Sort(ByVal p_Comparer As IComparer(Of T), ByVal p_Comparison As Comparison(Of T))
-        ' This sorts the inner list directly, so no ListChanged event is raised. Items must be
+        ' This sorts the inner list directly, then raises a single reset ListChanged event. Items must be
         ' a List(Of T) for this conversion.
         Dim itemList As List(Of T) = Me.Items
 
@@ -57,6 +57,8 @@ Public Class SortableBindingList(Of T)
         Else
             itemList.Sort(p_Comparer)
         End If
+
+        Me.ResetBindings()
     End Sub
 
 End Class
