@@ -261,7 +261,9 @@ Public Class frmResponseDisplay
         participantSize = (New SizeF())
         ' A fixed sample name is measured instead of the real names, so the column width does not
         ' change as participants join. Wrapping is limited to half the grid width minus 2.
-        participantSize = dgvParticipantGrid.CreateGraphics().MeasureString("Johnathon, HasareallyLongname", dgvParticipantGrid.Font, dgvParticipantGrid.Width / 2 - 2)
+        Using g As Graphics = dgvParticipantGrid.CreateGraphics()
+            participantSize = g.MeasureString("Johnathon, HasareallyLongname", dgvParticipantGrid.Font, dgvParticipantGrid.Width / 2 - 2)
+        End Using
         ' For example, a sample width of 180 px for a Likert question (factor 2) gives 361 px per
         ' grid column.
         Dim columnSize As Integer = CInt(participantSize.Width * questionTypeWidthFactor(_questionType)) + SEPARATOR_WIDTH
@@ -296,10 +298,11 @@ Public Class frmResponseDisplay
         End If
 
         ' This check must come before the division below, because _columns is 0 when there are no
-        ' participants. It returns without calling LayoutGrid, so the grid is left as last drawn.
+        ' participants. It lays out the empty grid and returns before the division.
         If maxRows = 0 Then
             _columns = 1
             _rows = 0
+            LayoutGrid()
             Return
         Else
             ' Ceiling division. For example, 7 participants in 3 pairs gives 7 \ 3 = 2, and 2 * 3
