@@ -179,11 +179,13 @@ Partial Public Class frmResponseGrid
     End Sub
 
     ''' <summary>
-    ''' Closing only hides the form, so the same instance is reused for later polls.
+    ''' A user close only hides the form, so the same instance is reused for later polls.
     ''' </summary>
     Private Sub frmResponseGrid_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Me.Visible = False
-        e.Cancel = True
+        If e.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
+            Me.Visible = False
+            e.Cancel = True
+        End If
     End Sub
 
     Private Sub frmResponseGrid_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -404,16 +406,19 @@ Partial Public Class frmResponseGrid
 
         lblFontSize.Text = DisplayString(My.Resources.Localization.GridFontSize, iFontSize)
 
+        Dim oOldFont As Font = oFont
         oFont = New Font("Segoe UI", iSize, FontStyle.Bold)
+        If oOldFont IsNot Nothing Then oOldFont.Dispose()
 
         ' If the form hasn't been set up, then exit
         If Not Me.IsDisposed Then
             ' Get a new graphics object, change the font size and recalculate the column and row spacer
-            oGraphics = Me.CreateGraphics
-
-            ' Cells are measured from the template text rather than each participant's text, so
-            ' every cell has the same size. The extra pixel keeps rounding from clipping the text.
-            Dim oSizeF As SizeF = oGraphics.MeasureString(sTemplateMessage, oFont, New PointF(0, 0), oFormat)
+            Dim oSizeF As SizeF
+            Using oMeasureGraphics As Graphics = Me.CreateGraphics
+                ' Cells are measured from the template text rather than each participant's text, so
+                ' every cell has the same size. The extra pixel keeps rounding from clipping the text.
+                oSizeF = oMeasureGraphics.MeasureString(sTemplateMessage, oFont, New PointF(0, 0), oFormat)
+            End Using
 
             iCellWidth = CInt(oSizeF.Width + 1)
             iCellHeight = CInt(oSizeF.Height + 1)
@@ -502,7 +507,7 @@ Partial Public Class frmResponseGrid
         ' Buttons Back Fore
         btnBack.ForeColor = Color.FromArgb(255, 128 - iFore, 128 - iFore, 128 - iFore)
         btnForward.ForeColor = btnBack.ForeColor
-        btnSmaller.ForeColor = Color.FromArgb(128 - iFore, 128 - iFore, 128 - iFore, 128 - iFore)
+        btnSmaller.ForeColor = Color.FromArgb(255, 128 - iFore, 128 - iFore, 128 - iFore)
         btnLarger.ForeColor = btnSmaller.ForeColor
 
         ' Labels Back
@@ -538,7 +543,7 @@ Partial Public Class frmResponseGrid
             oList.Add(oData)
             oLookup.Add(sKey, oData)
 
-            If oPart.AssignedDeviceID.Length > iDeviceLength Then
+            If Not String.IsNullOrEmpty(oPart.AssignedDeviceID) AndAlso oPart.AssignedDeviceID.Length > iDeviceLength Then
                 iDeviceLength = oPart.AssignedDeviceID.Length
 
                 If iDisplayType = iTTGridSettings.eCellText.DEVICE_ID Then
@@ -556,6 +561,9 @@ Partial Public Class frmResponseGrid
         If oLookup.ContainsKey(sKey) Then
             oList.Remove(oLookup.Item(sKey))
             oLookup.Remove(sKey)
+            For i As Integer = 0 To oList.Count - 1
+                oList(i).Index = i
+            Next
         End If
         participantListChanged = True
     End Sub
@@ -582,7 +590,7 @@ Partial Public Class frmResponseGrid
                 oData.State = 1
             End If
             oList.Add(oData)
-            oLookup.Add(oPart.Key, oData)
+            oLookup.Add(Trim(oPart.Key), oData)
         Next
 
         ' Start this display off at the beginning
@@ -661,6 +669,8 @@ Partial Public Class frmResponseGrid
             oGraphics.FillRectangle(oBrush, iX, iY, iCellWidth, iCellHeight)
             oGraphics.DrawString(GetDisplay(oData), oFont, oTextBrush, New RectangleF(iX, iY, iCellWidth, iCellHeight), oFormat)
             oGraphics.DrawRectangle(oPen, iX, iY, iCellWidth, iCellHeight)
+            oTextBrush.Dispose()
+            oPen.Dispose()
         Else
             If oData.State = 0 Then
                 oBrush = oBaseBrush
@@ -670,10 +680,13 @@ Partial Public Class frmResponseGrid
                 oGraphics.FillRectangle(oBrush, iX, iY, iCellWidth, iCellHeight)
                 oGraphics.DrawString(GetDisplay(oData), oFont, oTextBrush, New RectangleF(iX, iY, iCellWidth, iCellHeight), oFormat)
                 oGraphics.DrawRectangle(oPen, iX, iY, iCellWidth, iCellHeight)
+                oTextBrush.Dispose()
+                oPen.Dispose()
             Else
                 oBrush = New SolidBrush(Color.Transparent)
 
                 oGraphics.FillRectangle(oBrush, iX, iY, iCellWidth, iCellHeight)
+                oBrush.Dispose()
             End If
         End If
     End Sub
@@ -722,7 +735,7 @@ Partial Public Class frmResponseGrid
             ' Check the form state, if it is resizing then redraw according to the change
             If bHasChanged AndAlso bResizing Then
                 iStart = 0
-                iEnd = iStart + (iColumns * iRows)
+                iEnd = iStart + (iColumns * iRows) - 1
 
                 For i As Integer = 0 To (iColumns * iRows) - 1
                     DrawBlankCell(i)
@@ -996,7 +1009,7 @@ Partial Public Class frmResponseGrid
     Sub OnResponseCleared(ByVal response As TTResponse) Implements TTPollingController.ITTPollingViewer.OnResponseCleared
         If response IsNot Nothing Then
             If response.Responder.Participant IsNot Nothing Then
-                ClearToggle(response.Responder.Participant.Key, response.Response)
+                ClearToggle(Trim(response.Responder.Participant.Key), response.Response)
             End If
         End If
     End Sub
@@ -1004,7 +1017,7 @@ Partial Public Class frmResponseGrid
     Sub OnResponseReceived(ByVal response As TTResponse) Implements TTPollingController.ITTPollingViewer.OnResponseReceived
         If response IsNot Nothing Then
             If response.Responder.Participant IsNot Nothing Then
-                Toggle(response.Responder.Participant.Key, response.Response)
+                Toggle(Trim(response.Responder.Participant.Key), response.Response)
             End If
         End If
     End Sub
