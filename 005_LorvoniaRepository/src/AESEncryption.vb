@@ -79,29 +79,38 @@ Friend Class AESEncryption
 
         ' set up encrypter
         Dim cryptStream As New CryptoStream(stream, CryptoTransform, CryptoStreamMode.Write)
+        Try
+            ' perform the encryption
+            cryptStream.Write(input, 0, input.Length)
+            ' FlushFinalBlock writes the last padded block; without it the output comes up short.
+            ' With the default PKCS7 padding, 20 bytes encrypt to 32 and 32 bytes encrypt to 48.
+            ' Decrypting with a wrong key or altered data usually throws at this call.
+            cryptStream.FlushFinalBlock()
 
-        ' perform the encryption
-        cryptStream.Write(input, 0, input.Length)
-        ' FlushFinalBlock writes the last padded block; without it the output comes up short.
-        ' With the default PKCS7 padding, 20 bytes encrypt to 32 and 32 bytes encrypt to 48.
-        ' Decrypting with a wrong key or altered data usually throws at this call.
-        cryptStream.FlushFinalBlock()
+            ' reset stream
+            stream.Position = 0
 
-        ' reset stream
-        stream.Position = 0
+            ' read in encrypted data
+            Dim output(CInt(stream.Length - 1)) As Byte
+            ' The array above is declared with upper bound Length - 1, which in VB gives exactly
+            ' Length elements. So one read on the MemoryStream takes the whole result.
+            stream.Read(output, 0, output.Length)
 
-        ' read in encrypted data
-        Dim output(CInt(stream.Length - 1)) As Byte
-        ' The array above is declared with upper bound Length - 1, which in VB gives exactly
-        ' Length elements. So one read on the MemoryStream takes the whole result.
-        stream.Read(output, 0, output.Length)
+            ' close and release the streams
+            stream.Close()
+            cryptStream.Close()
 
-        ' close and release the streams
-        stream.Close()
-        cryptStream.Close()
-
-        ' return encrypted data
-        Return output
+            ' return encrypted data
+            Return output
+        Finally
+            Try
+                cryptStream.Dispose()
+            Catch ex As CryptographicException
+                ' the final block already failed; that first error is the one passed on
+            End Try
+            stream.Dispose()
+            CryptoTransform.Dispose()
+        End Try
     End Function
 
 End Class
