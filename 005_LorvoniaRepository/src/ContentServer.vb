@@ -39,7 +39,9 @@ Public Class ContentServer
            Dim req As UploadFileRequest = UploadFileRequest.PrepJPG
            ' The server receives the SHA-256 of the exact bytes that are later sent with PUT, so
            ' any change to fileData must come before this line.
-           req.hash = Common.HexString(sha.ComputeHash(fileData))   ' or, get it from the img after it loads
+           Using sha
+               req.hash = Common.HexString(sha.ComputeHash(fileData))   ' or, get it from the img after it loads
+           End Using
            req.contentLength = fileData.Length
            Dim response As UploadFileResponse = Nothing
            Try
@@ -54,13 +56,15 @@ Public Class ContentServer
 
            ' If the response lacks a fileId or an upload URL, no bytes are sent. The method still
            ' returns whatever the response holds, which may be Nothing.
+           If response Is Nothing Then Return Nothing
            If response.fileId IsNot Nothing AndAlso Not String.IsNullOrEmpty(response.uploadUrl) Then
                Try
-                   Dim client As WebClient = New WebClient
-                   ' The content type is fixed to match the PrepJPG request, so only JPEG data
-                   ' agrees with what was declared.
-                   client.Headers.Add(HttpRequestHeader.ContentType, "image/jpeg")
-                   client.UploadData(response.uploadUrl, "PUT", fileData)
+                   Using client As WebClient = New WebClient
+                       ' The content type is fixed to match the PrepJPG request, so only JPEG data
+                       ' agrees with what was declared.
+                       client.Headers.Add(HttpRequestHeader.ContentType, "image/jpeg")
+                       client.UploadData(response.uploadUrl, "PUT", fileData)
+                   End Using
                Catch ex As Exception
                    TTLog.LogMessage(TTLog.LogEventType.ErrorEvent, "Error uploading image", ex.Message)
                    Throw ex
