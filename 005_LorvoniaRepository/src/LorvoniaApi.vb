@@ -249,10 +249,10 @@ Friend Class LorvoniaApi
 		If IPAddress.TryParse(myUri.Host, ipAddress) Then
 			Return myUri.Host
 		Else
-			If Not myUri.Host.Contains(".") Then Return myUri.Host
+			If myUri.Host.IndexOf(".") = myUri.Host.LastIndexOf(".") Then Return myUri.Host
 
-			' For example, "api.host.com" becomes ".host.com". IP addresses and single-label hosts
-			' are returned unchanged.
+			' For example, "api.host.com" becomes ".host.com". IP addresses, single-label hosts and
+			' two-label hosts such as "host.com" are returned unchanged.
 			Return myUri.Host.Substring(myUri.Host.IndexOf("."))
 		End If
 	End Function
