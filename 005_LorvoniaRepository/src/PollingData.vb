@@ -93,9 +93,9 @@ Public Class PollingData
                     ' never also counted as true/false or single response.
                     If oMQuestion.GroupAssignment Then
                         If oMQuestion.Team Then
-                            demographic_poll_count += 1
-                        Else
                             team_poll_count += 1
+                        Else
+                            demographic_poll_count += 1
                         End If
                     ElseIf oMQuestion.TrueFalse Then
                         true_false_poll_count += 1
