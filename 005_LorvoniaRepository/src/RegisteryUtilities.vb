@@ -22,18 +22,21 @@ Friend Class RegisteryUtilities
     End Sub
 
     ''' <summary>
-    ''' Returns Nothing on any failure, including a missing subLocation. CreateSubKey creates
-    ''' mainLocation if it is absent. An empty value name reads the key's default value.
+    ''' Returns Nothing on any failure, including a missing subLocation. A missing mainLocation
+    ''' also returns Nothing; keys are opened read-only. An empty value name reads the key's default value.
     ''' </summary>
     Public Function GetStringValue(ByVal topLevel As Microsoft.Win32.RegistryKey, ByVal mainLocation As String, ByVal subLocation As String, Optional ByVal value As String = "") As String Implements IRegisteryUtilities.GetStringValue
         Dim retVal As String = Nothing
         Try
-            Dim key As Microsoft.Win32.RegistryKey = topLevel.CreateSubKey(mainLocation)
-            If key Is Nothing Then
-                retVal = Nothing
-            Else
-                retVal = CStr(key.OpenSubKey(subLocation, False).GetValue(value))
-            End If
+            Using key As Microsoft.Win32.RegistryKey = topLevel.OpenSubKey(mainLocation, False)
+                If key Is Nothing Then
+                    retVal = Nothing
+                Else
+                    Using subKey As Microsoft.Win32.RegistryKey = key.OpenSubKey(subLocation, False)
+                        retVal = CStr(subKey.GetValue(value))
+                    End Using
+                End If
+            End Using
         Catch ex As Exception
         End Try
         Return retVal
