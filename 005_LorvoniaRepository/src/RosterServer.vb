@@ -379,7 +379,7 @@ Public Class RosterServer
             Dim responseString = requestHandler.Request(ConstructUri(_url, TRIGGER_LIST_SYNC), "POST", "01", Nothing, 10000, "00000000-0000-0000-0000-000000000000", True)
             result = True
         Catch ex As Net.WebException
-            If DirectCast(ex.Response, Net.HttpWebResponse).StatusCode = Net.HttpStatusCode.NotFound Then
+            If TypeOf ex.Response Is Net.HttpWebResponse AndAlso DirectCast(ex.Response, Net.HttpWebResponse).StatusCode = Net.HttpStatusCode.NotFound Then
                 result = False
             Else
                 TTLog.LogMessage(TTLog.LogEventType.ErrorEvent, ex.Message, ex.StackTrace)
