@@ -35,6 +35,8 @@ Friend Class SessionUpload
     ''' <remarks>Use StartSessionUploads to begin uploading sessions to the server.</remarks>
     Private Shared _instance As SessionUpload
 
+    Private ReadOnly _queueLock As New Object
+
 #Region "Properties"
     ''' <summary>
     ''' Returns the singleton instance of the SessionUpload class.
@@ -114,7 +116,9 @@ Friend Class SessionUpload
             ' Directly passed sessions are sent first. Each is tried once and dropped whether the
             ' request works or fails.
             If UnsavedSessionUploads.Count > 0 Then
-                oSession = UnsavedSessionUploads.Dequeue()
+                SyncLock _queueLock
+                    oSession = UnsavedSessionUploads.Dequeue()
+                End SyncLock
                 Try
                     requestHandler.Request(_url + "/", "POST", "01", System.Text.Encoding.UTF8.GetString(oSession.Save().ToArray()) _
                                                   , 10000, "YOUR_APPLICATION_KEY", True)
@@ -177,6 +181,14 @@ Friend Class SessionUpload
         Loop
     End Sub
 
+    Private Sub UploadWorker_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles UploadWorker.RunWorkerCompleted
+        SyncLock _queueLock
+            If UnsavedSessionUploads.Count > 0 AndAlso Not UploadWorker.IsBusy Then
+                UploadWorker.RunWorkerAsync()
+            End If
+        End SyncLock
+    End Sub
+
     Private Sub ReadPreviousUploads()
         If File.Exists(PreviousUploadsFile) Then
             ' A missing file leaves the empty list in place.
@@ -200,11 +212,13 @@ Friend Class SessionUpload
         ' Does nothing until StartSessionUploads has created the worker.
         If UploadWorker IsNot Nothing Then
             Try
-                UnsavedSessionUploads.Enqueue(oSession)
-                ' If the worker is already running, its loop picks up the new session instead.
-                If UploadWorker.IsBusy = False Then
-                    UploadWorker.RunWorkerAsync()
-                End If
+                SyncLock _queueLock
+                    UnsavedSessionUploads.Enqueue(oSession)
+                    ' If the worker is already running, its loop or its completion handler picks up the new session instead.
+                    If UploadWorker.IsBusy = False Then
+                        UploadWorker.RunWorkerAsync()
+                    End If
+                End SyncLock
             Catch ex As Exception
             End Try
         End If
