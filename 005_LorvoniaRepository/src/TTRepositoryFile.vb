@@ -26,7 +26,7 @@ Public Class TTRepositoryFile
             ' returned.
             Try
                 Dim myFile As New FileInfo(_path)
-                If myFile IsNot Nothing Then
+                If myFile.Exists Then
                     _dateModified = myFile.LastWriteTime
                 End If
             Catch
