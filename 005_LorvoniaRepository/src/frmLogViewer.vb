@@ -41,7 +41,9 @@ Public Class frmLogViewer
 
     Private Sub NewLogMessage(message As TTLog.TTLogMessage)
         If message IsNot Nothing AndAlso logQueue IsNot Nothing Then
-            logQueue.Enqueue(message)
+            SyncLock logQueue
+                logQueue.Enqueue(message)
+            End SyncLock
         End If
     End Sub
 
@@ -62,9 +64,11 @@ Public Class frmLogViewer
     Private Sub tmrUpdate_Tick(sender As Object, e As EventArgs) Handles tmrUpdate.Tick
         ' Columns are resized once per batch, not once per message.
         If logQueue.Count > 0 Then
-            Do While logQueue.Count > 0
-                AddMessage(logQueue.Dequeue())
-            Loop
+            SyncLock logQueue
+                Do While logQueue.Count > 0
+                    AddMessage(logQueue.Dequeue())
+                Loop
+            End SyncLock
             If lstEvents.Columns.Count > 0 Then
                 lstEvents.Columns(0).AutoResize(ColumnHeaderAutoResizeStyle.ColumnContent)
                 lstEvents.Columns(1).AutoResize(ColumnHeaderAutoResizeStyle.ColumnContent)
@@ -93,15 +97,15 @@ Public Class frmLogViewer
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         Dim diag As New SaveFileDialog
         diag.DefaultExt = ".json"
-        ' "hh" is a 12-hour clock, so saves at 2:05 and 14:05 on the same day both suggest "0205".
-        diag.FileName = Format(Now, "yyyy-MM-dd hhmm") & ".json"
+        ' "HH" is a 24-hour clock, so saves at 2:05 and 14:05 on the same day suggest "0205" and "1405".
+        diag.FileName = Format(Now, "yyyy-MM-dd HHmm") & ".json"
         diag.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
         If diag.ShowDialog = DialogResult.OK Then
             Try
                 TTLog.LogMessage(TTLog.LogEventType.ActionEvent, "Saving Log", Application.ProductVersion)
                 File.WriteAllText(diag.FileName, JsonConvert.SerializeObject(currentLog, Formatting.Indented))
             Catch ex As Exception
-
+                MessageBox.Show(Me, ex.Message, "Save Log", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
     End Sub
