@@ -12,6 +12,7 @@ Public Class TTPipeClient
 
 #Region "Class Variables"
   Private oLock As New Semaphore(1, 1)
+  Private ReadOnly oIdLock As New Object
 #End Region
 
 #Region "Events"
@@ -91,13 +92,15 @@ Public ReadOnly Property PipeExists() As Boolean
 End Property
 
 ''' <summary>
-''' This shares MsgID with GetData but takes no lock. It returns 1 to 30000: at 30000, MsgID
+''' This shares MsgID with GetData under oIdLock. It returns 1 to 30000: at 30000, MsgID
 ''' becomes 30001, wraps to 2, and 1 is returned.
 ''' </summary>
 Public Function CreateMessageID() As Integer
-  MsgID += 1
-  If MsgID > 30000 Then MsgID = 2
-  Return MsgID - 1
+  SyncLock oIdLock
+    MsgID += 1
+    If MsgID > 30000 Then MsgID = 2
+    Return MsgID - 1
+  End SyncLock
 End Function
 
 Public Function HasResult(ByVal MsgID As Integer) As Boolean
@@ -116,10 +119,13 @@ Public Function GetData(ByVal oMsg As TTMessage, Optional ByVal msTimeOut As Int
   oLock.WaitOne()
   Try
     Dim oTime As Date = Now
-    Dim ID As Integer = MsgID
-    MsgID += 1
-    ' For example, after ID 30000 is used, the next call sends ID 1.
-    If MsgID > 30000 Then MsgID = 1
+    Dim ID As Integer
+    SyncLock oIdLock
+      ID = MsgID
+      MsgID += 1
+      ' For example, after ID 30000 is used, the next call sends ID 1.
+      If MsgID > 30000 Then MsgID = 1
+    End SyncLock
     oMsg.ID = ID
     NamedPipeCommunication.SendClientMessage(oMsg)
     Dim oResult As TTMessage = Nothing
