@@ -40,6 +40,7 @@ Public Class MivoRia
     ''' A value of -1 means no node is under the mouse.
     ''' </summary>
     Private oldNodeIndex As Integer = -1
+    Private oldNode As TreeNode = Nothing
     Private m_bMultipleSelected As Boolean = False
     Private m_oQuestion As TTQuestion
     Private m_oQuestionList As List(Of TTQuestion)
@@ -120,7 +121,7 @@ Public Class MivoRia
             btnEdit.Visible = True
             btnAddStandard.Visible = True
             btnRemove.Visible = True
-            treStandards.ContextMenu = Nothing
+            treStandards.ContextMenu = cmnuTree
             'custom
             Me.cboFiles_SelectedIndexChanged(Me.cboFiles, New EventArgs)
         End If
@@ -434,6 +435,9 @@ Public Class MivoRia
         If e.Button = Windows.Forms.MouseButtons.Right Then
             treStandards.SelectedNode = treStandards.GetNodeAt(e.X, e.Y)
             If treStandards.SelectedNode IsNot Nothing Then
+                Me.menuEdit.Enabled = True
+                Me.menuRemove.Enabled = True
+                Me.menuNew.Enabled = True
                 If treStandards.SelectedNode.Tag = "category" Then
                     Me.menuAdd.Visible = False
                     Me.menuNew.Visible = True
@@ -446,8 +450,7 @@ Public Class MivoRia
                     Me.menuStandard.Visible = False
                 End If
             Else
-                ' These stay disabled until EnableFormButtonsAndMenuItems(True) runs when a list
-                ' is next loaded.
+                ' These stay disabled until a node is right-clicked or a list is next loaded.
                 Me.menuEdit.Enabled = False
                 Me.menuRemove.Enabled = False
                 Me.menuNew.Enabled = False
@@ -463,10 +466,11 @@ Public Class MivoRia
         oTN = treStandards.GetNodeAt(e.X, e.Y)
         If oTN IsNot Nothing Then
             iIndex = oTN.Index
-            ' The tooltip is reset only when the hovered node's sibling index differs from the
-            ' last one, not on every mouse move.
-            If iIndex <> oldNodeIndex Then
+            ' The tooltip is reset only when the hovered node differs from the last one, not on
+            ' every mouse move.
+            If oTN IsNot oldNode Then
                 oldNodeIndex = iIndex
+                oldNode = oTN
                 If tipStandards IsNot Nothing Then
                     If tipStandards.Active Then tipStandards.Active = False
                     If oTN.Text <> Nothing Then
@@ -484,6 +488,7 @@ Public Class MivoRia
         Else
             tipStandards.SetToolTip(treStandards, "")
             oldNodeIndex = -1
+            oldNode = Nothing
         End If
 
     End Sub
@@ -505,6 +510,7 @@ Public Class MivoRia
                 Me.bModified = False
             End If
 
+            Dim sPrevFile As String = Me.currentFile
             Me.currentFile = CType(cboFiles.SelectedItem, String)
 
             ' An empty tree, from a missing or unreadable file, makes Nodes(0) throw. The catch
@@ -512,7 +518,7 @@ Public Class MivoRia
             Try
                 treStandards.SelectedNode = treStandards.Nodes(0)
             Catch ex As Exception
-                If cboFiles.IsHandleCreated AndAlso Me.currentFile <> CStr(cboFiles.SelectedItem) Then
+                If cboFiles.IsHandleCreated AndAlso sPrevFile <> CStr(cboFiles.SelectedItem) Then
                     Lorvonia.Repository.Repository.DisplayCorruptedFileMessage(g_CustomStandardsPath & "\\" & CType(cboFiles.SelectedItem, String))
                 End If
                 EnableFormButtonsAndMenuItems(False)
@@ -1063,6 +1069,7 @@ Public Class MivoRia
 
         lstvStandards.BeginUpdate()
         For ss As Integer = 0 To oList(0).Standards.Count - 1
+            itemFound = True
             For i As Integer = 1 To oList.Count - 1
                 itemFound = False
                 For j As Integer = 0 To oList(i).Standards.Count - 1
@@ -1380,14 +1387,13 @@ Public Class MivoRia
             ' down one place, so advancing after a removal would skip one.
             Do While (i < q.Standards.Count)
                 ' Remove by Standards ID, otherwise by text
-                If (StandardGUIDsAssigned.Contains(q.Standards(i).ID.ToUpper)) Then
+                If (ShowGUID(q.Standards(i).ID) <> ShowGUID(Guid.Empty) AndAlso StandardGUIDsAssigned.Contains(q.Standards(i).ID.ToUpper)) Then
                     q.Standards.Remove(q.Standards(i))
                     q.Parent.MakeDirty()
 
                 ElseIf (StandardTextAssigned.Contains(q.Standards(i).Text)) Then
                     ' A text match removes the standard whatever its ID. Custom standards are
-                    ' removed this way, because their list items carry the tag "NA" rather than
-                    ' their empty-GUID ID.
+                    ' removed this way, because their empty-GUID ID is never matched above.
                     q.Standards.Remove(q.Standards(i))
                     q.Parent.MakeDirty()
                 Else
@@ -1530,7 +1536,7 @@ Public Class MivoRia
             oDoc.DocumentElement.AppendChild(RecurseTree(trv.Nodes(0), oDoc))
             ' The name is cut to 100 characters before ".tps" is added, which matches the
             ' 100-character limit of the new-list input box.
-            If outfilename.Length > 100 Then
+            If Not outfilename.EndsWith(".tps") AndAlso outfilename.Length > 100 Then
                 TTUI.TTMsgBox.ShowForm(My.Resources.Localization.FilenameTooLong, MsgBoxStyle.OkOnly, "DraleZa", Nothing, "OK")
                 outfilename = outfilename.Substring(0, 100)
             End If
@@ -1652,7 +1658,6 @@ Public Class MivoRia
             If itemIsNew Then
                 Try
 
-                    lstvStandards.BeginUpdate()
                     ' A tag of exactly "standard" marks a custom standard with no ID, which is
                     ' listed with the tag "NA". Built-in standards carry "standard" plus 32 hex
                     ' digits (see RecurseStandardTree). Substring(8) leaves those 32 digits, which
@@ -1667,6 +1672,7 @@ Public Class MivoRia
                         standardGUID = New System.Guid(s.ToString)
                     End If
 
+                    lstvStandards.BeginUpdate()
                     lstvStandards.Items.Add(tn.Text, 1).Tag = s
                     lstvStandards.EndUpdate()
                     lstvStandards.Refresh()
@@ -1736,8 +1742,11 @@ Public Class MivoRia
 
     Private Function CheckContains(ByVal sT As String) As Boolean
         ' CheckNode returns False on a match, so this returns True when the name is already used
-        ' at or below TopNode. The comparison ignores case.
-        Return Not CheckNode(treStandards.TopNode, sT)  'return true if name exists
+        ' anywhere in the tree. The comparison ignores case.
+        For Each oRoot As TreeNode In treStandards.Nodes
+            If Not CheckNode(oRoot, sT) Then Return True  'return true if name exists
+        Next
+        Return False
     End Function
     Private Function CheckNode(ByVal node As TreeNode, ByVal st As String) As Boolean
         If st.ToUpper = node.Text.ToUpper Then
@@ -1783,8 +1792,9 @@ Public Class MivoRia
         ' Either answer clears bModified, so choosing No discards the edits without asking again.
         If bModified And Not (currentFile = "") Then
             If TTUI.TTMsgBox.ShowForm(DisplayString(My.Resources.Localization.StandardModified, currentFile), MsgBoxStyle.YesNo, My.Resources.Localization.Standards, Nothing, "OK") = DialogResult.Yes Then
-                ' currentFile is passed ByRef, so WriteToXml can change it, either truncating it
-                ' to 100 characters or adding ".tps". Later saves then use that final name.
+                ' currentFile is passed ByRef, so WriteToXml can change it, either truncating a
+                ' name without ".tps" to 100 characters or adding ".tps". Later saves then use
+                ' that final name.
                 WriteToXml(treStandards, g_CustomStandardsPath, currentFile)
             End If
             bModified = False
