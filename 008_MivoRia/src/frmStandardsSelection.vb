@@ -502,8 +502,10 @@ Public Class frmStandardsSelection
                                 Else
                                     standard.UpdateDate = "1/1/2000"
                                 End If
-                                Standards.g_DownloadedStandards.Add(standard)
                                 bSuccessful = DownloadStandards(oWSStandards, sAbbrev)
+                                If bSuccessful Then
+                                    Standards.g_DownloadedStandards.Add(standard)
+                                End If
                             End If
                         End If
                     End If
@@ -568,33 +570,31 @@ Public Class frmStandardsSelection
 
             'download standards file
             Dim prod As HttpWebRequest = WebRequest.Create(sDownloadUrl)
-            Dim resp As HttpWebResponse = prod.GetResponse()
-            stream = resp.GetResponseStream()
-
-            Dim bytesToRead As Integer = receivebuf.Length
-            Dim totalBytes As Integer = 0
-            Dim bytesRead As Integer = 0
-
-            While bytesToRead > 0
-                bytesRead = stream.Read(receivebuf, totalBytes, bytesToRead)
-                If bytesRead = 0 Then
-                    Exit While
-                End If
-
-                totalBytes += bytesRead
-                bytesToRead -= bytesRead
-
-            End While
-
             sFilePath = Common.g_StandardsPath
 
-            Dim fs As New FileStream(sFilePath & "\" & sAbbrev, FileMode.OpenOrCreate, FileAccess.Write)
-            fs.Write(receivebuf, 0, totalBytes)
-            stream.Close()
-            fs.Close()
+            Using resp As HttpWebResponse = prod.GetResponse()
+                stream = resp.GetResponseStream()
+
+                Dim bytesToRead As Integer = receivebuf.Length
+                Dim totalBytes As Integer = 0
+                Dim bytesRead As Integer = 0
+
+                Using fs As New FileStream(sFilePath & "\" & sAbbrev, FileMode.Create, FileAccess.Write)
+                    While bytesToRead > 0
+                        bytesRead = stream.Read(receivebuf, 0, bytesToRead)
+                        If bytesRead = 0 Then
+                            Exit While
+                        End If
+
+                        fs.Write(receivebuf, 0, bytesRead)
+                        totalBytes += bytesRead
+
+                    End While
+                End Using
+                stream.Close()
+            End Using
             prod = Nothing
             stream = Nothing
-            fs = Nothing
 
             ExtractStandards(sFilePath & "\" & sAbbrev, sFilePath)
 
@@ -608,24 +608,25 @@ Public Class frmStandardsSelection
     End Function
 
     Private Sub ExtractStandards(ByVal sFileToUnzip As String, ByVal sDestination As String)
-        Dim ZipFileToExtractTo As Ionic.Zip.ZipFile = New Ionic.Zip.ZipFile()
+        Dim ZipFileToExtractTo As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(sFileToUnzip)
 
         ZipFileToExtractTo.ZipErrorAction = Ionic.Zip.ZipErrorAction.Skip
-
-        ZipFileToExtractTo = Ionic.Zip.ZipFile.Read(sFileToUnzip)
 
         Dim sBasePath As String = Path.GetFullPath(If(String.IsNullOrEmpty(sDestination), ".", sDestination))
         If Not sBasePath.EndsWith(Path.DirectorySeparatorChar.ToString()) Then
             sBasePath &= Path.DirectorySeparatorChar
         End If
 
-        For Each oEntry As Ionic.Zip.ZipEntry In ZipFileToExtractTo.Entries
-            Dim sTargetPath As String = Path.GetFullPath(Path.Combine(sBasePath, oEntry.FileName))
-            If sTargetPath.StartsWith(sBasePath, StringComparison.OrdinalIgnoreCase) Then
-                oEntry.Extract(sDestination, Ionic.Zip.ExtractExistingFileAction.OverwriteSilently)
-            End If
-        Next
-        ZipFileToExtractTo.Dispose()
+        Try
+            For Each oEntry As Ionic.Zip.ZipEntry In ZipFileToExtractTo.Entries
+                Dim sTargetPath As String = Path.GetFullPath(Path.Combine(sBasePath, oEntry.FileName))
+                If sTargetPath.StartsWith(sBasePath, StringComparison.OrdinalIgnoreCase) Then
+                    oEntry.Extract(sDestination, Ionic.Zip.ExtractExistingFileAction.OverwriteSilently)
+                End If
+            Next
+        Finally
+            ZipFileToExtractTo.Dispose()
+        End Try
 
     End Sub
 
@@ -733,24 +734,25 @@ Public Class frmStandardsSelection
             Me.Refresh()
 
             RemoveStandards(update, False)
-            DownloadStandards(oWS, update)
-            For Each standard As Standards.Standard In Standards.g_DownloadedStandards
-                If standard.StateCode = update Then
-                    If dStandardUpdateDates.ContainsKey(update) Then
-                        standard.UpdateDate = dStandardUpdateDates(update)
-                        Exit For
-                    Else
-                        standard.UpdateDate = New Date(2001, 1, 1)
+            If DownloadStandards(oWS, update) Then
+                For Each standard As Standards.Standard In Standards.g_DownloadedStandards
+                    If standard.StateCode = update Then
+                        If dStandardUpdateDates.ContainsKey(update) Then
+                            standard.UpdateDate = dStandardUpdateDates(update)
+                            Exit For
+                        Else
+                            standard.UpdateDate = New Date(2001, 1, 1)
+                        End If
                     End If
-                End If
-            Next
+                Next
+            End If
 
         Next
 
         frm.proUpdatingStandards.Value = frm.proUpdatingStandards.Maximum
         frm.proUpdatingStandards.Refresh()
         frm.Refresh()
-        frm.Hide()
+        frm.Close()
 
         WriteStandardsXML()
 
