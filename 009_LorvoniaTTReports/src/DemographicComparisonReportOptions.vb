@@ -186,6 +186,7 @@ Public Class DemographicComparisonReportOptions
         End If
         ' Stops the slice handler from redrawing while the list is rebuilt; one redraw follows at
         ' the end.
+        Dim wasLoading As Boolean = _isLoading
         _isLoading = True
         cboSlice.SelectedItem = sliceDemographic
         ' Slicing needs at least one checked group and one left unchecked. With 3 groups and 1
@@ -197,7 +198,7 @@ Public Class DemographicComparisonReportOptions
             cboSlice.Enabled = False
             cboSlice.SelectedItem = My.Resources.Localization.None
         End If
-        _isLoading = False
+        _isLoading = wasLoading
         If cboSlice.SelectedItem IsNot Nothing AndAlso cboSlice.SelectedItem IsNot My.Resources.Localization.None Then
             _report.SliceByDemographic = CType(cboSlice.SelectedItem, TTDemographic)
         Else
