@@ -18,9 +18,13 @@ Public Class ReportPagingOptions
     Public Sub Populate(ByVal _session As ITTQuestionList, ByVal activeOnly As Boolean)
         ' VB "/" yields a Double, which is rounded into the Integer before flooring; for example,
         ' 30 questions gives 10000 / 30 = 333.33, which becomes 333.
-        _pageSize = responsePageSize / _session.QuestionCount
-        ' Rounds down to a multiple of ten, so 333 becomes 330.
-        _pageSize = Math.Floor(_pageSize / 10) * 10
+        If _session.QuestionCount > 0 Then
+            _pageSize = responsePageSize / _session.QuestionCount
+        Else
+            _pageSize = responsePageSize
+        End If
+        ' Rounds down to a multiple of ten when at least ten, so 333 becomes 330; never below one.
+        _pageSize = Math.Max(1, If(_pageSize >= 10, CInt(Math.Floor(_pageSize / 10) * 10), _pageSize))
 
         pages = New List(Of List(Of TTParticipant))
         Dim sortedParticipants As List(Of TTParticipant) = Nothing
