@@ -316,7 +316,7 @@ Public MustInherit Class TTBaseReport
         _htmlString?.Append("position: relative;")
         _htmlString?.Append("float: left;")
         _htmlString?.Append("left: 0px;")
-        _htmlString?.Append("width: 1440;")
+        _htmlString?.Append("width: 1440px;")
         _htmlString?.Append("margin-bottom: 10px;")
         _htmlString?.Append("}")
 
@@ -682,26 +682,31 @@ Public MustInherit Class TTBaseReport
         ' CInt rounds the measured size, with halves going to the even number: a width of
         ' 123.6 gives 124 and 122.5 gives 122. The whole bitmap is sized from MeasureString,
         ' including its padding.
-        Dim NewImage As Bitmap = New Bitmap(CInt(sizeF.Width), CInt(sizeF.Height))
-        Dim g = Drawing.Graphics.FromImage(NewImage)
+        Using NewImage As Bitmap = New Bitmap(CInt(sizeF.Width), CInt(sizeF.Height))
+            Using g = Drawing.Graphics.FromImage(NewImage)
 
-        ' The transparent background lets the page colour show around the bars.
-        g.Clear(Color.Transparent)
-        g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
+                ' The transparent background lets the page colour show around the bars.
+                g.Clear(Color.Transparent)
+                g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
 
-        'Draw the bar code
-        g.DrawString(html, BarcodeFont, New SolidBrush(Color.Black), 0, 0)
+                'Draw the bar code
+                Using barBrush As New SolidBrush(Color.Black)
+                    g.DrawString(html, BarcodeFont, barBrush, 0, 0)
+                End Using
+            End Using
 
-        'Get the bar code as an image
-        Dim memStream As New MemoryStream()
-        Dim byteString As String
-        NewImage.Save(memStream, System.Drawing.Imaging.ImageFormat.Png)
-        memStream.Flush()
-        ' GetBuffer returns the whole internal buffer, which can be longer than the bytes
-        ' written; the length limits the encoding to the actual PNG data.
-        byteString = Convert.ToBase64String(memStream.GetBuffer(), 0,
-                                    CInt(memStream.Length))
-        html = "<img src=""data:image/png;base64," & byteString & """/>"
+            'Get the bar code as an image
+            Using memStream As New MemoryStream()
+                Dim byteString As String
+                NewImage.Save(memStream, System.Drawing.Imaging.ImageFormat.Png)
+                memStream.Flush()
+                ' GetBuffer returns the whole internal buffer, which can be longer than the bytes
+                ' written; the length limits the encoding to the actual PNG data.
+                byteString = Convert.ToBase64String(memStream.GetBuffer(), 0,
+                                            CInt(memStream.Length))
+                html = "<span><img src=""data:image/png;base64," & byteString & """/>"
+            End Using
+        End Using
         Return html & postHtml
     End Function
 #End Region
