@@ -385,7 +385,7 @@ Public Class TTDemographicComparisonReport
 			End If
 
 			If ExportHtmlFile(fileName, html) Then
-				Analytics.AddReport(CType([Enum].Parse(GetType(Analytics.ReportType), ReportType.ToString), Analytics.ReportType), Analytics.OutputType.EXCEL, (Now - tStart).TotalMilliseconds, _session.ParticipantCount, _session.QuestionCount)
+				Analytics.AddReport(CType([Enum].Parse(GetType(Analytics.ReportType), ReportType.ToString), Analytics.ReportType), Analytics.OutputType.HTML, (Now - tStart).TotalMilliseconds, _session.ParticipantCount, _session.QuestionCount)
 				Return True
 			End If
 
