@@ -47,7 +47,7 @@ Public Class TTDemographicReport
     Private Sub AddDemographicFilters()
         Dim tempList As New List(Of String)
         _htmlString?.Append("<div style='padding-bottom: 20px; width: 690px;'><b>" & My.Resources.Localization.demographics & My.Resources.Localization.labelSeparator & "</b> ")
-        For Each demographic As TTDemographic In _demographics
+        For Each demographic As TTDemographic In If(_demographics, New List(Of TTDemographic))
             For Each demographicGroupOption As TTDemographicGroupOption In demographic.DemographicGroupOptions
                 If demographicGroupOption.IsSelected Then
                     ' Names are HTML-encoded here, and the export list receives these same encoded
