@@ -334,12 +334,12 @@ Public Class TTParticipantReport
 
                 ' Both totals keep adding whether or not their columns are shown, so the totals
                 ' percentage always counts performance plus participation points.
-                totalScore += gradeEntry.Score
+                totalScore += If(gradeEntry?.Score, 0)
                 If _showPerformancePoints Then
                     _htmlString?.Append("<td>")
                     ' A session with no score shows "-" instead of a number, but its Score is
                     ' still added to the total above.
-                    If gradeEntry.HasScore Then
+                    If Not IsNothing(gradeEntry) AndAlso gradeEntry.HasScore Then
                         _htmlString?.Append(Format(gradeEntry.Score, DOUBLE_FORMAT_TWO_DECIMALS))
                     Else
                         _htmlString?.Append("-")
@@ -347,12 +347,12 @@ Public Class TTParticipantReport
                     _htmlString?.Append("</td>")
                 End If
 
-                totalParticipationPoints += gradeEntry.ParticipationPoints
+                totalParticipationPoints += If(gradeEntry?.ParticipationPoints, 0)
                 If _showParticipationPoints Then
                     _htmlString?.Append("<td>")
                     ' The participation cell also checks HasScore, not the participation value, so
                     ' an unscored session shows "-" here too.
-                    If gradeEntry.HasScore Then
+                    If Not IsNothing(gradeEntry) AndAlso gradeEntry.HasScore Then
                         _htmlString?.Append(Format(gradeEntry.ParticipationPoints, DOUBLE_FORMAT_TWO_DECIMALS))
                     Else
                         _htmlString?.Append("-")
@@ -364,7 +364,7 @@ Public Class TTParticipantReport
                 _htmlString?.Append(Format(session.TotalPoints, DOUBLE_FORMAT_TWO_DECIMALS))
                 _htmlString?.Append("</td>")
 
-                If session.TotalPoints <> 0 Then
+                If session.TotalPoints <> 0 AndAlso Not IsNothing(gradeEntry) Then
                     ' A session percentage counts both kinds of points. For example a score of 8
                     ' plus 2 participation points out of 12 possible gives 10 / 12, shown as
                     ' "83.33%".
