@@ -91,11 +91,16 @@ Public Class TTReports
 #Region "Public Methods"
 
     ''' <summary>
-    ''' Only this parameterless Dispose destroys the workbook queue form. The designer's
-    ''' Dispose(Boolean) does not.
+    ''' Runs the base disposal. The workbook queue form is destroyed when the control is
+    ''' disposed, on either path.
     ''' </summary>
     Public Overloads Sub Dispose()
+        MyBase.Dispose()
+    End Sub
+
+    Private Sub TTReports_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
         _frmExcelWorkbookQueue.Destroy()
+        frmPrinter.Dispose()
     End Sub
 
     ''' <summary>
@@ -390,6 +395,7 @@ Public Class TTReports
         Dim html = reportHtml
         AddHeaderHtml(html)
 
+        frmPrinter.Dispose()
         frmPrinter = New frmReportPrinter()
         frmPrinter.LoadReport(html)
         frmPrinter.Show(Me)
@@ -409,6 +415,7 @@ Public Class TTReports
         Dim html = reportHtml
         AddHeaderHtml(html)
 
+        frmPrinter.Dispose()
         frmPrinter = New frmReportPrinter()
         frmPrinter.LoadReport(html)
         frmPrinter.ShowDialog(Me)
@@ -614,6 +621,10 @@ Public Class TTReports
                     ' Exit Try still runs Finally, so the working files are deleted on cancel
                     ' too.
                     If result = Windows.Forms.DialogResult.Cancel Then Exit Try
+                    If Not File.Exists(If(filterType = ".csv", filePath, xlsFilePath)) Then
+                        MsgBox(DisplayString(My.Resources.Localization.ErrorGeneratingExport, My.Application.Info.ProductName), MsgBoxStyle.Critical, My.Application.Info.ProductName)
+                        Exit Try
+                    End If
                     ' TryToDelete returns True when the file is deleted or was never there. It
                     ' returns False only on an IOException, such as the file being open
                     ' elsewhere, and that case shows FileInUse. Other exceptions go to the
