@@ -157,8 +157,10 @@ Public Class TTResultsByParticipantBarcodeReport
         _htmlString?.Append("<td style='padding-bottom: 10px;' nowrap>")
         ' This empty named anchor is what browser.Document.Links counts.
         ' ScrollToNextParticipant and ScrollToPreviousParticipant step through one anchor per
-        ' info block.
-        _htmlString?.Append("<a name='" & participant.Key & "' href=''></a>")
+        ' participant, written on the first info block only.
+        If IsNothing(participantData.responses) Then
+            _htmlString?.Append("<a name='" & participant.Key & "' href=''></a>")
+        End If
         _htmlString?.Append(HTMLEncode(fullName))
         _htmlString?.Append("</td>")
         _htmlString?.Append("</tr>")
@@ -221,9 +223,12 @@ Public Class TTResultsByParticipantBarcodeReport
         _htmlString?.Append("</div>")
         _htmlString?.Append("</div>")
 
-        ' This replaces the response list for the current participant. It must run before any
+        ' This creates the response list for the current participant on its first info block
+        ' only. It must run before any
         ' AddQuestionRow for this participant, because AddResponse appends to it.
-        participantData.responses = New List(Of TTJavaLibrary.ResponseData)
+        If IsNothing(participantData.responses) Then
+            participantData.responses = New List(Of TTJavaLibrary.ResponseData)
+        End If
     End Sub
 
     Private Sub AddQuestionTable(ByVal participant As TTParticipant)
@@ -323,7 +328,10 @@ Public Class TTResultsByParticipantBarcodeReport
             AddParticipantInfo(participant)
 
             _htmlString?.Append("<table class='reportTable' style='width: 100%;'>")
+            ' Each standard page writes its own headers, which count the columns afresh.
+            _headerCount = 2
             AddQuestionTableHeaders()
+            AddStandard(myStandard, numCorrect, numQuestions)
 
             ' Each standard's question IDs are exported only the first time the standard is
             ' seen. For later participants standardData is Nothing and the ID list is left as
@@ -370,6 +378,7 @@ Public Class TTResultsByParticipantBarcodeReport
         _htmlString?.Append("</td></tr>")
 
         percentageData.standardId = standard.ID
+        participantData.standardsPercentages.Add(percentageData)
     End Sub
 
     Private Sub AddQuestionRow(ByVal question As TTSessionLibrary.ITTQuestion, questionNum As Integer, isEvenRow As Boolean, ByVal participant As TTParticipant)
@@ -490,6 +499,7 @@ Public Class TTResultsByParticipantBarcodeReport
     ''' barcode and caption columns are all left out, so the three rows stay aligned.
     ''' </summary>
     Private Sub AddSectionHeaders(ByVal participant As TTParticipant, ByVal sessionId As String, ByVal dateCreated As Date)
+        Dim userInfo As String = If(_session.BaseSession.IsAnonymous, "-", participant.Userinfo)
         _htmlString?.Append("<tr>")
         _htmlString?.Append("<th>" & My.Resources.Localization.userId & "</th>")
         If Not String.IsNullOrEmpty(sessionId) Then _htmlString?.Append("<th>Session</th>")
@@ -497,10 +507,10 @@ Public Class TTResultsByParticipantBarcodeReport
         _htmlString?.Append("</tr>")
         ' The barcode encodes the HTML-encoded user info, and the row below prints the same
         ' text readable. The date barcode uses the short date format.
-        _htmlString?.Append("<tr><td style='text-align: center;'>" & BarcodeEncode(HTMLEncode(participant.Userinfo)) & "</td>")
+        _htmlString?.Append("<tr><td style='text-align: center;'>" & BarcodeEncode(HTMLEncode(userInfo)) & "</td>")
         If Not String.IsNullOrEmpty(sessionId) Then _htmlString?.Append("<td style='text-align: center;'>" & BarcodeEncode(HTMLEncode(sessionId)) & "</td>")
         _htmlString?.Append("<td style='text-align: center;'>" & BarcodeEncode(FormatDateTime(dateCreated, DateFormat.ShortDate).ToString) & "</td></tr>")
-        _htmlString?.Append("<tr><td style='text-align: center;'>" & HTMLEncode(participant.Userinfo) & "</td>")
+        _htmlString?.Append("<tr><td style='text-align: center;'>" & HTMLEncode(userInfo) & "</td>")
         If Not String.IsNullOrEmpty(sessionId) Then _htmlString?.Append("<td style='text-align: center;'>" & HTMLEncode(sessionId) & "</td>")
         _htmlString?.Append("<td style='text-align: center;'>" & FormatDateTime(dateCreated, DateFormat.ShortDate).ToString & "</td></tr>")
     End Sub
