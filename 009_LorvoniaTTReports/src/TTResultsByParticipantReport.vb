@@ -186,9 +186,6 @@ Inherits TTBaseSessionReport
             End If
             _htmlString?.Append("'>")
 
-            If participants(i).DisplayName = "Sample, Pat" Then
-                Stop
-            End If
             AddParticipantInfo(participants(i))
             AddQuestionTable(participants(i))
 
