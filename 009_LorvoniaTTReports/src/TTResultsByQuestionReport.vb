@@ -130,6 +130,7 @@ Public Class TTResultsByQuestionReport
     Private _currentStandardData As TTJavaLibrary.StandardData = Nothing
 
     Protected Shared oChart As TTUI.TTChart
+    Private Shared ReadOnly _chartFont As New Font("Arial", 8)
 
 #End Region
 #Region "Constructors"
@@ -845,6 +846,8 @@ Public Class TTResultsByQuestionReport
             ' GetBuffer may be longer than the data written; limiting it to Length keeps the
             ' same bytes that ToArray gave the export.
             Me._htmlString?.Append("<img src='data:image/png;base64," & Convert.ToBase64String(memStream.GetBuffer, 0, memStream.Length) & "' width='100%'>")
+            memStream.Dispose()
+            wordCloudImage.Dispose()
 
             Me._htmlString?.Append("</div>")
             Me._htmlString?.Append("</div>")
@@ -880,6 +883,8 @@ Public Class TTResultsByQuestionReport
             End If
 
             Me._htmlString?.Append("<img src='data:image/png;base64," & Convert.ToBase64String(memStream.GetBuffer, 0, memStream.Length) & "' width='100%'>")
+            memStream.Dispose()
+            wordCloudImage.Dispose()
 
             Me._htmlString?.Append("</div>")
             Me._htmlString?.Append("</div>")
@@ -928,7 +933,7 @@ Public Class TTResultsByQuestionReport
         ' An absolute file URI is written here; ExportAsHtml rewrites its prefix into a
         ' relative path.
         Me._htmlString?.Append("<img style='max-width: 100%; max-height: auto' src=""" & imageUri.AbsoluteUri & """>")
-        Me._htmlString?.Append("</div></div>")
+        Me._htmlString?.Append("</div>")
     End Sub
 
     Private Sub AddResultChartTotals(results As TTResults, question As ITTQuestion)
@@ -1064,7 +1069,7 @@ Public Class TTResultsByQuestionReport
 
                 ' The properties are set on every call so each bitmap uses these settings,
                 ' whatever the shared chart held before.
-                oChart.DisplayFont = New Font("Arial", 8)
+                oChart.DisplayFont = _chartFont
                 oChart.LabelOffset = -6
                 oChart.ChartType = TTUI.TTChart.TPAWChartType.Bar
                 oChart.UseAntiAliasing = True
@@ -1087,6 +1092,7 @@ Public Class TTResultsByQuestionReport
 
                 Catch ex As System.Exception
                 End Try
+                bmp?.Dispose()
 
                 Me._htmlString?.Append("<div style='float: left; width: 300px; position: absolute; bottom: 0px; left: 440px;'>")
                 Me._htmlString?.Append("<img src=""" & chartUri.AbsoluteUri & """>")
