@@ -157,7 +157,7 @@ Public Class TTSessionLogReport
 			_htmlString?.AppendLine("</td>")
 
 			_htmlString?.AppendLine("<td style='padding-left: 10px;'>")
-			_htmlString?.AppendLine(logEvent._text)
+			_htmlString?.AppendLine(System.Net.WebUtility.HtmlEncode(logEvent._text))
 			_htmlString?.AppendLine("</td>")
 			_htmlString?.AppendLine("</tr>")
 
