@@ -248,7 +248,7 @@ Public Class TTStudentQuestionListReport
                 ' placeholder.
                 answerText = question.Answers(ai).HTMLWithFullImagePaths
             ElseIf Not String.IsNullOrEmpty(question.Answers(ai).Text) Then
-                answerText = question.Answers(ai).Text
+                answerText = System.Web.HttpUtility.HtmlEncode(question.Answers(ai).Text)
             Else
                 answerText = MultiChoiceQuestion.EmptyAnswerText
             End If
@@ -303,7 +303,7 @@ Public Class TTStudentQuestionListReport
             If Not String.IsNullOrEmpty(question.Match(i).HTML) Then
                 matchString = question.Match(i).HTMLWithFullImagePaths
             ElseIf Not String.IsNullOrEmpty(question.Match(i).Text) Then
-                matchString = question.Match(i).Text
+                matchString = System.Web.HttpUtility.HtmlEncode(question.Match(i).Text)
             Else
                 matchString = question.EmptyMatchText
             End If
