@@ -221,16 +221,10 @@ Public Class TTTeacherQuestionListReport
             ' it.
             Dim prevNarrativeGuid As Guid = Guid.NewGuid()
             Dim narrativeGuid As Guid = question.NarrativeGUID
-            ' Earlier questions are found by comparing Text. The scan stops at the first question
-            ' with the same text, so a duplicate-text question is compared against whatever came
-            ' before the first copy.
-            For Each prevQuestion As TTSessionLibrary.ITTQuestion In question.Parent.Questions
-                If question.Text = prevQuestion.Text Then
-                    Exit For
-                Else
-                    prevNarrativeGuid = prevQuestion.NarrativeGUID
-                End If
-            Next
+            ' The previous question is found by its position in the session.
+            If i > 0 Then
+                prevNarrativeGuid = _session.Question(i - 1).NarrativeGUID
+            End If
 
             If prevNarrativeGuid <> narrativeGuid Then
                 narrativeHTML = question.Parent.Narratives.Find(Function(s) s.GUID = narrativeGuid).GetHTML()
@@ -336,7 +330,7 @@ Public Class TTTeacherQuestionListReport
             If Not String.IsNullOrEmpty(question.Answers(j).HTML) Then
                 answerText = question.Answers(j).HTMLWithFullImagePaths
             ElseIf Not String.IsNullOrEmpty(question.Answers(j).Text) Then
-                answerText = question.Answers(j).Text
+                answerText = Web.HttpUtility.HtmlEncode(question.Answers(j).Text)
             Else
                 answerText = TTSessionLibrary.MultiChoiceQuestion.EmptyAnswerText
             End If
@@ -372,7 +366,7 @@ Public Class TTTeacherQuestionListReport
             If Not String.IsNullOrEmpty(question.Match(i).HTML) Then
                 answerText = question.Match(i).HTMLWithFullImagePaths
             ElseIf Not String.IsNullOrEmpty(question.Match(i).Text) Then
-                answerText = question.Match(i).Text
+                answerText = Web.HttpUtility.HtmlEncode(question.Match(i).Text)
             Else
                 answerText = question.EmptyMatchText
             End If
@@ -517,7 +511,7 @@ Public Class TTTeacherQuestionListReport
             If source = "statestandard" And stand.State <> g_oSettings.UserState Then
                 Continue For
             ElseIf source = "statestandard" Then
-                stateStandardHTML &= String.Format("<div>{0}: {1}: {2}", localheader, stand.State, sourceText)
+                stateStandardHTML &= String.Format("<div>{0}: {1}: {2}</div>", localheader, stand.State, sourceText)
             Else
                 ' The first standard of a source opens "<div>LOC: a". Later ones are appended as "
                 ' | b", giving "LOC: a | b".
@@ -528,7 +522,7 @@ Public Class TTTeacherQuestionListReport
                 End If
             End If
         Next
-        stateStandardHTML &= "</div>"
+        If source <> "statestandard" Then stateStandardHTML &= "</div>"
         Return stateStandardHTML
     End Function
     ''' <summary>
