@@ -140,7 +140,7 @@ Public Class frmExcelWorkbookQueue
       Dim closeParan As Integer = newSheetName.LastIndexOf(")")
       If openParan >= 0 AndAlso closeParan >= 0 AndAlso IsNumeric(newSheetName.Substring(openParan, (closeParan - openParan) + 1)) Then
         ' The character just before "(" is dropped, since it is the space this method adds.
-        baseName = newSheetName.Substring(0, openParan - 1)
+        baseName = newSheetName.Substring(0, Math.Max(openParan - 1, 0))
         i = Integer.Parse(newSheetName.Substring(openParan + 1, closeParan - openParan - 1))
         i = i + 1
       Else
@@ -205,7 +205,7 @@ Public Class frmExcelWorkbookQueue
 
   Private Sub dgvWorkbookQueue_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvWorkbookQueue.CellMouseDown
     ' Select right clicked row
-    If (e.Button = MouseButtons.Right) Then
+    If (e.Button = MouseButtons.Right) AndAlso e.RowIndex >= 0 Then
       Dim row As DataGridViewRow = dgvWorkbookQueue.Rows(e.RowIndex)
       ' Right-click moves the current cell to this row and makes it the only selected row, so the
       ' context menu acts on it. Any failure is ignored and leaves the selection as it was.
@@ -262,7 +262,7 @@ Public Class frmExcelWorkbookQueue
       If String.IsNullOrEmpty(currentValue) Then
         dgvWorkbookQueue.CancelEdit()
       Else
-        If Not IsValidSheetName(e.FormattedValue) Then
+        If CStr(currentValue).IndexOfAny(_invalidSheetNameCharacters) >= 0 OrElse Not IsValidSheetName(e.FormattedValue) Then
           e.Cancel = True
         End If
       End If
@@ -435,8 +435,10 @@ Public Class frmExcelWorkbookQueue
       frmProgress.StopProgress(progressHandle)
       Me.Enabled = True
 
-      ' Open up report
-      Common.OpenReportExport(excelSaveFileDialog.FileName)
+      ' Open up report (the queue is emptied only after a successful export)
+      If _sheets.Count = 0 Then
+        Common.OpenReportExport(excelSaveFileDialog.FileName)
+      End If
 
       backWorker.Dispose()
 
@@ -463,14 +465,19 @@ Public Class frmExcelWorkbookQueue
         IO.File.WriteAllBytes(filePath, Convert.FromBase64String(response.fileData))
         ' The result is True only after the file bytes were written.
         e.Result = True
-
-        ' Save report analytic on successful export
-        SendExportAnalytics(Now - startTime)
-
-      Catch
-        ' Logging is done within the export function
+      Catch ex As Exception
+        LogError("Excel workbook file write failed", Nothing, ex)
         e.Result = False
       End Try
+
+      If e.Result = True Then
+        Try
+          ' Save report analytic on successful export
+          SendExportAnalytics(Now - startTime)
+        Catch ex As Exception
+          LogError("Excel workbook export analytics failed", Nothing, ex)
+        End Try
+      End If
 
     Else
       e.Result = False
