@@ -348,7 +348,7 @@ Public Class RENRENOViewer
 
     Public Sub Print(Optional showPrintDialog As Boolean = True)
         ' $O2.12.04 : 2295504
-        If IsNothing(Me.m_PDFViewerControl) Then
+        If IsNothing(Me.m_PDFViewerControl) AndAlso Not Me.m_UsingBackupBrowser Then
             Return
         End If
 
