@@ -66,7 +66,9 @@ Public Class Animator
     ''' </summary>
     Public Sub startAnimation()
         If isAnimating Then Return
-        isAnimating = True : animTimer = New Timer()
+        isAnimating = True
+        If animTimer IsNot Nothing Then animTimer.Stop() : RemoveHandler animTimer.Tick, AddressOf animate
+        animTimer = New Timer()
         animTimer.Interval = FREQUENCY
         AddHandler animTimer.Tick, AddressOf animate
         animStartTime = Now : animTimer.Start()
@@ -83,6 +85,7 @@ Public Class Animator
     End Property
 
     Public Sub stopAnimation()
+        If animTimer Is Nothing Then Return
         animTimer.Stop() : isAnimating = False
         animTimer = Nothing
         ' Swapping start and end here means the next startAnimation runs back toward the original
@@ -124,11 +127,11 @@ Public Class Animator
         ' The duration is in milliseconds.
         Dim timeElapsed = (Now - animStartTime).TotalMilliseconds
         Dim increment = (propDelta * (timeElapsed / animDuration))
-        Dim newValue = animProperty.getValue - (propStartValue - increment)
+        Dim newValue = (propStartValue - increment) - animProperty.getValue
         If timeElapsed < animDuration Then
             ' still animating
             setValue(propStartValue - increment)
-            RaiseEvent animationFired(newValue, increment)
+            RaiseEvent animationFired(newValue, propStartValue - increment)
         Else
             ' animation completed
             setValue(propEndValue)
