@@ -24,6 +24,7 @@ Public Class frmProgressMonitor
 
     Private eSortOrder As SortOrder = SortOrder.None
     Private ilComplete As ImageList = Nothing '' holds images "submitted", "complete", "ellipses (pending)" for coloring the status cell
+    Private oQuestionFont As New System.Drawing.Font("Arial Unicode MS", 8.25)
     Public Event UpdateFeedbackStatus(ByVal NewMessages As Boolean)
 
     Private IndividualData As New DataTable
@@ -415,6 +416,9 @@ Public Class frmProgressMonitor
         If Me.oUpdateTimer IsNot Nothing Then
             Me.oUpdateTimer.Stop()
         End If
+        If Me.oQuestionFont IsNot Nothing Then
+            Me.oQuestionFont.Dispose()
+        End If
     End Sub
 
     Private Sub frmProgressMonitor_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -537,7 +541,7 @@ Public Class frmProgressMonitor
 
             ' The cells show check, X and circle-slash symbols, so a font with those glyphs is
             ' set.
-            e.CellStyle.Font = New System.Drawing.Font("Arial Unicode MS", 8.25)
+            e.CellStyle.Font = Me.oQuestionFont
 
             If Me.dgvIndividual.Rows(e.RowIndex).Cells(2).Value IsNot Nothing Then
                 oPart = m_oSession.ParticipantList.Participants(Me.dgvIndividual.Rows(e.RowIndex).Cells(2).Value.ToString)
@@ -1013,7 +1017,7 @@ Public Class frmProgressMonitor
         ' The status image is rebuilt only when the stored status code changes, not on every
         ' response.
         If Me.ParticipantStatus(iRowIndex) <> GetReceivedStatus(oParticipant) Then
-            Me.IndividualData.Rows(iRowIndex).Item(1) = GetReceivedStatusImage(oParticipant, Me.dgvIndividual.Rows(iRowIndex))
+            Me.IndividualData.Rows(iRowIndex).Item(1) = GetReceivedStatusImage(oParticipant, Me.GetGridRow(iRowIndex))
             Me.ParticipantStatus(iRowIndex) = GetReceivedStatus(oParticipant)
         End If
 
@@ -1060,9 +1064,22 @@ Public Class frmProgressMonitor
     ''' </summary>
     Private Sub AddAnswer(ByVal oParticipant As TTParticipant, ByVal oQuestion As TTQuestion)
         For Each oResponse As TTResponse In oQuestion.Responses
-            AddResponse(oParticipant, oResponse, oQuestion.Index, True)
+            If oResponse.Responder IsNot Nothing Then
+                AddResponse(oResponse.Responder.Participant, oResponse, oQuestion.Index, True)
+            End If
         Next
     End Sub
+
+    Private Function GetGridRow(ByVal iRowIndex As Integer) As DataGridViewRow
+        Dim oDataRow As DataRow = Me.IndividualData.Rows(iRowIndex)
+        For Each oGridRow As DataGridViewRow In Me.dgvIndividual.Rows
+            Dim oView As DataRowView = TryCast(oGridRow.DataBoundItem, DataRowView)
+            If oView IsNot Nothing AndAlso oView.Row Is oDataRow Then
+                Return oGridRow
+            End If
+        Next
+        Return Nothing
+    End Function
 
     Private Sub AddFeedback(ByVal sDeviceID As String, ByVal sFeedback As String, ByVal oTimeStamp As DateTime)
         Dim eFeedbackType As TTUserFeedback.FeedbackDisplay = TTUserFeedback.FeedbackDisplay.Normal
