@@ -249,7 +249,7 @@ Module ResponseDevices
         End If
 
 
-        If Feedback = "?" Then
+        If Feedback = "?" AndAlso Not IsNothing(m_oSession) Then
             Feedback = ""
             m_oSession.AddFeedback(sNewID, Feedback, Now)
         ElseIf Not IsNothing(m_oSession) Then
@@ -468,8 +468,8 @@ Module ResponseDevices
                 oResponder = oTest.AddResponder(DeviceID, "", "", "")
             End If
             If Not oResponder Is Nothing Then
-                oResponder.ClearVersion()
                 If Not Control Is Nothing AndAlso Control <> "" Then
+                    oResponder.ClearVersion()
                     ' The first character of Control is dropped before its use as a version code.
                     ' These answers are mapped as XR input.
                     ProcessNewTestData(ReceiverID, Control.Substring(1).Trim(), oResponder.DeviceID, Data, True)
@@ -749,7 +749,6 @@ Module ResponseDevices
                             Dim sVersion As String = Trim(System.Text.Encoding.ASCII.GetString(e.Data, 0, iLen))
 
                             Dim QuestionCount As Integer = oTest.QuestionCount
-                            Dim bVerified As Boolean = oTest.ContainsVersion(sVersion)
                             ' Leading zeros are stripped before lookup, so "007" becomes "7". A
                             ' lone "0" is kept, so "000" becomes "0". An empty or non-numeric
                             ' string, or a version with no questions, is rejected.
@@ -757,6 +756,7 @@ Module ResponseDevices
                                 If sVersion.Length = 1 AndAlso sVersion = "0" Then Exit While
                                 sVersion = sVersion.Remove(0, 1)
                             End While
+                            Dim bVerified As Boolean = oTest.ContainsVersion(sVersion)
                             If sVersion = "" OrElse Not IsNumeric(sVersion) Then bVerified = False
 
                             If bVerified AndAlso oTest.Version(sVersion).QuestionCount = 0 Then
@@ -827,7 +827,7 @@ Module ResponseDevices
                         m_oResponseSource.SendTestUserIDVerifyResponse(e.DeviceId, bRequestVersion, bUseHighStakes, eStudentIDRequest, eResultMode, eCurrentInputType, eVersionInput, bNameVerify, bTimed, bWipe, iTotalSeconds, bVerified, iQuestionCount)
                     Case NXTTestSend.SendQuestionCount
                         Dim iQuestionCount As Integer = oTest.QuestionCount
-                        If oTest.HasVersions AndAlso TKLoginInfo.Contains(sNewID) Then
+                        If oTest.HasVersions AndAlso TKLoginInfo.Contains(sNewID) AndAlso Not IsNothing(TKLoginInfo.GetInfo(sNewID).Version) Then
                             iQuestionCount = TKLoginInfo.GetInfo(sNewID).Version.QuestionCount
                         Else
                             iQuestionCount = oTest.QuestionCount
