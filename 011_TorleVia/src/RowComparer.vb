@@ -34,7 +34,6 @@ Public Class RowComparer
 
         ' Column 7 and an unset index return 0, so every pair compares equal.
         If iColumnIndex = 7 Then
-            Application.DoEvents()
             Return compareResult
         ElseIf iColumnIndex < 0 Then
             Return compareResult
