@@ -23,6 +23,10 @@ Public Class frmCommPanel
         oForm.Show()
     End Sub
 
+    Private Sub frmCommPanel_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ResponseSource = Nothing
+    End Sub
+
     Private oSB As New System.Text.StringBuilder(50000)
     Private Index As Integer = 0
     Private WithEvents ResponseSource As Turning.TTResponseSources.TTResponseSource
