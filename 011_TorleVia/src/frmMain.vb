@@ -375,7 +375,7 @@ Public Class frmMain
 
     ''' <summary>
     ''' AlwaysRename forces the save dialog, as Save As New does. Returns False when there is no
-    ''' session or when no file name exists after the dialog.
+    ''' session, when the dialog is canceled or no file name exists after it, or when the save fails.
     ''' </summary>
     Private Function SaveSession(ByVal AlwaysRename As Boolean) As Boolean
         If m_oSession Is Nothing Then
@@ -417,7 +417,7 @@ Public Class frmMain
         End If
 
         'go through all the questions and add the responders to the participant list of the question
-        If Not m_oSession.FileName() = "" Then
+        If Not bCanceled AndAlso Not m_oSession.FileName() = "" Then
             Dim bResult As Boolean
 
             m_oSession.name = m_oSession.PlainFileName
@@ -433,7 +433,7 @@ Public Class frmMain
             'if save is successful, save a copy in the repository
             If bResult Then Repository.SecondarySave(m_oSession.FileName)
             m_oSession.Name = sOriginalName
-            Return True
+            Return bResult
         End If
 
         Return False
@@ -1085,7 +1085,7 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' A column 4 click while not polling looks up the participant by the hidden ID, with leading
+    ''' A column 5 click while not polling looks up the participant by the hidden ID, with leading
     ''' zeros trimmed and upper-cased. Invalid tests with responses open version validation, and the
     ''' grid is rebuilt after the dialog closes.
     ''' </summary>
@@ -1094,7 +1094,7 @@ Public Class frmMain
         If e.RowIndex = -1 Then Exit Sub
 
         'validate the version when invalid version is clicked
-        If e.ColumnIndex = 4 Then
+        If e.ColumnIndex = 5 Then
             If Not ResponseDevices.IsPolling() Then
                 Dim id As String = PublicMethods.LTrimZeros(dgvParticipants.Rows(e.RowIndex).Cells(0).Value.ToString()).ToUpper()
                 If id <> "" Then
@@ -1225,7 +1225,7 @@ Public Class frmMain
 
                 Select Case frmOpenSession.ShowForm()
                     Case frmOpenSession.Result.StartNew
-                        ResetSession(True)
+                        If Not ResetSession(True) Then Exit Sub
                         ShowPollMenu()
                         If HasLoggedIn Then
                             btnPoll.ButtonImage = My.Resources.Resources.startPoll_32
@@ -1515,7 +1515,9 @@ Public Class frmMain
                     lblTime.Font = New Drawing.Font("Tahoma", 22, FontStyle.Regular)
                     ' Everything after the last space of the long time string is dropped, for
                     ' example an AM/PM designator.
-                    lblTime.Text = DisplayString(My.Resources.Localization.EndTimeColon, oTestEndTime.ToLongTimeString.Remove(oTestEndTime.ToLongTimeString.LastIndexOf(" ")))
+                    Dim sEndTime As String = oTestEndTime.ToLongTimeString
+                    If sEndTime.LastIndexOf(" ") >= 0 Then sEndTime = sEndTime.Remove(sEndTime.LastIndexOf(" "))
+                    lblTime.Text = DisplayString(My.Resources.Localization.EndTimeColon, sEndTime)
                     lblCompactTime.Font = lblTime.Font
                     lblCompactTime.Text = lblTime.Text
                     SetTimerControls(Not oTestDuration = Nothing)
@@ -1826,7 +1828,7 @@ Public Class frmMain
 
 
         If bAddingTime Then
-            If ts.Milliseconds < 800 AndAlso Not bButtonHeldLong Then
+            If ts.TotalMilliseconds < 800 AndAlso Not bButtonHeldLong Then
                 AddTime(1)
             Else
                 If oTestDuration.Minutes Mod 5 = 0 Then
@@ -1837,7 +1839,7 @@ Public Class frmMain
                 bButtonHeldLong = True
             End If
         Else
-            If ts.Milliseconds < 800 AndAlso Not bButtonHeldLong Then
+            If ts.TotalMilliseconds < 800 AndAlso Not bButtonHeldLong Then
                 RemoveTime(1)
             Else
                 If oTestDuration.Minutes Mod 5 = 0 Then
@@ -2055,7 +2057,7 @@ Public Class frmMain
 
     Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Timers stop before the unsaved-data prompt so no tick runs behind the dialog. If the
-        ' close is canceled, they are not restarted here.
+        ' close is canceled, the countdown and backup timers are restarted when they were running.
         If Not IsNothing(oTimer) Then
             oTimer.Stop()
         End If
@@ -2067,6 +2069,8 @@ Public Class frmMain
         oBackupTimer.Stop()
 
         If CheckUnsavedData() = False Then
+            If bTimerCounting AndAlso Not IsNothing(oTimer) Then oTimer.Start()
+            If ResponseDevices.PollingState = TTPollingState.PollingOpen Then oBackupTimer.Start()
             e.Cancel = True
             Exit Sub
         End If
