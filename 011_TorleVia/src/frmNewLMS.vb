@@ -209,6 +209,7 @@ Partial Friend Class frmNewLMS
         Dim AvailableTasks As New List(Of RadioButton)
         If oService.SupportsTask(LMSTask.ImportParticipantList) Then
             AvailableTasks.Add(rdoImport)
+            rdoImport.Visible = True
             rdoImport.Checked = False
         Else
             rdoImport.Visible = False
@@ -216,6 +217,7 @@ Partial Friend Class frmNewLMS
 
         If oService.SupportsTask(LMSTask.ExportGrades) Then
             AvailableTasks.Add(rdoExport)
+            rdoExport.Visible = True
             rdoExport.Checked = False
         Else
             rdoExport.Visible = False
@@ -225,6 +227,7 @@ Partial Friend Class frmNewLMS
             rdoSelectAssessment.Text = DisplayString(My.Resources.Localization.ImportPListAndXQList,
                 oService.Name)
             AvailableTasks.Add(rdoSelectAssessment)
+            rdoSelectAssessment.Visible = True
             rdoSelectAssessment.Checked = False
         Else
             rdoSelectAssessment.Visible = False
@@ -232,6 +235,7 @@ Partial Friend Class frmNewLMS
 
         If oService.SupportsTask(LMSTask.ExportTests) Then
             AvailableTasks.Add(rdoExportTest)
+            rdoExportTest.Visible = True
             rdoExportTest.Checked = False
         Else
             rdoExportTest.Visible = False
@@ -370,6 +374,7 @@ Partial Friend Class frmNewLMS
             If oService.Institutions.Count = 0 Then
                 cboInstitution.Enabled = False
             Else
+                cboInstitution.Enabled = True
                 cboInstitution.DataSource = oService.Institutions
                 cboInstitution.DisplayMember = "Name"
                 cboInstitution.ValueMember = "Id"
