@@ -10,10 +10,11 @@ Public Class frmOpenSession
     ''' </summary>
     Private formResult As Result = Result.Cancel
     Public Shared Function ShowForm() As Result
-        Dim form As New frmOpenSession
-        ' ShowDialog does not dispose the form, so formResult can still be read.
-        form.ShowDialog()
-        Return form.formResult
+        Using form As New frmOpenSession
+            ' ShowDialog does not dispose the form, so formResult can still be read.
+            form.ShowDialog()
+            Return form.formResult
+        End Using
     End Function
 
     ''' <summary>
