@@ -96,7 +96,11 @@ Public Class frmPollMenu
             tbHours.Text = g_oSettings.TKHours
             tbMinutes.Text = g_oSettings.TKMinutes
             If g_oSettings.TKEndTime <> DateTime.MinValue Then
-                dtTime.Value = g_oSettings.TKEndTime
+                If g_oSettings.TKEndTime < dtTime.MinDate Then
+                    dtTime.Value = dtTime.MinDate
+                Else
+                    dtTime.Value = g_oSettings.TKEndTime
+                End If
             End If
 
         End If
@@ -204,9 +208,10 @@ Public Class frmPollMenu
         End If
 
         m_LocalSettings.TimeLimit = cboTimeLimit.SelectedIndex
-        ' The conversion throws if the box text is not a whole number.
-        m_LocalSettings.Hours = CType(tbHours.Text, Integer)
-        m_LocalSettings.Minutes = CType(tbMinutes.Text, Integer)
+        ' A box whose text is not a whole number keeps the earlier value.
+        Dim iValue As Integer
+        If Integer.TryParse(tbHours.Text, iValue) Then m_LocalSettings.Hours = iValue
+        If Integer.TryParse(tbMinutes.Text, iValue) Then m_LocalSettings.Minutes = iValue
         m_LocalSettings.EndTime = dtTime.Value
         m_LocalSettings.CompletedTestMessage = cboTestMessage.SelectedIndex
         m_LocalSettings.CustomMessage = txtCustom.Text
@@ -215,14 +220,14 @@ Public Class frmPollMenu
         ' Save values to global settings
         If chkRememberSelections.Checked Then
             If Not m_oSession.IsAnonymous Then
-                g_oSettings.UserIDLogin = cboUserID.SelectedIndex
+                g_oSettings.UserIDLogin = m_LocalSettings.UserIDLogin
             End If
             g_oSettings.TKTimeLimit = cboTimeLimit.SelectedIndex
             ' Hours and minutes become defaults only when a duration is chosen, so other choices
             ' keep the earlier defaults.
             If g_oSettings.TKTimeLimit = ITTTKSettings.TimeLimit.SetDuration Then
-                g_oSettings.TKHours = CType(tbHours.Text, Integer)
-                g_oSettings.TKMinutes = CType(tbMinutes.Text, Integer)
+                If Integer.TryParse(tbHours.Text, iValue) Then g_oSettings.TKHours = iValue
+                If Integer.TryParse(tbMinutes.Text, iValue) Then g_oSettings.TKMinutes = iValue
             End If
             g_oSettings.TestComplete = cboTestMessage.SelectedIndex
             g_oSettings.CustomTestCompleteMessage = txtCustom.Text
