@@ -61,7 +61,7 @@ Public Class frmValidateVersion
         Next
 
         'Fill in the responses grid
-        dgvResponses.Rows.Add(oParticipant.ResponseCount)
+        If oParticipant.ResponseCount > 0 Then dgvResponses.Rows.Add(oParticipant.ResponseCount)
 
         For i As Integer = 0 To oParticipant.ResponseCount - 1
             ' All rows were added beforehand, so row i exists. Column 0 shows 1-based question
