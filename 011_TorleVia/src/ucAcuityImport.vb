@@ -27,6 +27,11 @@ Friend Class ucAcuityImport
     ''' so only one call can be waited on at a time.
     ''' </summary>
     Private bWorkCompleted As Boolean
+    ''' <summary>
+    ''' Token passed as the user state of the call being waited on. The Completed handlers ignore
+    ''' replies that carry any other token.
+    ''' </summary>
+    Private oPendingRequest As Object
     Private Const kTimeOutLength As Integer = 10
 
     ''' <summary>
@@ -192,6 +197,7 @@ Friend Class ucAcuityImport
     ''' result is stored.
     ''' </summary>
     Private Sub wsAcuity_generateClassRosterForAssignmentsCompleted(ByVal sender As Object, ByVal e As TorleVia.AcuityService.generateClassRosterForAssignmentsCompletedEventArgs) Handles wsAcuity.generateClassRosterForAssignmentsCompleted
+        If e.UserState IsNot oPendingRequest Then Exit Sub
         Try
             oCallbackTestSession = e.Result
         Catch ex As Exception
@@ -200,6 +206,7 @@ Friend Class ucAcuityImport
         bWorkCompleted = True
     End Sub
     Private Sub wsAcuity_getAssessmentListCompleted(ByVal sender As Object, ByVal e As TorleVia.AcuityService.getAssessmentListCompletedEventArgs) Handles wsAcuity.getAssessmentListCompleted
+        If e.UserState IsNot oPendingRequest Then Exit Sub
         Try
             oCallbackContainer = e.Result
         Catch ex As Exception
@@ -208,6 +215,7 @@ Friend Class ucAcuityImport
         bWorkCompleted = True
     End Sub
     Private Sub wsAcuity_getAssignmentListCompleted(ByVal sender As Object, ByVal e As TorleVia.AcuityService.getAssignmentListCompletedEventArgs) Handles wsAcuity.getAssignmentListCompleted
+        If e.UserState IsNot oPendingRequest Then Exit Sub
         Try
             oCallbackContainer = e.Result
         Catch ex As Exception
@@ -216,6 +224,7 @@ Friend Class ucAcuityImport
         bWorkCompleted = True
     End Sub
     Private Sub wsAcuity_getClassListByUserAndSchoolCompleted(ByVal sender As Object, ByVal e As TorleVia.AcuityService.getClassListByUserAndSchoolCompletedEventArgs) Handles wsAcuity.getClassListByUserAndSchoolCompleted
+        If e.UserState IsNot oPendingRequest Then Exit Sub
         Try
             oCallbackContainer = e.Result
         Catch ex As Exception
@@ -224,6 +233,7 @@ Friend Class ucAcuityImport
         bWorkCompleted = True
     End Sub
     Private Sub wsAcuity_getDistrictListByUserCompleted(ByVal sender As Object, ByVal e As TorleVia.AcuityService.getDistrictListByUserCompletedEventArgs) Handles wsAcuity.getDistrictListByUserCompleted
+        If e.UserState IsNot oPendingRequest Then Exit Sub
         Try
             oCallbackContainer = e.Result
         Catch ex As Exception
@@ -232,6 +242,7 @@ Friend Class ucAcuityImport
         bWorkCompleted = True
     End Sub
     Private Sub wsAcuity_getSchoolListByUserAndDistrictCompleted(ByVal sender As Object, ByVal e As TorleVia.AcuityService.getSchoolListByUserAndDistrictCompletedEventArgs) Handles wsAcuity.getSchoolListByUserAndDistrictCompleted
+        If e.UserState IsNot oPendingRequest Then Exit Sub
         Try
             oCallbackContainer = e.Result
         Catch ex As Exception
@@ -240,6 +251,7 @@ Friend Class ucAcuityImport
         bWorkCompleted = True
     End Sub
     Private Sub wsAcuity_getSubjectsByUserAndClassCompleted(ByVal sender As Object, ByVal e As TorleVia.AcuityService.getSubjectsByUserAndClassCompletedEventArgs) Handles wsAcuity.getSubjectsByUserAndClassCompleted
+        If e.UserState IsNot oPendingRequest Then Exit Sub
         Try
             oCallbackContainer = e.Result
         Catch ex As Exception
@@ -387,7 +399,6 @@ Friend Class ucAcuityImport
         ' The list is named after the assessment text shown in the combo, not the trimmed session
         ' name.
         oPList.Name = cboAssessment.Text
-        oPList.AddHeader("firstname")
         oPList.AddHeader("firstname")
         oPList.AddHeader("lastname")
         oPList.AddHeader("userid")
@@ -1010,7 +1021,8 @@ Friend Class ucAcuityImport
         Dim intTimeoutCheck As Integer = 0
         Try
             ' A failure to start the call shows the same message as an empty result.
-            wsAcuity.getDistrictListByUserAsync(oAcuityService.UserID)
+            oPendingRequest = New Object
+            wsAcuity.getDistrictListByUserAsync(oAcuityService.UserID, oPendingRequest)
         Catch ex As Exception
             oCallbackContainer = Nothing
             bWorkCompleted = True
@@ -1051,7 +1063,8 @@ Friend Class ucAcuityImport
         bWorkCompleted = False
         Dim intTimeoutCheck As Integer = 0
         Try
-            wsAcuity.getSchoolListByUserAndDistrictAsync(oAcuityService.UserID, lDistrictID)
+            oPendingRequest = New Object
+            wsAcuity.getSchoolListByUserAndDistrictAsync(oAcuityService.UserID, lDistrictID, oPendingRequest)
         Catch ex As Exception
             oCallbackContainer = Nothing
             bWorkCompleted = True
@@ -1093,7 +1106,8 @@ Friend Class ucAcuityImport
         bWorkCompleted = False
         Dim intTimeoutCheck As Integer = 0
         Try
-            wsAcuity.getClassListByUserAndSchoolAsync(oAcuityService.UserID, lSchoolID)
+            oPendingRequest = New Object
+            wsAcuity.getClassListByUserAndSchoolAsync(oAcuityService.UserID, lSchoolID, oPendingRequest)
         Catch ex As Exception
             oCallbackContainer = Nothing
             bWorkCompleted = True
@@ -1135,7 +1149,8 @@ Friend Class ucAcuityImport
         bWorkCompleted = False
         Dim intTimeoutCheck As Integer = 0
         Try
-            wsAcuity.getSubjectsByUserAndClassAsync(oAcuityService.UserID, lClassID)
+            oPendingRequest = New Object
+            wsAcuity.getSubjectsByUserAndClassAsync(oAcuityService.UserID, lClassID, oPendingRequest)
         Catch ex As Exception
             oCallbackContainer = Nothing
             bWorkCompleted = True
@@ -1179,7 +1194,8 @@ Friend Class ucAcuityImport
         bWorkCompleted = False
         Dim intTimeoutCheck As Integer = 0
         Try
-            wsAcuity.getAssessmentListAsync(lClassID, lSubjectID)
+            oPendingRequest = New Object
+            wsAcuity.getAssessmentListAsync(lClassID, lSubjectID, oPendingRequest)
         Catch ex As Exception
             oCallbackContainer = Nothing
             bWorkCompleted = True
@@ -1220,7 +1236,8 @@ Friend Class ucAcuityImport
         bWorkCompleted = False
         Dim intTimeoutCheck As Integer = 0
         Try
-            wsAcuity.getAssignmentListAsync(lClassID, lSubjectID, sAssessmentID)
+            oPendingRequest = New Object
+            wsAcuity.getAssignmentListAsync(lClassID, lSubjectID, sAssessmentID, oPendingRequest)
         Catch ex As Exception
             bWorkCompleted = True
             oCallbackContainer = Nothing
@@ -1265,7 +1282,8 @@ Friend Class ucAcuityImport
         bWorkCompleted = False
         Dim intTimeoutCheck As Integer = 0
         Try
-            wsAcuity.generateClassRosterForAssignmentsAsync(lClassID, lSubjectID, saAssignments)
+            oPendingRequest = New Object
+            wsAcuity.generateClassRosterForAssignmentsAsync(lClassID, lSubjectID, saAssignments, oPendingRequest)
         Catch ex As Exception
             bWorkCompleted = True
             oCallbackTestSession = Nothing
