@@ -72,6 +72,9 @@ Partial Friend Class ucBrireraImport
                 TTUI.TTMsgBox.ShowForm(NoDataWarning, MsgBoxStyle.OkOnly, My.Resources.Localization.NoDataAvailable, Nothing, "OK")
             End If
         Catch ex As Exception
+            combo.Items.Clear()
+            combo.Enabled = False
+            Throw
         End Try
     End Sub
 
@@ -84,6 +87,8 @@ Partial Friend Class ucBrireraImport
                 cboTeacher_SelectedIndexChanged(cboTeacher, Nothing)
             Catch ex As Exception
                 TTUI.TTMsgBox.ShowForm(My.Resources.Localization.ErrorLoadingData, MsgBoxStyle.OkOnly, AKNAME, Nothing, "OK")
+                cboTeacher.Items.Clear()
+                cboTeacher.Enabled = False
                 cboTeacher_SelectedIndexChanged(cboTeacher, Nothing)
             End Try
         Else
