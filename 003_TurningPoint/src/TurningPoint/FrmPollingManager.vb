@@ -548,6 +548,12 @@ Public Class frmPollingManager
 
 
         ' The channel list is rebuilt from scratch on every call, including each DevicesChanged.
+        For iCtl As Integer = pnlChannels.Controls.Count - 1 To 0 Step -1
+            Dim oldControl As Control = pnlChannels.Controls(iCtl)
+            Dim oldFont As Font = oldControl.Font
+            oldControl.Dispose()
+            If oldFont IsNot pnlChannels.Font Then oldFont.Dispose()
+        Next
         pnlChannels.Controls.Clear()
 
         ' A presentation pulse receiver replaces the channel list with its join code.
@@ -991,6 +997,7 @@ Public Class frmPollingManager
         Next
         'set the horizontal extent of the listbox width by specifing the value in pixels that the listbox can scroll horizontally
         list.HorizontalExtent = maxLength + hiddenWidth
+        graphics.Dispose()
     End Sub
 
     Public Sub UpdateSessionId()
@@ -1162,18 +1169,20 @@ Public Class frmPollingManager
 
         ' Inset 2 px; passing the height as the corner diameter makes both ends fully round.
         Dim fillRect As Rectangle = Rectangle.Inflate(sender.ClientRectangle, -2, -2)
+        Dim startFont As New Font(_descriptionFont, FontStyle.Bold)
         If Not sender.Enabled Then
             DrawRoundedRectangle(e.Graphics, fillRect, fillRect.Height, New Pen(System.Drawing.Color.FromArgb(-8421505), 2))
-            e.Graphics.DrawString(My.Resources.Localization.StartNow, New Font(_descriptionFont, FontStyle.Bold), LIGHT_TEXT_BRUSH, sender.ClientRectangle, stringFormat)
+            e.Graphics.DrawString(My.Resources.Localization.StartNow, startFont, LIGHT_TEXT_BRUSH, sender.ClientRectangle, stringFormat)
         Else
             If sender.Parent Is selectedPanel Then
                 FillRoundedRectangle(e.Graphics, fillRect, fillRect.Height, BORDER_PEN.Brush)
-                e.Graphics.DrawString(My.Resources.Localization.StartNow, New Font(_descriptionFont, FontStyle.Bold), System.Drawing.Brushes.White, sender.ClientRectangle, stringFormat)
+                e.Graphics.DrawString(My.Resources.Localization.StartNow, startFont, System.Drawing.Brushes.White, sender.ClientRectangle, stringFormat)
             Else
                 DrawRoundedRectangle(e.Graphics, fillRect, fillRect.Height, New Pen(BORDER_PEN.Color, 2))
-                e.Graphics.DrawString(My.Resources.Localization.StartNow, New Font(_descriptionFont, FontStyle.Bold), LIGHT_TEXT_BRUSH, sender.ClientRectangle, stringFormat)
+                e.Graphics.DrawString(My.Resources.Localization.StartNow, startFont, LIGHT_TEXT_BRUSH, sender.ClientRectangle, stringFormat)
             End If
         End If
+        startFont.Dispose()
     End Sub
 
     Private Sub DrawPanelHeader(ByVal panel As SelectablePanel, ByVal e As System.Windows.Forms.PaintEventArgs, ByVal header As String, ByVal description As String, ByVal transitionColor As Color)
@@ -1213,11 +1222,14 @@ Public Class frmPollingManager
             If width.Width < panel.Width Then
                 increased = True
             Else
-                font = New Font(font.FontFamily, font.Size - 1)
+                Dim smaller As New Font(font.FontFamily, font.Size - 1)
+                If font IsNot _pollingTypeFont Then font.Dispose()
+                font = smaller
             End If
         End While
 
         e.Graphics.DrawString(header, font, Brushes.White, New RectangleF(0, POLLING_TYPE_HEIGHT * ScaleFactor.Height, panel.Width, POLLING_HEIGHT * ScaleFactor.Height), stringFormat)
+        If font IsNot _pollingTypeFont Then font.Dispose()
 
         stringFormat.Alignment = StringAlignment.Far
         ' Right edge of the centred header: a panel 300 wide with a header 200 wide gives 300 - 50
