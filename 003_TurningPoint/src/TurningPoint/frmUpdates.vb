@@ -158,7 +158,7 @@ Public Class frmUpdates
             Me.Hide()
         End If
         ShowMessage("Update failed to download")
-        oForm.btnCancel.Text = "Close"
+        btnCancel.Text = "Close"
     End Sub
 
     Private Sub AutomaticUpdater1_UpdateFailed(ByVal sender As System.Object, ByVal e As wyDay.Controls.FailArgs) Handles AutomaticUpdater1.UpdateFailed
@@ -166,7 +166,7 @@ Public Class frmUpdates
             Me.Hide()
         End If
         ShowMessage("Update failed")
-        oForm.btnCancel.Text = "Close"
+        btnCancel.Text = "Close"
     End Sub
 
     Private Sub AutomaticUpdater1_ReadyToBeInstalled(ByVal sender As Object, ByVal e As System.EventArgs) Handles AutomaticUpdater1.ReadyToBeInstalled
