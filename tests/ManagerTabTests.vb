@@ -184,6 +184,60 @@ Public Class ManagerTabTests
         Assert.All(s.ParticipantList.Participants, Sub(p) Assert.Equal(2, s.Questions.Where(Function(q) q.ResponseOf(p) IsNot Nothing).Count()))
     End Sub
 
+    ''' <summary>Merge by participant of the course's sessions, saved as Weeks.tpzx; a shared list's course prompt is answered with the course.</summary>
+    Private Shared Function MergeByParticipant() As TTSession
+        Using f As New frmMergeSessions With {.ShowInTaskbar = False}
+            f.Show()
+            For Each item As ListViewItem In f.lstvSessions.Items
+                item.Checked = True
+            Next
+            f.optParticipant.Checked = True
+            PT.Drive(Sub() f.btnMerge.PerformClick(), PT.FileDialog(Path.Combine(Repository.SessionDirectory, "Weeks.tpzx")), Sub(p) PT.Click(p, "btnAddPList"))
+            Return f.GetGenerated().Session
+        End Using
+    End Function
+
+    ''' <summary>Merge by participant of a session whose first question is anonymous: that question is left out, and each answer lands on its own question.</summary>
+    <Fact>
+    Public Sub MergeByParticipantLeavesOutAnAnonymousQuestion()
+        Dim course = NewCourse("Physics D")
+        Dim s As New TTSession(TTSessionType.Session) With {.Name = "Week 1", .ParticipantList = course.MasterList, .FileName = Path.Combine(Repository.SessionDirectory, "Week 1.tpzx")}
+        For Each answer In {"1", "2"}
+            Dim q = DirectCast(s.AddQuestion(TTQuestionType.MultipleChoice), MultiChoiceQuestion)
+            q.AddAnswer("Paris", TTValueType.Correct) : q.AddAnswer("Rome", TTValueType.Incorrect)
+            q.Anonymous = (answer = "1")
+            For Each p In course.MasterList.Participants
+                q.AddResponse(p.AssignedDeviceID, answer, Now)
+            Next
+        Next
+        course.Info.AddSession(s)
+        AddSession(course, "Week 2", "1", "1", "1")
+        Dim merged = MergeByParticipant()
+        Assert.All(merged.ParticipantList.Participants, Sub(p) Assert.Equal({"2", "1"}, merged.Questions.Select(Function(q) q.ResponseOf(p).Response).ToArray))
+    End Sub
+
+    ''' <summary>Merge by participant where a student without a device in week 1 has, in week 2, the device another student had in week 1: the two keep apart devices and answers.</summary>
+    <Fact>
+    Public Sub MergeByParticipantKeepsADeviceToOneStudent()
+        Dim course = NewCourse("Physics E")
+        For Each week In {1, 2}
+            Dim list As New TTParticipantList With {.Name = "Week " & week}
+            Dim ann = list.AddParticipant(), bob = list.AddParticipant()
+            ann.ID = "ann" : bob.ID = "bob"
+            If week = 2 Then ann.Register("1B")
+            bob.Register(If(week = 1, "1B", "2C"))
+            Dim s As New TTSession(TTSessionType.Session) With {.Name = list.Name, .ParticipantList = list, .FileName = Path.Combine(Repository.SessionDirectory, list.Name & ".tpzx")}
+            Dim q = DirectCast(s.AddQuestion(TTQuestionType.MultipleChoice), MultiChoiceQuestion)
+            q.AddAnswer("Paris", TTValueType.Correct) : q.AddAnswer("Rome", TTValueType.Incorrect)
+            For Each p In list.Participants.Where(Function(x) x.AssignedDeviceID <> "")
+                q.AddResponse(p.AssignedDeviceID, If(p Is ann, "2", "1"), Now)
+            Next
+            course.Info.AddSession(s)
+        Next
+        Dim merged = MergeByParticipant()
+        Assert.Equal({"ann:2", "bob:1"}, merged.ParticipantList.Participants.Select(Function(p) p.ID & ":" & merged.Questions(1).ResponseOf(p).Response).OrderBy(Function(x) x).ToArray)
+    End Sub
+
     ''' <summary>Add Course by scheme with a device ID on two rows: the course is made and the duplicates notice names the device and both students.</summary>
     <Fact>
     Public Sub SchemeImportWithARepeatedDeviceShowsTheDuplicatesNotice()
