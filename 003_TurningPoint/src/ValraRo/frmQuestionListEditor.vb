@@ -924,6 +924,7 @@ Public Class frmQuestionListEditor
 
             ' After any import, the view returns to the base list, even if a version was active.
             ActiveQList = oQuestionList
+            If cboVersion.Items.Count > 0 Then cboVersion.SelectedIndex = 0
             oQList.ShowQuestionList(ActiveQList)
             CheckQuestionListSize(nQCount, nEssayCount, oQuestionList)
 
@@ -1288,8 +1289,8 @@ Public Class frmQuestionListEditor
     Private Function UnzipFile(ByVal filename As String, ByVal workingPath As String) As Boolean
         Dim zip As New Chilkat.Zip
         zip.UnlockComponent("YOUR-CHILKAT-UNLOCK-CODE")
-        zip.OpenZip(filename)
-        zip.Extract(workingPath)
+        If Not zip.OpenZip(filename) Then Return False
+        If Not zip.Extract(workingPath) Then Return False
         Return True
     End Function
 
@@ -1319,6 +1320,7 @@ Public Class frmQuestionListEditor
             frmJavaDownload.Display()
             Exit Sub
         End If
+        CurrentKey.Close()
         If Not File.Exists(jarfile) Then
             TTUI.TTMsgBox.ShowForm("The Java conversion file could not be located.", MsgBoxStyle.OkOnly, "Question List Import")
             Exit Sub
@@ -1336,7 +1338,10 @@ Public Class frmQuestionListEditor
 
                 Dim ext = LCase(Path.GetExtension(filename))
                 If ext = ".zip" Then
-                    UnzipFile(filename, XmlInputPath)
+                    If Not UnzipFile(filename, XmlInputPath) Then
+                        TTUI.TTMsgBox.ShowForm("An error occurred while attempting to open the selected file.", MsgBoxStyle.OkOnly, "Question List Import")
+                        Exit Sub
+                    End If
 
                     ' A questionDB.xml anywhere in the archive is preferred. Otherwise a top-level
                     ' imsmanifest.xml is used.
