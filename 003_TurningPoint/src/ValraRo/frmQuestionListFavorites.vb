@@ -106,7 +106,7 @@ Public Class frmQuestionListFavorites
     End Function
 
     Private Sub RemoveTemplate()
-        For i As Integer = 0 To lbxTemplates.SelectedItems.Count - 1
+        For i As Integer = lbxTemplates.SelectedItems.Count - 1 To 0 Step -1
             If m_AddedTemplates.Contains(DirectCast(lbxTemplates.SelectedItems(i), TTQuestionListTemplate)) Then
                 m_AddedTemplates.Remove(DirectCast(lbxTemplates.SelectedItems(i), TTQuestionListTemplate))
                 If m_AddedTemplates.Count > 0 Then
