@@ -1199,7 +1199,7 @@ Friend Class frmResultsManager
             ' "-" and an empty cell both clear the point override. An empty cell is what
             ' oCellEditor_LostFocus leaves behind for unparsable text. An entry without a device
             ' shows "-" again.
-            If CStr(oCell.Value) = "-" Then
+            If IsDBNull(oCell.Value) OrElse CStr(oCell.Value) = "-" Then
                 ' Reverting back to original score
                 oGradeEntry.UnsetPointOverride()
                 If oGradeEntry.AssignedDevice = "" Then
@@ -1342,7 +1342,7 @@ Friend Class frmResultsManager
 
         Select Case e.Button
             Case Windows.Forms.MouseButtons.Left
-                If e.RowIndex = -1 Then
+                If e.RowIndex = -1 AndAlso e.ColumnIndex >= 0 Then
                     If lastColumnClick Is oRMGrid.Columns(e.ColumnIndex) Then
                         If Not bSortedIsAscending Then
                             oRMGrid.Sort(lastColumnClick, System.ComponentModel.ListSortDirection.Ascending)
