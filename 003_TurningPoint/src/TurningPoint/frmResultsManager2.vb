@@ -1205,7 +1205,7 @@ Friend Class frmResultsManager2
         wasSortClick = False
         Select Case e.Button
             Case MouseButtons.Left
-                If e.RowIndex = -1 Then
+                If e.RowIndex = -1 AndAlso e.ColumnIndex >= 0 Then
                     If (IsSortClick(e)) Then
                         ' Sorting by a new column always starts ascending, and each further click
                         ' on the same column switches direction.
@@ -1940,7 +1940,7 @@ Friend Class frmResultsManager2
                 oGradeEntry = oCell.Tag
                 ' Typing "-" or clearing the cell both remove the score override. An entry without
                 ' a device has no computed score, so it shows "-" rather than 0.
-                If (CType(oCell.Value, String) = "-") Then
+                If IsDBNull(oCell.Value) OrElse (CType(oCell.Value, String) = "-") Then
                     oGradeEntry.UnsetPointOverride()
                     If (oGradeEntry.AssignedDevice = "") Then
                         oCell.Value = "-"
