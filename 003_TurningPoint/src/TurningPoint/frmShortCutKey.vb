@@ -89,7 +89,7 @@ Friend Partial Class frmShortCutKey
 
         'Must use at least one Ctrl or Alt (Ms won't let you trap them)
         If (lblMiddle.Text.StartsWith("F") = False OrElse lblMiddle.Text.Length <= 1) Then
-            If Not chkAlt.Checked AndAlso Not chkControl.Checked Then
+            If lblMiddle.Text = "" OrElse (Not chkAlt.Checked AndAlso Not chkControl.Checked) Then
                 TTUI.TTMsgBox.ShowForm(My.Resources.Localization.InvalidShortcutKey, Microsoft.VisualBasic.MsgBoxStyle.OkOnly, "", Nothing, "OK")
                 Exit Sub
             End If
