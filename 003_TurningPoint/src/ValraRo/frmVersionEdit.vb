@@ -171,6 +171,11 @@ Public Class frmVersionEdit
         End If
     End Sub
 
+    Private Sub frmVersionEdit_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        If imgAddRemove IsNot Nothing Then imgAddRemove.Dispose()
+        If imgUpDown IsNot Nothing Then imgUpDown.Dispose()
+    End Sub
+
 #End Region
 
 #Region "Toolbar Methods"
