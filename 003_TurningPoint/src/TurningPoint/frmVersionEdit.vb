@@ -160,6 +160,11 @@ Public Class frmVersionEdit
     End If
   End Sub
 
+  Private Sub frmVersionEdit_Disposed(sender As Object, e As System.EventArgs) Handles MyBase.Disposed
+    If _imgAddRemove IsNot Nothing Then _imgAddRemove.Dispose()
+    If _imgUpDown IsNot Nothing Then _imgUpDown.Dispose()
+  End Sub
+
   Private Sub tbrAddRemove_ButtonClick(sender As System.Object, e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbrAddRemove.ButtonClick
     ' Dispatch is by button position: 0 adds, 1 removes. Reordering the toolbar buttons swaps
     ' their actions.
