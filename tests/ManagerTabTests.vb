@@ -557,4 +557,30 @@ Public Class ManagerTabTests
             Assert.Equal("Quiz 2", info.lblName.Text)
         End Using
     End Sub
+
+    ''' <summary>
+    ''' The new look's results manager: Ann's overridden Quiz 1 score, cleared in its cell (the grid
+    ''' stores a database null), goes back to the score she earned.
+    ''' </summary>
+    <Fact>
+    Public Sub ClearedScoreCellRemovesTheOverride()
+        Dim course = QuizCourse()
+        Dim ann = course.MasterList.Participants(0)
+        Dim grade = course.Session(0).GradeEntry(ann.ID)
+        grade.SetPointOverride(5)
+        Using results As New frmResultsManager2 With {.ShowInTaskbar = False}
+            results.ShowCourse(course)
+            Dim cell = results.oRMGrid.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Tag Is ann).Cells("s1")
+            ' As above, for Mono: the grid's handler is unhooked and called once for the change.
+            Dim handler = GetType(frmResultsManager2).GetMethod("oRMGrid_CellValueChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            RemoveHandler results.oRMGrid.CellValueChanged, DirectCast([Delegate].CreateDelegate(GetType(DataGridViewCellEventHandler), results, handler), DataGridViewCellEventHandler)
+            results.Show()
+            cell.Value = DBNull.Value
+            handler.Invoke(results, {results.oRMGrid, New DataGridViewCellEventArgs(cell.ColumnIndex, cell.RowIndex)})
+            Assert.False(grade.IsOverriden)
+            Assert.Equal(2.0, cell.Value)
+            ' Closed, the window stops watching the grades it changed.
+            results.Close()
+        End Using
+    End Sub
 End Class
