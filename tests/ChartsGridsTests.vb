@@ -205,4 +205,33 @@ Public Class ChartsGridsTests
             Assert.Equal("No Answer", frmResponseDisplay.ParticipantData.FindParticipantDataByKey(s.ParticipantList.Participants(0).Key).Response)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ResponseGridHidesOnTheUsersCloseButLetsTheProgramExit()
+        Using grid As New frmResponseGrid(New GridSettings, frmResponseGrid.TTSettingsType.TPAW)
+            grid.Show()
+            Dim onClosing = GetType(Form).GetMethod("OnFormClosing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim byUser As New FormClosingEventArgs(CloseReason.UserClosing, False), byExit As New FormClosingEventArgs(CloseReason.ApplicationExitCall, False)
+            onClosing.Invoke(grid, {byUser})
+            Assert.True(byUser.Cancel)
+            Assert.False(grid.Visible)
+            onClosing.Invoke(grid, {byExit})
+            Assert.False(byExit.Cancel)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ResponseDisplayEmptiesWhenAnEmptyListIsLoaded()
+        Dim q As MultiChoiceQuestion = Nothing
+        Dim s = MakeSession(q)
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Using display As New frmResponseDisplay(s.ParticipantList, New GridSettings, q) With {.ControllerObject = New BaseController With {.CurrentSession = s}}
+            Dim rows = CType(GetType(frmResponseDisplay).GetProperty("dgvParticipantGrid", flags).GetValue(display), DataGridView).Rows
+            Assert.NotEqual(0, rows.Count)
+            s.ParticipantList = New TTParticipantList
+            display.Show()
+            GetType(frmResponseDisplay).GetMethod("HandleUpdateTimerTick", flags).Invoke(display, {display, EventArgs.Empty})
+            Assert.Equal(0, rows.Count)
+        End Using
+    End Sub
 End Class
