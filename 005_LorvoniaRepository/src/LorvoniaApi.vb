@@ -152,8 +152,10 @@ Friend Class LorvoniaApi
 		' The secret is the lowercase hex SHA-256 of the app key followed by the local date as
 		' MM-dd-yyyy. It is always 64 characters and changes with each local calendar day.
 		Dim s As String = appKey & DateAndTime.Now.ToString("MM\-dd\-yyyy")
-		Dim sha As New SHA256Cng()
-		Dim hash() As Byte = sha.ComputeHash(System.Text.Encoding.UTF8.GetBytes(s))
+		Dim hash() As Byte
+		Using sha As New SHA256Cng()
+			hash = sha.ComputeHash(System.Text.Encoding.UTF8.GetBytes(s))
+		End Using
 		Return LCase(Replace(BitConverter.ToString(hash), "-", ""))
 	End Function
 
@@ -195,7 +197,10 @@ Friend Class LorvoniaApi
             compressionStream.Write(messageBuffer, 0, messageBuffer.Length)
             compressionStream.Close()
             Dim compressedMessageBuffer As Byte() = compressedMessage.ToArray()
-            Dim hash = System.Security.Cryptography.SHA256.Create.ComputeHash(compressedMessageBuffer)
+            Dim hash As Byte()
+            Using sha = System.Security.Cryptography.SHA256.Create
+                hash = sha.ComputeHash(compressedMessageBuffer)
+            End Using
             ' The hash covers the compressed bytes, not the JSON text. It has to be added before
             ' GetRequestStream, since headers cannot change once the stream is open.
             webRequest.Headers.Add("hash", GetHexString(hash).ToLower())
