@@ -369,7 +369,9 @@ Public Class GradebookServer
                 While clearTaskQueue.Count > 0
                     ' Acknowledgements go out on every pass, independent of forceCheck and the
                     ' poll delay.
-                    toAck.transactionIds.Add(clearTaskQueue.Dequeue)
+                    SyncLock clearTaskQueue
+                        toAck.transactionIds.Add(clearTaskQueue.Dequeue)
+                    End SyncLock
                 End While
                 Try
                     ' Acknowledge and delete these transactions

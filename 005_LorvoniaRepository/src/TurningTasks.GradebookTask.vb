@@ -135,7 +135,9 @@ Public Class GradebookTask
         _status = ITurningTask.TaskState.Clear
         ' Queued for GradebookServer. Status now reads Clear, so the call below removes the task
         ' from the list.
-        GradebookServer.Instance.clearTaskQueue.Enqueue(Id)
+        SyncLock GradebookServer.Instance.clearTaskQueue
+            GradebookServer.Instance.clearTaskQueue.Enqueue(Id)
+        End SyncLock
         TurningTasks.RaiseTaskStateChange(Me, oldState)
     End Sub
 
