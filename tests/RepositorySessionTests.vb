@@ -74,4 +74,18 @@ Public Class RepositorySessionTests
       RemoveHandler Repository.DisplayPasswordPrompt, handler
     End Try
   End Sub
+
+  ''' <summary>The polling record counts a team question as a team poll and a group question as a demographic poll.</summary>
+  <Fact>
+  Public Sub PollingRecordCountsTeamAndDemographicQuestions()
+    Dim session As New Turning.TTSessionLibrary.TTSession With {.Name = "Teams"}
+    For Each team In {True, True, False}
+      Dim q = DirectCast(session.AddQuestion(Turning.TTSessionLibrary.TTQuestionType.MultipleChoice), Turning.TTSessionLibrary.MultiChoiceQuestion)
+      q.GroupAssignment = True : q.Team = team
+    Next
+    Dim data As New PollingData
+    data.EndSession(session)
+    Assert.Equal(2, data.team_poll_count)
+    Assert.Equal(1, data.demographic_poll_count)
+  End Sub
 End Class

@@ -146,6 +146,44 @@ Public Class RepositoryTests
       Assert.True(TurningAccount.IsOfflineLogin)
       Assert.Equal(Global.Server.CloudServer.UserName, TurningAccount.Email)
   End Sub
+
+  ''' <summary>A cloud client for a server on a two-label host sends the sign-in cookies (the request
+  ''' goes to that host through a proxy on 127.0.0.1, which records its head).</summary>
+  <Fact>
+  Public Sub ClientOnATwoLabelHostSendsItsCookies()
+    Dim proxy As New Sockets.TcpListener(IPAddress.Loopback, 0)
+    proxy.Start()
+    Dim received = Threading.Tasks.Task.Run(Function()
+                                              Using client = proxy.AcceptTcpClient(), stream = client.GetStream()
+                                                Dim head As New StringBuilder
+                                                Do Until head.ToString.EndsWith(vbCrLf & vbCrLf)
+                                                  Dim b = stream.ReadByte()
+                                                  If b < 0 Then Exit Do
+                                                  head.Append(ChrW(b))
+                                                Loop
+                                                Return head.ToString
+                                              End Using
+                                            End Function)
+    Dim server = "http://s" & Guid.NewGuid.ToString("N") & ".test"
+    WebRequest.RegisterPrefix(server & "/", New ThroughProxy With {.Port = CType(proxy.LocalEndpoint, IPEndPoint).Port})
+    Dim api = LorvoniaApi.NewInstance(New Cookie("auth", "a1"), New Cookie("ident", "i1"), server & "/api")
+    Try
+      api.Request(server & "/api/courses", "GET", "01", Nothing, 5000)
+    Catch ex As WebException
+    End Try
+    proxy.Stop()
+    Assert.Contains("auth=a1", received.Result)
+  End Sub
+
+  Private Class ThroughProxy
+    Implements IWebRequestCreate
+    Public Port As Integer
+    Public Function Create(uri As Uri) As WebRequest Implements IWebRequestCreate.Create
+      Dim request = WebRequest.CreateHttp(uri)
+      request.Proxy = New WebProxy("http://127.0.0.1:" & Port)
+      Return request
+    End Function
+  End Class
 End Class
 
 ''' <summary>The server stand-in on 127.0.0.1:8765, started once for all tests (the shipped config names that port).</summary>
