@@ -369,7 +369,7 @@ Public Class RENRENOViewer
 
     ' $O4.03.02 : 2295504
     Public Sub Print(startPage As UInt32, endPage As UInt32)
-        If IsNothing(Me.m_PDFViewerControl) Then
+        If IsNothing(Me.m_PDFViewerControl) AndAlso Not Me.m_UsingBackupBrowser Then
             Return
         End If
 
