@@ -76,6 +76,36 @@ Public Class StandardsEditorTests
     End Sub
 
     <Fact>
+    Public Sub RemovingOneCustomStandardKeepsTheOthers()
+        Dim ctl = Panel()
+        Try
+            Dim question = New TTSession().AddQuestion(TTQuestionType.MultipleChoice)
+            question.Standards.Add(New TTStandard(Guid.Empty.ToString("N"), "Add fractions.", ""))
+            question.Standards.Add(New TTStandard(Guid.Empty.ToString("N"), "Compare fractions.", ""))
+            ctl.QuestionSelected(question)
+            ctl.lstvStandards.Items(0).Selected = True
+            ctl.btnRemoveFromStandardList.PerformClick()
+            Assert.Equal("Compare fractions.", question.Standards.Single().Text)
+        Finally
+            ctl.ParentForm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EditsToAListWithALongNameAreSavedToItsOwnFile()
+        Dim ctl = Panel()
+        Try
+            ctl.tabStandardType.SelectedIndex = 1
+            Answer(New Queue(Of Action(Of Form))({Typed(New String("u"c, 98))}), Sub() ctl.btnNewFile.PerformClick())
+            Answer(New Queue(Of Action(Of Form))({Typed("Fractions")}), Sub() ctl.btnAddCategory.PerformClick())
+            StandardsPdfTests.Drive(Sub(f) DirectCast(f.Controls.Find("btn1", True)(0), Button).PerformClick(), Sub() ctl.btnSaveAndClose.PerformClick())
+        Finally
+            ctl.ParentForm.Dispose()
+        End Try
+        Assert.Contains("Fractions", File.ReadAllText(Directory.GetFiles(MivoRia.g_CustomStandardsPath).Single()))
+    End Sub
+
+    <Fact>
     Public Sub ACustomStandardsListIsSavedAndLoadedBack()
         Dim ctl = Panel()
         Try
