@@ -314,6 +314,32 @@ Public Class ReportsTests
         Assert.Contains("Quiz 1 1.00 2.00 50.00% Totals 1.00 2.00 50.00%", t)
     End Sub
 
+    ''' <summary>A participant added to the course after its session has no grade entry there:
+    ''' the session's row shows dashes and the report goes on.</summary>
+    <Fact>
+    Public Sub ParticipantReportShowsAParticipantWithoutAGradeEntry()
+        Dim s = MakeSession()
+        s.FileName = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".tpqx")
+        Dim course = Repository.CreateCourse(s.ParticipantList, True)
+        course.Info.AddSession(s)
+        Dim p = course.MasterList.AddParticipant()
+        p.FirstName = "Dee" : p.LastName = "L3"
+        Dim html As String = ""
+        Dim r As New TTParticipantReport With {.Course = course, .ShowPerformancePoints = True, .SessionDetails = TTParticipantReport.SessionDetailsType.NAME_ONLY}
+        r.InitiateReport(html, True, False)
+        Assert.Matches("Name: Dee L3 .* Quiz 1 - 2\.00 - Totals", Text(html))
+    End Sub
+
+    ''' <summary>A session without questions fits the paging control's one page.</summary>
+    <Fact>
+    Public Sub PagingTakesASessionWithoutQuestions()
+        Dim s As New TTSession(TTSessionType.Session) With {.ParticipantList = MakeSession().ParticipantList}
+        Using paging As New ReportPagingOptions
+            paging.Populate(s, False)
+            Assert.Equal(3, paging.CurrentParticipants.Count)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CsvExportWritesTheReportTables()
         Dim s = MakeSession()
