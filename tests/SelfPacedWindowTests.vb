@@ -337,4 +337,31 @@ Public Class SelfPacedWindowTests
         End Using
         receiver.Dispose()
     End Sub
+
+    ''' <summary>A test in two versions: a keypad asking its question count before its version gets the test's, and "007" is version 7.</summary>
+    <Fact>
+    Public Sub AKeypadOfAVersionedTestGetsTheQuestionCountAndItsVersionWithLeadingZeros()
+        Dim port As Integer = SelfPacedTests.FreePort()
+        Dim receiver As New ReceiverStandIn("123456", port)
+        HIDDevice.Port = port
+        Dim test As New TTSession(TTSessionType.SelfPacedSession)
+        test.AddQuestion(TTQuestionType.MultipleChoice)
+        test.AddQuestion(TTQuestionType.MultipleChoice)
+        test.AddVersion("7").AddQuestion(test.Question(0))
+        test.AddVersion("8").AddQuestion(test.Question(1))
+        Using source As TTResponseSource = TTResponseSource.Create("", Nothing, Nothing, Nothing)
+            ResponseDevices.Initialize(source)
+            ResponseDevices.StartTestPolling(New Queue(Of TTParticipant), test, HIDDevice.UserIDInput.Text, HIDDevice.StudentIDMode.Optional, 0, False, "", New List(Of String), False)
+            Dim k As New Keypad(receiver, "100001")
+            Assert.True(k.DoCheckIn().RequestVersion)
+            Dim count = k.AskQuestionCount()
+            Assert.NotNull(count)
+            Assert.Equal(2, count.Value)
+            Dim reply = k.SendVersion("007")
+            Assert.True(reply.Verified)
+            Assert.Equal(1, reply.Value)
+            ResponseDevices.ClearTestInfo()
+        End Using
+        receiver.Dispose()
+    End Sub
 End Class
