@@ -953,7 +953,7 @@ Public Class frmProgressMonitor
         ' are refreshed here.
         If iRowIndex < Me.dgvIndividual.RowCount AndAlso iRowIndex >= 0 Then
             Me.IndividualData.Rows(iRowIndex).Item(0) = oParticipant.ID
-            Me.IndividualData.Rows(iRowIndex).Item(1) = Me.GetReceivedStatusImage(oParticipant, Me.dgvIndividual.Rows(iRowIndex))
+            Me.IndividualData.Rows(iRowIndex).Item(1) = Me.GetReceivedStatusImage(oParticipant, Me.GetGridRow(iRowIndex))
             Me.IndividualData.Rows(iRowIndex).Item(2) = GetParticipantDeviceID(oParticipant)
             Me.IndividualData.Rows(iRowIndex).Item(3) = oParticipant.FirstName
             Me.IndividualData.Rows(iRowIndex).Item(4) = oParticipant.LastName
