@@ -364,4 +364,50 @@ Public Class SelfPacedWindowTests
         End Using
         receiver.Dispose()
     End Sub
+
+    ''' <summary>An autosave on close that fails asks to save the session, instead of closing as if it were saved.</summary>
+    <Fact>
+    Public Sub AFailedAutosaveOnCloseAsksToSave()
+        Dim asked As Boolean
+        Dim prompts As New Timer With {.Interval = 100}
+        AddHandler prompts.Tick, Sub()
+                                     For Each f In Application.OpenForms.OfType(Of TTUserControls.frmUnsavedSession)().ToList()
+                                         asked = True : f.DialogResult = DialogResult.No
+                                     Next
+                                 End Sub
+        InWindow(1, New SelfPacedTests.Settings With {.ShowLoginWindow = False, .AutoSaveSessions = True},
+            Sub(frm, receiver, root)
+                ControlModule.m_oSession.Question(0).AddResponse("100001", "1", Now)
+                ControlModule.m_oSession.FileName = root ' a folder: the file cannot be written
+                prompts.Start()
+            End Sub)
+        prompts.Dispose()
+        Assert.True(asked)
+    End Sub
+
+    ''' <summary>An end time set where times are written in 24 hours (no AM/PM) shows on the timer.</summary>
+    <Fact>
+    Public Sub AnEndTimeInA24HourCultureShowsOnTheTimer()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            InWindow(1, New SelfPacedTests.Settings With {.ShowLoginWindow = False},
+                Sub(frm, receiver, root)
+                    Click(frm.btnPoll)
+                    Dim later = Now.AddHours(1), endTime As New Date(later.Year, later.Month, later.Day, later.Hour, later.Minute, 0)
+                    Using dialogs As New Timer With {.Interval = 100}
+                        AddHandler dialogs.Tick, Sub()
+                                                     For Each f In Application.OpenForms.OfType(Of frmTimer)().ToList()
+                                                         f.rdoEndTime.Checked = True : f.dtTime.Value = endTime : f.btnSet.PerformClick()
+                                                     Next
+                                                 End Sub
+                        dialogs.Start()
+                        frm.mnuSetTimer.PerformClick()
+                    End Using
+                    Assert.Contains(endTime.ToLongTimeString(), frm.lblTime.Text)
+                End Sub)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
 End Class
