@@ -107,6 +107,8 @@ Partial Friend Class ucBrireraImport
                 cboTCS_SelectedIndexChanged(cboTCS, Nothing)
             Catch ex As Exception
                 TTUI.TTMsgBox.ShowForm(My.Resources.Localization.ErrorLoadingData, MsgBoxStyle.OkOnly, AKNAME, Nothing, "OK")
+                cboTCS.Items.Clear()
+                cboTCS.Enabled = False
                 cboTCS_SelectedIndexChanged(cboTeacher, Nothing)
             End Try
         Else
@@ -139,6 +141,8 @@ Partial Friend Class ucBrireraImport
                 PopulateCombo(cboAssessment, _brirera.WebService.GetAssessmentList(_brirera.DistrictCode, cboTeacher.SelectedItem.Key, cboTerm.SelectedItem.Value, cboTCS.SelectedItem.Key), "Assessment", My.Resources.Localization.SelectAssessment, My.Resources.Localization.NoAssessment)
             Catch ex As Exception
                 TTUI.TTMsgBox.ShowForm(My.Resources.Localization.ErrorLoadingData, MsgBoxStyle.OkOnly, AKNAME, Nothing, "OK")
+                cboAssessment.Items.Clear()
+                cboAssessment.Enabled = False
                 cboAssessment_SelectedIndexChanged(cboTeacher, Nothing)
             End Try
         Else
