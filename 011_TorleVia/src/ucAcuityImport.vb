@@ -631,6 +631,11 @@ Friend Class ucAcuityImport
                 If TryFindSchools(oDistrict.id) = True Then
                     oContainer = oCallbackContainer
                 Else
+                    Me.InitFindAssessmentCombo(Me.cboSchool)
+                    Me.InitFindAssessmentCombo(Me.cboClass)
+                    Me.InitFindAssessmentCombo(Me.cboSubject)
+                    Me.InitFindAssessmentCombo(Me.cboAssessment)
+                    Me.InitFindAssignmentGrid()
                     RaiseEvent DownloadEnded()
                     gbAssessment.Enabled = True
                     Exit Sub
@@ -709,6 +714,10 @@ Friend Class ucAcuityImport
                 If TryFindClasses(oSchool.id) = True Then
                     oContainer = oCallbackContainer
                 Else
+                    Me.InitFindAssessmentCombo(Me.cboClass)
+                    Me.InitFindAssessmentCombo(Me.cboSubject)
+                    Me.InitFindAssessmentCombo(Me.cboAssessment)
+                    Me.InitFindAssignmentGrid()
                     RaiseEvent DownloadEnded()
                     gbAssessment.Enabled = True
                     Exit Sub
@@ -786,6 +795,9 @@ Friend Class ucAcuityImport
                 If TryFindSubjects(oClass.id) = True Then
                     oContainer = oCallbackContainer
                 Else
+                    Me.InitFindAssessmentCombo(Me.cboSubject)
+                    Me.InitFindAssessmentCombo(Me.cboAssessment)
+                    Me.InitFindAssignmentGrid()
                     RaiseEvent DownloadEnded()
                     gbAssessment.Enabled = True
                     Exit Sub
@@ -863,6 +875,8 @@ Friend Class ucAcuityImport
                 If TryFindAssessments(oClass.id, oSubject.id) = True Then
                     oContainer = oCallbackContainer
                 Else
+                    Me.InitFindAssessmentCombo(Me.cboAssessment)
+                    Me.InitFindAssignmentGrid()
                     RaiseEvent DownloadEnded()
                     gbAssessment.Enabled = True
                     Exit Sub
