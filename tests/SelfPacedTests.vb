@@ -69,6 +69,18 @@ Public Class SelfPacedTests
     End Sub
 
     <Fact>
+    Public Sub PollMenuOpensWithAPastEndTimeAndRemembersTheLmsLoginChoice()
+        ControlModule.g_oSettings = New Settings With {.TKTimeLimit = ITTTKSettings.TimeLimit.SetEndTime, .TKEndTime = Now.AddDays(-1)}
+        ControlModule.m_oSession = NewSession()
+        ControlModule.m_oSession.QuestionListSource("lmsname") = "Acuity"
+        ControlModule.bTimerSet = False
+        Using menu As New frmPollMenu()
+            menu.chkRememberSelections.Checked = True
+        End Using
+        Assert.Equal(CInt(ITTTKSettings.NXTUserIDLogin.RequiredClear), ControlModule.g_oSettings.UserIDLogin)
+    End Sub
+
+    <Fact>
     Public Sub TimerDialogSetsAnEndTimeAndClearsTheDuration()
         ControlModule.g_oSettings = New Settings()
         ControlModule.oTestDuration = New TimeSpan(0, 30, 0)
