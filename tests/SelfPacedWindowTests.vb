@@ -337,4 +337,77 @@ Public Class SelfPacedWindowTests
         End Using
         receiver.Dispose()
     End Sub
+
+    ''' <summary>A test in two versions: a keypad asking its question count before its version gets the test's, and "007" is version 7.</summary>
+    <Fact>
+    Public Sub AKeypadOfAVersionedTestGetsTheQuestionCountAndItsVersionWithLeadingZeros()
+        Dim port As Integer = SelfPacedTests.FreePort()
+        Dim receiver As New ReceiverStandIn("123456", port)
+        HIDDevice.Port = port
+        Dim test As New TTSession(TTSessionType.SelfPacedSession)
+        test.AddQuestion(TTQuestionType.MultipleChoice)
+        test.AddQuestion(TTQuestionType.MultipleChoice)
+        test.AddVersion("7").AddQuestion(test.Question(0))
+        test.AddVersion("8").AddQuestion(test.Question(1))
+        Using source As TTResponseSource = TTResponseSource.Create("", Nothing, Nothing, Nothing)
+            ResponseDevices.Initialize(source)
+            ResponseDevices.StartTestPolling(New Queue(Of TTParticipant), test, HIDDevice.UserIDInput.Text, HIDDevice.StudentIDMode.Optional, 0, False, "", New List(Of String), False)
+            Dim k As New Keypad(receiver, "100001")
+            Assert.True(k.DoCheckIn().RequestVersion)
+            Dim count = k.AskQuestionCount()
+            Assert.NotNull(count)
+            Assert.Equal(2, count.Value)
+            Dim reply = k.SendVersion("007")
+            Assert.True(reply.Verified)
+            Assert.Equal(1, reply.Value)
+            ResponseDevices.ClearTestInfo()
+        End Using
+        receiver.Dispose()
+    End Sub
+
+    ''' <summary>An autosave on close that fails asks to save the session, instead of closing as if it were saved.</summary>
+    <Fact>
+    Public Sub AFailedAutosaveOnCloseAsksToSave()
+        Dim asked As Boolean
+        Dim prompts As New Timer With {.Interval = 100}
+        AddHandler prompts.Tick, Sub()
+                                     For Each f In Application.OpenForms.OfType(Of TTUserControls.frmUnsavedSession)().ToList()
+                                         asked = True : f.DialogResult = DialogResult.No
+                                     Next
+                                 End Sub
+        InWindow(1, New SelfPacedTests.Settings With {.ShowLoginWindow = False, .AutoSaveSessions = True},
+            Sub(frm, receiver, root)
+                ControlModule.m_oSession.Question(0).AddResponse("100001", "1", Now)
+                ControlModule.m_oSession.FileName = root ' a folder: the file cannot be written
+                prompts.Start()
+            End Sub)
+        prompts.Dispose()
+        Assert.True(asked)
+    End Sub
+
+    ''' <summary>An end time set where times are written in 24 hours (no AM/PM) shows on the timer.</summary>
+    <Fact>
+    Public Sub AnEndTimeInA24HourCultureShowsOnTheTimer()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            InWindow(1, New SelfPacedTests.Settings With {.ShowLoginWindow = False},
+                Sub(frm, receiver, root)
+                    Click(frm.btnPoll)
+                    Dim later = Now.AddHours(1), endTime As New Date(later.Year, later.Month, later.Day, later.Hour, later.Minute, 0)
+                    Using dialogs As New Timer With {.Interval = 100}
+                        AddHandler dialogs.Tick, Sub()
+                                                     For Each f In Application.OpenForms.OfType(Of frmTimer)().ToList()
+                                                         f.rdoEndTime.Checked = True : f.dtTime.Value = endTime : f.btnSet.PerformClick()
+                                                     Next
+                                                 End Sub
+                        dialogs.Start()
+                        frm.mnuSetTimer.PerformClick()
+                    End Using
+                    Assert.Contains(endTime.ToLongTimeString(), frm.lblTime.Text)
+                End Sub)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
 End Class
