@@ -37,9 +37,8 @@ Public Class MivoRia
     Private bModified As Boolean = False
     Private currentFile As String = ""
     ''' <summary>
-    ''' A value of -1 means no node is under the mouse.
+    ''' Nothing means no node is under the mouse.
     ''' </summary>
-    Private oldNodeIndex As Integer = -1
     Private oldNode As TreeNode = Nothing
     Private m_bMultipleSelected As Boolean = False
     Private m_oQuestion As TTQuestion
@@ -461,15 +460,12 @@ Public Class MivoRia
     Private Sub treStandards_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles treStandards.MouseMove
 
         Dim oTN As TreeNode
-        Dim iIndex As Integer
         If tipStandards IsNot Nothing Then tipStandards.Active = True
         oTN = treStandards.GetNodeAt(e.X, e.Y)
         If oTN IsNot Nothing Then
-            iIndex = oTN.Index
             ' The tooltip is reset only when the hovered node differs from the last one, not on
             ' every mouse move.
             If oTN IsNot oldNode Then
-                oldNodeIndex = iIndex
                 oldNode = oTN
                 If tipStandards IsNot Nothing Then
                     If tipStandards.Active Then tipStandards.Active = False
@@ -487,7 +483,6 @@ Public Class MivoRia
             End If
         Else
             tipStandards.SetToolTip(treStandards, "")
-            oldNodeIndex = -1
             oldNode = Nothing
         End If
 
