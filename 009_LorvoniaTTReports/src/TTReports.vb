@@ -91,13 +91,8 @@ Public Class TTReports
 #Region "Public Methods"
 
     ''' <summary>
-    ''' Runs the base disposal. The workbook queue form is destroyed when the control is
-    ''' disposed, on either path.
+    ''' The workbook queue form and the printer form are destroyed when the control is disposed.
     ''' </summary>
-    Public Overloads Sub Dispose()
-        MyBase.Dispose()
-    End Sub
-
     Private Sub TTReports_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
         _frmExcelWorkbookQueue.Destroy()
         frmPrinter.Dispose()
