@@ -41,7 +41,7 @@ Partial Public Class frmCharts
             Dim chart As New TTChart
             Dim fnt As New Font("Tahoma", 12)
             chart.DisplayFont = fnt
-            chart.ShowAxisLabels = True 'issue 2037
+            chart.ShowAxisLabels = True
             chart.AngleAxisLabels = True
             ' The bitmap is drawn at the picture box's current size. The Zoom size mode scales it
             ' while the window is dragged, and ResizeEnd draws it again once at the final size.
