@@ -306,39 +306,28 @@ Namespace TurningPoint
         Private Function knowYourQuestionType(selected As String, ByRef isTrueFalse As Boolean)
 
             If selected = My.Resources.Localization.Unknown Then
-                Dim newQuestion As UnknownQuestion = New UnknownQuestion(Nothing)
-                Return newQuestion
+                Return New UnknownQuestion(Nothing)
             ElseIf selected = My.Resources.Localization.QT_M2M Then
-                Dim newQuestion As M2MQuestion = New M2MQuestion(Nothing)
-                Return newQuestion
+                Return New M2MQuestion(Nothing)
             ElseIf selected = My.Resources.Localization.QT_MultiChoice Then
-                Dim newQuestion As MultiChoiceQuestion = New MultiChoiceQuestion(Nothing)
-                Return newQuestion
+                Return New MultiChoiceQuestion(Nothing)
             ElseIf selected = My.Resources.Localization.MultiResponse Then
-                Dim newQuestion As MultiChoiceQuestion = New MultiChoiceQuestion(Nothing)
-                Return newQuestion
+                Return New MultiChoiceQuestion(Nothing)
             ElseIf selected = My.Resources.Localization.QT_TrueFalse Then
                 isTrueFalse = True
-                Dim newQuestion As MultiChoiceQuestion = New MultiChoiceQuestion(Nothing)
-                Return newQuestion
+                Return New MultiChoiceQuestion(Nothing)
             ElseIf selected = My.Resources.Localization.QT_Short Then
-                Dim newQuestion As ShortAnswerQuestion = New ShortAnswerQuestion(Nothing)
-                Return newQuestion
+                Return New ShortAnswerQuestion(Nothing)
             ElseIf selected = My.Resources.Localization.QT_Essay Then
-                Dim newQuestion As EssayQuestion = New EssayQuestion(Nothing)
-                Return newQuestion
+                Return New EssayQuestion(Nothing)
             ElseIf selected = My.Resources.Localization.QT_Numeric Then
-                Dim newQuestion As NumericResponseQuestion = New NumericResponseQuestion(Nothing)
-                Return newQuestion
+                Return New NumericResponseQuestion(Nothing)
             ElseIf selected = My.Resources.Localization.QT_Matching Then
-                Dim newQuestion As MatchingQuestion = New MatchingQuestion(Nothing)
-                Return newQuestion
+                Return New MatchingQuestion(Nothing)
             ElseIf selected = My.Resources.Localization.QT_Priority Then
-                Dim newQuestion As PriorityRankingQuestion = New PriorityRankingQuestion(Nothing)
-                Return newQuestion
+                Return New PriorityRankingQuestion(Nothing)
             ElseIf selected = My.Resources.Localization.QT_HotSpot Then
-                Dim newQuestion As HotSpotQuestion = New HotSpotQuestion(Nothing)
-                Return newQuestion
+                Return New HotSpotQuestion(Nothing)
             Else
                 Return Nothing
             End If
