@@ -174,20 +174,20 @@ Friend Partial Class TTQuestionListWizard
         Dim current As DataGridViewCell = dtg.CurrentCell
         If current IsNot Nothing Then
             With dtg
-                Dim col As Integer = current.RowIndex
+                Dim rowIndex As Integer = current.RowIndex
                 If Not up Then
-                    If col = .RowCount Then col = 0
+                    If rowIndex = .RowCount Then rowIndex = 0
                     ' From column 2, moving forward goes to the next row's column 1.
                     If .CurrentCell.ColumnIndex = 2 Then
-                        col = (col + 1) Mod .RowCount
+                        rowIndex = (rowIndex + 1) Mod .RowCount
                     End If
-                    .CurrentCell = .Rows(col).Cells(1)
+                    .CurrentCell = .Rows(rowIndex).Cells(1)
                 Else
-                    If col = .RowCount Then col = .RowCount - 1
+                    If rowIndex = .RowCount Then rowIndex = .RowCount - 1
                     If .CurrentCell.ColumnIndex = 2 Then
-                        col = IIf(col <= 0, col + 1, col)
+                        rowIndex = IIf(rowIndex <= 0, rowIndex + 1, rowIndex)
                     End If
-                    .CurrentCell = .Rows(col).Cells(0)
+                    .CurrentCell = .Rows(rowIndex).Cells(0)
                 End If
 
             End With
@@ -244,8 +244,8 @@ Friend Partial Class TTQuestionListWizard
             For Each row As DataGridViewRow In dgvAddRandom.Rows
                 Dim num As Integer = CInt(row.Cells("AddedRandom").Value)
                 If Not num = 0 Then
-                    Dim multichoice As Boolean = False
-                    Dim wichQT As Object = knowYourQuestionType(CStr(row.Cells("QuestionTypeRandom").Value), multichoice)
+                    Dim isTrueFalse As Boolean = False
+                    Dim sampleQuestion As Object = knowYourQuestionType(CStr(row.Cells("QuestionTypeRandom").Value), isTrueFalse)
                     Dim rand As New Random()
                     Dim listQuestFinded As New List(Of TTQuestion)
 
@@ -253,10 +253,10 @@ Friend Partial Class TTQuestionListWizard
                         For Each quest As TTQuestion In session.Questions
                             ' Runtime types must match exactly, so a subclass of the sample type
                             ' is not counted.
-                            If quest.GetType() Is wichQT.GetType() Then
-                                ' When the helper flags multichoice, only MultiChoiceQuestion
+                            If quest.GetType() Is sampleQuestion.GetType() Then
+                                ' When the helper flags true/false, only MultiChoiceQuestion
                                 ' items with TrueFalse set are kept.
-                                If multichoice Then
+                                If isTrueFalse Then
                                     Dim qSC = TryCast(quest, MultiChoiceQuestion)
                                     If qSC Is Nothing OrElse Not qSC.TrueFalse Then Continue For
                                 End If
@@ -302,14 +302,14 @@ Friend Partial Class TTQuestionListWizard
             For Each row As DataGridViewRow In dgvAddRandom.Rows
                 Dim num As Integer = CInt(row.Cells("AddedRandom").Value)
                 If Not num = 0 Then
-                    Dim multichoice As Boolean = False
-                    Dim wichQT As Object = knowYourQuestionType(CStr(row.Cells("QuestionTypeRandom").Value), multichoice)
+                    Dim isTrueFalse As Boolean = False
+                    Dim sampleQuestion As Object = knowYourQuestionType(CStr(row.Cells("QuestionTypeRandom").Value), isTrueFalse)
                     Dim rand As New Random()
                     Dim listQuestFinded As New List(Of TTQuestion)
 
                     For Each quest As TTQuestion In _questionFiltered
-                        If quest.GetType() Is wichQT.GetType() Then
-                            If multichoice Then
+                        If quest.GetType() Is sampleQuestion.GetType() Then
+                            If isTrueFalse Then
                                 Dim qSC = TryCast(quest, MultiChoiceQuestion)
                                 If qSC Is Nothing OrElse Not qSC.TrueFalse Then Continue For
                             End If
