@@ -41,7 +41,7 @@ Partial Friend Class TTQuestionListWizard
         Me.cmbQuestionInformationQuestionType.Items.Add(My.Resources.Localization.AllQuestions)
 
 
-        Dim q As Integer = 0
+        Dim countedQuestions As Integer = 0
         For Each qSession In _questionListToCount
 
             For Each quest As Global.Turning.TTSessionLibrary.TTQuestion In qSession.Questions
@@ -66,7 +66,7 @@ Partial Friend Class TTQuestionListWizard
                 _questionListToCountStandardsAndType.Add(quest)
                 unzipFiles(qSession.FileName, _workingQuestionListPathTempToImages)
 
-                q += 1
+                countedQuestions += 1
             Next
         Next
 
@@ -95,8 +95,8 @@ Partial Friend Class TTQuestionListWizard
         ' Index 0 is the all-questions entry added before the loop.
         Me.cmbQuestionInformationQuestionType.SelectedIndex = 0
 
-        ' q counts every question in every session, so 3 matches out of 10 shows "3/10".
-        Dim totalValue As String = IIf(_questionFiltered.Count > 0, String.Format("{0}/{1}", _questionFiltered.Count, q), String.Format("0/{0}", q))
+        ' countedQuestions counts every question in every session, so 3 matches out of 10 shows "3/10".
+        Dim totalValue As String = IIf(_questionFiltered.Count > 0, String.Format("{0}/{1}", _questionFiltered.Count, countedQuestions), String.Format("0/{0}", countedQuestions))
         Me.lblQuestionInformationOtherTotalQuestionNumber.Text = Common.DisplayString(My.Resources.Localization.TotalQuestionsX, totalValue)
     End Sub
 
@@ -125,17 +125,17 @@ Partial Friend Class TTQuestionListWizard
     Private Sub createDirectoriesToQuestionList(ByVal dir As String)
 
         TTDirectory.DeleteIfExists(dir)
-        Dim lastslash As String = "images"
-        Dim lastSlashPassage As String = "passages"
+        Dim imagesFolder As String = "images"
+        Dim passagesFolder As String = "passages"
         ' Adds a separator only when missing: "C:\work" and "C:\work\" both give "C:\work\images".
         If Not dir.EndsWith("\") Then
-            lastslash = "\" & lastslash
-            lastSlashPassage = "\" & lastSlashPassage
+            imagesFolder = "\" & imagesFolder
+            passagesFolder = "\" & passagesFolder
         End If
         ' Create the work folder and its subfolders
         Directory.CreateDirectory(dir)
-        Directory.CreateDirectory(dir & lastslash)
-        Directory.CreateDirectory(dir & lastSlashPassage)
+        Directory.CreateDirectory(dir & imagesFolder)
+        Directory.CreateDirectory(dir & passagesFolder)
     End Sub
 
     Private Sub recalculateQuestionInformationNumber()
