@@ -12,11 +12,11 @@ Namespace TurningPoint
         btnQuestionInformationStateStandard.Click, btnQuestionInformationLocationStandard.Click, btnQuestionInformationTopic.Click, btnQuestionInformationKeywords.Click, btnlQuestionInformationMiscellaneous.Click, _
         btnQuestionInformationOtherStandards.Click
 
-            ' Obj is replaced by a new form on every click; the previous one is disposed first.
-            If Obj IsNot Nothing Then
-                Obj.Dispose()
+            ' standardsPopup is replaced by a new form on every click; the previous one is disposed first.
+            If standardsPopup IsNot Nothing Then
+                standardsPopup.Dispose()
             End If
-            Obj = New Form
+            standardsPopup = New Form
             Dim standardsGrid As New DataGridView
             Dim checkboxcolumn As New DataGridViewCheckBoxColumn
             Dim textcolumn As New DataGridViewTextBoxColumn
@@ -36,21 +36,21 @@ Namespace TurningPoint
             categoryNameColumn.ReadOnly = True
             categoryNameColumn.Visible = False
 
-            Obj.Controls.Add(standardsGrid)
-            Obj.Controls.Add(save)
-            Obj.Controls.Add(cancel)
+            standardsPopup.Controls.Add(standardsGrid)
+            standardsPopup.Controls.Add(save)
+            standardsPopup.Controls.Add(cancel)
 
-            Obj.AutoSize = False
+            standardsPopup.AutoSize = False
 
             'Configure Primary forms
-            Obj.AcceptButton = save
-            Obj.CancelButton = cancel
+            standardsPopup.AcceptButton = save
+            standardsPopup.CancelButton = cancel
             ' The dialog is 90% of the panel width and four fifths of its height, so an 800 by 600
             ' panel gives a 720 by 480 dialog.
-            Obj.Size = New Size(CInt(Me.Width * 0.90), CInt(Me.Height - (Me.Height / 5)))
-            Obj.StartPosition = FormStartPosition.CenterParent
-            Obj.ControlBox = False
-            Obj.FormBorderStyle = FormBorderStyle.FixedDialog
+            standardsPopup.Size = New Size(CInt(Me.Width * 0.90), CInt(Me.Height - (Me.Height / 5)))
+            standardsPopup.StartPosition = FormStartPosition.CenterParent
+            standardsPopup.ControlBox = False
+            standardsPopup.FormBorderStyle = FormBorderStyle.FixedDialog
 
 
             'Configure DataGridView
@@ -83,16 +83,16 @@ Namespace TurningPoint
             ' Rows taller than 70% of the dialog are capped at 66% of it. For a dialog height of
             ' 480 the threshold is 336 and the cap is 317. Rows of 400 get 317 and rows of 200
             ' keep 200. A category with no rows gives a grid height of 0.
-            Dim m As Integer = CInt(IIf(rowsHeight > Obj.Height * 0.7, Obj.Height * 0.66, rowsHeight))
+            Dim m As Integer = CInt(IIf(rowsHeight > standardsPopup.Height * 0.7, standardsPopup.Height * 0.66, rowsHeight))
 
-            standardsGrid.Size = New Size(CInt(Obj.Width * 0.97), m)
+            standardsGrid.Size = New Size(CInt(standardsPopup.Width * 0.97), m)
 
             'Configure Buttons
             save.Text = My.Resources.Localization.Save
             save.DialogResult = DialogResult.OK
             ' The position uses the button's size before the next line sets it to 90 by 22, so
             ' moving that line above this one moves the button.
-            save.Location = New Point(Obj.Width - (save.Width * 3), Obj.Height - (save.Height * 4))
+            save.Location = New Point(standardsPopup.Width - (save.Width * 3), standardsPopup.Height - (save.Height * 4))
             save.Size = New Size(90, 22)
             save.Tag = "save"
 
@@ -100,7 +100,7 @@ Namespace TurningPoint
             cancel.DialogResult = DialogResult.Cancel
             ' As for save, Location uses the width and height the button had before its Size is
             ' set.
-            cancel.Location = New Point(Obj.Width - (cancel.Width * 1.5), Obj.Height - (cancel.Height * 4))
+            cancel.Location = New Point(standardsPopup.Width - (cancel.Width * 1.5), standardsPopup.Height - (cancel.Height * 4))
             cancel.Size = New Size(90, 22)
             cancel.Tag = "cancel"
 
@@ -110,11 +110,11 @@ Namespace TurningPoint
             AddHandler save.Click, AddressOf addOrRemoveStandardsToFilter
 
 
-            Obj.Text = categorydDictionary(categoryName)
+            standardsPopup.Text = categorydDictionary(categoryName)
 
             ' This blocks until save or cancel closes the dialog. With no control box and
             ' CancelButton set, Escape acts as cancel.
-            Obj.ShowDialog()
+            standardsPopup.ShowDialog()
 
         End Sub
 

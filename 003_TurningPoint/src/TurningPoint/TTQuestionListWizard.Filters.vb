@@ -8,7 +8,7 @@ Partial Class TTQuestionListWizard
 
 
 
-    Private Obj As Object
+    Private standardsPopup As Object
 
     ''' <summary>
     ''' Counts the filtered questions by type into dgvAddRandom and shows the total on the label.
@@ -145,12 +145,12 @@ Partial Class TTQuestionListWizard
     End Sub
 
     ''' <summary>
-    ''' Handles the Save and Cancel buttons of the popup held in Obj, matching on the button Tag
-    ''' without regard to case. Both buttons dispose Obj; any other tag does nothing.
+    ''' Handles the Save and Cancel buttons of the popup held in standardsPopup, matching on the button Tag
+    ''' without regard to case. Both buttons dispose standardsPopup; any other tag does nothing.
     ''' </summary>
     Private Sub addOrRemoveStandardsToFilter(sender As Object, e As EventArgs)
         If CType(sender, Control).Tag.ToString.ToLower = "save" Then
-            For Each ctrl In Obj.Controls
+            For Each ctrl In standardsPopup.Controls
                 If ctrl.name = "dtgrdView" Then
                     For Each row As DataGridViewRow In ctrl.Rows
                         If row.Cells("categoryName").Value = "statestandard" Then
@@ -202,9 +202,9 @@ Partial Class TTQuestionListWizard
             ' disposed.
             recalculateQuestionInformationNumber()
 
-            Obj.Dispose()
+            standardsPopup.Dispose()
         ElseIf CType(sender, Control).Tag.ToString.ToLower = "cancel" Then
-            Obj.Dispose()
+            standardsPopup.Dispose()
         End If
 
     End Sub
