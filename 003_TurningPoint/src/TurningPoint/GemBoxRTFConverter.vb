@@ -290,28 +290,28 @@ Namespace TurningPoint
           Dim questionHtml As String = questionrtfwithimagepaths.HTMLWithFullImagePaths
           HtmlShredder(questionHtml.Insert(PositionInsertCardinal(questionHtml), CStr(count) & ". "), url, pathFile)
 
-          Dim threshold As Integer
+          Dim labelIndex As Integer
           ' Always ten labels, a to j. A question with more than ten matches or answers throws out
           ' of range and is replaced by the failure line below.
           Dim letters As List(Of String) = bullletInput(TTBulletStyle.LowercaseAlpha)
 
           'Gets the StimulusMatchblank at first and then the TextAreablank for MultipleChoice 
-          threshold = 0
+          labelIndex = 0
           ' Stimulus lines are labelled a., b., ... and the answer choices below are labelled 1.,
           ' 2., ...
           For Each matchblank As MatchingQuestion.MatchAnswer In questionrtfwithimagepaths.Matches
 
-            HtmlShredder(matchblank.HTMLWithFullImagePaths.Insert(PositionInsertCardinal(matchblank.HTMLWithFullImagePaths), letters(threshold) & ". "), url, pathFile) 'Space for labels and symbols
-            threshold += 1
+            HtmlShredder(matchblank.HTMLWithFullImagePaths.Insert(PositionInsertCardinal(matchblank.HTMLWithFullImagePaths), letters(labelIndex) & ". "), url, pathFile) 'Space for labels and symbols
+            labelIndex += 1
           Next
           'Gets answers for the multiple choice part
-          threshold = 1
+          labelIndex = 1
           For Each answer As TTAnswer In CType(questionrtfwithimagepaths, MultiChoiceQuestion).Answers
-            HtmlShredder(answer.HTMLWithFullImagePaths.Insert(PositionInsertCardinal(answer.HTMLWithFullImagePaths), CStr(threshold) & ". "), url, pathFile) 'Space for labels and symbols
-            threshold += 1
+            HtmlShredder(answer.HTMLWithFullImagePaths.Insert(PositionInsertCardinal(answer.HTMLWithFullImagePaths), CStr(labelIndex) & ". "), url, pathFile) 'Space for labels and symbols
+            labelIndex += 1
           Next
           'Converting Index for answer
-          threshold = 1
+          labelIndex = 1
           ' The letter is the match's label. The number is the position, counting from 1, of the
           ' answer whose HTML equals the match's answer. For example, if match 2's answer equals
           ' Answers(0), the line is "b. ANS: 1". With no equal answer the number stays empty, and
@@ -324,8 +324,8 @@ Namespace TurningPoint
                 matchAnswer = CStr(letter + 1)
               End If
             Next
-            writteHTMLOnRTFFile("<div>" & letters(threshold - 1) & ". " & responseMessage & matchAnswer & "</div>", url, pathFile)
-            threshold += 1
+            writteHTMLOnRTFFile("<div>" & letters(labelIndex - 1) & ". " & responseMessage & matchAnswer & "</div>", url, pathFile)
+            labelIndex += 1
           Next
           ' Passing Nothing as the answer leaves out the ANS line.
           WriteMetadata(q, Nothing, narrativeMetadata, url, pathFile)
@@ -413,7 +413,7 @@ Namespace TurningPoint
 
       ' These flags make each header appear once, and only if at least one question of that kind
       ' exists.
-      Dim beginBool As Boolean = True
+      Dim multiplechoice As Boolean = True
       Dim truefalse As Boolean = True
 
       Dim count As Integer = 1
@@ -477,14 +477,14 @@ Namespace TurningPoint
         If question.TrueFalse = False Then 'this are the multiple choice
           Try
             Dim responseMessage As String = ""
-            Dim multipleChoiceIdCorrect As String = ""
-            If beginBool Then
-              beginBool = False
+            Dim narrativeMetadata As String = ""
+            If multiplechoice Then
+              multiplechoice = False
               writteHTMLOnRTFFile(HTMLHeader("multichoice"), url, pathFile)
             End If
 
             If q.NarrativeGUID <> Guid.Empty Then
-              multipleChoiceIdCorrect = addNarrative(q.QuestionListParent, question, url, pathFile)
+              narrativeMetadata = addNarrative(q.QuestionListParent, question, url, pathFile)
             End If
 
             Console.WriteLine(q.HTML)
@@ -496,24 +496,24 @@ Namespace TurningPoint
             ' Only the four handled bullet styles produce labels. Any other style makes the List
             ' constructor get Nothing and throw, and the question becomes a failure line.
             Dim letters As List(Of String) = bullletInput(question.BulletStyle)
-            Dim threshold As Integer = 0
+            Dim labelIndex As Integer = 0
 
             For Each answer As TTAnswer In question.Answers
               insertPosition = PositionInsertCardinal(answer.HTMLWithFullImagePaths)
-              HtmlShredder(answer.HTMLWithFullImagePaths.Insert(insertPosition, letters(threshold) & ". "), url, pathFile) 'Space for labels and symbols
+              HtmlShredder(answer.HTMLWithFullImagePaths.Insert(insertPosition, letters(labelIndex) & ". "), url, pathFile) 'Space for labels and symbols
               ' Correct letters are joined in answer order. For example, if answers a and c are
               ' correct, the ANS line shows "a, c".
               If answer.IsCorrect Then
                 If responseMessage = String.Empty Then
-                  responseMessage = letters(threshold)
+                  responseMessage = letters(labelIndex)
                 Else
-                  responseMessage = String.Join(", ", responseMessage, letters(threshold))
+                  responseMessage = String.Join(", ", responseMessage, letters(labelIndex))
                 End If
               End If
-              threshold += 1
+              labelIndex += 1
             Next
 
-            WriteMetadata(q, responseMessage, multipleChoiceIdCorrect, url, pathFile)
+            WriteMetadata(q, responseMessage, narrativeMetadata, url, pathFile)
 
           Catch ex As Exception
             ' Skip this question
