@@ -273,7 +273,7 @@ Class myKeyboardHandler
     Public Function OnPreKeyEvent(browserControl As IWebBrowser, browser As IBrowser, type As KeyType, windowsKeyCode As Integer,
                                   nativeKeyCode As Integer, modifiers As CefEventFlags,
                                   isSystemKey As Boolean, ByRef isKeyboardShortcut As Boolean) As Boolean Implements IKeyboardHandler.OnPreKeyEvent
-        If windowsKeyCode = 79 AndAlso modifiers.HasFlag(CefEventFlags.ControlDown) AndAlso modifiers.HasFlag(CefEventFlags.AltDown) Then
+        If windowsKeyCode = Keys.O AndAlso modifiers.HasFlag(CefEventFlags.ControlDown) AndAlso modifiers.HasFlag(CefEventFlags.AltDown) Then
             ' Key combination: Ctrl + Alt + O
             isKeyboardShortcut = True
             RaiseEvent OfflineShortCutPreseed()
@@ -292,7 +292,7 @@ Class myTabKeyboardHandler
     Public Function OnPreKeyEvent(browserControl As IWebBrowser, browser As IBrowser, type As KeyType, windowsKeyCode As Integer,
                                   nativeKeyCode As Integer, modifiers As CefEventFlags,
                                   isSystemKey As Boolean, ByRef isKeyboardShortcut As Boolean) As Boolean Implements IKeyboardHandler.OnPreKeyEvent
-        If windowsKeyCode = 9 AndAlso type = KeyType.RawKeyDown AndAlso modifiers = CefEventFlags.None Then
+        If windowsKeyCode = Keys.Tab AndAlso type = KeyType.RawKeyDown AndAlso modifiers = CefEventFlags.None Then
             RaiseEvent TabPressed()
             Return True
         End If

@@ -1100,7 +1100,7 @@ Module Common
 
     ''' <summary>
     ''' Shows frmLogin and pumps messages until it reports a final result. Authenticated and
-    ''' OfflineLogin succeed. Canceled and the values 200 and 201 keep the loop waiting. Any other
+    ''' OfflineLogin succeed. Canceled, LocalLoginFailed and NoStoreFound keep the loop waiting. Any other
     ''' value except None fails, and then the response devices and pipe server are shut down.
     ''' </summary>
     Private Function LoginPrompt() As Boolean
@@ -1115,7 +1115,7 @@ Module Common
             If loginForm.loginResult = TurningAccountLib.TurningAccount.AuthenticationResult.Authenticated OrElse loginForm.loginResult = TurningAccountLib.TurningAccount.AuthenticationResult.OfflineLogin Then
                 bLoginFinished = True
                 bLoginSuccessful = True
-            ElseIf loginForm.loginResult = TurningAccountLib.TurningAccount.AuthenticationResult.Canceled OrElse loginForm.loginResult = 201 OrElse loginForm.loginResult = 200 Then
+            ElseIf loginForm.loginResult = TurningAccountLib.TurningAccount.AuthenticationResult.Canceled OrElse loginForm.loginResult = TurningAccountLib.TurningAccount.AuthenticationResult.LocalLoginFailed OrElse loginForm.loginResult = TurningAccountLib.TurningAccount.AuthenticationResult.NoStoreFound Then
                 bLoginFinished = False
             ElseIf loginForm.loginResult <> TurningAccountLib.TurningAccount.AuthenticationResult.None Then
                 bLoginFinished = True
