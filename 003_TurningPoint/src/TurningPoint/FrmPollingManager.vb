@@ -720,9 +720,9 @@ Public Class frmPollingManager
             Dim sf As StringFormat = New StringFormat
             ' Text starts right of the icon plus 4 px, scaled: a 16 px icon at factor 1.5 moves it
             ' 30 px.
-            Dim irect As Rectangle = New Rectangle(e.Bounds.X + (iconImage.Width + 4) * ScaleFactor.Width, e.Bounds.Y + 1 * ScaleFactor.Height, e.Bounds.Width - (iconImage.Width + 4) * ScaleFactor.Width, e.Bounds.Height - 1 * ScaleFactor.Height)
-            Dim iRect2 As Rectangle
-            iRect2 = New Rectangle(2 * ScaleFactor.Width, e.Bounds.Y + 1 * ScaleFactor.Height, iconImage.Width * ScaleFactor.Width, iconImage.Height * ScaleFactor.Height)
+            Dim textRect As Rectangle = New Rectangle(e.Bounds.X + (iconImage.Width + 4) * ScaleFactor.Width, e.Bounds.Y + 1 * ScaleFactor.Height, e.Bounds.Width - (iconImage.Width + 4) * ScaleFactor.Width, e.Bounds.Height - 1 * ScaleFactor.Height)
+            Dim iconRect As Rectangle
+            iconRect = New Rectangle(2 * ScaleFactor.Width, e.Bounds.Y + 1 * ScaleFactor.Height, iconImage.Width * ScaleFactor.Width, iconImage.Height * ScaleFactor.Height)
             sf.Alignment = StringAlignment.Near
             sf.LineAlignment = StringAlignment.Center
 
@@ -740,8 +740,8 @@ Public Class frmPollingManager
 
             e.DrawBackground()
 
-            e.Graphics.DrawImage(iconImage, iRect2)
-            e.Graphics.DrawString(sText, e.Font, sb, irect, sf)
+            e.Graphics.DrawImage(iconImage, iconRect)
+            e.Graphics.DrawString(sText, e.Font, sb, textRect, sf)
 
             sb.Dispose()
             ' Each My.Resources access builds a new Bitmap, so the icon picked above belongs to
