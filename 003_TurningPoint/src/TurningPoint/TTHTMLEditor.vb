@@ -50,9 +50,9 @@ Public Class TTHTMLEditor
 
     Private Sub UpdateInterfaces()
         If TypeOf (oBrowser.ActiveXInstance) Is iOLEObject Then
-            Dim olr As iOLEObject = oBrowser.ActiveXInstance
+            Dim oleObject As iOLEObject = oBrowser.ActiveXInstance
             If TypeOf (Me) Is iOLEClientSite Then
-                olr.SetClientSite(Me)
+                oleObject.SetClientSite(Me)
                 oBrowser.ObjectForScripting = Me
             End If
         End If
