@@ -248,7 +248,7 @@ Partial Friend Class ResultsManagerPane
     End Sub
 
     Private Sub btnRemoveDevice_Click(sender As Object, e As EventArgs) Handles btnRemoveDevice.Click
-        Dim g_GradeEntries As List(Of TTGradeEntry) = _ResultsManager._Course.GradeEntries(_Participant)
+        Dim oGradeEntries As List(Of TTGradeEntry) = _ResultsManager._Course.GradeEntries(_Participant)
         Dim i As Integer
         Dim bDeletingSessions As Boolean = False
         Dim bRemoveGradeEntries As Boolean = False
@@ -262,8 +262,8 @@ Partial Friend Class ResultsManagerPane
 
             ' Only a device that already has results in some session needs the prompt. A device
             ' with no results is removed without asking.
-            For i = 0 To g_GradeEntries.Count - 1
-                If g_GradeEntries.Item(i).AssignedDevice = CStr(lstDevices.SelectedItem) Then
+            For i = 0 To oGradeEntries.Count - 1
+                If oGradeEntries.Item(i).AssignedDevice = CStr(lstDevices.SelectedItem) Then
                     bDeletingSessions = True
                     Exit For
                 End If
@@ -296,9 +296,9 @@ Partial Friend Class ResultsManagerPane
                     Dim NewGradeEntry As TTGradeEntry
                     Dim NewParticipant As TTParticipant
 
-                    For i = 0 To g_GradeEntries.Count - 1
-                        If g_GradeEntries(i).AssignedDevice = sDevice Then
-                            OldGradeEntry = g_GradeEntries(i)
+                    For i = 0 To oGradeEntries.Count - 1
+                        If oGradeEntries(i).AssignedDevice = sDevice Then
+                            OldGradeEntry = oGradeEntries(i)
                             ' Unassigning returns a new entry under the device ID. All results for
                             ' one device share a single unassigned participant, which is created
                             ' and added at the end of the grid only the first time.
