@@ -251,11 +251,9 @@ Friend Class frmGradeEntryInfo
             newParticipantRow = _resultsManager.oRowLookup(participant.AssignedDeviceID)
         End If
 
-        'TFS 12867
         _resultsManager.UpdateParticipant(participant)
         ' Returns the cell in the currently selected column of the unassigned participant's row.
         Return _resultsManager.oRMGrid.Item(_resultsManager.oRMGrid.SelectedCells(0).ColumnIndex, newParticipantRow.Index)
-        'End TFS 12867
 
     End Function
 

@@ -217,7 +217,7 @@ Public Class frmPrintQuestionList
             If radioBtnStudentCopy.Checked Then
                 _report = New Lorvonia.TTReports.TTStudentQuestionListReport()
             ElseIf radioBtnTeacherCopy.Checked Then
-                'MT-4177 Add EPP to Question List in Teacher View
+                'Add EPP to Question List in Teacher View
                 Dim teacherReport = New Lorvonia.TTReports.TTTeacherQuestionListReport()
                 teacherReport.ShowStandards = True
                 teacherReport.ShowMaxPoints = True

@@ -59,7 +59,7 @@ Public Class frmQuestionListFavorites
     End Property
 
 #End Region
-    'Bug 11501: Overriding ScaleControl method to set form's scale factor
+    'Overriding ScaleControl method to set form's scale factor
     Private _scaleFactor As SizeF = New SizeF(1, 1)
     Protected Overrides Sub ScaleControl(ByVal factor As System.Drawing.SizeF, ByVal specified As System.Windows.Forms.BoundsSpecified)
         ' Recorded so the constructor can scale its 10-pixel gap; it stays at (1, 1) if no scaling
@@ -71,8 +71,7 @@ Public Class frmQuestionListFavorites
 #Region "Form Events"
     Public Sub New()
         InitializeComponent()
-        'TFS#8927: Resolves an issue where the cancel button could be hidden from the user due to issues with the scale factor adjustment.
-        'Resolves only an isolated issue of the fix 11501 from Version 7.12.
+        'Resolves an issue where the cancel button could be hidden from the user due to issues with the scale factor adjustment.
         If lbxTemplates.Top + lbxTemplates.Height > btnCancel.Top - 10 * _scaleFactor.Height Then
             ' Grows the form by the overlap. For example, with the list bottom at 300, Cancel at
             ' 305 and a scale of 1, the limit is 295, so the height grows by 5.

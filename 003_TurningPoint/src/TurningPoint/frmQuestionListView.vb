@@ -308,7 +308,7 @@ Partial Public Class frmQuestionListView
     Private Sub AddNewFolder(selectionInfo As SelectionInfo)
         Dim name As String = TTInputBox.ShowForm(NewFolder, FolderName, "", False, Nothing, Path.GetInvalidFileNameChars, My.Resources.Localization.Save, Nothing, -1, Nothing)
 
-        name = name.Trim 'Fix for #7813. The new line was failing because Windows does not allow for a newline character to be the start of a name
+        name = name.Trim 'The new line was failing because Windows does not allow for a newline character to be the start of a name
         ' A name that is empty after trimming creates nothing and skips the refresh.
         If name <> "" Then
             ' With no selection, the folder goes under the Question Lists root.
@@ -507,7 +507,7 @@ Partial Public Class frmQuestionListView
                 If String.IsNullOrEmpty(currentQuestionList.QuestionListSource("lmsname")) Then
                     lblEditQListDisabled.Text = ReadOnlyQuestionListsNotEditable
                 Else
-                    'Per #1464 the specific external source now displays in this message if it is available
+                    'The specific external source now displays in this message if it is available
                     lblEditQListDisabled.Text = DisplayString(XQuestionListsNotEditable, currentQuestionList.QuestionListSource("lmsname"))
                 End If
                 lblEditQListDisabled.Visible = True
