@@ -267,8 +267,7 @@ Friend Class frmCourseListViewBase
             allowedMethods = frmCreateParticipantList.CreateParticipantListMethods.Create Or frmCreateParticipantList.CreateParticipantListMethods.LmsApi2 Or frmCreateParticipantList.CreateParticipantListMethods.ImportScheme Or frmCreateParticipantList.CreateParticipantListMethods.ImportTTP
         End If
 
-        Dim chosen As frmCreateParticipantList.CreateParticipantListMethods = frmCreateParticipantList.ShowCreateParticipantListOptions(allowedMethods, g_oSettings.ImportSchemeId)
-        Select Case chosen
+        Select Case frmCreateParticipantList.ShowCreateParticipantListOptions(allowedMethods, g_oSettings.ImportSchemeId)
 
             Case frmCreateParticipantList.CreateParticipantListMethods.Create
                 g_frmMain.ShowParticipantEditor(Nothing, AddressOf HandleCourse)

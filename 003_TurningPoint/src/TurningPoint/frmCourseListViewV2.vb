@@ -392,8 +392,7 @@ Partial Friend Class frmCourseListViewV2
                     sourceSession = TTSessionInfo.AllSelected.Item(0)
                 End If
                 If sourceSession IsNot Nothing Then
-                    Dim moveCourse As TTCourseInfo = frmMoveSessions.DisplayForm(sourceSession.Course)
-                    MoveSelectedSessions(moveCourse)
+                    MoveSelectedSessions(frmMoveSessions.DisplayForm(sourceSession.Course))
                 End If
 
             Case SessionBlade.SessionBladeActions.Rename

@@ -154,8 +154,7 @@ Public Class frmNarratives
 
         Dim text As String = My.Resources.Localization.NarrativeCancel
         Dim caption As String = My.Resources.Localization.Narratives
-        Dim cancelResult As DialogResult = TTUI.TTMsgBox.ShowForm(text, MsgBoxStyle.YesNo, caption, Nothing, "OK")
-        If cancelResult = Windows.Forms.DialogResult.No Then
+        If TTUI.TTMsgBox.ShowForm(text, MsgBoxStyle.YesNo, caption, Nothing, "OK") = Windows.Forms.DialogResult.No Then
             Exit Sub
         End If
         Dispose()
@@ -282,8 +281,7 @@ Public Class frmNarratives
             End If
             ' The comparison is exact and uses the untrimmed text. On a duplicate the title is not
             ' applied, and the text is selected for correction.
-            Dim associatedNarratives = _narratives.Where(Function(narr) narr.title = txtNarrativeTitle.Text And narr.GUID <> activeNarrative.GUID).Count
-            If associatedNarratives > 0 Then
+            If _narratives.Where(Function(narr) narr.title = txtNarrativeTitle.Text And narr.GUID <> activeNarrative.GUID).Count > 0 Then
                 TTUI.TTMsgBox.ShowForm(My.Resources.Localization.DuplicateNarrativeTitle, MsgBoxStyle.OkOnly, My.Resources.Localization.Narratives, Nothing, "OK")
                 txtNarrativeTitle.Select()
                 txtNarrativeTitle.SelectAll()

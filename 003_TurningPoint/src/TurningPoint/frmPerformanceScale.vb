@@ -206,8 +206,7 @@ Public Class frmPerformanceScale
         For Each oRange In oColl
 
             ' Add a new range 
-            Dim newRange = New TTCourse.Range(oRange.Minimum, oRange.Text)
-            _ranges.Add(newRange)
+            _ranges.Add(New TTCourse.Range(oRange.Minimum, oRange.Text))
             _range = New ttcPerformanceRange
             _range.Name = "Range" & _ranges.Count
             Me.Controls.Add(_range)

@@ -699,8 +699,7 @@ Public Class frmQuestionListEditor
 	End Sub
 
 	Private Sub mnuVersionsAdd_Click(sender As Object, e As EventArgs) Handles mnuVersionsAdd.Click
-		Dim result As System.Windows.Forms.DialogResult = frmVersionAdd.Display(_questionList)
-		If result = Windows.Forms.DialogResult.OK Then
+		If frmVersionAdd.Display(_questionList) = Windows.Forms.DialogResult.OK Then
 			UpdateVersions()
 			cboVersion.SelectedIndex = cboVersion.Items.Count - 1
 		End If
@@ -755,8 +754,7 @@ Public Class frmQuestionListEditor
 		' Yes passes True to RemoveVersion, No removes with the default and Cancel aborts.
 		' _activeQList is cleared before UpdateVersions so the view falls back to the master list.
 		If _activeQList.BaseSession.VersionCount <> 1 AndAlso HasUniqueQuestions(CType(_activeQList, TTVersion)) Then
-			Dim otherOption As DialogResult = TTMsgBox.ShowForm(My.Resources.Localization.DeleteVersion_UniqueQuestions_Confirm, MsgBoxStyle.YesNoCancel, My.Resources.Localization.DeleteVersion)
-			Select Case otherOption
+			Select Case TTMsgBox.ShowForm(My.Resources.Localization.DeleteVersion_UniqueQuestions_Confirm, MsgBoxStyle.YesNoCancel, My.Resources.Localization.DeleteVersion)
 				Case Windows.Forms.DialogResult.Yes
 					_questionList.RemoveVersion(CType(_activeQList, TTVersion), True)
 					_activeQList = Nothing

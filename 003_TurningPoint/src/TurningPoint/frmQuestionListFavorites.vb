@@ -205,8 +205,7 @@ Public Class frmQuestionListFavorites
         Dim newTemplate As TTQuestionListTemplate = _newTemplate.CreateCopy()
 
         ' Rename the newTemplate
-        Dim name As String = HandleDuplicateNames(Trim(txtTemplateName.Text))
-        newTemplate.Name = name
+        newTemplate.Name = HandleDuplicateNames(Trim(txtTemplateName.Text))
 
         ' Track the temp inside _templates
         _templates.Insert(0, newTemplate)

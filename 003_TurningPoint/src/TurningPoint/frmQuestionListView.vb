@@ -439,8 +439,7 @@ Partial Public Class frmQuestionListView
         If currentQuestionList IsNot Nothing Then
             ' Shows the question at _questionPreviewIndex. The caller only queues this when
             ' QuestionCount > 0.
-            Dim html = currentQuestionList.Question(_questionPreviewIndex).GetPresentationHTML(True)
-            loadChromiumBrowser(html)
+            loadChromiumBrowser(currentQuestionList.Question(_questionPreviewIndex).GetPresentationHTML(True))
         End If
     End Sub
 
