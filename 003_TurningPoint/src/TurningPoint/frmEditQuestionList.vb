@@ -76,7 +76,7 @@ Public Class frmEditQuestionList
         description = Replace(description, vbCr, "")
         description = Replace(description, vbLf, "")
         description = Replace(description, vbCrLf, "")
-        description = Replace(description, ChrW(11), "") 'vertical tab
+        description = Replace(description, vbVerticalTab, "")
 
         _questionList.Description = description
         _questionList.SaveQuestionList()
