@@ -711,7 +711,7 @@ Partial Friend Class frmCourseListView
     Protected Sub ImportRCAWSessions()
         'Pick sessions from RCAW
         Dim i As Integer
-        Dim x As Integer
+        Dim saveResult As Integer
         Dim prog As TTUI.frmProgress = TTUI.frmProgress.GetForm
         Dim processID As Integer
         Dim result As Windows.Forms.DialogResult
@@ -733,8 +733,8 @@ Partial Friend Class frmCourseListView
                     ' session name, with no separator added. The directory value must therefore
                     ' end with one. A return value of 0 is treated as a failed save, and that
                     ' session is skipped.
-                    x = TurningFileIO.SaveSessionFile(sessions(i), Nothing, Repository.SessionDirectory & sessions(i).Name)
-                    If x <> 0 Then
+                    saveResult = TurningFileIO.SaveSessionFile(sessions(i), Nothing, Repository.SessionDirectory & sessions(i).Name)
+                    If saveResult <> 0 Then
                         'Move the session into the repository
                         sessionInfo = Repository.Auto.AddSession(sessions(i))
 

@@ -278,8 +278,8 @@ Partial Friend Class frmCourseListViewV2
         ' Controls.Clear alone does not dispose the blades. The loop works on a ToArray copy
         ' because disposing a control removes it from the parent's Controls collection while it is
         ' being iterated.
-        For Each _x In pnlSessionList.Controls.OfType(Of Control)().ToArray()
-            _x.Dispose()
+        For Each ctrl In pnlSessionList.Controls.OfType(Of Control)().ToArray()
+            ctrl.Dispose()
         Next
         pnlSessionList.Controls.Clear()
 

@@ -366,9 +366,9 @@ Friend Class frmParticipantInfo
                 Else
 
                     ' Make sure the device ID shows up on the Unassigned list
-                    Dim u As TTParticipant = _resultsManager._Course.Unassigned.Participants(oldAssignedDevice)
-                    If u IsNot Nothing Then
-                        _resultsManager.UpdateParticipant(u)
+                    Dim unassignedParticipant As TTParticipant = _resultsManager._Course.Unassigned.Participants(oldAssignedDevice)
+                    If unassignedParticipant IsNot Nothing Then
+                        _resultsManager.UpdateParticipant(unassignedParticipant)
                     End If
 
                 End If
