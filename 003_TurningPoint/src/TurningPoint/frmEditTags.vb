@@ -99,13 +99,13 @@ Public Class frmEditTags
 
     Private Sub tbRename_LostFocus(sender As Object, e As EventArgs) Handles tbRename.LostFocus
         HideRenameField()
-        RenameTemplate()
+        RenameTag()
     End Sub
 
     Private Sub tbRename_KeyDown(sender As Object, e As KeyEventArgs) Handles tbRename.KeyDown
         If e.KeyCode = Keys.Return Then
             HideRenameField()
-            RenameTemplate()
+            RenameTag()
 
         End If
     End Sub
@@ -132,7 +132,7 @@ Public Class frmEditTags
         pnlRename.Visible = False
 
     End Sub
-    Private Sub RenameTemplate()
+    Private Sub RenameTag()
         Dim newName As String = Trim(tbRename.Text)
         If newName = "" Then
             Exit Sub
