@@ -125,36 +125,36 @@ Friend Class frmGradeEntryInfo
     End Sub
 
     Private Sub btnNext_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnNext.Click
-        Dim currentCell As Integer = _resultsManager.oRMGrid.SelectedCells(0).RowIndex
-        Dim nextCell As Integer = 0
+        Dim currentRow As Integer = _resultsManager.oRMGrid.SelectedCells(0).RowIndex
+        Dim nextRow As Integer = 0
         ' Paging runs only over the rows above oUnassigned.Index. Past the last of those rows, it
         ' wraps to row 0.
-        If currentCell = _resultsManager.oUnassigned.Index - 1 Then
-            nextCell = 0
+        If currentRow = _resultsManager.oUnassigned.Index - 1 Then
+            nextRow = 0
         Else
-            nextCell = currentCell + 1
+            nextRow = currentRow + 1
         End If
-        Dim tempCell As DataGridViewCell = _resultsManager.oRMGrid.Rows(nextCell).Cells(_resultsManager.oRMGrid.SelectedCells(0).ColumnIndex)
+        Dim targetCell As DataGridViewCell = _resultsManager.oRMGrid.Rows(nextRow).Cells(_resultsManager.oRMGrid.SelectedCells(0).ColumnIndex)
         ' The grid selection must move first. The ValueChanged handlers write to
         ' SelectedCells(0).OwningRow, so any of them raised while loading the entry must find the
         ' new row.
-        _resultsManager.oRMGrid.CurrentCell = tempCell
-        UpdateGradeEntry(tempCell.Tag)
+        _resultsManager.oRMGrid.CurrentCell = targetCell
+        UpdateGradeEntry(targetCell.Tag)
     End Sub
 
     Private Sub btnPrevious_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPrevious.Click
-        Dim currentCell As Integer = _resultsManager.oRMGrid.SelectedCells(0).RowIndex
-        Dim nextCell As Integer = 0
+        Dim currentRow As Integer = _resultsManager.oRMGrid.SelectedCells(0).RowIndex
+        Dim nextRow As Integer = 0
         ' For an Integer, Nothing equals 0. Row 0 therefore wraps to the last row before
         ' oUnassigned.Index.
-        If currentCell = Nothing Then
-            nextCell = _resultsManager.oUnassigned.Index - 1
+        If currentRow = Nothing Then
+            nextRow = _resultsManager.oUnassigned.Index - 1
         Else
-            nextCell = currentCell - 1
+            nextRow = currentRow - 1
         End If
-        Dim tempCell As DataGridViewCell = _resultsManager.oRMGrid.Rows(nextCell).Cells(_resultsManager.oRMGrid.SelectedCells(0).ColumnIndex)
-        _resultsManager.oRMGrid.CurrentCell = tempCell
-        UpdateGradeEntry(tempCell.Tag)
+        Dim targetCell As DataGridViewCell = _resultsManager.oRMGrid.Rows(nextRow).Cells(_resultsManager.oRMGrid.SelectedCells(0).ColumnIndex)
+        _resultsManager.oRMGrid.CurrentCell = targetCell
+        UpdateGradeEntry(targetCell.Tag)
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click

@@ -436,21 +436,21 @@ Friend Class frmParticipantInfo
     ' - Removes name and info from the selected list
     ' - Shows the selected list
     Private Sub RemoveParticipant(ByVal oPart As TTParticipant)
-        Dim tempParticipant As TTParticipant
+        Dim removedParticipant As TTParticipant
 
         ' The copy into the removed list is made first, while oPart still holds its data.
-        tempParticipant = _resultsManager._Course.RemovedList.AddParticipant
-        oPart.CopyInfoTo(tempParticipant, True)
+        removedParticipant = _resultsManager._Course.RemovedList.AddParticipant
+        oPart.CopyInfoTo(removedParticipant, True)
 
         _resultsManager.RemoveParticipant(oPart)
 
         ' New participant is added to the course object in memory directly to RemovedList
         ' Should also be updated in the grid
-        Dim tempRow As DataGridViewRow = _resultsManager.AddParticipant(tempParticipant, False, _resultsManager.oRMGrid.RowCount)
+        Dim removedRow As DataGridViewRow = _resultsManager.AddParticipant(removedParticipant, False, _resultsManager.oRMGrid.RowCount)
 
         ' The row is shown and selected only when the removed list is set to be visible.
-        tempRow.Visible = Common.g_oSettings.ShowRemovedList
-        tempRow.Selected = Common.g_oSettings.ShowRemovedList
+        removedRow.Visible = Common.g_oSettings.ShowRemovedList
+        removedRow.Selected = Common.g_oSettings.ShowRemovedList
 
         ' Remove the original participant
         oPart.Remove()
