@@ -91,16 +91,14 @@ Public MustInherit Class WebEditor
     Friend Shared Function MakeEditFriendly(html As String) As String
         ' MakeSaveFriendly uses the same table in the other direction, so an edit round trip turns
         ' line-height 2 into class ttLH_2 and back.
-        html = HTMLUtilities.ReplaceStylesWithClasses(html, ClassReplacements)
-        Return html
+        Return HTMLUtilities.ReplaceStylesWithClasses(html, ClassReplacements)
     End Function
 
     ''' <summary>
     ''' Replaces class tags with their actual styles
     ''' </summary>
     Friend Function MakeSaveFriendly(html As String) As String
-        html = HTMLUtilities.ReplaceClassesWithStyles(html, ClassReplacements)
-        Return html
+        Return HTMLUtilities.ReplaceClassesWithStyles(html, ClassReplacements)
     End Function
 
     Friend Function ConvertImagePathsToRelative(html As String) As String

@@ -391,8 +391,7 @@ Public Class frmImportParticipantList
         ' The start is trimmed before the end. With trimAll False, at most one occurrence goes
         ' from each side: "*ab*" with "*" gives "ab".
         str = TrimStringStart(str, trimStr, trimAll)
-        str = TrimStringEnd(str, trimStr, trimAll)
-        Return str
+        Return TrimStringEnd(str, trimStr, trimAll)
     End Function
 
     ''' <summary>
