@@ -816,22 +816,22 @@ Friend Class frmCourseListViewBase
             Dim date1, date2 As DateTime
 
             ' Parse the two objects passed as a parameter
-            Dim strdate1 As String = DataGridViewRow1.Cells(index).Value
-            If String.IsNullOrEmpty(strdate1) Then
+            Dim strDate As String = DataGridViewRow1.Cells(index).Value
+            If String.IsNullOrEmpty(strDate) Then
                 ' Empty cells become DateTime.MinValue, so they sort first when ascending and last
                 ' when descending.
                 date1 = New DateTime
             Else
                 ' Only the exact invariant "MMM d, yyyy" form parses; any other text throws
                 ' FormatException during the sort.
-                date1 = DateTime.ParseExact(strdate1, "MMM d, yyyy", System.Globalization.CultureInfo.InvariantCulture)
+                date1 = DateTime.ParseExact(strDate, "MMM d, yyyy", System.Globalization.CultureInfo.InvariantCulture)
             End If
 
-            strdate1 = DataGridViewRow2.Cells(index).Value
-            If String.IsNullOrEmpty(strdate1) Then
+            strDate = DataGridViewRow2.Cells(index).Value
+            If String.IsNullOrEmpty(strDate) Then
                 date2 = New DateTime
             Else
-                date2 = DateTime.ParseExact(strdate1, "MMM d, yyyy", System.Globalization.CultureInfo.InvariantCulture)
+                date2 = DateTime.ParseExact(strDate, "MMM d, yyyy", System.Globalization.CultureInfo.InvariantCulture)
             End If
 
 
