@@ -1572,8 +1572,8 @@ Friend Class frmResultsManager2
                 End If
             End If
         End If
-        '#1054 if upload was canceled, just recalc
-        '#1052 if upload was completed, must recalc the score anyway, bug #968
+        ' if upload was canceled, just recalc
+        ' if upload was completed, must recalc the score anyway
         Me._Course.CalculateAllUpdatableScores()
         TTCourseInfo.FixUpdateCount(Me._Course.CourseID)
     End Sub

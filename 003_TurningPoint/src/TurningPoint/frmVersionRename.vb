@@ -99,7 +99,7 @@ Partial Public Class frmVersionRename
     Private Sub CreateEditBox(ByVal sender As Object)
         Dim bounds As Rectangle
 
-        If lstVersions.SelectedIndex < 0 Then Exit Sub 'added for TP Bug #4148
+        If lstVersions.SelectedIndex < 0 Then Exit Sub
         bounds = lstVersions.GetItemRectangle(lstVersions.SelectedIndex)
         _editBox.Location = New System.Drawing.Point(bounds.X, bounds.Y - 2)
         _editBox.Size = New System.Drawing.Size(bounds.Width, bounds.Height)
