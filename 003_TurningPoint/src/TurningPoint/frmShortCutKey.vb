@@ -142,16 +142,16 @@ Friend Partial Class frmShortCutKey
             End If
 
             'Alpha
-            If (ackeys >= 65 And ackeys < 91) Or _
-                    (ackeys >= 112 And ackeys < 128) Then
+            If (ackeys >= Keys.A And ackeys < 91) Or _
+                    (ackeys >= Keys.F1 And ackeys < 128) Then
                 'Capture alpha keys (65-90) and F1-F16 Options
                 lblMiddle.Text = ackeys.ToString
-            ElseIf (ackeys >= 96 And ackeys < 106) Or _
-                        (ackeys >= 48 And ackeys < 58) Then
+            ElseIf (ackeys >= Keys.NumPad0 And ackeys < 106) Or _
+                        (ackeys >= Keys.D0 And ackeys < 58) Then
                 ' Keys.D0 to D9 are 48 to 57 and NumPad0 to 9 are 96 to 105, so both rows record
                 ' the bare digit. For example, NumPad7 (103) gives "7", and GetKeyFromString maps
                 ' that back to D7 (55).
-                If ackeys < 96 Then
+                If ackeys < Keys.NumPad0 Then
                     'Keyboard numbers
                     lblMiddle.Text = (ackeys - 48).ToString
                 Else
@@ -183,14 +183,14 @@ Friend Partial Class frmShortCutKey
 
         If sKey.Length = 1 Then
             If IsNumeric(sKey) Then
-                Return CType(CInt(sKey) + 48, Windows.Forms.Keys)
+                Return CType(CInt(sKey) + Keys.D0, Windows.Forms.Keys)
             Else
                 Return CType(Asc(sKey) - 65 + 65, Windows.Forms.Keys)
             End If
         ElseIf sKey.StartsWith("F") Then
             ' "F12" gives 12 - 1 + 112 = 123, which is Keys.F12. Text of any other form, including
             ' empty, falls through and returns Keys.None.
-            Return CType(CInt(sKey.Substring(1)) - 1 + 112, Windows.Forms.Keys)
+            Return CType(CInt(sKey.Substring(1)) - 1 + Keys.F1, Windows.Forms.Keys)
         End If
     End Function
 End Class
