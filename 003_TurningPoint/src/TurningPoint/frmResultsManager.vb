@@ -452,12 +452,12 @@ Friend Class frmResultsManager
                 ' every roster row editable in every session column.
                 If oGradeEntry Is Nothing Then
                     If oParticipant.Parent Is _Course.MasterList Then
-                        ' wasClean holds IsDirty from before the entry was added. If the session
+                        ' wasDirty holds IsDirty from before the entry was added. If the session
                         ' was not dirty, MakeClean restores that, so creating the missing entry
                         ' alone doesn't mark the session for saving.
-                        Dim wasClean As Boolean = oSession.IsDirty
+                        Dim wasDirty As Boolean = oSession.IsDirty
                         oGradeEntry = oSession.AddGradeEntry(oParticipant)
-                        If Not wasClean Then oSession.MakeClean()
+                        If Not wasDirty Then oSession.MakeClean()
                     End If
                 End If
             Else
@@ -898,8 +898,8 @@ Friend Class frmResultsManager
         Dim oRow2 As DataGridViewRow
         Dim dGrade1 As Double
         Dim dGrade2 As Double
-        Dim lIndex1 As Integer
-        Dim lIndex2 As Integer
+        Dim iRowType1 As Integer
+        Dim iRowType2 As Integer
 
         If e.RowIndex1 = e.RowIndex2 Then
             e.SortResult = 0
@@ -913,16 +913,16 @@ Friend Class frmResultsManager
             e.Handled = True
             Exit Sub
         End Try
-        lIndex1 = GetRowType(oRow1)
-        lIndex2 = GetRowType(oRow2)
-        If lIndex1 > lIndex2 Then
+        iRowType1 = GetRowType(oRow1)
+        iRowType2 = GetRowType(oRow2)
+        If iRowType1 > iRowType2 Then
             e.SortResult = 1
-        ElseIf lIndex1 < lIndex2 Then
+        ElseIf iRowType1 < iRowType2 Then
             e.SortResult = -1
         Else
             ' Rank 3 is unassigned device rows. These are ordered by device ID, whichever column
             ' is being sorted.
-            If lIndex1 = 3 Then
+            If iRowType1 = 3 Then
                 e.SortResult = StrComp(oRow1.Tag.assigneddeviceid, oRow2.Tag.assigneddeviceid)
             Else
                 e.SortResult = 0

@@ -245,15 +245,15 @@ Public Class frmTaskStatus
             Me.UpdateTaskStatus(state)
         Else
             'find if any other checkboxes are checked, if not, blocked uncheck
-            Dim blockUncheck As Boolean = False
+            Dim anotherChecked As Boolean = False
             For Each b As CheckBox In Me.checkBoxes
                 If b.Checked Then
-                    blockUncheck = True
+                    anotherChecked = True
                 End If
             Next
             ' Setting Checked back to True raises CheckedChanged again, which takes the first
             ' branch and refreshes the same state.
-            sender.Checked = Not blockUncheck
+            sender.Checked = Not anotherChecked
         End If
     End Sub
     Private Sub btnSucceeded_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSucceeded.CheckedChanged

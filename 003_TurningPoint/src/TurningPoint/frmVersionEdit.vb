@@ -238,12 +238,12 @@ Public Class frmVersionEdit
   Private Sub MoveQuestionUp()
     If lstvVersionList.SelectedItems.Count = 1 Then
       Dim lvQuestion As ListViewItem = lstvVersionList.SelectedItems(0)
-      Dim mastIndex As Integer = lvQuestion.Index
+      Dim index As Integer = lvQuestion.Index
 
       ' The top item stays where it is.
-      If mastIndex > 0 Then
-        lstvVersionList.Items.RemoveAt(mastIndex)
-        lstvVersionList.Items.Insert(mastIndex - 1, lvQuestion)
+      If index > 0 Then
+        lstvVersionList.Items.RemoveAt(index)
+        lstvVersionList.Items.Insert(index - 1, lvQuestion)
       End If
     End If
   End Sub
@@ -251,12 +251,12 @@ Public Class frmVersionEdit
   Private Sub MoveQuestionDown()
     If lstvVersionList.SelectedItems.Count = 1 Then
       Dim lvQuestion As ListViewItem = lstvVersionList.SelectedItems(0)
-      Dim mastindex As Integer = lvQuestion.Index
+      Dim index As Integer = lvQuestion.Index
 
       ' The last item stays where it is. For example, with 3 items, index 2 does not move.
-      If lstvVersionList.Items.Count <> (mastindex + 1) Then
-        lstvVersionList.Items.RemoveAt(mastindex)
-        lstvVersionList.Items.Insert(mastindex + 1, lvQuestion)
+      If lstvVersionList.Items.Count <> (index + 1) Then
+        lstvVersionList.Items.RemoveAt(index)
+        lstvVersionList.Items.Insert(index + 1, lvQuestion)
       End If
     End If
   End Sub

@@ -430,19 +430,19 @@ Friend Class ucCourseItem
     Private Sub MouseDownHandler(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblName.MouseDown, pbIcon.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Left AndAlso (Windows.Forms.Control.ModifierKeys And Keys.Control) = Keys.Control Then
             'Multiselect Toggle
-            Dim nothingSelected As Boolean = False
-            ' Every unselected session is toggled, and nothingSelected is set if any was. The
+            Dim anyUnselected As Boolean = False
+            ' Every unselected session is toggled, and anyUnselected is set if any was. The
             ' CType assumes pnlSessions holds only ucSessionItem controls.
             For i As Integer = pnlSessions.Controls.Count To 1 Step -1
                 Dim c As ucSessionItem = CType(pnlSessions.Controls(i - 1), ucSessionItem)
                 If Not c.Session.IsSelected Then
                     c.Session.MultiSelectToggle()
-                    nothingSelected = True
+                    anyUnselected = True
                 End If
             Next
             ' Runs only when every session was already selected, or there are none, and then
             ' toggles all of them.
-            If Not nothingSelected Then
+            If Not anyUnselected Then
                 For Each c In _sessions.Values
                     c.Session.MultiSelectToggle()
                 Next
