@@ -1315,7 +1315,7 @@ Public Class frmQuestionListView2
         If brwQuestionPreview.ReadyState = WebBrowserReadyState.Complete Then
             ' The zoom follows the control width, for example 400 wide at scale 1 gives 100. It is
             ' applied only once the document has finished loading.
-            brwQuestionPreview.ActiveXInstance.ExecWB(OLECMDID_OPTICAL_ZOOM, OLECMDEXECOPT_DONTPROMPTUSER, CInt(CType(brwQuestionPreview.Width, System.Double) / 4 * ScaleFactor.Width), IntPtr.Zero)
+            brwQuestionPreview.ActiveXInstance.ExecWB(OLECMDID_OPTICAL_ZOOM, OLECMDEXECOPT_DONTPROMPTUSER, CInt(brwQuestionPreview.Width / 4 * ScaleFactor.Width), IntPtr.Zero)
         End If
     End Sub
 

@@ -164,7 +164,7 @@ Public Class frmVersionAdd
             Return
         End If
 
-        If VersionExists(CInt(versionCode.ToString())) IsNot Nothing Then
+        If VersionExists(versionCode) IsNot Nothing Then
             TTMsgBox.ShowForm(My.Resources.Localization.VersionExistsWarning + VersionExists(CInt(Trim(txtCode.Text))).Code, MsgBoxStyle.OkOnly, My.Resources.Localization.VersionExists, Nothing, "OK")
             Return
         Else
