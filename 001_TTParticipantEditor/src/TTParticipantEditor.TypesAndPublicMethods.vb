@@ -302,7 +302,7 @@ Partial Public Class TTParticipantEditor
 
                             sfd.FileName = _ParticipantListName
 
-                            'Fix for #7258 - If user cancels out of save as dialog, no need to close the participant editor
+                            'If user cancels out of save as dialog, no need to close the participant editor
                             Dim dlgSaveResult As System.Windows.Forms.DialogResult = sfd.ShowDialog()
                             ' Cancelling the file dialog leaves the dirty flag as it was.
                             If dlgSaveResult <> Windows.Forms.DialogResult.Cancel Then
@@ -391,7 +391,7 @@ Partial Public Class TTParticipantEditor
     Public Function MakeReadOnly() As Boolean
         TtDataGridView1.ReadOnly = True
         ' Reordering is blocked as well because ReadOnly alone still lets users drag columns.
-        TtDataGridView1.AllowUserToOrderColumns = False ' #253
+        TtDataGridView1.AllowUserToOrderColumns = False
         Return True
     End Function
     ''' <summary>
@@ -559,7 +559,6 @@ Partial Public Class TTParticipantEditor
     End Function
 
     Public Function HasInvalidVoteWeight(ByVal iColumnIndex As Integer, ByVal iRowIndex As Integer) As Boolean
-        ' #6284
         Dim bCellContainsInvalidVoteWeight As Boolean = False
 
         ' An empty cell is valid and clears any earlier flag on the cell.
@@ -599,7 +598,6 @@ Partial Public Class TTParticipantEditor
     Public Function HasInvalidInitialPoints(ByVal iColumnIndex As Integer, ByVal iRowIndex As Integer) As Boolean
 
         Dim bCellContainsInvalidInitialPoints As Boolean = False
-        ' #6521
         If TtDataGridView1(iColumnIndex, iRowIndex).Value Is Nothing Then
             bCellContainsInvalidInitialPoints = False
         Else
