@@ -262,7 +262,7 @@ Public Class frmResponseDisplay
         ' A fixed sample name is measured instead of the real names, so the column width does not
         ' change as participants join. Wrapping is limited to half the grid width minus 2.
         Using g As Graphics = dgvParticipantGrid.CreateGraphics()
-            participantSize = g.MeasureString("Johnathon, HasareallyLongname", dgvParticipantGrid.Font, dgvParticipantGrid.Width / 2 - 2)
+            participantSize = g.MeasureString(RESPONSE_DISPLAY_NAME_TEMPLATE, dgvParticipantGrid.Font, dgvParticipantGrid.Width / 2 - 2)
         End Using
         ' For example, a sample width of 180 px for a Likert question (factor 2) gives 361 px per
         ' grid column.

@@ -72,7 +72,7 @@ Partial Public Class frmResponseGrid
     ''' <summary>
     ''' Used only to measure the cell size, never drawn.
     ''' </summary>
-    Private sTemplateMessage As String = "Johnathon Longname" & vbCrLf & "GuestID_5000"
+    Private sTemplateMessage As String = kNameIdTemplate
 
     Private type As TTQuestion.TTResponseGrid = TTQuestion.TTResponseGrid.ResponseGrid
 
@@ -327,13 +327,13 @@ Partial Public Class frmResponseGrid
                 sTemplateMessage = StrDup(iDeviceLength, "G")
 
             Case iTTGridSettings.eCellText.NAME
-                sTemplateMessage = "Johnathon" & vbCrLf & "HasareallyLongname"
+                sTemplateMessage = kNameTemplate
 
             Case iTTGridSettings.eCellText.PARTICIPANT_INDEX
-                sTemplateMessage = "00000000"
+                sTemplateMessage = kIdTemplate
 
             Case Else
-                sTemplateMessage = "Johnathon Longname" & vbCrLf & "GuestID_5000"
+                sTemplateMessage = kNameIdTemplate
         End Select
 
         iDisplayType = iType
