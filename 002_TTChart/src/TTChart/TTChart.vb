@@ -719,7 +719,7 @@ Public Class TTChart
                     ' The blue bar from m_oElements2 comes first in the pair; the red bar from
                     ' m_oElements follows one bar width to the right.
                     Dim dX1 As Double = ptZero.X + (i * 2 * dBarWidth) + (i * 2 * dSpace) + dSpace
-                    Dim ptSeries As New Point(CInt(dX1), CInt(ptZero.Y - 1))
+                    Dim ptSeries As New Point(CInt(dX1), ptZero.Y - 1)
 
                     If i < Me.m_oElements2.Length Then
                         dSeriesHeight = Me.m_oElements2(i) * dDiv2
@@ -1655,7 +1655,7 @@ Public Class TTChart
                 Dim lgbBrush As LinearGradientBrush
 
                 'Add a fill color to the inside of the bar
-                Dim lgbRect As RectangleF = New RectangleF(ptBottomRight.X, ptBottomRight.Y, CInt(ptBottomRight.X - ptTopRight.X), CInt(ptTopLeft.Y - ptTopRight.Y))
+                Dim lgbRect As RectangleF = New RectangleF(ptBottomRight.X, ptBottomRight.Y, ptBottomRight.X - ptTopRight.X, ptTopLeft.Y - ptTopRight.Y)
                 ' A zero-count bar rounds to zero height, and LinearGradientBrush rejects a
                 ' rectangle with zero height. So the bar is only outlined, in its own colour,
                 ' which still leaves a mark on the baseline.
@@ -1696,7 +1696,7 @@ Public Class TTChart
                 Dim lgbBrush As LinearGradientBrush
 
                 'Add a fill color to the inside of the bar
-                Dim lgbRect As RectangleF = New RectangleF(ptBottomRight.X, ptBottomRight.Y, CInt(ptBottomRight.X - ptTopRight.X), CInt(ptTopLeft.Y - ptTopRight.Y))
+                Dim lgbRect As RectangleF = New RectangleF(ptBottomRight.X, ptBottomRight.Y, ptBottomRight.X - ptTopRight.X, ptTopLeft.Y - ptTopRight.Y)
                 ' This is the same zero-height case as the mirrored branch: no gradient brush is
                 ' built, and the flat bar is only outlined in its colour.
                 If lgbRect.Height = 0 Then
@@ -1752,10 +1752,10 @@ Public Class TTChart
                 If Common.m_bRightToLeft Then
                     ' The gradient rectangle runs from the back top edge down to the baseline, so
                     ' the colour darkens toward the bottom across both faces.
-                    lgbRect = New RectangleF(ptBottomRight.X, ptTopRight2.Y, CInt(ptBottomRight.X - ptTopLeft2.X), CInt(ptTopLeft.Y - ptTopLeft2.Y))
+                    lgbRect = New RectangleF(ptBottomRight.X, ptTopRight2.Y, ptBottomRight.X - ptTopLeft2.X, ptTopLeft.Y - ptTopLeft2.Y)
                     lgbBrush = New LinearGradientBrush(lgbRect, oColor, oColor2, LinearGradientMode.Vertical)
                 Else
-                    lgbRect = New RectangleF(ptBottomRight.X, ptTopRight2.Y, CInt(ptTopLeft2.X - ptBottomRight.X), CInt(ptTopLeft.Y - ptTopLeft2.Y))
+                    lgbRect = New RectangleF(ptBottomRight.X, ptTopRight2.Y, ptTopLeft2.X - ptBottomRight.X, ptTopLeft.Y - ptTopLeft2.Y)
                     lgbBrush = New LinearGradientBrush(lgbRect, oColor, oColor2, LinearGradientMode.Vertical)
                 End If
 
