@@ -918,7 +918,7 @@ Public Class TTChart
             Next
 
         Else
-            Dim dontuse As Double
+            Dim dPercentValue As Double
             Select Case Common.m_oSettings.AWChartValueFormat
                 Case ITTChartSettings.DataValueFormat.COUNT
                     ' Counts are left-padded with spaces to the digit width of the largest count.
@@ -961,11 +961,11 @@ Public Class TTChart
                 Case ITTChartSettings.DataValueFormat.PERCENT_1
                     For i = 0 To Me.m_oElements.Length - 1
                         If Me.m_oDivisor = 0 Then
-                            dontuse = 0
-                            oDataLabels(i) = dontuse.ToString("F1", System.Globalization.CultureInfo.CurrentCulture)
+                            dPercentValue = 0
+                            oDataLabels(i) = dPercentValue.ToString("F1", System.Globalization.CultureInfo.CurrentCulture)
                         Else
-                            dontuse = (Math.Round(Val(Me.m_oElements(i) / Me.m_oDivisor), 3) * 100)
-                            oDataLabels(i) = dontuse.ToString("F1", System.Globalization.CultureInfo.CurrentCulture)
+                            dPercentValue = (Math.Round(Val(Me.m_oElements(i) / Me.m_oDivisor), 3) * 100)
+                            oDataLabels(i) = dPercentValue.ToString("F1", System.Globalization.CultureInfo.CurrentCulture)
                             Select Case oDataLabels(i).Length
                                 Case 2
                                     oDataLabels(i) = "   " + oDataLabels(i)
@@ -984,11 +984,11 @@ Public Class TTChart
                 Case ITTChartSettings.DataValueFormat.PERCENT_2
                     For i = 0 To Me.m_oElements.Length - 1
                         If Me.m_oDivisor = 0 Then
-                            dontuse = 0
-                            oDataLabels(i) = dontuse.ToString("F2", System.Globalization.CultureInfo.CurrentCulture)
+                            dPercentValue = 0
+                            oDataLabels(i) = dPercentValue.ToString("F2", System.Globalization.CultureInfo.CurrentCulture)
                         Else
-                            dontuse = (Math.Round(Val(Me.m_oElements(i) / Me.m_oDivisor), 4) * 100)
-                            oDataLabels(i) = dontuse.ToString("F2", System.Globalization.CultureInfo.CurrentCulture)
+                            dPercentValue = (Math.Round(Val(Me.m_oElements(i) / Me.m_oDivisor), 4) * 100)
+                            oDataLabels(i) = dPercentValue.ToString("F2", System.Globalization.CultureInfo.CurrentCulture)
                             Select Case oDataLabels(i).Length
                                 Case 3
                                     oDataLabels(i) = "   " + oDataLabels(i)

@@ -273,7 +273,7 @@ Public Class TTWordCloud
             Dim direction As Double = IIf(i Mod 2 = 0, scalefactor, -scalefactor)
             Dim radius As Double = 0
             Dim angle As Double = placementRandom.NextDouble * 10
-            Dim dobreak As Boolean = True
+            Dim keepSearching As Boolean = True
             Do
                 overlap = False
 
@@ -306,12 +306,12 @@ Public Class TTWordCloud
                     ' Once the spiral passes the half-diagonal, this word and all remaining ones
                     ' are dropped.
                     If radius > maxradius Then
-                        dobreak = False
+                        keepSearching = False
                     End If
                 End If
-            Loop While overlap AndAlso dobreak
+            Loop While overlap AndAlso keepSearching
 
-            If Not dobreak Then
+            If Not keepSearching Then
                 Exit For
             End If
 
@@ -400,11 +400,11 @@ Public Class TTWordCloud
 
             ' Splits on the first colon only, so "3:a:b" reads as count 3 with text "a:b". A
             ' non-numeric count gives Nothing.
-            Dim d As String() = Split(data, ":", 2)
+            Dim parts As String() = Split(data, ":", 2)
 
-            If d.Length = 2 Then
-                If IsNumeric(d(0)) Then
-                    wc = New WordCount(d(1), CInt(d(0)))
+            If parts.Length = 2 Then
+                If IsNumeric(parts(0)) Then
+                    wc = New WordCount(parts(1), CInt(parts(0)))
                 End If
             End If
 
