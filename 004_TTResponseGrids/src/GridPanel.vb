@@ -33,10 +33,10 @@ Friend Class GridPanel
         'Draw a transparent rectangle from a transparent gradient.
         Dim oTransparentGradient As Color = Color.FromArgb(oTransparentColor.A, 64, 64, 64)
         ' The gradient runs top to bottom. For example, alpha 128 ends at (128,64,64,64).
-        Dim ogb As Brush = New LinearGradientBrush(Me.ClientRectangle, oTransparentColor, oTransparentGradient, LinearGradientMode.Vertical)
+        Dim oGradientBrush As Brush = New LinearGradientBrush(Me.ClientRectangle, oTransparentColor, oTransparentGradient, LinearGradientMode.Vertical)
         'Fill a rounded rectangle with the gradient
-        DrawRoundRect(pevent.Graphics, ogb)
-        ogb.Dispose()
+        DrawRoundRect(pevent.Graphics, oGradientBrush)
+        oGradientBrush.Dispose()
     End Sub
 
     Public Sub DrawRoundRect(ByVal oGraphics As Graphics, ByVal oBrush As Brush)

@@ -934,7 +934,7 @@ Public Class frmResponseDisplay
         Public Function Compare(x As ParticipantData, y As ParticipantData) As Integer Implements System.Collections.Generic.IComparer(Of ParticipantData).Compare
             Dim ret As Integer
             Dim nonResponse As String = My.Resources.Localization.ResponseDisplayNonResponse
-            Dim xi As Double, yi As Double
+            Dim xNum As Double, yNum As Double
 
             Dim xRes As String = x.Response
             Dim yRes As String = y.Response
@@ -947,11 +947,11 @@ Public Class frmResponseDisplay
                 ret = 0
             Else
                 Try
-                    xi = CDbl(xRes)
-                    yi = CDbl(yRes)
-                    If xi > yi Then
+                    xNum = CDbl(xRes)
+                    yNum = CDbl(yRes)
+                    If xNum > yNum Then
                         ret = 1
-                    ElseIf xi < yi Then
+                    ElseIf xNum < yNum Then
                         ret = -1
                     Else
                         ret = 0

@@ -479,7 +479,7 @@ Partial Public Class frmResponseGrid
         End If
 
         ' Background color
-        Dim i As Integer = 255 * dPercent
+        Dim iBack As Integer = 255 * dPercent
 
         ' Foreground color
         Dim iFore As Integer = 128 * dPercent
@@ -489,19 +489,19 @@ Partial Public Class frmResponseGrid
 
         ' Buttons Back Color
         With btnBack.BackColor
-            btnBack.BackColor = Color.FromArgb(i, .R, .G, .B)
+            btnBack.BackColor = Color.FromArgb(iBack, .R, .G, .B)
         End With
 
         With btnForward.BackColor
-            btnForward.BackColor = Color.FromArgb(i, .R, .G, .B)
+            btnForward.BackColor = Color.FromArgb(iBack, .R, .G, .B)
         End With
 
         With btnSmaller.BackColor
-            btnSmaller.BackColor = Color.FromArgb(i, .R, .G, .B)
+            btnSmaller.BackColor = Color.FromArgb(iBack, .R, .G, .B)
         End With
 
         With btnLarger.BackColor
-            btnLarger.BackColor = Color.FromArgb(i, .R, .G, .B)
+            btnLarger.BackColor = Color.FromArgb(iBack, .R, .G, .B)
         End With
 
         ' Buttons Back Fore
