@@ -263,7 +263,7 @@ Partial Public Class TTParticipantEditor
     Private Sub Import(ByVal filter As String, Optional ByVal fileName As String = Nothing)
         Dim ImportString As String = Nothing
         Dim sFileName As String = Nothing
-        Dim ip As frmImportDelimitedParticipantList
+        Dim frmImport As frmImportDelimitedParticipantList
 
         'display the file open dialog
         If IsNothing(fileName) Then
@@ -282,9 +282,9 @@ Partial Public Class TTParticipantEditor
         End If
 
         'import the data
-        ip = New frmImportDelimitedParticipantList(Path.GetFileName(sFileName), ImportString, TtDataGridView1)
+        frmImport = New frmImportDelimitedParticipantList(Path.GetFileName(sFileName), ImportString, TtDataGridView1)
         ' The dialog performs the import, and this method does not mark the grid dirty.
-        ip.ShowDialog(Me)
+        frmImport.ShowDialog(Me)
     End Sub
 
     Private Sub ImportTemplate()

@@ -142,7 +142,7 @@ Partial Public Class TTParticipantEditor
 
         Dim myPath As New GraphicsPath()
         Dim myBrush As SolidBrush
-        Dim myBrush2 As SolidBrush
+        Dim myGridBrush As SolidBrush
         Dim myPen As Pen
 
         If TtDataGridView1(e.ColumnIndex, e.RowIndex).Selected Then
@@ -150,9 +150,9 @@ Partial Public Class TTParticipantEditor
         Else
             myBrush = New SolidBrush(e.CellStyle.BackColor)
         End If
-        myBrush2 = New SolidBrush(TtDataGridView1.GridColor)
-        Dim myBrush3 = New SolidBrush(Color.Red)
-        myPen = New Pen(myBrush2)
+        myGridBrush = New SolidBrush(TtDataGridView1.GridColor)
+        Dim myRedBrush = New SolidBrush(Color.Red)
+        myPen = New Pen(myGridBrush)
 
         Dim myLines As PointF() = New PointF() {pointBottomLeft, pointBottomRight, pointTopRight}
         myPath.AddLines(myLines)
@@ -160,7 +160,7 @@ Partial Public Class TTParticipantEditor
         ' The background is filled first so that the red triangle and the grid lines drawn
         ' after it stay on top.
         e.Graphics.FillRectangle(myBrush, e.CellBounds)
-        e.Graphics.FillPath(myBrush3, myPath)
+        e.Graphics.FillPath(myRedBrush, myPath)
 
         ' The bottom and right grid lines sit one pixel inside CellBounds, where the grid
         ' normally draws its borders.
@@ -176,8 +176,8 @@ Partial Public Class TTParticipantEditor
         End If
 
         myPen.Dispose()
-        myBrush3.Dispose()
-        myBrush2.Dispose()
+        myRedBrush.Dispose()
+        myGridBrush.Dispose()
         myBrush.Dispose()
         myPath.Dispose()
 

@@ -280,9 +280,9 @@ Public Class frmCreateParticipantList
             If Not importedList Is Nothing Then
                 ' Duplicates are grouped under a string key. The user is told only when at least
                 ' one was removed.
-                Dim tp_removed As SortedList(Of String, List(Of TTParticipant)) = importedList.RemoveDuplicateDeviceRegistrations()
-                If tp_removed.Count > 0 Then
-                    frmDuplicatesRemoved._delegateDisplay.Invoke(tp_removed)
+                Dim removedDuplicates As SortedList(Of String, List(Of TTParticipant)) = importedList.RemoveDuplicateDeviceRegistrations()
+                If removedDuplicates.Count > 0 Then
+                    frmDuplicatesRemoved._delegateDisplay.Invoke(removedDuplicates)
                 End If
 
                 retVal = CreateCourse(importedList, False) 'This will save this course

@@ -64,16 +64,16 @@ Public Class frmParticipantEditor
     Private Sub oTTParticipantEditor_CloseMe() Handles oTTParticipantEditor.CloseMe
         If Me.oTTParticipantEditor.IsDirty Then
             'show progress while the sessions are updated
-            Dim f As TTUI.frmProgress
-            Dim iDoneNo As Integer
-            f = TTUI.frmProgress.GetForm
-            iDoneNo = f.StartProgress(My.Resources.Localization.UpdatingSessions, True, False, False)
+            Dim oProgress As TTUI.frmProgress
+            Dim iProgressId As Integer
+            oProgress = TTUI.frmProgress.GetForm
+            iProgressId = oProgress.StartProgress(My.Resources.Localization.UpdatingSessions, True, False, False)
 
             Dim oPList As TTParticipantList
             oPList = oTTParticipantEditor.GetParticipantList(True)
             _handler.Invoke(oTTParticipantEditor.IsNewCourse, oPList)
             ' StopProgress ends only the progress entry whose id StartProgress returned.
-            f.StopProgress(iDoneNo)
+            oProgress.StopProgress(iProgressId)
 
         End If
         ' When not filling its host, the form runs as a dialog, and setting DialogResult closes

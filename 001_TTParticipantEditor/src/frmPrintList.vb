@@ -37,45 +37,45 @@ Public Class frmPrintList
 
     Sub FillList()
 
-        Dim hd As Object
+        Dim oColumnTag As Object
         Dim item As Integer = 0
         Dim m As Integer
 
         lvPListFields.BeginUpdate()
 
-        Dim iList() As ListViewItem = New ListViewItem() {}
+        Dim oItems() As ListViewItem = New ListViewItem() {}
 
         For m = 0 To mPListGrid.ColumnCount - 1
-            hd = mPListGrid.Columns(m).Tag
+            oColumnTag = mPListGrid.Columns(m).Tag
             ' Late-bound on the Tag object, so the Tag must expose isHidden at run time. Columns
             ' with no Tag never appear in the list.
-            If hd IsNot Nothing AndAlso hd.isHidden = False Then
-                ReDim Preserve iList(item)
-                iList(item) = New ListViewItem(mPListGrid.Columns(m).HeaderText)
+            If oColumnTag IsNot Nothing AndAlso oColumnTag.isHidden = False Then
+                ReDim Preserve oItems(item)
+                oItems(item) = New ListViewItem(mPListGrid.Columns(m).HeaderText)
                 ' The column Name is kept so ReturnGridForPrinting can remove unchecked columns by
                 ' name.
-                iList(item).Tag = mPListGrid.Columns(m).Name
+                oItems(item).Tag = mPListGrid.Columns(m).Name
                 item += 1
             End If
         Next
 
-        lvPListFields.Items.AddRange(iList)
+        lvPListFields.Items.AddRange(oItems)
         lvPListFields.EndUpdate()
 
     End Sub
 
     Private Function ReturnGridForPrinting() As DataGridView
 
-        Dim ls As New DataGridView
+        Dim oPrintGrid As New DataGridView
         Dim dc() As DataGridViewColumn = Nothing
-        Dim hd As Object
+        Dim oColumnTag As Object
         Dim dr(mPListGrid.Rows.Count - 1) As DataGridViewRow
         mPListGrid.Rows.CopyTo(dr, 0)
         Dim m, i As Integer
 
         For m = 0 To mPListGrid.Columns.Count - 1
-            hd = mPListGrid.Columns(m).Tag
-            If hd IsNot Nothing AndAlso hd.isHidden = False Then
+            oColumnTag = mPListGrid.Columns(m).Tag
+            If oColumnTag IsNot Nothing AndAlso oColumnTag.isHidden = False Then
                 ReDim Preserve dc(i)
                 If mPListGrid.Columns(m).GetType Is GetType(DataGridViewTextBoxColumn) Then
                     dc(i) = New DataGridViewTextBoxColumn
@@ -90,41 +90,41 @@ Public Class frmPrintList
             End If
         Next
 
-        ls.Columns.AddRange(dc)
+        oPrintGrid.Columns.AddRange(dc)
         If dr.Length > 1 Then
             ' A new unbound grid already holds one new row, so adding Length - 1 gives Length
             ' rows. For example, 5 source rows means Add(4) plus the new row.
-            ls.Rows.Add(dr.Length - 1)
+            oPrintGrid.Rows.Add(dr.Length - 1)
         End If
 
         ' Values are copied before unchecked columns are removed, because index i matches dc only
-        ' while ls still has every visible column.
+        ' while oPrintGrid still has every visible column.
         For m = 0 To dr.Length - 1
             For i = 0 To dc.Length - 1
                 ' Cells are looked up by column name, so visible source column names must be
                 ' unique.
-                ls.Rows(m).Cells(i).Value = dr(m).Cells(dc(i).Name).Value
+                oPrintGrid.Rows(m).Cells(i).Value = dr(m).Cells(dc(i).Name).Value
             Next
         Next
 
         'remove unchecked columns from the grid
         For m = 0 To lvPListFields.Items.Count - 1
             If Not lvPListFields.Items(m).Checked Then
-                ls.Columns.Remove(lvPListFields.Items(m).Tag.ToString)
+                oPrintGrid.Columns.Remove(lvPListFields.Items(m).Tag.ToString)
             End If
         Next
 
         'add the row index to the grid
-        If ls.RowCount > 0 Then
+        If oPrintGrid.RowCount > 0 Then
             ' The number column is inserted after the removals so it is never taken out, and it
             ' shifts the other cells right. Row m is labelled m + 1, so the first row shows "1".
-            ls.Columns.Insert(0, New DataGridViewTextBoxColumn)
+            oPrintGrid.Columns.Insert(0, New DataGridViewTextBoxColumn)
             For m = 0 To dr.Length - 1
-                ls.Rows(m).Cells(0).Value = (m + 1).ToString
+                oPrintGrid.Rows(m).Cells(0).Value = (m + 1).ToString
             Next
         End If
 
-        Return ls
+        Return oPrintGrid
     End Function
 
     Private Function BuildHeader() As String
