@@ -69,9 +69,9 @@ Public Class frmLMSAuthentication
 
 		brwLogin.LifeSpanHandler = lifeSpanHandler
 
-		Dim rh As New TTLMS.CEFSharpUtilityClasses.myRequestHandler(localCulture)
-		AddHandler rh.Redirect, AddressOf Redirect_Handler
-		brwLogin.RequestHandler = rh
+		Dim requestHandler As New TTLMS.CEFSharpUtilityClasses.myRequestHandler(localCulture)
+		AddHandler requestHandler.Redirect, AddressOf Redirect_Handler
+		brwLogin.RequestHandler = requestHandler
 	End Sub
 
 	Private Sub ValidateCookies(ByVal location As String)
