@@ -134,9 +134,7 @@ namespace DalveRix
             unsafe
             {
 
-                DateTime currenttime = DateTime.Now;
-
-                DateTime minTime = currenttime.AddMilliseconds(Timeout);
+                DateTime minTime = DateTime.Now.AddMilliseconds(Timeout);
 
                 DateTime endtime = DateTime.Now;
 
@@ -144,7 +142,6 @@ namespace DalveRix
                 {
                     while (_WaitingForAck == true)
                     {
-                        Thread CurrentThread = Thread.CurrentThread;
                         Thread.Sleep(1);
                         endtime = DateTime.Now;
 
