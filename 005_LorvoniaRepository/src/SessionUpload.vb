@@ -123,10 +123,10 @@ Friend Class SessionUpload
                     requestHandler.Request(_url + "/", "POST", "01", System.Text.Encoding.UTF8.GetString(oSession.Save().ToArray()) _
                                                   , 10000, "YOUR_APPLICATION_KEY", True)
                 Catch wex As WebException
-                    Dim thersp As HttpWebResponse = wex.Response
+                    Dim errorResponse As HttpWebResponse = wex.Response
                     ' A 401 empties only the file queue; sessions waiting in UnsavedSessionUploads
                     ' are still tried.
-                    If (Not thersp Is Nothing AndAlso thersp.StatusCode = HttpStatusCode.Unauthorized) Then
+                    If (Not errorResponse Is Nothing AndAlso errorResponse.StatusCode = HttpStatusCode.Unauthorized) Then
                         ' This is an Unauthorized status, therefore no further attempts should be made
                         ' Clear the upload queue
                         CurrentUploads.Clear()
@@ -155,8 +155,8 @@ Friend Class SessionUpload
                         success = True
                     End If
                 Catch wex As WebException
-                    Dim thersp As HttpWebResponse = wex.Response
-                    If (Not thersp Is Nothing AndAlso thersp.StatusCode = HttpStatusCode.Unauthorized) Then
+                    Dim errorResponse As HttpWebResponse = wex.Response
+                    If (Not errorResponse Is Nothing AndAlso errorResponse.StatusCode = HttpStatusCode.Unauthorized) Then
                         ' This is an Unauthorized status, therefore no further attempts should be made
                         ' Clear the upload queue
                         CurrentUploads.Clear()

@@ -100,10 +100,10 @@ Public Class GradebookTask
         Try
             ' A missing COURSE key or a malformed GUID throws into the catch. The exception
             ' message then becomes the only detail item.
-            Dim laCourse As TTCourseInfo = FindCourse(New Guid(_metadata("COURSE")))
+            Dim course As TTCourseInfo = FindCourse(New Guid(_metadata("COURSE")))
             Dim map As New SortedList(Of String, TTSessionLibrary.TTParticipant)
-            If laCourse IsNot Nothing Then
-                Dim participants As TTSessionLibrary.TTParticipantList = laCourse.OpenCourse.MasterList
+            If course IsNot Nothing Then
+                Dim participants As TTSessionLibrary.TTParticipantList = course.OpenCourse.MasterList
                 For Each p As TTSessionLibrary.TTParticipant In participants.Participants
                     ' Participants without a TurningId cannot be matched. A repeated TurningId
                     ' throws and replaces every name with the message.
