@@ -61,15 +61,13 @@ Friend Class AESEncryption
     End Function
 
     Public Function Encrypt(text As String) As String Implements ITurningEncryption.Encrypt
-        Dim a() As Byte = m_utf8.GetBytes(text)
-        Return Convert.ToBase64String(Transform(a, m_AES.CreateEncryptor(m_key, m_iv)))
+        Return Convert.ToBase64String(Transform(m_utf8.GetBytes(text), m_AES.CreateEncryptor(m_key, m_iv)))
     End Function
 
     Function Decrypt(text As String) As String Implements ITurningEncryption.Decrypt
         ' Input must be Base64 as produced by Encrypt(String); other text throws
         ' FormatException.
-        Dim a() As Byte = Convert.FromBase64String(text)
-        Dim dec() As Byte = Transform(a, m_AES.CreateDecryptor(m_key, m_iv))
+        Dim dec() As Byte = Transform(Convert.FromBase64String(text), m_AES.CreateDecryptor(m_key, m_iv))
         Return m_utf8.GetString(dec, 0, dec.Length)
     End Function
 

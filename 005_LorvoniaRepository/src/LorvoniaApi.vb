@@ -69,7 +69,6 @@ Friend Class LorvoniaApi
 	Public Function Request(uri As String, method As String, version As String, body As String, Optional timeout As Integer = DEFAULT_TIMEOUT, Optional appKey As String = APPLICATION_KEY, Optional useGzip As Boolean = True) As String Implements IRequestHandler.Request
 		Dim httpRequest As HttpWebRequest = Nothing
 		Dim webResponse As HttpWebResponse = Nothing
-		Dim tmpBody = body
 
 		' Create and setup the call.
 		httpRequest = DirectCast(WebRequest.Create(uri), HttpWebRequest)
@@ -91,7 +90,7 @@ Friend Class LorvoniaApi
 
 		' This header must be set before WriteRequestStream runs, because that method reads it to
 		' decide whether to compress. An empty body gets no header and is sent uncompressed.
-		If useGzip AndAlso Not String.IsNullOrEmpty(tmpBody) Then
+		If useGzip AndAlso Not String.IsNullOrEmpty(body) Then
 			httpRequest.Headers.Add("Content-Encoding", "gzip")
 		End If
 
@@ -113,10 +112,10 @@ Friend Class LorvoniaApi
 		End If
 
 		' Write the request body.
-		If tmpBody IsNot Nothing Then
+		If body IsNot Nothing Then
 			' An empty string still goes through WriteRequestStream and writes zero bytes. Only
 			' Nothing takes the ContentLength = 0 path.
-			WriteRequestStream(httpRequest, tmpBody)
+			WriteRequestStream(httpRequest, body)
 		Else
 			' Got here because a Nothing body was passed in to us.  We MUST set the ContentLength to 0 or we will hang on .GetResponse, below.
 			httpRequest.ContentLength = 0

@@ -283,7 +283,6 @@ Public Module TTConfig
     End Sub
 
     Public Sub SetConfig(regionIdentifier As String)
-        Dim myUrl As String = RegionUrl
         ' An unknown identifier leaves myConfig Nothing, and that Nothing is still saved to the
         ' file.
         myConfig = Nothing
