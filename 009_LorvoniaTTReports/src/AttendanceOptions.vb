@@ -177,7 +177,7 @@ Public Class AttendanceOptions
         ' Gives Nothing for indexes 0 to 2 and the chosen poll for higher indexes.
         _report.Attendance = _attendanceLookup(cboCalculation.SelectedIndex)
 
-        'see refect#4125 - if user added second attendance and then selected All then removed second attendance, set the Any option to the new default as it was set as the current setting when there were 2
+        'if user added second attendance and then selected All then removed second attendance, set the Any option to the new default as it was set as the current setting when there were 2
         If _report.Calculation = TTAttendanceReport.AttendanceCalculationType.ANY_ATTENDANCE AndAlso g_oSettings.AttendanceCalculationType = TTAttendanceReport.AttendanceCalculationType.ALL_ATTENDANCE AndAlso cboCalculation.Items.Count = 2 Then
             'do nothing
         ElseIf _report.Calculation <= TTAttendanceReport.AttendanceCalculationType.ALL_ATTENDANCE Then

@@ -3,18 +3,15 @@
 ''' created, every property returns a fallback value and every setter does nothing.
 ''' </summary>
 Public Class RENRENOViewer
-    ' $C8V2.11.00 : 2102155
     Private m_PDFViewerControl As PdfViewer4WinNet.PdfViewer = Nothing
-    ' $O2.12.04 : 2110447
     Private m_BackupBrowserEnabled As Boolean = False
     ''' <summary>
     ''' True only while the fallback browser shows content; Print uses it to pick which control
     ''' prints.
     ''' </summary>
     Private m_UsingBackupBrowser As Boolean = False
-    ' $O3.02.10 - Add timeout control for PDF conversions
+    ' Add timeout control for PDF conversions
     Private m_ConversionTimeoutSeconds As Int32 = 60
-    ' $O4.00.00 : 2295504
     Private m_BackupPrintTask As PrintTask = Nothing
 
     ''' <summary>
@@ -24,7 +21,6 @@ Public Class RENRENOViewer
         Public Property ShowPrintDialog As Boolean = True
     End Class
 
-    ' $O2.12.04 : 2110447
     Public Sub New()
         MyBase.New()
 
@@ -33,7 +29,7 @@ Public Class RENRENOViewer
         ' Created after the designer controls; both fill this control and only one is made visible
         ' at a time.
         Me.InitializePDFViewer()
-        ' $O5.00.00 : 2386559 : The backup plan to search for more than 25 results
+        ' The backup plan to search for more than 25 results
         ' (Any result page rquiew more than 25 pdf pages) threw out an empty dialog.
         ' Therefore, we should prevent the javascript execution which need backupWebBrowser
         ' to navigate "about:blank" first and load an empty webpage. The content here isn't important.
@@ -42,7 +38,6 @@ Public Class RENRENOViewer
     End Sub
 
     Public Sub InitializePDFViewer()
-        ' $C8V2.11.00 : 2102155
 
         'set up the PDF Viewer
         Try
@@ -81,14 +76,12 @@ Public Class RENRENOViewer
         Me.Controls.Add(Me.m_PDFViewerControl)
     End Sub
 
-    ' $O2.12.04 : 2110447
     Public ReadOnly Property CanDisplayPDF As Boolean
         Get
             Return Not IsNothing(Me.m_PDFViewerControl)
         End Get
     End Property
 
-    ' $O4.00.00 : 2295504
     Public Property ShowToolbar As Boolean
         Get
             If IsNothing(Me.m_PDFViewerControl) Then
@@ -108,7 +101,6 @@ Public Class RENRENOViewer
         End Set
     End Property
 
-    ' $O4.00.00 : 2295504
     Public Property ShowBookmarkPane As Boolean
         Get
             If IsNothing(Me.m_PDFViewerControl) Then
@@ -124,7 +116,6 @@ Public Class RENRENOViewer
         End Set
     End Property
 
-    ' $O4.00.00 : 2295504
     Public Property CurrentPage As Int32
         Get
             If IsNothing(Me.m_PDFViewerControl) Then
@@ -141,7 +132,6 @@ Public Class RENRENOViewer
         End Set
     End Property
 
-    ' $O4.00.00 : 2295504
     Public Property ZoomPercentage As Single
         Get
             If IsNothing(Me.m_PDFViewerControl) Then
@@ -160,7 +150,6 @@ Public Class RENRENOViewer
         End Set
     End Property
 
-    ' $O4.00.00 : 2295504
     Public Property PageLayout As PdfViewer4WinNet.PageLayoutMode
         Get
             If IsNothing(Me.m_PDFViewerControl) Then
@@ -176,7 +165,7 @@ Public Class RENRENOViewer
         End Set
     End Property
 
-    ' $O3.02.10 - Add timeout control for PDF conversions
+    ' Add timeout control for PDF conversions
     Public Property ConversionTimeoutSeconds As Int32
         Get
             Return Me.m_ConversionTimeoutSeconds
@@ -188,7 +177,6 @@ Public Class RENRENOViewer
         End Set
     End Property
 
-    ' $O2.12.04 : 2110447
     Public Property BackupBrowserEnabled As Boolean
         Get
             Return Me.m_BackupBrowserEnabled
@@ -203,7 +191,7 @@ Public Class RENRENOViewer
     ''' exceptions are swallowed. The file is closed as soon as the stream overload returns.
     ''' </summary>
     Public Function LoadPDF(pdfPath As String, Optional namedDestination As String = Nothing) As Boolean
-        ' $C8V2.12.00 : 2105216 : Add NamedDestination parameter
+        ' Add NamedDestination parameter
         Dim loadedFromPDF As Boolean = False
 
         ' Reset first so any failure leaves a blank view rather than the previous document.
@@ -231,9 +219,8 @@ Public Class RENRENOViewer
         Return loadedFromPDF
     End Function
 
-    ' $C8V2.11.00 : 2102155
     Public Function LoadPDF(pdfStream As System.IO.Stream, Optional namedDestination As String = Nothing) As Boolean
-        ' $C8V2.12.00 : 2105216 : Add NamedDestination parameter
+        ' Add NamedDestination parameter
         Me.ResetControl()
 
         ' A missing viewer is reported to the user, and only here, after the stream is available.
@@ -257,7 +244,6 @@ Public Class RENRENOViewer
             Return False
         End Try
 
-        ' $C8V2.12.00 : 2105216
         Me.GoToNamedDestination(namedDestination)
 
         Me.m_PDFViewerControl.Visible = True
@@ -265,7 +251,6 @@ Public Class RENRENOViewer
         Return True
     End Function
 
-    ' $C8V2.11.00 : 2102155
     Public Function LoadPDFFromHTML(html As String, tempFilePath As String, Optional pdfConverter As RENRENOConverter = Nothing) As Boolean
         Me.ResetControl()
 
@@ -281,7 +266,6 @@ Public Class RENRENOViewer
         End If
 
         If Me.m_BackupBrowserEnabled Then
-            ' $O2.12.04 : 2110447
             Return Me.LoadInBackupBrowser(html)
         End If
 
@@ -294,20 +278,18 @@ Public Class RENRENOViewer
             pdfConverter = New RENRENOConverter()
         End If
 
-        ' $O3.02.10 - Add timeout control for PDF conversions
+        ' Add timeout control for PDF conversions
         pdfConverter.ConversionTimeoutSeconds = Me.m_ConversionTimeoutSeconds
 
         Return pdfConverter.GeneratePDF(html, tempFilePath)
     End Function
 
     Private Sub ResetControl()
-        ' $C8V2.11.00 : 2102155
         If Not IsNothing(Me.m_PDFViewerControl) Then
             ' clean up the viewer and force a blank view
             Me.m_PDFViewerControl.Visible = False
         End If
 
-        ' $O2.12.04 : 2110447
         Me.backupWebBrowser.Visible = False
         Me.m_UsingBackupBrowser = False
     End Sub
@@ -316,7 +298,6 @@ Public Class RENRENOViewer
     ''' Blocks on a message box before switching views, and always returns True.
     ''' </summary>
     Private Function LoadInBackupBrowser(html As String) As Boolean
-        ' $O2.12.04 : 2110447
         TTUI.TTMsgBox.ShowForm(Common.DisplayString(My.Resources.Localization.CannotConvertToPDF, "PDF"), MsgBoxStyle.OkOnly, "TurningPoint", Nothing, "OK")
         If Not IsNothing(Me.m_PDFViewerControl) Then
             Me.m_PDFViewerControl.Visible = False
@@ -331,9 +312,7 @@ Public Class RENRENOViewer
         Return True
     End Function
 
-    ' $C8V2.12.00 : 2105216
     Public Sub GoToNamedDestination(namedDestination As String)
-        ' $O5.00.00 : 2488952
         If IsNothing(Me.m_PDFViewerControl) Then
             Return
         End If
@@ -342,12 +321,11 @@ Public Class RENRENOViewer
             Return
         End If
 
-        ' $C8V2.12.00 : 2105216 : Adding search navigation functionality to the pdfView controls.
+        ' Adding search navigation functionality to the pdfView controls.
         Me.m_PDFViewerControl.SetNamedDest(namedDestination)
     End Sub
 
     Public Sub Print(Optional showPrintDialog As Boolean = True)
-        ' $O2.12.04 : 2295504
         If IsNothing(Me.m_PDFViewerControl) AndAlso Not Me.m_UsingBackupBrowser Then
             Return
         End If
@@ -367,7 +345,6 @@ Public Class RENRENOViewer
         End If
     End Sub
 
-    ' $O4.03.02 : 2295504
     Public Sub Print(startPage As UInt32, endPage As UInt32)
         If IsNothing(Me.m_PDFViewerControl) AndAlso Not Me.m_UsingBackupBrowser Then
             Return
@@ -383,7 +360,6 @@ Public Class RENRENOViewer
         End If
     End Sub
 
-    ' $O4.00.00 : 2295504
     Private Sub backupWebBrowser_DocumentCompleted(sender As System.Object, e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles backupWebBrowser.DocumentCompleted
         ' Document loads with no queued request print nothing.
         If IsNothing(Me.m_BackupPrintTask) Then
