@@ -132,7 +132,7 @@ Public Class MivoRia
         ' same holds for the other combobox checks in this file.
         If Not cboState.SelectedItem = "" Then
             Dim bStateError As Boolean = False
-            Dim ii As Integer
+            Dim iTopicIndex As Integer
             g_DefaultStandardState = CStr(cboState.SelectedItem)
             ' While this is True, cboTopic_SelectedIndexChanged ignores the changes caused by
             ' rebuilding cboTopic.Items. It is cleared before SelectedIndex is set, so the final
@@ -155,31 +155,31 @@ Public Class MivoRia
                 If cboState.SelectedItem.ToString().Substring(0, 2) = colStandardsFiles(i).Substring(colStandardsFiles(i).LastIndexOfAny("\/".ToCharArray) + 1, 2) Then
                     Try
                         oDoc.Load(colStandardsFiles(i))
-                        Dim sC As String = ExtractType(oDoc.DocumentElement)
+                        Dim sTopic As String = ExtractType(oDoc.DocumentElement)
                         Dim j As Integer = 0
-                        Dim bM As Boolean = False
-                        Dim oT As TypeLevel
-                        If sC <> "" Then
+                        Dim bFound As Boolean = False
+                        Dim oTopic As TypeLevel
+                        If sTopic <> "" Then
                             For j = 0 To oStateTypes.Count - 1
-                                oT = CType(oStateTypes(j), TypeLevel)
-                                If sC = oT.sName Then
-                                    oT.oFiles.Add(colStandardsFiles(i))
-                                    oStateTypes(j) = oT
-                                    bM = True
+                                oTopic = CType(oStateTypes(j), TypeLevel)
+                                If sTopic = oTopic.sName Then
+                                    oTopic.oFiles.Add(colStandardsFiles(i))
+                                    oStateTypes(j) = oTopic
+                                    bFound = True
                                     Exit For
                                 End If
                             Next
-                            If Not bM Then
-                                oT = New TypeLevel
-                                oT.oFiles = New ArrayList
-                                oT.oFiles.Add(colStandardsFiles(i))
-                                oT.sName = sC
+                            If Not bFound Then
+                                oTopic = New TypeLevel
+                                oTopic.oFiles = New ArrayList
+                                oTopic.oFiles.Add(colStandardsFiles(i))
+                                oTopic.sName = sTopic
                                 ' oStateTypes and cboTopic.Items grow together, so
                                 ' cboTopic.SelectedIndex indexes oStateTypes. Files whose titles
                                 ' match are grouped under one topic, and files with an empty title
                                 ' are skipped.
-                                oStateTypes.Add(oT)
-                                cboTopic.Items.Add(sC)
+                                oStateTypes.Add(oTopic)
+                                cboTopic.Items.Add(sTopic)
                             End If
                         End If
 
@@ -195,9 +195,9 @@ Public Class MivoRia
             ' selected and the cascade stops there.
             Try
                 If (g_DefaultStandardTopic IsNot Nothing) AndAlso (g_DefaultStandardTopic <> "") Then
-                    ii = cboTopic.Items.IndexOf(g_DefaultStandardTopic)
-                    If ii <> -1 Then
-                        cboTopic.SelectedIndex = ii
+                    iTopicIndex = cboTopic.Items.IndexOf(g_DefaultStandardTopic)
+                    If iTopicIndex <> -1 Then
+                        cboTopic.SelectedIndex = iTopicIndex
                     Else
                         cboTopic.SelectedIndex = 0
                     End If
@@ -228,17 +228,17 @@ Public Class MivoRia
             cboSubject.Items.Clear()
             Me.sStateFiles = New ArrayList
             If Me.oStateTypes.Count > Me.cboTopic.SelectedIndex Then
-                Dim oTL As TypeLevel
-                oTL = CType(oStateTypes(Me.cboTopic.SelectedIndex), TypeLevel)
-                For i = 0 To oTL.oFiles.Count - 1
-                    If IO.File.Exists(CStr(oTL.oFiles(i))) Then
-                        oDoc.Load(oTL.oFiles(i))
-                        Dim sS As String = ExtractSubject(oDoc.DocumentElement) & " " & ExtractYear(oDoc.DocumentElement)
+                Dim oTopic As TypeLevel
+                oTopic = CType(oStateTypes(Me.cboTopic.SelectedIndex), TypeLevel)
+                For i = 0 To oTopic.oFiles.Count - 1
+                    If IO.File.Exists(CStr(oTopic.oFiles(i))) Then
+                        oDoc.Load(oTopic.oFiles(i))
+                        Dim sSubject As String = ExtractSubject(oDoc.DocumentElement) & " " & ExtractYear(oDoc.DocumentElement)
                         ' sStateFiles and cboSubject.Items are added in the same order, so
                         ' cboSubject.SelectedIndex picks the matching file.
-                        If sS <> "" Then
-                            Me.sStateFiles.Add(oTL.oFiles(i))
-                            cboSubject.Items.Add(sS)
+                        If sSubject <> "" Then
+                            Me.sStateFiles.Add(oTopic.oFiles(i))
+                            cboSubject.Items.Add(sSubject)
                         End If
                     End If
                 Next
@@ -770,21 +770,21 @@ Public Class MivoRia
         End If
 
         Try
-            Dim sT As String
+            Dim sNewName As String
             If sender Is btnAddCategory Or sender Is menuCategory Then
-                sT = TTUI.TTInputBox.ShowForm(My.Resources.Localization.AddCategory, My.Resources.Localization.EnterTextCategory, "", False, Me.ParentForm, Nothing, My.Resources.Localization.Save, Nothing, 254)
+                sNewName = TTUI.TTInputBox.ShowForm(My.Resources.Localization.AddCategory, My.Resources.Localization.EnterTextCategory, "", False, Me.ParentForm, Nothing, My.Resources.Localization.Save, Nothing, 254)
             Else
-                sT = TTUI.TTInputBox.ShowForm(My.Resources.Localization.AddStandard, My.Resources.Localization.EnterTextStandard, "", False, Me.ParentForm, Nothing, My.Resources.Localization.Save, Nothing, 254)
+                sNewName = TTUI.TTInputBox.ShowForm(My.Resources.Localization.AddStandard, My.Resources.Localization.EnterTextStandard, "", False, Me.ParentForm, Nothing, My.Resources.Localization.Save, Nothing, 254)
             End If
 
-            sT = sT.Trim
-            If CheckContains(sT) Then
+            sNewName = sNewName.Trim
+            If CheckContains(sNewName) Then
                 TTUI.TTMsgBox.ShowForm(My.Resources.Localization.NameExists, MsgBoxStyle.Exclamation, My.Resources.Localization.Standards, Nothing, "OK")
                 Return
             End If
 
             ' "Standards" in any case is reserved and silently ignored.
-            If Not sT.Equals("") And sT.ToUpper <> "STANDARDS" Then
+            If Not sNewName.Equals("") And sNewName.ToUpper <> "STANDARDS" Then
 
                 If treStandards.SelectedNode Is Nothing Then treStandards.SelectedNode = treStandards.Nodes(0)
 
@@ -792,7 +792,7 @@ Public Class MivoRia
                 If treStandards.SelectedNode.ImageIndex = 0 Then
 
                     treStandards.BeginUpdate()
-                    Dim tn As TreeNode = treStandards.SelectedNode.Nodes.Add(sT)
+                    Dim tn As TreeNode = treStandards.SelectedNode.Nodes.Add(sNewName)
 
                     If sender Is btnAddCategory Or sender Is menuCategory Then
                         tn.Tag = "category"
@@ -864,25 +864,25 @@ Public Class MivoRia
         If cboFiles.Items.Count = 0 Then Return
 
         If treStandards.SelectedNode IsNot Nothing Then
-            Dim sT As String
+            Dim sNewName As String
             If treStandards.SelectedNode.Tag = "category" Then
-                sT = TTUI.TTInputBox.ShowForm(My.Resources.Localization.EditCategory, My.Resources.Localization.EnterNewTextCategory, treStandards.SelectedNode.Text, False, Me.ParentForm, Nothing, My.Resources.Localization.Save, Nothing, 254)
+                sNewName = TTUI.TTInputBox.ShowForm(My.Resources.Localization.EditCategory, My.Resources.Localization.EnterNewTextCategory, treStandards.SelectedNode.Text, False, Me.ParentForm, Nothing, My.Resources.Localization.Save, Nothing, 254)
             Else
-                sT = TTUI.TTInputBox.ShowForm(My.Resources.Localization.EditStandard, My.Resources.Localization.EnterNewTextStandard, treStandards.SelectedNode.Text, False, Me.ParentForm, Nothing, My.Resources.Localization.Save, Nothing, 254)
+                sNewName = TTUI.TTInputBox.ShowForm(My.Resources.Localization.EditStandard, My.Resources.Localization.EnterNewTextStandard, treStandards.SelectedNode.Text, False, Me.ParentForm, Nothing, My.Resources.Localization.Save, Nothing, 254)
 
             End If
 
 
-            sT = sT.Trim
+            sNewName = sNewName.Trim
             ' Renaming the root changes the top category's name in the file, not the file name.
-            If Not sT.Equals("") And Not sT.Equals(treStandards.SelectedNode.Text) Then
+            If Not sNewName.Equals("") And Not sNewName.Equals(treStandards.SelectedNode.Text) Then
 
-                If CheckContains(sT) Then
+                If CheckContains(sNewName) Then
                     TTUI.TTMsgBox.ShowForm(My.Resources.Localization.NameExists, MsgBoxStyle.Exclamation, My.Resources.Localization.Standards, Nothing, "OK")
                     Return
                 End If
 
-                treStandards.SelectedNode.Text = sT
+                treStandards.SelectedNode.Text = sNewName
                 bModified = True
 
             End If
@@ -1132,29 +1132,29 @@ Public Class MivoRia
 
             Dim oFiles() As String = System.IO.Directory.GetFiles(g_StandardsPath)
             Dim i As Integer = 0
-            Dim ArS As New ArrayList
-            Dim sCurS As String
+            Dim oStateCodes As New ArrayList
+            Dim sStateCode As String
             For i = 0 To oFiles.Length - 1
                 If oFiles(i).Substring(oFiles(i).Length - 3).ToLower = "xml" Then
                     ' The state code is the first two characters of each .xml file name.
                     ' Duplicates are dropped and the list is sorted, so the items read "XY -
                     ' <state name>".
-                    sCurS = oFiles(i).Substring(oFiles(i).LastIndexOfAny("\/".ToCharArray) + 1, 2)
-                    If Not ArS.Contains(sCurS) Then ArS.Add(sCurS)
+                    sStateCode = oFiles(i).Substring(oFiles(i).LastIndexOfAny("\/".ToCharArray) + 1, 2)
+                    If Not oStateCodes.Contains(sStateCode) Then oStateCodes.Add(sStateCode)
                 End If
             Next
             ' The current state is read before Items.Clear drops it, so it can be reselected after
             ' the list is rebuilt.
             sState = cboState.SelectedItem
-            ArS.Sort()
+            oStateCodes.Sort()
             cboState.BeginUpdate()
             cboState.Items.Clear()
-            If ArS.Count = 0 Then
+            If oStateCodes.Count = 0 Then
                 cboState.Items.Add("")
                 cboState.Items.RemoveAt(0)
             End If
-            For i = 0 To ArS.Count - 1
-                cboState.Items.Add(CStr(ArS(i)) & " - " & StateNameFromAbbrev(ArS(i)))
+            For i = 0 To oStateCodes.Count - 1
+                cboState.Items.Add(CStr(oStateCodes(i)) & " - " & StateNameFromAbbrev(oStateCodes(i)))
             Next
             cboState.EndUpdate()
             If cboState.Items.Count = 0 Then
@@ -1276,25 +1276,25 @@ Public Class MivoRia
                         ' The name of a CDATA child is "#cdata-section", which contains "CDATA"
                         ' after ToUpper. Only the first CDATA child supplies the node text.
                         If oNode.ChildNodes(ii).Name.ToUpper.IndexOf("CDATA") >= 0 Then
-                            Dim sT As String = ""
+                            Dim sStateNumPrefix As String = ""
                             If Not (oNode.Attributes("state_num") Is Nothing) Then
-                                sT = oNode.Attributes("state_num").Value & " - "
+                                sStateNumPrefix = oNode.Attributes("state_num").Value & " - "
                             Else
-                                sT = ""
+                                sStateNumPrefix = ""
                             End If
                             If oNode.Attributes("linkable") IsNot Nothing Then
                                 If oNode.Attributes("linkable").Value.ToUpper = "Y" Then
                                     Try
                                         ' If decryption throws, the stored text is shown as it is.
-                                        tN = oTreeNode.Nodes.Add(sT & DES.Decrypt(oNode.ChildNodes(ii).InnerText))
+                                        tN = oTreeNode.Nodes.Add(sStateNumPrefix & DES.Decrypt(oNode.ChildNodes(ii).InnerText))
                                     Catch ex As Exception
-                                        tN = oTreeNode.Nodes.Add(sT & oNode.ChildNodes(ii).InnerText)
+                                        tN = oTreeNode.Nodes.Add(sStateNumPrefix & oNode.ChildNodes(ii).InnerText)
                                     End Try
                                 Else
-                                    tN = oTreeNode.Nodes.Add(sT & oNode.ChildNodes(ii).InnerText)
+                                    tN = oTreeNode.Nodes.Add(sStateNumPrefix & oNode.ChildNodes(ii).InnerText)
                                 End If
                             Else
-                                tN = oTreeNode.Nodes.Add(sT & oNode.ChildNodes(ii).InnerText)
+                                tN = oTreeNode.Nodes.Add(sStateNumPrefix & oNode.ChildNodes(ii).InnerText)
                             End If
 
                             Exit For
@@ -1632,7 +1632,7 @@ Public Class MivoRia
     ' Add a selected standard to the selected question or questions.
     Private Sub AddToStandardsList(ByRef tn As TreeNode)
         Dim itemIsNew As Boolean
-        Dim s As String = ""
+        Dim sStandardID As String = ""
         Dim thisObject As System.Windows.Forms.ListViewItem
         Dim standardGUID As System.Guid
 
@@ -1659,16 +1659,16 @@ Public Class MivoRia
                     ' the Guid constructor accepts. A tag that does not parse throws before
                     ' anything is listed, and the catch below drops it.
                     If tn.Tag.ToString = "standard" Then
-                        s = "NA"
+                        sStandardID = "NA"
                         standardGUID = Nothing
                         standardGUID = System.Guid.Empty
                     Else
-                        s = tn.Tag.ToString.Substring(8)
-                        standardGUID = New System.Guid(s.ToString)
+                        sStandardID = tn.Tag.ToString.Substring(8)
+                        standardGUID = New System.Guid(sStandardID.ToString)
                     End If
 
                     lstvStandards.BeginUpdate()
-                    lstvStandards.Items.Add(tn.Text, 1).Tag = s
+                    lstvStandards.Items.Add(tn.Text, 1).Tag = sStandardID
                     lstvStandards.EndUpdate()
                     lstvStandards.Refresh()
 
@@ -1735,22 +1735,22 @@ Public Class MivoRia
 #End Region
 #Region "Other Standards Functions"
 
-    Private Function CheckContains(ByVal sT As String) As Boolean
+    Private Function CheckContains(ByVal sNewName As String) As Boolean
         ' CheckNode returns False on a match, so this returns True when the name is already used
         ' anywhere in the tree. The comparison ignores case.
         For Each oRoot As TreeNode In treStandards.Nodes
-            If Not CheckNode(oRoot, sT) Then Return True  'return true if name exists
+            If Not CheckNode(oRoot, sNewName) Then Return True  'return true if name exists
         Next
         Return False
     End Function
-    Private Function CheckNode(ByVal node As TreeNode, ByVal st As String) As Boolean
-        If st.ToUpper = node.Text.ToUpper Then
+    Private Function CheckNode(ByVal node As TreeNode, ByVal sNewName As String) As Boolean
+        If sNewName.ToUpper = node.Text.ToUpper Then
             Return False
         Else
             Dim bResult As Boolean = True
             Dim i As Integer = 0
             For i = 0 To node.GetNodeCount(False) - 1
-                bResult = bResult And CheckNode(node.Nodes(i), st)
+                bResult = bResult And CheckNode(node.Nodes(i), sNewName)
             Next
             Return bResult
         End If
