@@ -533,27 +533,27 @@ Public Class MivoRia
     Private Sub btnNewFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNewFile.Click
         If cboFiles.Items.Count > 0 Then Me.PromptSaveCustomStandard()
 
-        Dim newFind As String = TTUI.TTInputBox.ShowForm(My.Resources.Localization.NewStandardsList, My.Resources.Localization.EnterStandardListName, "", False, Me.ParentForm, Nothing, My.Resources.Localization.Save, Nothing, 100)
+        Dim newListName As String = TTUI.TTInputBox.ShowForm(My.Resources.Localization.NewStandardsList, My.Resources.Localization.EnterStandardListName, "", False, Me.ParentForm, Nothing, My.Resources.Localization.Save, Nothing, 100)
 
-        If Trim(newFind) = "" Then
+        If Trim(newListName) = "" Then
             Return
         Else
-            newFind = Trim(newFind)
+            newListName = Trim(newListName)
         End If
         ' The user is asked again until the name is valid or the box is left blank, which cancels.
-        While Me.HasInvalidChars(newFind)
-            newFind = TTUI.TTInputBox.ShowForm(My.Resources.Localization.NewStandardsList, My.Resources.Localization.EnterStandardListName, "", False, Me.ParentForm, Nothing, My.Resources.Localization.Save, Nothing, 100)
-            If Trim(newFind) = "" Then
+        While Me.HasInvalidChars(newListName)
+            newListName = TTUI.TTInputBox.ShowForm(My.Resources.Localization.NewStandardsList, My.Resources.Localization.EnterStandardListName, "", False, Me.ParentForm, Nothing, My.Resources.Localization.Save, Nothing, 100)
+            If Trim(newListName) = "" Then
                 Return
             End If
         End While
 
-        If newFind.Equals("") Then Return
+        If newListName.Equals("") Then Return
 
         Dim i As Integer
         Dim sFiles() As String
 
-        If File.Exists(g_CustomStandardsPath + "\" + newFind + ".tps") Then
+        If File.Exists(g_CustomStandardsPath + "\" + newListName + ".tps") Then
             If TTUI.TTMsgBox.ShowForm(My.Resources.Localization.FilenameExists, MsgBoxStyle.YesNoCancel, My.Resources.Localization.Standards, Nothing, "OK") = DialogResult.Yes Then
                 ' bModified is cleared so the selection changes while cboFiles is rebuilt don't
                 ' prompt to save.
@@ -561,8 +561,8 @@ Public Class MivoRia
                 Dim tempNode As TreeNode
                 cboFiles.BeginUpdate()
                 cboFiles.Items.Clear()
-                If System.IO.File.Exists(g_CustomStandardsPath + "\" + newFind + ".tps") Then
-                    File.Delete(g_CustomStandardsPath + "\" + newFind + ".tps")
+                If System.IO.File.Exists(g_CustomStandardsPath + "\" + newListName + ".tps") Then
+                    File.Delete(g_CustomStandardsPath + "\" + newListName + ".tps")
                 End If
                 ' The folder is read after the old file is deleted and before the new one is
                 ' written. The new list therefore appears only once, at index 0, where it is added
@@ -570,13 +570,13 @@ Public Class MivoRia
                 sFiles = System.IO.Directory.GetFiles(g_CustomStandardsPath)
                 treStandards.BeginUpdate()
                 treStandards.Nodes.Clear()
-                tempNode = treStandards.Nodes.Add(newFind)
+                tempNode = treStandards.Nodes.Add(newListName)
                 tempNode.Tag = "category"
                 tempNode.ImageIndex = 0
                 tempNode.SelectedImageIndex = 0
                 treStandards.EndUpdate()
-                cboFiles.Items.Add(newFind + ".tps")
-                WriteToXml(treStandards, g_CustomStandardsPath, newFind)
+                cboFiles.Items.Add(newListName + ".tps")
+                WriteToXml(treStandards, g_CustomStandardsPath, newListName)
                 For i = 0 To sFiles.Length - 1
                     If sFiles(i).IndexOf(".tps") >= 0 Then
                         cboFiles.Items.Add(sFiles(i).Substring(g_CustomStandardsPath.Length))
@@ -603,22 +603,22 @@ Public Class MivoRia
             sfiles2 = System.IO.Directory.GetFiles(g_CustomStandardsPath)
             treStandards.BeginUpdate()
             treStandards.Nodes.Clear()
-            Dim newTN As TreeNode = treStandards.Nodes.Add(newFind)
+            Dim newTN As TreeNode = treStandards.Nodes.Add(newListName)
             newTN.Tag = "category"
             newTN.ImageIndex = 0
             newTN.SelectedImageIndex = 0
             treStandards.EndUpdate()
-            WriteToXml(treStandards, g_CustomStandardsPath, newFind)
-            ' WriteToXml takes its file name ByRef and has already appended ".tps" to newFind, so
+            WriteToXml(treStandards, g_CustomStandardsPath, newListName)
+            ' WriteToXml takes its file name ByRef and has already appended ".tps" to newListName, so
             ' the last four characters are dropped to show the bare name. For example, "Unit 3"
             ' becomes "Unit 3.tps" and the node shows "Unit 3".
             If Not newTN Is Nothing Then
-                newTN.Text = newFind.Substring(0, newFind.Length - 4)
-                newTN.ToolTipText = newFind.Substring(0, newFind.Length - 4)
+                newTN.Text = newListName.Substring(0, newListName.Length - 4)
+                newTN.ToolTipText = newListName.Substring(0, newListName.Length - 4)
             End If
 
-            ' By this point newFind already ends in ".tps" because WriteToXml changed it.
-            cboFiles.Items.Add(newFind)
+            ' By this point newListName already ends in ".tps" because WriteToXml changed it.
+            cboFiles.Items.Add(newListName)
             For i = 0 To sfiles2.Length - 1
                 If sfiles2(i).IndexOf(".tps") >= 0 Then
                     cboFiles.Items.Add(sfiles2(i).Substring(g_CustomStandardsPath.Length))
