@@ -569,10 +569,10 @@ Public Class frmStandardsSelection
             sDownloadUrl = oWS.DownloadPath(sAbbrev)
 
             'download standards file
-            Dim prod As HttpWebRequest = WebRequest.Create(sDownloadUrl)
+            Dim request As HttpWebRequest = WebRequest.Create(sDownloadUrl)
             sFilePath = Common.g_StandardsPath
 
-            Using resp As HttpWebResponse = prod.GetResponse()
+            Using resp As HttpWebResponse = request.GetResponse()
                 stream = resp.GetResponseStream()
 
                 Dim bytesToRead As Integer = receivebuf.Length
@@ -593,7 +593,7 @@ Public Class frmStandardsSelection
                 End Using
                 stream.Close()
             End Using
-            prod = Nothing
+            request = Nothing
             stream = Nothing
 
             ExtractStandards(sFilePath & "\" & sAbbrev, sFilePath)
