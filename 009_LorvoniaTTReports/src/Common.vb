@@ -34,12 +34,12 @@ Module Common
         If IO.File.Exists(File) Then
 
             If Not g_oSettings.OpenReportExportChecked Then
-                Dim h As New frmOpenReportExport
-                h.ShowDialog()
-                If h.DialogResult = DialogResult.Yes Then
+                Dim openExportForm As New frmOpenReportExport
+                openExportForm.ShowDialog()
+                If openExportForm.DialogResult = DialogResult.Yes Then
                     OpenOnExportChecked = True
                 End If
-                h.Dispose()
+                openExportForm.Dispose()
             End If
 
             ' Open report in new process

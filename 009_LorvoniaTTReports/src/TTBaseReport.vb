@@ -185,9 +185,9 @@ Public MustInherit Class TTBaseReport
     ''' This method will get the reporting options for this particular report.
     ''' </summary>
     Public Overridable Function GetOptions(browser As WebBrowser) As BaseReportOptions
-        Dim x As New BaseReportOptions
-        x.Name = "pnlReportOptions"
-        Return x
+        Dim reportOptions As New BaseReportOptions
+        reportOptions.Name = "pnlReportOptions"
+        Return reportOptions
     End Function
 
     ''' <summary>

@@ -446,11 +446,11 @@ Public Class TTReports
     Private Sub AddHeaderHtml(ByRef html As String)
         If Not IsNothing(sessionInfoBrowser.Document) AndAlso
             Not IsNothing(sessionInfoBrowser.Document.Body) Then
-            Dim h As String = sessionInfoBrowser.Document.Body.InnerHtml
-            If Not String.IsNullOrEmpty(h) Then
+            Dim headerHtml As String = sessionInfoBrowser.Document.Body.InnerHtml
+            If Not String.IsNullOrEmpty(headerHtml) Then
                 Dim bodyTagStart As Integer = html.IndexOf(BODY_TAG_OPEN)
                 If bodyTagStart <> -1 Then
-                    html = html.Insert(bodyTagStart + BODY_TAG_OPEN.Length, h)
+                    html = html.Insert(bodyTagStart + BODY_TAG_OPEN.Length, headerHtml)
                 End If
             End If
         End If

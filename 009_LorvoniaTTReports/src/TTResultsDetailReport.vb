@@ -491,12 +491,12 @@ Public Class TTResultsDetailReport
 				_htmlString?.Append("<td class='response'" & bulletExtra & ">")
 
 				If _questionResultType = QuestionResultType.ANSWERS OrElse _questionResultType = QuestionResultType.ANSWERS_TEXT Then
-					Dim s As String = Nothing
-					s = GetCorrectAnswer(question)
+					Dim correctAnswerText As String = Nothing
+					correctAnswerText = GetCorrectAnswer(question)
 					' The answer text is encoded before CRLF becomes <br />, so the line breaks
 					' survive as tags.
-					s = HttpUtility.HtmlEncode(s).Replace(vbCrLf, "<br />")
-					_htmlString?.Append(s)
+					correctAnswerText = HttpUtility.HtmlEncode(correctAnswerText).Replace(vbCrLf, "<br />")
+					_htmlString?.Append(correctAnswerText)
 				Else
 					_htmlString?.Append(GetMaxPoints(question))
 				End If
@@ -534,24 +534,24 @@ Public Class TTResultsDetailReport
 			End If
 		End If
 		If _displayBenchmark Then
-			Dim s As String
+			Dim benchmarkText As String
 			If Not IsNothing(_course) Then
-				s = DisplayString(Localization.XPercent, Format(_course.Benchmark, DOUBLE_FORMAT_TWO_DECIMALS))
+				benchmarkText = DisplayString(Localization.XPercent, Format(_course.Benchmark, DOUBLE_FORMAT_TWO_DECIMALS))
 			Else
-				s = "-"
+				benchmarkText = "-"
 			End If
-			_htmlString?.Append("<td>" & s & "</td>")
+			_htmlString?.Append("<td>" & benchmarkText & "</td>")
 		End If
 
 		If _displayPerformanceScale Then
-			Dim s As String
+			Dim performanceText As String
 			If Not IsNothing(_course) Then
 				' Performance is evaluated at a full 100 for the key row.
-				s = _course.GetPerformance(100.0)
+				performanceText = _course.GetPerformance(100.0)
 			Else
-				s = "-"
+				performanceText = "-"
 			End If
-			_htmlString?.Append("<td>" & s & "</td>")
+			_htmlString?.Append("<td>" & performanceText & "</td>")
 		End If
 	End Sub
 	Private Function GetCorrectAnswer(ByVal question As ITTQuestion) As String
@@ -858,7 +858,7 @@ Public Class TTResultsDetailReport
 	End Sub
 
 	Private Sub AddQuestionResult(ByVal response As TTResponse, ByVal question As ITTQuestion, ByVal participantIsViewable As Boolean)
-		Dim r As String = ""
+		Dim responseText As String = ""
 		Dim style As String = ""
 		_currentResponseData = New ResponseData()
 		_currentResponseData.questionId = ShowGUID(question.Base.GUID)
@@ -887,14 +887,14 @@ Public Class TTResultsDetailReport
 				' list.
 				Select Case response.Question.TPQuestionType
 					Case TTQuestionType.QUESTION_ESSAY
-						r = Localization.ESSAY_CAP
+						responseText = Localization.ESSAY_CAP
 					Case TTQuestionType.QUESTION_MATCHINGMULTIPLE, TTQuestionType.QUESTION_ONESTAR
-						r = Localization.MTM_inResultDetail
+						responseText = Localization.MTM_inResultDetail
 					Case Else
 						If _questionResultType = QuestionResultType.ANSWERS Then
-							r = Join(response.Answers(_session.Question(0).IsVersion, False, True, True), ", ")
+							responseText = Join(response.Answers(_session.Question(0).IsVersion, False, True, True), ", ")
 						Else
-							r = Join(response.Answers(_session.Question(0).IsVersion, False, False, False), "; ")
+							responseText = Join(response.Answers(_session.Question(0).IsVersion, False, False, False), "; ")
 						End If
 				End Select
 
@@ -925,7 +925,7 @@ Public Class TTResultsDetailReport
 			ElseIf _questionResultType = QuestionResultType.SCORES Then
 				' The rounded points become text so they can be truncated. For example, 12.5 shows
 				' as "12." unless full responses are on.
-				r = Math.Round(response.Points, 4)
+				responseText = Math.Round(response.Points, 4)
 				If participantIsViewable Then
 					_currentResponseData.pointsReceived = response.Points
 				End If
@@ -933,28 +933,28 @@ Public Class TTResultsDetailReport
 
 			' Truncation runs before the asterisk replacement, so hidden participants always show
 			' the asterisk whatever they answered.
-			If Not _displayFullResponse AndAlso Not IsNothing(r) Then
-				If r.Length > 3 Then
-					r = r.Substring(0, 3)
+			If Not _displayFullResponse AndAlso Not IsNothing(responseText) Then
+				If responseText.Length > 3 Then
+					responseText = responseText.Substring(0, 3)
 				End If
 			End If
 			If participantIsViewable = False Then
-				r = Localization.Asterisk
+				responseText = Localization.Asterisk
 			End If
 		Else
 			_currentResponseData.correctValue = TTBaseReportExportData.getCorrectValue(TTValueType.NONE)
 		End If
 
-		If String.IsNullOrEmpty(r) Then
+		If String.IsNullOrEmpty(responseText) Then
 			If participantIsViewable Then
-				r = "-"
+				responseText = "-"
 			Else
-				r = Localization.Asterisk
+				responseText = Localization.Asterisk
 			End If
 		Else
 			' Encoding happens before CRLF becomes <br />, so the inserted tags are not escaped.
-			r = HttpUtility.HtmlEncode(r)
-			r = r.Replace(vbCrLf, "<br />")
+			responseText = HttpUtility.HtmlEncode(responseText)
+			responseText = responseText.Replace(vbCrLf, "<br />")
 		End If
 
 		Dim bulletExtra As String
@@ -967,7 +967,7 @@ Public Class TTResultsDetailReport
 		_htmlString?.Append("<td class='response'>")
 		_htmlString?.Append("<center>")
 		_htmlString?.Append("<div style='border: 1px solid #474747; font-size: 10px; height: 30px;' class='" & style & "'>")
-		_htmlString?.Append("<table style='height: 100%;'><tr><td style='border: 0px; padding: 0px; text-align: center;" & bulletExtra & "'>" & r & "</td></tr></table>")
+		_htmlString?.Append("<table style='height: 100%;'><tr><td style='border: 0px; padding: 0px; text-align: center;" & bulletExtra & "'>" & responseText & "</td></tr></table>")
 		_htmlString?.Append("</div>")
 		_htmlString?.Append("</center>")
 		_htmlString?.Append("</td>")

@@ -169,10 +169,10 @@ Public Class TTStudentQuestionListReport
         ''''''''''''''''''''
         'remove empty spans
         ''''''''''''''''''''
-        Dim s As String = TTBaseReport.RemoveEmptySpans(_htmlString)
+        Dim cleanedHtml As String = TTBaseReport.RemoveEmptySpans(_htmlString)
         ' RemoveEmptySpans runs over the whole builder, header and CSS included. The builder is
         ' then refilled with its result.
-        _htmlString.Clear().Append(s)
+        _htmlString.Clear().Append(cleanedHtml)
 
 
     End Sub

@@ -205,8 +205,8 @@ Public Class TTTeacherQuestionListReport
 		Next
         ' This rewrites the whole buffer, including the CSS and header written before the loop,
         ' not just the question rows.
-        Dim tmp As String = RemoveEmptySpans(_htmlString)
-        _htmlString.Clear().Append(tmp)
+        Dim cleanedHtml As String = RemoveEmptySpans(_htmlString)
+        _htmlString.Clear().Append(cleanedHtml)
 	End Sub
 
     ''' <summary>
