@@ -1760,7 +1760,7 @@ Public Class MivoRia
     Private Function SplitToolTip(ByVal sOrig As String) As String
         Dim sSeparator As String = " "      ' Split string at white space
 
-        Dim sLineBreak As String = Chr(13) & Chr(10)
+        Dim sLineBreak As String = vbCrLf
         Dim sTestTip As String = ""
         Dim sWord As String = ""            ' Each word in sOrig
         Dim sTip As String = ""
