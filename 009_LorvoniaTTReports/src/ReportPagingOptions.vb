@@ -48,26 +48,26 @@ Public Class ReportPagingOptions
         If sortedParticipants IsNot Nothing Then
             cboPage.Items.Clear()
             Dim index As Integer = 0
-            Dim p As List(Of TTParticipant) = New List(Of TTParticipant)
+            Dim page As List(Of TTParticipant) = New List(Of TTParticipant)
             While sortedParticipants.Count > 0
                 ' Every page except the last holds exactly _pageSize participants; the range
                 ' labels and totals depend on this.
                 If index = _pageSize Then
-                    If p IsNot Nothing Then
-                        pages.Add(p)
+                    If page IsNot Nothing Then
+                        pages.Add(page)
                     End If
-                    p = New List(Of TTParticipant)
+                    page = New List(Of TTParticipant)
                     index = 0
                 End If
                 index += 1
-                p.Add(sortedParticipants(0))
+                page.Add(sortedParticipants(0))
                 sortedParticipants.RemoveAt(0)
             End While
             ' Adds the last page, which may be partial.
-            pages.Add(p)
+            pages.Add(page)
             index = 1
-            For Each p In pages
-                cboPage.Items.Add(Common.DisplayString(My.Resources.Localization.XofY, index, index + p.Count - 1))
+            For Each page In pages
+                cboPage.Items.Add(Common.DisplayString(My.Resources.Localization.XofY, index, index + page.Count - 1))
                 index += _pageSize
             Next
             ' Setting the index raises SelectedIndexChanged, which announces the first page.

@@ -1695,7 +1695,7 @@ Public Class TTResultsByQuestionReport
         Dim percentageString As String
         Dim participants As List(Of TTParticipant) = Nothing
 
-        Dim stardardData As New TTJavaLibrary.StandardData()
+        Dim standardData As New TTJavaLibrary.StandardData()
 
         ' With no participant selection the whole session list is used.
         If IsNothing(Me._participants) Then
@@ -1719,13 +1719,13 @@ Public Class TTResultsByQuestionReport
             End If
         Next
 
-        stardardData.text = standard.Text
-        stardardData.questionIds = New List(Of String)
+        standardData.text = standard.Text
+        standardData.questionIds = New List(Of String)
 
         If possibleTotal <> 0 Then
             Dim percentage As Double = responseTotal / possibleTotal
             percentageString = DisplayString(My.Resources.Localization.XPercent, Format(percentage * 100, DOUBLE_FORMAT_TWO_DECIMALS))
-            stardardData.overallPercentage = percentage
+            standardData.overallPercentage = percentage
         Else
             ' When nothing is possible the label is a fixed "0.00%" and overallPercentage
             ' keeps its default.
@@ -1738,10 +1738,10 @@ Public Class TTResultsByQuestionReport
         Me._htmlString?.Append("</div>")
 
         ' Dictionary.Add throws if two standards share an ID.
-        _exportData.standards.Add(standard.ID, stardardData)
+        _exportData.standards.Add(standard.ID, standardData)
         _exportData.standardsOrder.Add(standard.ID)
 
-        Me._currentStandardData = stardardData
+        Me._currentStandardData = standardData
     End Sub
 
     Public Overrides Function GetOptions(browser As System.Windows.Forms.WebBrowser) As BaseReportOptions

@@ -1040,9 +1040,9 @@ Public Class TTResultsDetailReport
 			If _participants.Count <> 0 AndAlso _maxPoints <> 0 Then
 				' The class score is the pooled points over the pooled maximum. For example, 54
 				' points across 3 participants with a maximum of 24 gives 54 / 72 = 0.75.
-				Dim p As Double = _totalTotalPoints / (_participants.Count * _maxPoints)
-				percentage = FormatPercent(p)
-				_exportData.participantListAverageScore = p
+				Dim classScore As Double = _totalTotalPoints / (_participants.Count * _maxPoints)
+				percentage = FormatPercent(classScore)
+				_exportData.participantListAverageScore = classScore
 			Else
 				percentage = "-"
 			End If
