@@ -784,7 +784,7 @@ Public Class TTResultsByParticipantBarcodeReport
             If isMC Then
                 multiChoiceQuestion = DirectCast(question.Base, MultiChoiceQuestion)
             End If
-            responseHistory = DirectCast(question.ResponseHistoryEntries(participant.AssignedDeviceID), List(Of ResponseEntry))
+            responseHistory = question.ResponseHistoryEntries(participant.AssignedDeviceID)
             If Not IsNothing(responseHistory) Then
                 responseHistoryList = New List(Of String)
                 ' The export list exists only when entries exist, which matches the loop below
