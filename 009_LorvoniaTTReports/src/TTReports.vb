@@ -513,9 +513,9 @@ Public Class TTReports
                 ' Get a "pageless" version of the report's data.
                 Dim sessionInfoHtml As String = sessionInfoBrowser.DocumentText
                 Dim reportPageHtml As String = oBrowser.DocumentText
-                Dim sessioninfo As String = ReturnHTML(sessionInfoHtml, "<body>", "</body>")
-                Dim finalinfo As String = ReturnHTML(reportPageHtml, "<body>", "</body>")
-                Dim font As String = ReturnHTML(reportPageHtml, "<head class=""heading"" id=""headtag"">", "</head>")
+                Dim sessionInfoBody As String = ReturnHTML(sessionInfoHtml, "<body>", "</body>")
+                Dim reportBody As String = ReturnHTML(reportPageHtml, "<body>", "</body>")
+                Dim reportHead As String = ReturnHTML(reportPageHtml, "<head class=""heading"" id=""headtag"">", "</head>")
                 Dim reportExportTitle As String = Nothing
                 Select Case _reports(cboAvailableReports.SelectedIndex).ReportType
                     Case TTBaseReport.ReportTypes.COMPARATIVE_RESULTS : reportExportTitle = "Comparative Results"
@@ -529,8 +529,8 @@ Public Class TTReports
                 ' Builds one document: the report's head content, then the header, then the
                 ' report inside a single-cell table. The report head must start with exactly
                 ' <head class="heading" id="headtag">, or ReturnHTML cannot find it.
-                Dim exportHtml As String = ("<!doctype html><html><head class=""heading"" id=""headtag"">" + font + "</head>" +
-                    "<body><div style=""width: 100%; float: left"">" + sessioninfo + "<table style=""width: 100%"" class='sessionInfoTable' border=""0""><tr><td>" + finalinfo + "</td></tr></table></div></body></html>").ToString()
+                Dim exportHtml As String = ("<!doctype html><html><head class=""heading"" id=""headtag"">" + reportHead + "</head>" +
+                    "<body><div style=""width: 100%; float: left"">" + sessionInfoBody + "<table style=""width: 100%"" class='sessionInfoTable' border=""0""><tr><td>" + reportBody + "</td></tr></table></div></body></html>").ToString()
 
 
                 Dim directoryPath As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\Lorvonia\Reports\"
