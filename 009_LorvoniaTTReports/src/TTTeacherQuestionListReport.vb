@@ -301,7 +301,7 @@ Public Class TTTeacherQuestionListReport
     End Sub
     Private Sub AddAnswerChoices(ByVal question As TTSessionLibrary.ITTMultiChoiceQuestion)
         Dim MCQ As TTSessionLibrary.MultiChoiceQuestion = CType(question.Base, TTSessionLibrary.MultiChoiceQuestion)
-        Dim bull As String = Nothing
+        Dim bullet As String = Nothing
         Dim answerLetter As String = Nothing
         Dim answerText As String = Nothing
         Dim containerWidth As String = "625px;"
@@ -318,7 +318,7 @@ Public Class TTTeacherQuestionListReport
         _htmlString?.Append("<div style='float: left; width: " & containerWidth & "; page-break-inside: avoid;'>")
         _htmlString?.Append("<table class='answersTable'>")
         For j As Integer = 0 To question.AnswerCount - 1
-            bull = MCQ.GetBullet(j)
+            bullet = MCQ.GetBullet(j)
             _htmlString?.Append("<tr>")
             ' A check mark flags correct answers. Incorrect ones get an empty cell so the columns
             ' stay aligned.
@@ -340,7 +340,7 @@ Public Class TTTeacherQuestionListReport
             _htmlString?.Append("<td style='padding-bottom: 6px; ")
             _htmlString?.Append("font-size: " & _session.BaseSession.Template.AnswerFontSize & "px; ")
             _htmlString?.Append("font-family: " & _session.BaseSession.Template.AnswerFont & ";")
-            _htmlString?.Append("'>" & bull & ". </td>")
+            _htmlString?.Append("'>" & bullet & ". </td>")
 
             _htmlString?.Append("<td style='padding-bottom: 6px;")
             ' The bullet cell always gets the template answer font. The answer-text cell gets it
