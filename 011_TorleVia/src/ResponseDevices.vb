@@ -145,8 +145,8 @@ Module ResponseDevices
         If oTest.ParticipantCount = 0 Then
             eRequest = HIDDevice.UserIDInput.Text
         Else
-            For Tmp As Integer = 0 To oTest.ParticipantCount - 1
-                Dim oParticipant As TTParticipant = oTest.Participants(Tmp)
+            For iParticipant As Integer = 0 To oTest.ParticipantCount - 1
+                Dim oParticipant As TTParticipant = oTest.Participants(iParticipant)
                 If Not IsNumeric(oParticipant.Userinfo) Then
                     eRequest = HIDDevice.UserIDInput.Text
                     Exit For
@@ -175,11 +175,11 @@ Module ResponseDevices
             ' was added. With no receivers the result is "".
             If m_oResponseSource.ChannelManager.RFReceivers.Count > 0 Then
                 'TK-304 adding thread save for loop (using for vs. for each)
-                Dim Tmp As Integer = 0
-                While Tmp < m_oResponseSource.ChannelManager.RFReceivers.Count
-                    Dim oInfo As TPReceiverInfo = m_oResponseSource.ChannelManager.RFReceivers(Tmp)
+                Dim iReceiver As Integer = 0
+                While iReceiver < m_oResponseSource.ChannelManager.RFReceivers.Count
+                    Dim oInfo As TPReceiverInfo = m_oResponseSource.ChannelManager.RFReceivers(iReceiver)
                     sChan &= oInfo.Channel & ", "
-                    Tmp += 1
+                    iReceiver += 1
                 End While
                 sChan = sChan.Substring(0, sChan.Length - 2)
 
@@ -268,8 +268,8 @@ Module ResponseDevices
         If m_oSession.ParticipantList.Participants(DeviceID) Is Nothing Then Return
         Dim oPar As TTParticipant = m_oSession.ParticipantList.Participants(DeviceID)
         Dim oResponses As New List(Of String)
-        For Tmp As Integer = 0 To Data.Length - 1
-            oResponses.Add(Data(Tmp))
+        For iResponse As Integer = 0 To Data.Length - 1
+            oResponses.Add(Data(iResponse))
         Next
 
         If m_oSession.Responder(DeviceID) Is Nothing Then
@@ -295,15 +295,15 @@ Module ResponseDevices
                 Dim ansStr As String
                 ' Answers are positional. A submission shorter than the question count leaves the
                 ' remaining questions empty.
-                For Tmp As Integer = 0 To oVersion.QuestionCount - 1
-                    If Tmp < oResponses.Count Then
-                        ansStr = oResponses(Tmp)
+                For iQuestion As Integer = 0 To oVersion.QuestionCount - 1
+                    If iQuestion < oResponses.Count Then
+                        ansStr = oResponses(iQuestion)
                     Else
                         ansStr = ""
                     End If
                     'If XR response is for a multiple-choice question, map it, as needed, using XR mapping not NXT/legacy mapping
-                    If FromXR AndAlso oVersion.Questions(Tmp).Base.BaseQuestionType = eQuestionType.MultipleChoice Then
-                        Dim question As MultiChoiceQuestion = oVersion.Questions(Tmp).Base
+                    If FromXR AndAlso oVersion.Questions(iQuestion).Base.BaseQuestionType = eQuestionType.MultipleChoice Then
+                        Dim question As MultiChoiceQuestion = oVersion.Questions(iQuestion).Base
                         If question.TrueFalse Then
                             If ansStr.StartsWith("T") OrElse ansStr.StartsWith("A") Then
                                 ansStr = "1"
@@ -323,24 +323,24 @@ Module ResponseDevices
                             ansStr = ansStr.Replace("J", "0")
                         End If
                     End If
-                    Dim oResp As TTResponse = oVersion.Questions(Tmp).Responses(DeviceID)
+                    Dim oResp As TTResponse = oVersion.Questions(iQuestion).Responses(DeviceID)
                     ' A response is added only when the answer changed. An empty answer overwrites
                     ' an existing response with "", and it adds nothing if the device had no
                     ' response.
                     If ansStr <> "" And (oResp Is Nothing OrElse oResp.Response <> ansStr) Then
-                        oResp = oVersion.Questions(Tmp).AddResponse(DeviceID, ansStr, Now)
+                        oResp = oVersion.Questions(iQuestion).AddResponse(DeviceID, ansStr, Now)
                     ElseIf ansStr = "" And oResp IsNot Nothing Then
-                        oResp = oVersion.Questions(Tmp).AddResponse(DeviceID, "", Now)
+                        oResp = oVersion.Questions(iQuestion).AddResponse(DeviceID, "", Now)
                     End If
                     If oResp IsNot Nothing Then
                         oResp.Responder.SetVersion(oVersion)
                         oResp.Responder.DeviceTestIndex = deviceTestIndex
                         oResp.Responder.TestState = TTResponder.eTestState.TestSent
-                        UpdateResponse(oResp, Tmp)
+                        UpdateResponse(oResp, iQuestion)
                     End If
                     ' Every question is rescored on each submission, whether or not its answer
                     ' changed.
-                    oVersion.Questions(Tmp).Score()
+                    oVersion.Questions(iQuestion).Score()
                 Next
                 ParticipantInfoChanged(oPar)
             Else
@@ -353,15 +353,15 @@ Module ResponseDevices
             oPar.TestSubmitStatus = TTSubmitStatus.Submitted
             ControlModule.m_ofrmMain.qParticipants.Enqueue(oPar)
             Dim ansStr As String
-            For Tmp As Integer = 0 To m_oSession.QuestionCount - 1
-                If Tmp < oResponses.Count Then
-                    ansStr = oResponses(Tmp)
+            For iQuestion As Integer = 0 To m_oSession.QuestionCount - 1
+                If iQuestion < oResponses.Count Then
+                    ansStr = oResponses(iQuestion)
                 Else
                     ansStr = ""
                 End If
                 'If XR response is for a multiple-choice question, map it, as needed, using XR mapping not NXT/legacy mapping
-                If FromXR AndAlso m_oSession.Question(Tmp).BaseQuestionType = eQuestionType.MultipleChoice Then
-                    Dim question As MultiChoiceQuestion = m_oSession.Question(Tmp)
+                If FromXR AndAlso m_oSession.Question(iQuestion).BaseQuestionType = eQuestionType.MultipleChoice Then
+                    Dim question As MultiChoiceQuestion = m_oSession.Question(iQuestion)
                     If question.TrueFalse Then
                         If ansStr.StartsWith("T") OrElse ansStr.StartsWith("A") Then
                             ansStr = "1"
@@ -381,18 +381,18 @@ Module ResponseDevices
                         ansStr = ansStr.Replace("J", "0")
                     End If
                 End If
-                Dim oResp As TTResponse = m_oSession.Question(Tmp).Responses(DeviceID)
+                Dim oResp As TTResponse = m_oSession.Question(iQuestion).Responses(DeviceID)
                 If ansStr <> "" And (oResp Is Nothing OrElse oResp.Response <> ansStr) Then
-                    oResp = m_oSession.Question(Tmp).AddResponse(DeviceID, ansStr, Now)
+                    oResp = m_oSession.Question(iQuestion).AddResponse(DeviceID, ansStr, Now)
                 ElseIf ansStr = "" And oResp IsNot Nothing Then
-                    oResp = m_oSession.Question(Tmp).AddResponse(DeviceID, "", Now)
+                    oResp = m_oSession.Question(iQuestion).AddResponse(DeviceID, "", Now)
                 End If
                 If oResp IsNot Nothing Then
                     oResp.Responder.DeviceTestIndex = deviceTestIndex
                     oResp.Responder.TestState = TTResponder.eTestState.TestSent
-                    UpdateResponse(oResp, Tmp)
+                    UpdateResponse(oResp, iQuestion)
                 End If
-                m_oSession.Question(Tmp).Score()
+                m_oSession.Question(iQuestion).Score()
             Next
         End If
 
