@@ -174,7 +174,7 @@ Module ResponseDevices
             ' Count is read on each pass. The trailing ", " is cut only when at least one channel
             ' was added. With no receivers the result is "".
             If m_oResponseSource.ChannelManager.RFReceivers.Count > 0 Then
-                'TK-304 adding thread save for loop (using for vs. for each)
+                'adding thread save for loop (using for vs. for each)
                 Dim iReceiver As Integer = 0
                 While iReceiver < m_oResponseSource.ChannelManager.RFReceivers.Count
                     Dim oInfo As TPReceiverInfo = m_oResponseSource.ChannelManager.RFReceivers(iReceiver)
