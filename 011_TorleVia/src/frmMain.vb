@@ -1096,16 +1096,16 @@ Public Class frmMain
         'validate the version when invalid version is clicked
         If e.ColumnIndex = 5 Then
             If Not ResponseDevices.IsPolling() Then
-                Dim id As String = PublicMethods.LTrimZeros(dgvParticipants.Rows(e.RowIndex).Cells(0).Value.ToString()).ToUpper()
-                If id <> "" Then
+                Dim sDeviceID As String = PublicMethods.LTrimZeros(dgvParticipants.Rows(e.RowIndex).Cells(0).Value.ToString()).ToUpper()
+                If sDeviceID <> "" Then
                     'if a row containging an invalid version is selected
                     'check if the version is valid in version list
-                    Dim p As TTParticipant
-                    p = m_oSession.ParticipantList.CheckAddParticipant(id)
-                    If p.ResponseCount > 0 Then
-                        If p.TestSubmitStatus = TTSubmitStatus.Invalid Then
-                            Dim f As New frmValidateVersion(p)
-                            f.ShowDialog()
+                    Dim oParticipant As TTParticipant
+                    oParticipant = m_oSession.ParticipantList.CheckAddParticipant(sDeviceID)
+                    If oParticipant.ResponseCount > 0 Then
+                        If oParticipant.TestSubmitStatus = TTSubmitStatus.Invalid Then
+                            Dim ofrmValidateVersion As New frmValidateVersion(oParticipant)
+                            ofrmValidateVersion.ShowDialog()
                             UpdatePartGrid()
                         End If
                     End If
@@ -2045,13 +2045,13 @@ Public Class frmMain
     ''' </summary>
     Private Sub FitTextToLabel(ByVal myLabel As Label)
         Dim objGraphics As Graphics = myLabel.CreateGraphics
-        Dim tempSize As SizeF = objGraphics.MeasureString(myLabel.Text, myLabel.Font, New PointF(1000, 1000), _
+        Dim textSize As SizeF = objGraphics.MeasureString(myLabel.Text, myLabel.Font, New PointF(1000, 1000), _
        New StringFormat(StringFormatFlags.NoWrap))
 
-        Do While tempSize.Width / myLabel.Width > 1 OrElse _
-       tempSize.Height / myLabel.Height > 1
+        Do While textSize.Width / myLabel.Width > 1 OrElse _
+       textSize.Height / myLabel.Height > 1
             myLabel.Font = New Font(myLabel.Font.FontFamily, myLabel.Font.Size - 1)
-            tempSize = objGraphics.MeasureString(myLabel.Text, myLabel.Font, New SizeF(1000, 1000))
+            textSize = objGraphics.MeasureString(myLabel.Text, myLabel.Font, New SizeF(1000, 1000))
         Loop
     End Sub
 
