@@ -1914,12 +1914,9 @@ Public Class frmMain
         If ilInvalid Is Nothing Then
             ilInvalid = New ImageList
             With ilInvalid
-                Dim oImage1 As Image = My.Resources.Resources.InvBlankTest
-                .Images.Add(oImage1)
-                Dim oImage2 As Image = My.Resources.Resources.InvalidButtonNormal1
-                .Images.Add(oImage2)
-                Dim oImage3 As Image = My.Resources.Resources.InvalidButtonHover1
-                .Images.Add(oImage3)
+                .Images.Add(My.Resources.Resources.InvBlankTest)
+                .Images.Add(My.Resources.Resources.InvalidButtonNormal1)
+                .Images.Add(My.Resources.Resources.InvalidButtonHover1)
             End With
         End If
     End Sub
