@@ -416,7 +416,7 @@ Partial Friend Class frmNewLMS
             If Not oService.URL.StartsWith("http://", StringComparison.CurrentCultureIgnoreCase) AndAlso Not oService.URL.StartsWith("https://", StringComparison.CurrentCultureIgnoreCase) Then
                 oService.URL = "http://" & oService.URL
             End If
-            Dim x As New Uri(oService.URL)
+            Dim oUri As New Uri(oService.URL)
         Catch ex As Exception
             TTMsgBox.ShowForm(My.Resources.Localization.ServerAddressInvalid,
                               MsgBoxStyle.OkOnly, "DraleZa", Nothing, "OK")

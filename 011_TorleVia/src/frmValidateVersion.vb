@@ -101,7 +101,7 @@ Public Class frmValidateVersion
         Dim aryResponses As New List(Of String)
         Dim sCode As String
 
-        Dim oRespTemp As TTResponse
+        Dim oResponse As TTResponse
 
         'Get the version from the combo
         sCode = cboVersions.SelectedItem.ToString
@@ -109,8 +109,8 @@ Public Class frmValidateVersion
         sCode = sCode.Substring(sCode.LastIndexOf(" ") + 1)
 
         'Add the responses to the list
-        For Each oRespTemp In oParticipant.Responses
-            aryResponses.Add(oRespTemp.Response)
+        For Each oResponse In oParticipant.Responses
+            aryResponses.Add(oResponse.Response)
         Next
 
         Me.Close()

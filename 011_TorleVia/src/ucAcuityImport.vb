@@ -273,7 +273,7 @@ Friend Class ucAcuityImport
     Public Function CreateTest() As Boolean
 
         'get assignments
-        Dim a_Assignment As New List(Of String)
+        Dim oAssignmentIDs As New List(Of String)
 
         'get class, subject and finally assessment
         Dim oClass As AcuityService.nameIdVO = oClasses(CLng(cboClass.SelectedItem.value))
@@ -286,21 +286,21 @@ Friend Class ucAcuityImport
                     If .Rows(intRow).Cells(0).Value = True Then
                         ' The row Tag holds the assignmentId set in PopulateAssignmentGrid; the
                         ' visible cells hold only display text.
-                        a_Assignment.Add(CType(.Rows(intRow).Tag, String))
+                        oAssignmentIDs.Add(CType(.Rows(intRow).Tag, String))
                     End If
                 Next
             End With
 
             ' With n checked rows this declares indices 0 to n - 1. For 3 rows that is
-            ' assignArry(2). When no row is checked, Count - 1 is -1 and the array is empty.
-            Dim assignArry(a_Assignment.Count - 1) As String
-            For i As Integer = 0 To (a_Assignment.Count - 1)
-                assignArry(i) = a_Assignment.Item(i)
+            ' saAssignments(2). When no row is checked, Count - 1 is -1 and the array is empty.
+            Dim saAssignments(oAssignmentIDs.Count - 1) As String
+            For i As Integer = 0 To (oAssignmentIDs.Count - 1)
+                saAssignments(i) = oAssignmentIDs.Item(i)
             Next
 
             ' TryGenerateTest shows its own error messages, so a False result needs no further
             ' message here.
-            If TryGenerateTest(oClass.id, oSubject.id, assignArry) = True Then
+            If TryGenerateTest(oClass.id, oSubject.id, saAssignments) = True Then
                 Analytics.LMSImport(Analytics.LMSType.Acuity)
                 'create an answer key with what comes back from Acuity
                 Dim oTestSession As AcuityService.testSessionInfoVO = oCallbackTestSession

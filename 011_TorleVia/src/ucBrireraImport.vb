@@ -172,7 +172,7 @@ Partial Friend Class ucBrireraImport
         Dim result As Boolean = False
         Dim NewPart As TTParticipant
         Dim NewTest As New TTSession(TTSessionType.SELFPACED)
-        Dim AnswerCount As Integer = 0
+        Dim AnswerNumber As Integer = 0
         Dim CorrectAnswer As Integer = 0
         Try
             ' DownloadEnded is raised in Finally, so it always follows this event.
@@ -232,11 +232,11 @@ Partial Friend Class ucBrireraImport
                 ' For example, NumberOfChoice "4" with CorrectAnswer "3" adds Answer 1 to Answer
                 ' 4, and only the third is CORRECT. If the text is not numeric, the conversion
                 ' throws and the Catch block handles it.
-                For AnswerCount = 1 To xmlNode.SelectSingleNode("NumberOfChoice").InnerText
-                    If AnswerCount = CorrectAnswer Then
-                        SelMC.AddAnswer(DisplayString(My.Resources.Localization.AnswerX, CStr(AnswerCount)), eValueType.CORRECT)
+                For AnswerNumber = 1 To xmlNode.SelectSingleNode("NumberOfChoice").InnerText
+                    If AnswerNumber = CorrectAnswer Then
+                        SelMC.AddAnswer(DisplayString(My.Resources.Localization.AnswerX, CStr(AnswerNumber)), eValueType.CORRECT)
                     Else
-                        SelMC.AddAnswer(DisplayString(My.Resources.Localization.AnswerX, CStr(AnswerCount)), eValueType.INCORRECT)
+                        SelMC.AddAnswer(DisplayString(My.Resources.Localization.AnswerX, CStr(AnswerNumber)), eValueType.INCORRECT)
                     End If
                 Next
             Next
