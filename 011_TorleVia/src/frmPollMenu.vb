@@ -140,17 +140,17 @@ Public Class frmPollMenu
 
     Private Sub txtCustom_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCustom.TextChanged
         ' While Custom is chosen, OK stays disabled until the message is non-empty.
-        If cboTestMessage.SelectedIndex = 4 Then
+        If cboTestMessage.SelectedIndex = ITTTKSettings.NXTTestComplete.Custom Then
             btnOK.Enabled = (txtCustom.Text <> "")
         End If
     End Sub
 
     Private Sub cboTimeLimit_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboTimeLimit.SelectedIndexChanged
         Select Case cboTimeLimit.SelectedIndex
-            Case 1
+            Case ITTTKSettings.TimeLimit.SetDuration
                 pnlDuration.Visible = True
                 pnlEndTime.Visible = False
-            Case 2
+            Case ITTTKSettings.TimeLimit.SetEndTime
                 pnlDuration.Visible = False
                 pnlEndTime.Visible = True
                 ' MinDate is refreshed on each switch to end time because the clock has moved on
@@ -237,14 +237,14 @@ Public Class frmPollMenu
 
     Private Sub CheckEnableControls(ByVal index As Integer)
         Select Case index
-            Case 0
+            Case ITTTKSettings.NXTTestComplete.None
                 txtCustom.Enabled = False
                 txtCustom.Text = ""
                 txtCustom.Visible = False
                 chkPrompt.Enabled = False
                 chkPrompt.Visible = False
                 btnOK.Enabled = True
-            Case 4
+            Case ITTTKSettings.NXTTestComplete.Custom
                 txtCustom.Enabled = True
                 txtCustom.Text = g_oSettings.CustomTestCompleteMessage
                 txtCustom.Visible = True
