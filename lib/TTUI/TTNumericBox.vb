@@ -73,7 +73,7 @@ Public Class TTNumericBox
     End Function
 
     Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
-        If ValidateOnEnter AndAlso e.KeyChar = ChrW(13) Then
+        If ValidateOnEnter AndAlso e.KeyChar = ChrW(Keys.Enter) Then
             ValidateEntry() : e.Handled = True : Return
         End If
         e.Handled = NumbersOnly(Me, e.KeyChar, Minimum, Maximum, AllowDecimal)
