@@ -12,9 +12,9 @@ Partial Public Class TTQuestion
             sb.Append("<table>")
             For i As Integer = 0 To mc.Answers.Count - 1
                 Dim a As TTAnswer = mc.Answers(i)
-                Dim ah As String = If(fullImagePaths, a.HTMLWithFullImagePaths, a.HTML)
+                Dim answerHtml As String = If(fullImagePaths, a.HTMLWithFullImagePaths, a.HTML)
                 sb.Append("<tr><td>").Append(Net.WebUtility.HtmlEncode(mc.GetBullet(i))).Append("</td><td>")
-                sb.Append(If(String.IsNullOrEmpty(ah), Net.WebUtility.HtmlEncode(a.Text), ah)).Append("</td></tr>")
+                sb.Append(If(String.IsNullOrEmpty(answerHtml), Net.WebUtility.HtmlEncode(a.Text), answerHtml)).Append("</td></tr>")
             Next
             sb.Append("</table>")
         End If
