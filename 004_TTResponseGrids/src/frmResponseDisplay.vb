@@ -262,7 +262,7 @@ Public Class frmResponseDisplay
         ' A fixed sample name is measured instead of the real names, so the column width does not
         ' change as participants join. Wrapping is limited to half the grid width minus 2.
         Using g As Graphics = dgvParticipantGrid.CreateGraphics()
-            participantSize = g.MeasureString("Johnathon, HasareallyLongname", dgvParticipantGrid.Font, dgvParticipantGrid.Width / 2 - 2)
+            participantSize = g.MeasureString(RESPONSE_DISPLAY_NAME_TEMPLATE, dgvParticipantGrid.Font, dgvParticipantGrid.Width / 2 - 2)
         End Using
         ' For example, a sample width of 180 px for a Likert question (factor 2) gives 361 px per
         ' grid column.
@@ -934,7 +934,7 @@ Public Class frmResponseDisplay
         Public Function Compare(x As ParticipantData, y As ParticipantData) As Integer Implements System.Collections.Generic.IComparer(Of ParticipantData).Compare
             Dim ret As Integer
             Dim nonResponse As String = My.Resources.Localization.ResponseDisplayNonResponse
-            Dim xi As Double, yi As Double
+            Dim xNum As Double, yNum As Double
 
             Dim xRes As String = x.Response
             Dim yRes As String = y.Response
@@ -947,11 +947,11 @@ Public Class frmResponseDisplay
                 ret = 0
             Else
                 Try
-                    xi = CDbl(xRes)
-                    yi = CDbl(yRes)
-                    If xi > yi Then
+                    xNum = CDbl(xRes)
+                    yNum = CDbl(yRes)
+                    If xNum > yNum Then
                         ret = 1
-                    ElseIf xi < yi Then
+                    ElseIf xNum < yNum Then
                         ret = -1
                     Else
                         ret = 0

@@ -278,8 +278,8 @@ Partial Friend Class frmCourseListViewV2
         ' Controls.Clear alone does not dispose the blades. The loop works on a ToArray copy
         ' because disposing a control removes it from the parent's Controls collection while it is
         ' being iterated.
-        For Each _x In pnlSessionList.Controls.OfType(Of Control)().ToArray()
-            _x.Dispose()
+        For Each ctrl In pnlSessionList.Controls.OfType(Of Control)().ToArray()
+            ctrl.Dispose()
         Next
         pnlSessionList.Controls.Clear()
 
@@ -392,8 +392,7 @@ Partial Friend Class frmCourseListViewV2
                     sourceSession = TTSessionInfo.AllSelected.Item(0)
                 End If
                 If sourceSession IsNot Nothing Then
-                    Dim moveCourse As TTCourseInfo = frmMoveSessions.DisplayForm(sourceSession.Course)
-                    MoveSelectedSessions(moveCourse)
+                    MoveSelectedSessions(frmMoveSessions.DisplayForm(sourceSession.Course))
                 End If
 
             Case SessionBlade.SessionBladeActions.Rename
