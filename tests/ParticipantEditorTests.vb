@@ -383,6 +383,22 @@ Public Class ParticipantEditorTests
         Assert.Matches("Period 1, Printed .*\(1\)[\s\S]*Name1\b[\s\S]*Period 1, Printed .*\(2\)[\s\S]*Name60\b", text)
     End Sub
 
+    ''' <summary>A column with no header of its own (a SESSIONS column, a group column without its
+    ''' column info) writes nothing into the header of the column before it.</summary>
+    <Fact>
+    Public Sub ColumnWithoutHeaderLeavesThePreviousHeadersValues()
+        NewList("A1,Cole")
+        Grid(Col("userid"), 0).Value = "u1"
+        Dim group As New DataGridViewComboBoxColumn With {.Name = "GRPHOUSE", .HeaderText = "House"}
+        group.Items.Add("Red")
+        Grid.Columns.Insert(Col("lastname") + 1, group)
+        Grid.Columns.Add(New DataGridViewTextBoxColumn With {.Name = "SESSIONS", .HeaderText = "Sessions"})
+        Grid(group.Index, 0).Value = "Red"
+        Grid(Col("SESSIONS"), 0).Value = "2 of 3"
+        Dim p = _ed.GetParticipantList().Participants(0)
+        Assert.Equal({"A1", "Cole", "u1"}, {p.AssignedDeviceID, p.LastName, p.Header("userid")})
+    End Sub
+
     <Fact>
     Public Sub DuplicateListTakesTheNewName()
         NewList("A1,Cole")

@@ -54,6 +54,7 @@ Partial Public Class TTParticipantEditor
         ' Order matters and display index is used as the sorting tool
         For DisplayIndex = 0 To ColumnIndexesInDisplayOrder.Count - 1
             oColInfo = TtDataGridView1.Columns(ColumnIndexesInDisplayOrder(DisplayIndex)).Tag
+            oHeader = Nothing
 
             ' Sessions don't need a header
             If TtDataGridView1.Columns(ColumnIndexesInDisplayOrder(DisplayIndex)).Name = "SESSIONS" Then
