@@ -342,6 +342,23 @@ Public Class ParticipantEditorTests
         Assert.Equal({"Jonesson", "Jones"}, {Grid(Col("lastname"), 0).Value, Grid(Col("lastname"), 1).Value})
     End Sub
 
+    ''' <summary>Replace swaps only the matched text of the cell, in the pass from the selected row and in the wrap-around pass.</summary>
+    <Fact>
+    Public Sub ReplaceKeepsTheRestOfTheCell()
+        NewList("A1,Smith Jr", "B2,Smith Sr")
+        Grid.ClearSelection()
+        Grid(Col("lastname"), 1).Selected = True
+        Dim f As New frmFind(Grid, New ArrayList, New ArrayList)
+        f.Show(_host)
+        Find(Of Button)(f, "btnTabReplace").PerformClick()
+        Find(Of ComboBox)(f, "cboFind").Text = "smith"
+        Find(Of ComboBox)(f, "cboReplace").Text = "Smyth"
+        Find(Of Button)(f, "btnReplace").PerformClick()
+        Find(Of Button)(f, "btnReplace").PerformClick()
+        f.Close()
+        Assert.Equal({"Smyth Jr", "Smyth Sr"}, {Grid(Col("lastname"), 0).Value, Grid(Col("lastname"), 1).Value})
+    End Sub
+
     ''' <summary>Find Next from a cell of the first row finds a match in the first column of the next row.</summary>
     <Fact>
     Public Sub FindNextReachesTheFirstColumnOfALaterRow()

@@ -177,11 +177,10 @@ Public Class frmFind
                         PLGridView.SelectionMode = DataGridViewSelectionMode.FullRowSelect
                         PLGridView.SelectionMode = DataGridViewSelectionMode.CellSelect
                         If Replace AndAlso col IsNot Nothing AndAlso col.isReadOnly = False AndAlso col.isHidden = False Then
-                            ' Replace overwrites the whole cell with the replacement text, while
-                            ' Replace All swaps only the matched part. For a cell "Smith Jr" with
-                            ' find "smith" and replacement "Smyth", Replace gives "Smyth" and
-                            ' Replace All gives "Smyth Jr".
-                            PLGridView(colCounter, rowCounter).Value = cboReplace.Text
+                            ' Replace, like Replace All, swaps only the matched part. For a cell
+                            ' "Smith Jr" with find "smith" and replacement "Smyth", both give
+                            ' "Smyth Jr". Strings is named because the Replace argument hides the function.
+                            PLGridView(colCounter, rowCounter).Value = Strings.Replace(PLGridView(colCounter, rowCounter).Value.ToString, sVal, cboReplace.Text, 1, -1, CompareMethod.Text)
                         End If
                         ' A match in an untagged or hidden column is neither replaced nor
                         ' selected, and the scan goes on to the next cell.
@@ -213,7 +212,7 @@ Public Class frmFind
                             PLGridView.SelectionMode = DataGridViewSelectionMode.FullRowSelect
                             PLGridView.SelectionMode = DataGridViewSelectionMode.CellSelect
                             If Replace AndAlso col IsNot Nothing AndAlso col.isReadOnly = False AndAlso col.isHidden = False Then
-                                PLGridView(colCounter, rowCounter).Value = cboReplace.Text
+                                PLGridView(colCounter, rowCounter).Value = Strings.Replace(PLGridView(colCounter, rowCounter).Value.ToString, sVal, cboReplace.Text, 1, -1, CompareMethod.Text)
                             End If
                             If col IsNot Nothing AndAlso col.isHidden = False Then
                                 PLGridView(colCounter, rowCounter).Selected = True
