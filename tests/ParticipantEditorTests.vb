@@ -569,6 +569,32 @@ Public Class ParticipantEditorTests
         Assert.DoesNotContain(CourseNames(), Function(n) n.StartsWith("Algebra " & tag))
     End Sub
 
+    ''' <summary>The status poll fails (the server is out of reach): the progress stops before the error is shown.</summary>
+    <Fact>
+    Public Sub FailedSyncStatusStopsTheProgress()
+        SignInWithLms(_dir, True, True, "Music " & Guid.NewGuid.ToString("N").Substring(0, 6))
+        Dim url = GetType(RosterServer).GetField("_url", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim steps As New List(Of String), seen As New List(Of String)
+        Dim started As Repository.StartProgressEventHandler = Sub(m As String, d As Boolean, k As Boolean, ByRef l As Integer)
+                                                                  steps.Add("start")
+                                                                  url.SetValue(RosterServer.Instance, "http://127.0.0.1:1")
+                                                              End Sub
+        Dim stopped As Repository.StopProgressEventHandler = Sub(l As Integer) steps.Add("stop")
+        AddHandler Repository.StartProgress, started
+        AddHandler Repository.StopProgress, stopped
+        Try
+            Assert.Equal(DialogResult.Cancel, Drive(Function() frmSyncCourses.TrySyncCourses(False), Sub(f)
+                                                                                                           steps.Add("message")
+                                                                                                           Answer(seen)(f)
+                                                                                                       End Sub))
+        Finally
+            RemoveHandler Repository.StartProgress, started
+            RemoveHandler Repository.StopProgress, stopped
+        End Try
+        Assert.Equal({"start", "stop", "message"}, steps)
+        Assert.Contains(Loc.ErrorLoadingCourses, seen(0))
+    End Sub
+
     ''' <summary>
     ''' The LMS sign-in has lapsed: the sync asks, the sign-in window goes to the LMS through the
     ''' account server and closes on its success page, and the sync then lists the LMS's courses.

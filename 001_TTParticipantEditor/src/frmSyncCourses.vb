@@ -22,11 +22,15 @@ Public Class frmSyncCourses
                 Dim syncStatusProceed = RosterServer.Instance.StartLMSSync()
                 If syncStatusProceed = True Then
                     Lorvonia.Repository.Repository.RaiseStartProgress(My.Resources.Localization.GettingCourses, False, False, progressLock)
-                    Do
-                        ' Polls the server once a second until it reports the sync is done.
-                        System.Threading.Thread.Sleep(1000)
-                    Loop While RosterServer.Instance.IsLMSSyncStatusDone(lmsSyncStatusList) = False
-                    Lorvonia.Repository.Repository.RaiseStopProgress(progressLock)
+                    Try
+                        Do
+                            ' Polls the server once a second until it reports the sync is done.
+                            System.Threading.Thread.Sleep(1000)
+                        Loop While RosterServer.Instance.IsLMSSyncStatusDone(lmsSyncStatusList) = False
+                    Finally
+                        ' Also stopped when the poll throws, before the catch below shows the error.
+                        Lorvonia.Repository.Repository.RaiseStopProgress(progressLock)
+                    End Try
                 End If
 
                 ' A missing or empty status list means success; only the first entry's error is
