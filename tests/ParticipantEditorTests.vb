@@ -329,34 +329,25 @@ Public Class ParticipantEditorTests
         End Try
     End Sub
 
+    ''' <summary>Replace swaps only the matched text of a cell, in the pass from the selected row and in
+    ''' the wrap-around pass; Replace All swaps it in every cell.</summary>
     <Fact>
     Public Sub FindAndReplaceAll()
-        NewList("A1,Smithson", "B2,Smith")
+        NewList("A1,Smithson", "B2,Smith", "C3,Cole Jr", "D4,Cole Sr")
+        Grid.ClearSelection()
+        Grid(Col("lastname"), 3).Selected = True
         Dim f As New frmFind(Grid, New ArrayList, New ArrayList)
         f.Show(_host)
         Find(Of Button)(f, "btnTabReplace").PerformClick()
+        Find(Of ComboBox)(f, "cboFind").Text = "cole"
+        Find(Of ComboBox)(f, "cboReplace").Text = "Kohl"
+        Find(Of Button)(f, "btnReplace").PerformClick()
+        Find(Of Button)(f, "btnReplace").PerformClick()
         Find(Of ComboBox)(f, "cboFind").Text = "smith"
         Find(Of ComboBox)(f, "cboReplace").Text = "Jones"
         Find(Of Button)(f, "btnReplaceAll").PerformClick()
         f.Close()
-        Assert.Equal({"Jonesson", "Jones"}, {Grid(Col("lastname"), 0).Value, Grid(Col("lastname"), 1).Value})
-    End Sub
-
-    ''' <summary>Replace swaps only the matched text of the cell, in the pass from the selected row and in the wrap-around pass.</summary>
-    <Fact>
-    Public Sub ReplaceKeepsTheRestOfTheCell()
-        NewList("A1,Smith Jr", "B2,Smith Sr")
-        Grid.ClearSelection()
-        Grid(Col("lastname"), 1).Selected = True
-        Dim f As New frmFind(Grid, New ArrayList, New ArrayList)
-        f.Show(_host)
-        Find(Of Button)(f, "btnTabReplace").PerformClick()
-        Find(Of ComboBox)(f, "cboFind").Text = "smith"
-        Find(Of ComboBox)(f, "cboReplace").Text = "Smyth"
-        Find(Of Button)(f, "btnReplace").PerformClick()
-        Find(Of Button)(f, "btnReplace").PerformClick()
-        f.Close()
-        Assert.Equal({"Smyth Jr", "Smyth Sr"}, {Grid(Col("lastname"), 0).Value, Grid(Col("lastname"), 1).Value})
+        Assert.Equal({"Jonesson", "Jones", "Kohl Jr", "Kohl Sr"}, Enumerable.Range(0, 4).Select(Function(r) Grid(Col("lastname"), r).Value).ToArray)
     End Sub
 
     ''' <summary>Find Next from a cell of the first row finds a match in the first column of the next row.</summary>
