@@ -140,6 +140,39 @@ Public Class ChartsGridsTests
     End Sub
 
     <Fact>
+    Public Sub RightToLeft3DBarsAreHitWhereTheyAreDrawn()
+        Dim q As MultiChoiceQuestion = Nothing
+        MakeSession(q)
+        q.AddResponse("0Ann", "1", Now) : q.AddResponse("0Bob", "2", Now)
+        Dim settings As New TTChart.BaseChartSettings With {.AWChartType = TTChart.ITTChartSettings.TTChartType.CHART_3D}
+        TTChart.Common.Initialize(settings)
+        TTChart.Common.m_bRightToLeft = True
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Try
+            Using chart As New TTChart.TTChart(q) With {.Size = New Size(400, 300), .CanEdit = True}, bmp As New Bitmap(400, 300)
+                chart.CanGraphData(q)
+                Using g = Graphics.FromImage(bmp)
+                    chart.DrawRect(New PaintEventArgs(g, New Rectangle(0, 0, 400, 300)))
+                End Using
+                For answer = 1 To 2
+                    ' A click on the pixel nearest the bar's own colour (its shaded top) selects that bar's answer.
+                    Dim c = settings.AWChartColors(answer - 1), hit As Point, best = Integer.MaxValue
+                    For x = 0 To bmp.Width - 1
+                        For y = 0 To bmp.Height - 1
+                            Dim p = bmp.GetPixel(x, y), d = Math.Abs(p.R - CInt(c.R)) + Math.Abs(p.G - CInt(c.G)) + Math.Abs(p.B - CInt(c.B))
+                            If d < best Then best = d : hit = New Point(x, y)
+                        Next
+                    Next
+                    GetType(TTChart.TTChart).GetMethod("pnlChartDisplay_MouseDown", flags).Invoke(chart, {chart, New MouseEventArgs(MouseButtons.Left, 1, hit.X, hit.Y, 0)})
+                    Assert.Equal(answer, GetType(TTChart.TTChart).GetField("iAnswerCorrect", flags).GetValue(chart))
+                Next
+            End Using
+        Finally
+            TTChart.Common.m_bRightToLeft = False
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PercentLabelsRoundToTheSettingsPlacesAndPad()
         Dim settings As New TTChart.BaseChartSettings With {.AWChartValueFormat = TTChart.ITTChartSettings.DataValueFormat.OneP}
         TTChart.Common.Initialize(settings)

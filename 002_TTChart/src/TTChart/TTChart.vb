@@ -1783,7 +1783,7 @@ Public Class TTChart
                 If Common.m_bRightToLeft Then
                     ' Left is the mirrored origin, the bar's right edge, and the mouse handler
                     ' tests leftwards from it.
-                    oRect = New Rectangle(pnlChartDisplay.Width - oOrigin.X, 0, CInt(dWidth + (ptOriginOffset2.X - (pnlChartDisplay.Width - oOrigin.X))), oOrigin.Y)
+                    oRect = New Rectangle(pnlChartDisplay.Width - oOrigin.X, 0, CInt(dWidth + (ptOriginOffset2.X - oOrigin.X)), oOrigin.Y)
 
                 Else
                     ' The width includes the back face's horizontal shift, so a click on the 3D
