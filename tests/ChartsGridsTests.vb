@@ -140,6 +140,29 @@ Public Class ChartsGridsTests
     End Sub
 
     <Fact>
+    Public Sub DualPercentChartDrawsBesideASetWithNoResponses()
+        Dim q As MultiChoiceQuestion = Nothing
+        MakeSession(q)
+        q.AddResponse("0Ann", "1", Now) : q.AddResponse("0Bob", "2", Now)
+        TTChart.Common.Initialize(New TTChart.BaseChartSettings With {.AWChartType = TTChart.ITTChartSettings.TTChartType.CHART_2D, .AWChartValueFormat = TTChart.ITTChartSettings.DataValueFormat.PERCENT_0})
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Using chart As New TTChart.TTChart(q) With {.Size = New Size(400, 300)}, bmp As New Bitmap(400, 300)
+            GetType(TTChart.TTChart).GetField("m_oElements2", flags).SetValue(chart, New Double() {0, 0, 0})   ' the second set: nobody answered
+            GetType(TTChart.TTChart).GetField("m_oDivisor2", flags).SetValue(chart, 1)
+            Using g = Graphics.FromImage(bmp)
+                chart.DrawDualCharts(New PaintEventArgs(g, New Rectangle(0, 0, 400, 300)))
+            End Using
+            Assert.True(CountPixels(bmp, Color.Red) > 100)      ' the answered set's bars
+            GetType(TTChart.TTChart).GetField("m_oElements2", flags).SetValue(chart, New Double() {1, 1, 0})   ' and the other way round
+            GetType(TTChart.TTChart).GetField("m_oElements", flags).SetValue(chart, New Double() {0, 0, 0})
+            Using g = Graphics.FromImage(bmp)
+                chart.DrawDualCharts(New PaintEventArgs(g, New Rectangle(0, 0, 400, 300)))
+            End Using
+            Assert.True(CountPixels(bmp, Color.Blue) > 100)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RightToLeft3DBarsAreHitWhereTheyAreDrawn()
         Dim q As MultiChoiceQuestion = Nothing
         MakeSession(q)

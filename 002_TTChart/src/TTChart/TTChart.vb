@@ -662,10 +662,10 @@ Public Class TTChart
 
                     If dPercent1 > dPercent2 Then
                         dDiv = dGraphHeight / dElementMax
-                        dDiv2 = (dGraphHeight * (dPercent2 / dPercent1)) / dElementMax2
+                        If dElementMax2 > 0 Then dDiv2 = (dGraphHeight * (dPercent2 / dPercent1)) / dElementMax2
                     Else
                         dDiv2 = dGraphHeight / dElementMax2
-                        dDiv = (dGraphHeight * (dPercent1 / dPercent2)) / dElementMax
+                        If dElementMax > 0 Then dDiv = (dGraphHeight * (dPercent1 / dPercent2)) / dElementMax
                     End If
                 End If
             Else
