@@ -1497,7 +1497,7 @@ Public Class frmPollingManager
         selectedPanel = sender
     End Sub
 
-    Private Sub btnStartSelfPaced_Click(sender As Object, e As EventArgs) Handles btnStartSelfPaced.Click, pnlTKIcon.Click
+    Private Sub btnStartSelfPaced_Click(sender As Object, e As EventArgs) Handles btnStartSelfPaced.Click
         LaunchPollingApplication(PollingApplication.POLLING_OPTION_SP)
     End Sub
 
