@@ -1501,7 +1501,7 @@ Public Class frmPollingManager
         LaunchPollingApplication(PollingApplication.POLLING_OPTION_SP)
     End Sub
 
-    Private Sub btnStartAnywhere_Click(sender As Object, e As EventArgs) Handles btnStartAnywhere.Click, pnlTPAWIcon.Click
+    Private Sub btnStartAnywhere_Click(sender As Object, e As EventArgs) Handles btnStartAnywhere.Click
         LaunchPollingApplication(PollingApplication.POLLING_OPTION_AW)
     End Sub
 
