@@ -348,10 +348,9 @@ Public Class frmPollingManager
     Private Sub LaunchPollingApplication(ByVal pollingApp As PollingApplication)
         'If its a really short period of tiem its probably a glitch on a single click twice.
         Static lastPollingLaunchTime As DateTime
-        ' pnlTPIcon.Click is handled by both pnlTPIcon_Click and btnStartPowerPoint_Click, so one
-        ' click can arrive here twice. A PowerPoint launch within 5 seconds of the last recorded
-        ' one is dropped. The Static starts at DateTime.MinValue, so the first launch always
-        ' passes. Only this mode records or checks the time.
+        ' A PowerPoint launch within 5 seconds of the last recorded one is dropped. The Static
+        ' starts at DateTime.MinValue, so the first launch always passes. Only this mode records
+        ' or checks the time.
         If pollingApp = PollingApplication.POLLING_OPTION_PP AndAlso
             (NOW - lastPollingLaunchTime).TotalSeconds < 5 Then
             Return
@@ -1505,7 +1504,7 @@ Public Class frmPollingManager
         LaunchPollingApplication(PollingApplication.POLLING_OPTION_AW)
     End Sub
 
-    Private Sub btnStartPowerPoint_Click(sender As Object, e As EventArgs) Handles btnStartPowerPoint.Click, pnlTPIcon.Click
+    Private Sub btnStartPowerPoint_Click(sender As Object, e As EventArgs) Handles btnStartPowerPoint.Click
         LaunchPollingApplication(PollingApplication.POLLING_OPTION_PP)
     End Sub
 
