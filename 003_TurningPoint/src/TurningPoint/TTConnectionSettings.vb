@@ -521,8 +521,9 @@ Class TTConnectionSettings
     End Sub
 
     Private Sub cboJoinCode_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboJoinCode.SelectionChangeCommitted
-        ' The list is DropDownList, so Text is always one of "1" to "75".
-        g_oSettings.PulseJoinCode = CType(cboJoinCode.Text, Integer)
+        ' The list holds the Integers 1 to 75. During SelectionChangeCommitted Text can still hold the
+        ' previous pick, so the new code is taken from SelectedItem.
+        g_oSettings.PulseJoinCode = CType(cboJoinCode.SelectedItem, Integer)
     End Sub
 
     Private Sub btnRemotePollMonitor_Click(sender As Object, e As EventArgs) Handles btnRemotePollMonitor.Click
