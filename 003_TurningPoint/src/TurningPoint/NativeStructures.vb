@@ -8,18 +8,18 @@ Namespace TurningPoint
     End Structure
 
     ''' <summary>
-    ''' Without StructLayout, VB structures are laid out sequentially, so declaration order (bottom,
-    ''' left, right, top) is the marshalled memory order.
+    ''' Without StructLayout, VB structures are laid out sequentially, so declaration order (left,
+    ''' top, right, bottom) is the marshalled memory order, that of the native RECT.
     ''' </summary>
     Public Structure RECT
         <ComAliasName("Microsoft.VisualStudio.OLE.Interop.LONG")>
-        Public bottom As Integer
-        <ComAliasName("Microsoft.VisualStudio.OLE.Interop.LONG")>
         Public left As Integer
+        <ComAliasName("Microsoft.VisualStudio.OLE.Interop.LONG")>
+        Public top As Integer
         <ComAliasName("Microsoft.VisualStudio.OLE.Interop.LONG")>
         Public right As Integer
         <ComAliasName("Microsoft.VisualStudio.OLE.Interop.LONG")>
-        Public top As Integer
+        Public bottom As Integer
     End Structure
 
     Public Structure SIZEL
