@@ -50,7 +50,7 @@ Namespace TurningPoint
         <PreserveSig()>
         Function GetMoniker(<[In]()> ByVal dwAssign As UInteger, <[In]()> ByVal dwWhichMoniker As UInteger, <Out(), MarshalAs(UnmanagedType.Interface)> ByVal ppmk As ComTypes.IMoniker) As Integer
         <PreserveSig()>
-        Function GetContainer(<Out(), MarshalAs(UnmanagedType.Interface)> ByVal ppContainer As iOLEContainer) As Integer
+        Function GetContainer(<Out(), MarshalAs(UnmanagedType.Interface)> ByRef ppContainer As iOLEContainer) As Integer
         <PreserveSig()>
         Function ShowObject() As Integer
         <PreserveSig()>

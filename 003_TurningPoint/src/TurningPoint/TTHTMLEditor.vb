@@ -728,7 +728,7 @@ Public Class TTHTMLEditor
         Return S_OK
     End Function
 
-    Public Function GetContainer(ByVal ppContainer As iOLEContainer) As Integer Implements iOLEClientSite.GetContainer
+    Public Function GetContainer(ByRef ppContainer As iOLEContainer) As Integer Implements iOLEClientSite.GetContainer
         ppContainer = Nothing
         Return E_NOTIMPL
     End Function
