@@ -667,7 +667,9 @@ Public Class TTHTMLEditor
             Dim bHasRequiredContextSize As Boolean = cbContext >= Marshal.SizeOf(GetType(Guid))
             ContextGUID = CType(IIf(bHasRequiredContextSize, Marshal.PtrToStructure(pContext, GetType(Guid)), Guid.Empty), Guid)
 
-            ' ignore the URL and the context and always return allow for the given action
+            ' Allowed only for the editor's own page and no object (a context names one); any other
+            ' URL or object gets the browser's default.
+            If Not IsEditorUrl(pwszUrl) OrElse ContextGUID <> Guid.Empty Then Return CInt(INET_E_DEFAULT_ACTION)
             Policy = URLPOLICY.ALLOW
             Marshal.WriteInt32(pPolicy, CType(Policy, Int32))
 
@@ -675,6 +677,12 @@ Public Class TTHTMLEditor
         Catch exc As Exception
             Return CInt(INET_E_DEFAULT_ACTION)
         End Try
+    End Function
+
+    ' The editor's page and scripts, in the program's TinyMCE folder.
+    Private Function IsEditorUrl(ByVal url As String) As Boolean
+        Dim oUri As Uri = Nothing
+        Return Uri.TryCreate(url, UriKind.Absolute, oUri) AndAlso New Uri(Windows.Forms.Application.StartupPath & "\TinyMCE\").IsBaseOf(oUri)
     End Function
 
     Public Function QueryCustomPolicy(ByVal pwszUrl As String, ByRef guidKey As Guid, ByRef ppPolicy As System.IntPtr, ByRef pcbPolicy As UInteger, ByVal pContext As System.IntPtr, ByVal cbContext As UInteger, ByVal dwReserved As UInteger) As Integer Implements IInternetSecurityManager.QueryCustomPolicy
