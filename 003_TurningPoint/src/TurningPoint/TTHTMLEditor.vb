@@ -631,7 +631,7 @@ Public Class TTHTMLEditor
     'IInternetSecurityManager implementation.
     Public Function GetSecurityID(ByVal pwszUrl As String, ByVal pbSecurityId As IntPtr, ByRef pcbSecurityID As UInteger, ByRef dwReserved As UInteger) As Integer Implements IInternetSecurityManager.GetSecurityID
 
-        If (pcbSecurityID >= MAX_SIZE_SECURITY_ID) Then
+        If IsEditorUrl(pwszUrl) AndAlso (pcbSecurityID >= MAX_SIZE_SECURITY_ID) Then
             Marshal.Copy(Me.m_SecurityID, 0, pbSecurityId, Me.MAX_SIZE_SECURITY_ID)
             pcbSecurityID = CType(Me.iSecurityIDSize - 1, UInt32)
 
@@ -653,6 +653,7 @@ Public Class TTHTMLEditor
     End Function
 
     Public Function MapUrlToZone(ByVal pwszUrl As String, ByRef pdwZone As UInteger, ByVal dwFlags As UInteger) As Integer Implements IInternetSecurityManager.MapUrlToZone
+        If Not IsEditorUrl(pwszUrl) Then Return CInt(INET_E_DEFAULT_ACTION)
         pdwZone = 0
         Return CInt(CType(S_OK, UInt32))
     End Function
