@@ -48,7 +48,7 @@ Namespace TurningPoint
         <PreserveSig()>
         Function SaveObject() As Integer
         <PreserveSig()>
-        Function GetMoniker(<[In]()> ByVal dwAssign As UInteger, <[In]()> ByVal dwWhichMoniker As UInteger, <Out(), MarshalAs(UnmanagedType.Interface)> ByVal ppmk As ComTypes.IMoniker) As Integer
+        Function GetMoniker(<[In]()> ByVal dwAssign As UInteger, <[In]()> ByVal dwWhichMoniker As UInteger, <Out(), MarshalAs(UnmanagedType.Interface)> ByRef ppmk As ComTypes.IMoniker) As Integer
         <PreserveSig()>
         Function GetContainer(<Out(), MarshalAs(UnmanagedType.Interface)> ByRef ppContainer As iOLEContainer) As Integer
         <PreserveSig()>

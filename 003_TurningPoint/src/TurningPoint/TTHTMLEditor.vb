@@ -717,7 +717,7 @@ Public Class TTHTMLEditor
 
     'iOLEClientSite implementation.
 
-    Public Function GetMoniker(ByVal dwAssign As UInteger, ByVal dwWhichMoniker As UInteger, ByVal ppmk As System.Runtime.InteropServices.ComTypes.IMoniker) As Integer Implements iOLEClientSite.GetMoniker
+    Public Function GetMoniker(ByVal dwAssign As UInteger, ByVal dwWhichMoniker As UInteger, ByRef ppmk As System.Runtime.InteropServices.ComTypes.IMoniker) As Integer Implements iOLEClientSite.GetMoniker
         ppmk = Nothing
         Return E_NOTIMPL
     End Function
