@@ -294,12 +294,15 @@ Public Class ShowbarTests
   End Sub
 
   <Fact>
-  Public Sub ThePromptChosenOnThePowerPointSettingsPageIsStored()
+  Public Sub ThePromptAndChartLabelsOnThePowerPointSettingsPageAreShownAndStored()
     Dim settings = TurningPoint.Common.g_oSettings
-    TurningPoint.Common.g_oSettings = New TurningPoint.TCSettings
+    TurningPoint.Common.g_oSettings = New TurningPoint.TCSettings With {.TPChartLabelFormat = TTChart.ITTChartSettings.LabelFormat.Bullets}
     Try
       Using f As New Form, page As New TurningPoint.TTTPSettings
         f.Controls.Add(page) : f.Show()
+        Assert.Equal("Bullets", page.cboChartLabels.SelectedItem)
+        page.cboChartLabels.SelectedItem = "Answer text"
+        Assert.Equal(TTChart.ITTChartSettings.LabelFormat.AnswerText, TurningPoint.Common.g_oSettings.TPChartLabelFormat)
         page.cboPrompt.SelectedItem = "None"
         Assert.Equal(PPTAddInShowbar.iTTTPSettings.PromptTypes.None, TurningPoint.Common.g_oSettings.PromptType)
         page.cboPrompt.SelectedItem = "Bevel"

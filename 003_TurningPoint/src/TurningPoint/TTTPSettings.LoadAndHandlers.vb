@@ -255,7 +255,7 @@ Partial Class TTTPSettings
     ''' stores.
     ''' </summary>
     Private Sub InitializeChartLabelsMenu()
-        Me.cboChartLabels.Items.AddRange({My.Resources.Localization.AnswerText, My.Resources.Localization.Bullets})
+        Me.cboChartLabels.Items.AddRange({My.Resources.Localization.Bullets, My.Resources.Localization.AnswerText})
     End Sub
 
     ''' <summary>
