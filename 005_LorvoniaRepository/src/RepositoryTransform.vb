@@ -169,6 +169,7 @@ Public Class RepositoryTransform
 
                 Dim TTSession As Byte() = Nothing
                 Dim Metadata As Byte() = Nothing
+                Dim Info As Byte() = Nothing
                 Dim foundInfo As Boolean = False
 
                 ' A plain archive holds TTSession.xml and Metadata.xml; an encrypted one holds
@@ -232,7 +233,7 @@ Public Class RepositoryTransform
                             foundInfo = True
                             filestream = New IO.MemoryStream
                             entry.Extract(filestream)
-                            TTSession = filestream.ToArray
+                            Info = filestream.ToArray
                             filestream.Close()
                         End If
                         If entry.FileName = "TTSession.dat" Then
