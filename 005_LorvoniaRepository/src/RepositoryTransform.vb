@@ -125,12 +125,12 @@ Public Class RepositoryTransform
     End Function
 
     Friend Sub UpdateRepository(ByVal incoming As ITurningEncryption, ByVal outgoing As ITurningEncryption)
+        SetEncryption(incoming, outgoing)
         ' The session list comes from discovered.dat, so it has to be read before the loop
         ' below rewrites that file.
         Dim AvailableSessions As List(Of String) = GetAvailableSessionFileList()
         Dim REFiles As List(Of String) = GetEncryptedRepositoryFileList()
 
-        SetEncryption(incoming, outgoing)
         ' An exception here stops the run with earlier files already rewritten;
         ' BackupRepository and RestoreRepository are the way back.
         For Each File As String In REFiles
