@@ -154,7 +154,8 @@ Public Class RepositoryTransform
     End Sub
     ''' <summary>
     ''' Only .tpzx archives are handled, with the extension matched case-insensitively.
-    ''' Exceptions are caught and dropped; until Save runs, the archive on disk is unchanged.
+    ''' An exception releases the archive and is passed on; until Save runs, the archive on disk
+    ''' is unchanged.
     ''' </summary>
     Friend Sub UpdateSessionFile(ByVal path As String)
         If path.EndsWith(".tpzx", StringComparison.CurrentCultureIgnoreCase) AndAlso FileUtilities.Instance.FileExists(path) Then
@@ -294,6 +295,7 @@ Public Class RepositoryTransform
                 If output IsNot Nothing Then
                     output.Dispose()
                 End If
+                Throw
             End Try
         End If
     End Sub
