@@ -75,6 +75,36 @@ Public Class RepositorySessionTests
     End Try
   End Sub
 
+  ''' <summary>
+  ''' A repository re-encrypted twice (plain to one key, then to another) reads its session list
+  ''' with the incoming key each time, and its session opens with the last key; a session it
+  ''' cannot convert fails the update.
+  ''' </summary>
+  <Fact>
+  Public Sub RepositoryTransformReEncryptsTheListedSessions()
+    OpenGuestRepository()
+    Dim oldKey = TurningFileIO.GenerateEncryptionFromPassword("old"), newKey = TurningFileIO.GenerateEncryptionFromPassword("new")
+    Dim session As New Turning.TTSessionLibrary.TTSession With {.Name = "Quiz 2", .ParticipantList = NewList("Physics")}
+    Dim file = Path.Combine(TempFolder(), "Quiz 2.tpzx")
+    Assert.True(TurningFileIO.ExportSessionFile(session, session.UpdateMetaData(), "", file, False))
+    IO.File.WriteAllText(Repository.RepositoryDataDirectory & "discovered.dat", "<files>" & vbLf & "  <file>" & file & "</file>" & vbLf & "</files>")
+    Call New RepositoryTransform().UpdateRepository(Nothing, oldKey)
+    Call New RepositoryTransform().UpdateRepository(oldKey, newKey)
+
+    Dim handler As Repository.DisplayPasswordPromptEventHandler = Sub(ByRef password As String, firstPrompt As Boolean, filename As String) password = If(firstPrompt, "new", "")
+    AddHandler Repository.DisplayPasswordPrompt, handler
+    Try
+      Dim result = TurningFileIO.ImportSessionFile(file, Repository.WorkingSessionPath, Nothing)
+      Assert.True(result.Success, result.Result.ToString)
+      Assert.Equal("Quiz 2", result.Session.Name)
+    Finally
+      RemoveHandler Repository.DisplayPasswordPrompt, handler
+    End Try
+    Dim transform As New RepositoryTransform
+    transform.SetEncryption(oldKey, newKey)
+    Assert.ThrowsAny(Of Exception)(Sub() transform.UpdateSessionFile(file))
+  End Sub
+
   ''' <summary>The polling record counts a team question as a team poll and a group question as a demographic poll.</summary>
   <Fact>
   Public Sub PollingRecordCountsTeamAndDemographicQuestions()
