@@ -300,6 +300,23 @@ Public Class ReportsTests
         Assert.Contains("First Name Last Name Q1 Q2 Total points Score Max points 1 1 2 100.00% Ann L0 1 1 2 100.00% Bob L1 0 0 0 0.00% Cid L2 1 - 1 50.00%", t)
     End Sub
 
+    ''' <summary>Printing divides the questions into tables of 12 with the stats in a table of
+    ''' their own; the export data still holds every question, response and participant.</summary>
+    <Fact>
+    Public Sub ResultsDetailDividedKeepsEveryQuestionInTheExport()
+        Dim s = MakeSession()
+        For i As Integer = 3 To 13
+            DirectCast(s.AddQuestion(TTQuestionType.TrueFalse), MultiChoiceQuestion).Text = "Q" & i
+        Next
+        s.ParticipantList.AddHeader("firstname")
+        Dim r As New TTResultsDetailReport With {.DisplayQuestionResults = TTResultsDetailReport.QuestionResultType.SCORES, .DisplayTotalPoints = True, .DisplayScore = True, .DivideQuestions = True}
+        r.ParticipantInfo = s.ParticipantList.Headers.Where(Function(h) h.Name = "firstname").ToList()
+        Run(r, s)
+        Dim data = DirectCast(r.ExportData, Turning.TTJavaLibrary.TTResultsDetailExportData)
+        Assert.Equal(13, data.questionsOrder.Count)
+        Assert.All(data.participants, Sub(p) Assert.Equal(13, p.responses.Count))
+    End Sub
+
     <Fact>
     Public Sub ParticipantReportTotalsTheCourseSessions()
         Dim s = MakeSession()

@@ -370,9 +370,9 @@ Public Class TTResultsDetailReport
 		AddAnswerKey()
 
 		If _participants.Count > 0 Then
-			' The list is recreated for every set, so after the loop the export holds the
-			' participant records built for the final set.
-			_exportData.participants = New List(Of ParticipantData)
+			' The list is made with the first set; later sets add their responses to the same
+			' participant records.
+			If _setStart = 0 Then _exportData.participants = New List(Of ParticipantData)
 			For Each participant In _participants
 				AddParticipantRecord(participant)
 			Next
@@ -397,11 +397,13 @@ Public Class TTResultsDetailReport
 				bulletExtra = ""
 			End If
 
-			' These collections are rebuilt per set, as with the participant list. When results
-			' are NONE they are never created, and the answer key and averages also skip their
-			' question loops.
-			_exportData.questionsOrder = New List(Of String)
-			_exportData.questions = New Dictionary(Of String, QuestionData)
+			' These collections are made with the first set and each set adds its questions, as
+			' with the participant list. When results are NONE they are never created, and the
+			' answer key and averages also skip their question loops.
+			If _setStart = 0 Then
+				_exportData.questionsOrder = New List(Of String)
+				_exportData.questions = New Dictionary(Of String, QuestionData)
+			End If
 
 			For questionNum As Integer = _setStart To _setEnd
 				Dim bulletLabel As String = DisplayString(Localization.QuestionHeader_ResultsDetail, CStr(questionNum + 1))
@@ -701,12 +703,16 @@ Public Class TTResultsDetailReport
 	Private Sub AddParticipantRecord(ByVal participant As TTParticipant)
 		_htmlString?.Append("<tr>")
 
-		_currentParticipantData = New ParticipantData()
-		_exportData.participants.Add(_currentParticipantData)
+		If _setStart = 0 Then
+			_currentParticipantData = New ParticipantData()
+			_exportData.participants.Add(_currentParticipantData)
+		Else
+			_currentParticipantData = _exportData.participants(_participants.IndexOf(participant))
+		End If
 		AddParticipantInfo(participant)
 
 		If _questionResultType <> QuestionResultType.NONE Then
-			_currentParticipantData.responses = New List(Of ResponseData)
+			If _setStart = 0 Then _currentParticipantData.responses = New List(Of ResponseData)
 			' Responses are looked up by the question's Key as an Integer. A missing response
 			' reaches AddQuestionResult as Nothing and shows "-", or an asterisk for a
 			' non-viewable participant.
