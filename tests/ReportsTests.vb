@@ -301,7 +301,7 @@ Public Class ReportsTests
     End Sub
 
     ''' <summary>Printing divides the questions into tables of 12 with the stats in a table of
-    ''' their own; the export data still holds every question, response and participant.</summary>
+    ''' their own; the export data still holds every question, response and participant's stats.</summary>
     <Fact>
     Public Sub ResultsDetailDividedKeepsEveryQuestionInTheExport()
         Dim s = MakeSession()
@@ -314,6 +314,7 @@ Public Class ReportsTests
         Run(r, s)
         Dim data = DirectCast(r.ExportData, Turning.TTJavaLibrary.TTResultsDetailExportData)
         Assert.Equal(13, data.questionsOrder.Count)
+        Assert.Equal({2.0, 0.0, 1.0}, data.participants.Select(Function(p) p.totalPoints))
         Assert.All(data.participants, Sub(p) Assert.Equal(13, p.responses.Count))
     End Sub
 

@@ -1113,6 +1113,7 @@ Public Class TTResultsDetailReport
 			_htmlString?.Append("</tr>")
 			For Each participant In _participants
 				_htmlString?.Append("<tr>")
+				_currentParticipantData = _exportData.participants(_participants.IndexOf(participant))
 				AddParticipantInfo(participant)
 				AddParticipantStats(participant)
 				_htmlString?.Append("</tr>")
