@@ -300,6 +300,14 @@ Public Class ReportsTests
         Assert.Contains("First Name Last Name Q1 Q2 Total points Score Max points 1 1 2 100.00% Ann L0 1 1 2 100.00% Bob L1 0 0 0 0.00% Cid L2 1 - 1 50.00%", t)
     End Sub
 
+    <Fact>
+    Public Sub ResultsDetailKeyShowsShortAnswerKeywords()
+        Dim s = MakeSession()
+        DirectCast(s.AddQuestion(TTQuestionType.ShortAnswer), ShortAnswerQuestion).SetKeywords({"x<5"})
+        Dim r As New TTResultsDetailReport With {.DisplayQuestionResults = TTResultsDetailReport.QuestionResultType.ANSWERS}
+        Assert.Contains(">x&lt;5<", Html(r, s))
+    End Sub
+
     ''' <summary>Printing divides the questions into tables of 12 with the stats in a table of
     ''' their own; the export data still holds every question, response and participant's stats.</summary>
     <Fact>

@@ -662,7 +662,7 @@ Public Class TTResultsDetailReport
 			_currentQuestionData = _exportData.questions.Item(ShowGUID(question.GUID))
 			_currentQuestionData.keywords = New List(Of String)
 			_currentQuestionData.keywords.AddRange(question.Keywords)
-			correctAnswer = CType(HTMLEncode(Join(question.Keywords.ToArray, ", ")), String)
+			correctAnswer = Join(question.Keywords.ToArray, ", ")
 		Else
 			correctAnswer = ""
 		End If
