@@ -220,6 +220,39 @@ Public Class SelfPacedTests
         frmInvalidVersion.Clear()
     End Sub
 
+    ''' <summary>
+    ''' An invalid test's answers ("2", "1") checked against each version: version 1 asks the
+    ''' questions in order (both wrong), version 2 the other way round (both right); the session
+    ''' keeps its answers.
+    ''' </summary>
+    <Fact>
+    Public Sub ValidateVersionPreviewsThePointsOfTheChosenVersion()
+        Dim test As New TTSession(TTSessionType.SelfPacedSession)
+        For correct As Integer = 0 To 1
+            Dim q = DirectCast(test.AddQuestion(TTQuestionType.MultipleChoice), MultiChoiceQuestion)
+            For i As Integer = 0 To 2
+                q.AddAnswer("Answer " & i, If(i = correct, TTValueType.Correct, TTValueType.Incorrect))
+            Next
+        Next
+        Dim v1 = test.AddVersion("1"), v2 = test.AddVersion("2")
+        v1.AddQuestion(test.Question(0)) : v1.AddQuestion(test.Question(1))
+        v2.AddQuestion(test.Question(1)) : v2.AddQuestion(test.Question(0))
+        Dim part = test.ParticipantList.AddParticipant()
+        part.AssignDeviceID("100001")
+        test.Question(0).AddResponse("100001", "2", Now)
+        test.Question(1).AddResponse("100001", "1", Now)
+        ControlModule.m_oSession = test
+        Using f As New frmValidateVersion(part)
+            f.cboVersions.SelectedIndex = 1
+            Assert.Equal({"2", "100%"}, {f.lblPointsData.Text, f.lblPercentageData.Text})
+            f.cboVersions.SelectedIndex = 0
+            Assert.Equal({"0", "0%"}, {f.lblPointsData.Text, f.lblPercentageData.Text})
+        End Using
+        Assert.Equal({"2", "1"}, part.Responses.Select(Function(r) r.Response).ToArray())
+        Assert.Equal(0.0, part.TotalPoints)
+        ControlModule.m_oSession = Nothing
+    End Sub
+
     <Fact>
     Public Sub ExportOfASessionWithoutAnswersSendsNothing()
         Dim adapter As New BrireraServiceAdapter With {.URL = "http://127.0.0.1:1/DataWarehouse.asmx"}

@@ -127,6 +127,16 @@ Public Class frmValidateVersion
     Private Sub PreviewScore(ByVal Code As String)
 
         Dim dPoints As Double
+        Dim oVersion As TTVersion = m_oSession.Version(Code)
+        ' The i-th response is scored as the version's i-th question (its answers in the version's
+        ' order), on a copy of the question in a session of its own, so the session's responses stay.
+        Dim oPreview As TTVersion = New TTSession().AddVersion(Code)
+        For i As Integer = 0 To Math.Min(oVersion.QuestionCount, oParticipant.Responses.Count) - 1
+            If oParticipant.Responses(i) Is Nothing Then Continue For
+            Dim oQuestion As TTVersionedQuestion = oPreview.AddQuestion(oPreview.BaseSession.ExactCopyQuestion(oVersion.Questions(i).Base))
+            If TypeOf oQuestion Is TTVersionedMultiChoiceQuestion Then DirectCast(oQuestion, TTVersionedMultiChoiceQuestion).MapAnswers(DirectCast(oVersion.Questions(i), TTVersionedMultiChoiceQuestion).AnswerMap)
+            dPoints += oQuestion.AddResponse(GetParticipantDeviceID(oParticipant), oParticipant.Responses(i).Response, Now).Points
+        Next
 
         lblPointsData.Text = Math.Round(dPoints, 2)
 
