@@ -250,6 +250,13 @@ Public Class SelfPacedTests
         End Using
         Assert.Equal({"2", "1"}, part.Responses.Select(Function(r) r.Response).ToArray())
         Assert.Equal(0.0, part.TotalPoints)
+
+        ' A skipped question shows as an empty answer in its place.
+        test.AddQuestion(TTQuestionType.MultipleChoice).AddResponse("100001", "3", Now)
+        test.Question(1).ClearResponses()
+        Using f As New frmValidateVersion(part)
+            Assert.Equal({"2", "", "3"}, f.dgvResponses.Rows.Cast(Of DataGridViewRow)().Take(3).Select(Function(r) CStr(r.Cells(1).Value)).ToArray())
+        End Using
         ControlModule.m_oSession = Nothing
     End Sub
 

@@ -61,13 +61,13 @@ Public Class frmValidateVersion
         Next
 
         'Fill in the responses grid
-        If oParticipant.ResponseCount > 0 Then dgvResponses.Rows.Add(oParticipant.ResponseCount)
+        If oParticipant.Responses.Count > 0 Then dgvResponses.Rows.Add(oParticipant.Responses.Count)
 
-        For i As Integer = 0 To oParticipant.ResponseCount - 1
+        For i As Integer = 0 To oParticipant.Responses.Count - 1
             ' All rows were added beforehand, so row i exists. Column 0 shows 1-based question
             ' numbers.
             dgvResponses.Rows(i).Cells(0).Value = (i + 1).ToString
-            dgvResponses.Rows(i).Cells(1).Value = oParticipant.Responses(i).Response
+            dgvResponses.Rows(i).Cells(1).Value = If(oParticipant.Responses(i) Is Nothing, "", oParticipant.Responses(i).Response)
         Next
 
         'Disable the OK button if the code hasn't yet been selected.
@@ -110,7 +110,7 @@ Public Class frmValidateVersion
 
         'Add the responses to the list
         For Each oResponse In oParticipant.Responses
-            aryResponses.Add(oResponse.Response)
+            aryResponses.Add(If(oResponse Is Nothing, "", oResponse.Response))
         Next
 
         Me.Close()
