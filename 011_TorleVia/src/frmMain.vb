@@ -991,8 +991,7 @@ Public Class frmMain
         ' Bound after the rows are filled.
         dgvParticipants.DataSource = ParticipantData
 
-        ' Column 0 holds the participant ID. It is hidden but kept, because
-        ' dgvParticipants_CellMouseClick reads it.
+        ' Column 0 holds the participant ID. It is hidden.
         If dgvParticipants.ColumnCount >= 6 Then
             Me.dgvParticipants.Columns(0).Visible = False
             Me.dgvParticipants.Columns(1).Width = 90
@@ -1085,9 +1084,9 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' A column 5 click while not polling looks up the participant by the hidden ID, with leading
-    ''' zeros trimmed and upper-cased. Invalid tests with responses open version validation, and the
-    ''' grid is rebuilt after the dialog closes.
+    ''' A column 5 click while not polling looks up the participant by the row's device ID, with
+    ''' leading zeros trimmed and upper-cased. Invalid tests with responses open version
+    ''' validation, and the grid is rebuilt after the dialog closes.
     ''' </summary>
     Private Sub dgvParticipants_CellMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvParticipants.CellMouseClick
 
@@ -1096,12 +1095,12 @@ Public Class frmMain
         'validate the version when invalid version is clicked
         If e.ColumnIndex = 5 Then
             If Not ResponseDevices.IsPolling() Then
-                Dim sDeviceID As String = PublicMethods.LTrimZeros(dgvParticipants.Rows(e.RowIndex).Cells(0).Value.ToString()).ToUpper()
+                Dim sDeviceID As String = PublicMethods.LTrimZeros(dgvParticipants.Rows(e.RowIndex).Cells(1).Value.ToString()).ToUpper()
                 If sDeviceID <> "" Then
                     'if a row containging an invalid version is selected
                     'check if the version is valid in version list
                     Dim oParticipant As TTParticipant
-                    oParticipant = m_oSession.ParticipantList.CheckAddParticipant(sDeviceID)
+                    oParticipant = m_oSession.ParticipantList.Participants(sDeviceID)
                     If oParticipant.ResponseCount > 0 Then
                         If oParticipant.TestSubmitStatus = TTSubmitStatus.Invalid Then
                             Dim ofrmValidateVersion As New frmValidateVersion(oParticipant)
