@@ -366,34 +366,39 @@ Public Class SelfPacedWindowTests
     End Sub
 
     ''' <summary>
-    ''' A listed student's invalid test (answers "2", "1", the third skipped) opens from the status
-    ''' cell of the student's row in the validation dialog, with the student's answers.
+    ''' A listed student's invalid test (answers "2", none, "1") opens from the status cell of the
+    ''' student's row in the validation dialog, with the student's answers; accepted in version 2
+    ''' (the first two questions swapped, the third's answers reversed), two answers count as right.
     ''' </summary>
     <Fact>
-    Public Sub AnInvalidTestOpensFromItsStatusCell()
+    Public Sub AnInvalidTestOpensFromItsStatusCellAndIsScoredInTheVersionChosen()
         InWindow(3, New SelfPacedTests.Settings With {.ShowLoginWindow = False, .AutoSaveSessions = True},
             Sub(frm, receiver, root)
                 Dim session = ControlModule.m_oSession
                 Dim v2 = session.AddVersion("2")
-                For Each i In {1, 0, 2}
-                    v2.AddQuestion(session.Question(i))
-                Next
+                v2.AddQuestion(session.Question(1)) : v2.AddQuestion(session.Question(0))
+                CType(v2.AddQuestion(session.Question(2)), TTVersionedMultiChoiceQuestion).MapAnswers(New List(Of Integer) From {2, 1, 0})
                 Dim part = session.ParticipantList.Participants(0)
                 part.AssignDeviceID("100001")
                 session.Question(0).AddResponse("100001", "2", Now)
-                session.Question(1).AddResponse("100001", "1", Now)
+                session.Question(2).AddResponse("100001", "1", Now)
                 part.TestSubmitStatus = TTSubmitStatus.Invalid
                 GetType(frmMain).GetMethod("UpdatePartGrid", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, Nothing)
-                Dim answers As String() = Nothing
+                Dim answers As String() = Nothing, preview As String = Nothing
                 StandardsPdfTests.Drive(Sub(f)
                                             Dim dialog = CType(f, frmValidateVersion)
                                             answers = dialog.dgvResponses.Rows.Cast(Of DataGridViewRow)().Take(3).Select(Function(r) CStr(r.Cells(1).Value)).ToArray()
-                                            dialog.Close()
+                                            dialog.cboVersions.SelectedIndex = 0
+                                            preview = dialog.lblPointsData.Text
+                                            dialog.btnOK.PerformClick()
                                         End Sub,
                                         Sub() GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.dgvParticipants,
                                             {New DataGridViewCellMouseEventArgs(5, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))}))
-                Assert.Equal({"2", "1", ""}, answers)
+                Assert.Equal({"2", "", "1"}, answers)
+                Assert.Equal("2", preview)
                 Assert.Equal(1, session.ParticipantList.Count)
+                Assert.Equal(TTSubmitStatus.Submitted, part.TestSubmitStatus)
+                Assert.Equal(2.0, part.TotalPoints)
             End Sub, "1001")
     End Sub
 

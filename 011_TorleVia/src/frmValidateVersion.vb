@@ -113,6 +113,15 @@ Public Class frmValidateVersion
             aryResponses.Add(If(oResponse Is Nothing, "", oResponse.Response))
         Next
 
+        'Record them as the answers to the version's questions, in order; a skipped question
+        'replaces only a response already there
+        Dim oVersion As TTVersion = m_oSession.Version(sCode)
+        For i As Integer = 0 To Math.Min(oVersion.QuestionCount, aryResponses.Count) - 1
+            If aryResponses(i) <> "" OrElse oVersion.Questions(i).Base.ResponseOf(oParticipant) IsNot Nothing Then oVersion.Questions(i).AddResponse(GetParticipantDeviceID(oParticipant), aryResponses(i), Now)
+        Next
+        oParticipant.ValidVersionRef = oVersion
+        oParticipant.TestSubmitStatus = TTSubmitStatus.Submitted
+
         Me.Close()
     End Sub
 
