@@ -294,13 +294,14 @@ Public Class ShowbarTests
   End Sub
 
   <Fact>
-  Public Sub ThePromptAndChartLabelsOnThePowerPointSettingsPageAreShownAndStored()
+  Public Sub TheListChoicesOnThePowerPointSettingsPageAreShownAndStored()
     Dim settings = TurningPoint.Common.g_oSettings
-    TurningPoint.Common.g_oSettings = New TurningPoint.TCSettings With {.TPChartLabelFormat = TTChart.ITTChartSettings.LabelFormat.Bullets}
+    TurningPoint.Common.g_oSettings = New TurningPoint.TCSettings With {.TPChartLabelFormat = TTChart.ITTChartSettings.LabelFormat.Bullets, .TPResponseGridType = TTQuestion.TTResponseGrid.ParticipantGrid}
     Try
       Using f As New Form, page As New TurningPoint.TTTPSettings
         f.Controls.Add(page) : f.Show()
         Assert.Equal("Bullets", page.cboChartLabels.SelectedItem)
+        Assert.Equal(2, page.cboResponseGridType.SelectedIndex)
         page.cboChartLabels.SelectedItem = "Answer text"
         Assert.Equal(TTChart.ITTChartSettings.LabelFormat.AnswerText, TurningPoint.Common.g_oSettings.TPChartLabelFormat)
         page.cboPrompt.SelectedItem = "None"

@@ -214,9 +214,9 @@ Public Class TTQuestion
 
     Public Enum TTResponseGrid
         None = 0 : noGrid = 0
-        ResponseGrid = 1 : ParticipantGrid = 1 : ParticipantResponse = 1
+        ResponseGrid = 1 : ParticipantResponse = 1
         AnonymousResponse = 2
-        NonResponders = 3
+        NonResponders = 3 : ParticipantGrid = 3
         NumberResponses = 4
         PercentResponses = 5 : bar = 5
         Points = 6
