@@ -103,6 +103,8 @@ Public Class RepositorySessionTests
     Dim transform As New RepositoryTransform
     transform.SetEncryption(oldKey, newKey)
     Assert.ThrowsAny(Of Exception)(Sub() transform.UpdateSessionFile(file))
+    Call New RepositoryTransform().UpdateRepository(newKey, Nothing)
+    Assert.Equal("Quiz 2", TurningFileIO.ImportSessionFile(file, Repository.WorkingSessionPath, Nothing).Session?.Name)
   End Sub
 
   ''' <summary>The polling record counts a team question as a team poll and a group question as a demographic poll.</summary>

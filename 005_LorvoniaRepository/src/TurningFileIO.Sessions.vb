@@ -142,6 +142,9 @@ Partial Public Module TurningFileIO
                 Catch ex As Security.Cryptography.CryptographicException
                     Throw New DecryptionFailedException(ex.Message)
                 End Try
+            ElseIf type = TTEncryptionType.NONE AndAlso e.Key.EndsWith(".xml", StringComparison.OrdinalIgnoreCase) Then
+                ' An archive made plain by RepositoryTransform keeps its Info.json beside .xml entries.
+                result(IO.Path.GetFileNameWithoutExtension(e.Key)) = e.Value
             End If
         Next
         Return result
