@@ -329,17 +329,25 @@ Public Class ParticipantEditorTests
         End Try
     End Sub
 
+    ''' <summary>Replace swaps only the matched text of a cell, in the pass from the selected row and in
+    ''' the wrap-around pass; Replace All swaps it in every cell.</summary>
     <Fact>
     Public Sub FindAndReplaceAll()
-        NewList("A1,Smithson", "B2,Smith")
+        NewList("A1,Smithson", "B2,Smith", "C3,Cole Jr", "D4,Cole Sr")
+        Grid.ClearSelection()
+        Grid(Col("lastname"), 3).Selected = True
         Dim f As New frmFind(Grid, New ArrayList, New ArrayList)
         f.Show(_host)
         Find(Of Button)(f, "btnTabReplace").PerformClick()
+        Find(Of ComboBox)(f, "cboFind").Text = "cole"
+        Find(Of ComboBox)(f, "cboReplace").Text = "Kohl"
+        Find(Of Button)(f, "btnReplace").PerformClick()
+        Find(Of Button)(f, "btnReplace").PerformClick()
         Find(Of ComboBox)(f, "cboFind").Text = "smith"
         Find(Of ComboBox)(f, "cboReplace").Text = "Jones"
         Find(Of Button)(f, "btnReplaceAll").PerformClick()
         f.Close()
-        Assert.Equal({"Jonesson", "Jones"}, {Grid(Col("lastname"), 0).Value, Grid(Col("lastname"), 1).Value})
+        Assert.Equal({"Jonesson", "Jones", "Kohl Jr", "Kohl Sr"}, Enumerable.Range(0, 4).Select(Function(r) Grid(Col("lastname"), r).Value).ToArray)
     End Sub
 
     ''' <summary>Find Next from a cell of the first row finds a match in the first column of the next row.</summary>
@@ -381,6 +389,22 @@ Public Class ParticipantEditorTests
         Dim text = StandardsPdfTests.PdfText(StandardsPdfTests.NewPrintedFile(printed))
         Assert.Equal(pages, text.Count(Function(c) c = ChrW(12)))
         Assert.Matches("Period 1, Printed .*\(1\)[\s\S]*Name1\b[\s\S]*Period 1, Printed .*\(2\)[\s\S]*Name60\b", text)
+    End Sub
+
+    ''' <summary>A column with no header of its own (a SESSIONS column, a group column without its
+    ''' column info) writes nothing into the header of the column before it.</summary>
+    <Fact>
+    Public Sub ColumnWithoutHeaderLeavesThePreviousHeadersValues()
+        NewList("A1,Cole")
+        Grid(Col("userid"), 0).Value = "u1"
+        Dim group As New DataGridViewComboBoxColumn With {.Name = "GRPHOUSE", .HeaderText = "House"}
+        group.Items.Add("Red")
+        Grid.Columns.Insert(Col("lastname") + 1, group)
+        Grid.Columns.Add(New DataGridViewTextBoxColumn With {.Name = "SESSIONS", .HeaderText = "Sessions"})
+        Grid(group.Index, 0).Value = "Red"
+        Grid(Col("SESSIONS"), 0).Value = "2 of 3"
+        Dim p = _ed.GetParticipantList().Participants(0)
+        Assert.Equal({"A1", "Cole", "u1"}, {p.AssignedDeviceID, p.LastName, p.Header("userid")})
     End Sub
 
     <Fact>
@@ -534,6 +558,32 @@ Public Class ParticipantEditorTests
         Assert.Contains("Algebra " & tag, listed)
         Assert.Contains(CourseNames(), Function(n) n.StartsWith("Geometry " & tag))
         Assert.DoesNotContain(CourseNames(), Function(n) n.StartsWith("Algebra " & tag))
+    End Sub
+
+    ''' <summary>The status poll fails (the server is out of reach): the progress stops before the error is shown.</summary>
+    <Fact>
+    Public Sub FailedSyncStatusStopsTheProgress()
+        SignInWithLms(_dir, True, True, "Music " & Guid.NewGuid.ToString("N").Substring(0, 6))
+        Dim url = GetType(RosterServer).GetField("_url", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim steps As New List(Of String), seen As New List(Of String)
+        Dim started As Repository.StartProgressEventHandler = Sub(m As String, d As Boolean, k As Boolean, ByRef l As Integer)
+                                                                  steps.Add("start")
+                                                                  url.SetValue(RosterServer.Instance, "http://127.0.0.1:1")
+                                                              End Sub
+        Dim stopped As Repository.StopProgressEventHandler = Sub(l As Integer) steps.Add("stop")
+        AddHandler Repository.StartProgress, started
+        AddHandler Repository.StopProgress, stopped
+        Try
+            Assert.Equal(DialogResult.Cancel, Drive(Function() frmSyncCourses.TrySyncCourses(False), Sub(f)
+                                                                                                           steps.Add("message")
+                                                                                                           Answer(seen)(f)
+                                                                                                       End Sub))
+        Finally
+            RemoveHandler Repository.StartProgress, started
+            RemoveHandler Repository.StopProgress, stopped
+        End Try
+        Assert.Equal({"start", "stop", "message"}, steps)
+        Assert.Contains(Loc.ErrorLoadingCourses, seen(0))
     End Sub
 
     ''' <summary>

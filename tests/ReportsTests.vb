@@ -301,6 +301,32 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub ResultsDetailKeyShowsShortAnswerKeywords()
+        Dim s = MakeSession()
+        DirectCast(s.AddQuestion(TTQuestionType.ShortAnswer), ShortAnswerQuestion).SetKeywords({"x<5"})
+        Dim r As New TTResultsDetailReport With {.DisplayQuestionResults = TTResultsDetailReport.QuestionResultType.ANSWERS}
+        Assert.Contains(">x&lt;5<", Html(r, s))
+    End Sub
+
+    ''' <summary>Printing divides the questions into tables of 12 with the stats in a table of
+    ''' their own; the export data still holds every question, response and participant's stats.</summary>
+    <Fact>
+    Public Sub ResultsDetailDividedKeepsEveryQuestionInTheExport()
+        Dim s = MakeSession()
+        For i As Integer = 3 To 13
+            DirectCast(s.AddQuestion(TTQuestionType.TrueFalse), MultiChoiceQuestion).Text = "Q" & i
+        Next
+        s.ParticipantList.AddHeader("firstname")
+        Dim r As New TTResultsDetailReport With {.DisplayQuestionResults = TTResultsDetailReport.QuestionResultType.SCORES, .DisplayTotalPoints = True, .DisplayScore = True, .DivideQuestions = True}
+        r.ParticipantInfo = s.ParticipantList.Headers.Where(Function(h) h.Name = "firstname").ToList()
+        Run(r, s)
+        Dim data = DirectCast(r.ExportData, Turning.TTJavaLibrary.TTResultsDetailExportData)
+        Assert.Equal(13, data.questionsOrder.Count)
+        Assert.Equal({2.0, 0.0, 1.0}, data.participants.Select(Function(p) p.totalPoints))
+        Assert.All(data.participants, Sub(p) Assert.Equal(13, p.responses.Count))
+    End Sub
+
+    <Fact>
     Public Sub ParticipantReportTotalsTheCourseSessions()
         Dim s = MakeSession()
         s.FileName = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".tpqx")

@@ -125,12 +125,12 @@ Public Class RepositoryTransform
     End Function
 
     Friend Sub UpdateRepository(ByVal incoming As ITurningEncryption, ByVal outgoing As ITurningEncryption)
+        SetEncryption(incoming, outgoing)
         ' The session list comes from discovered.dat, so it has to be read before the loop
         ' below rewrites that file.
         Dim AvailableSessions As List(Of String) = GetAvailableSessionFileList()
         Dim REFiles As List(Of String) = GetEncryptedRepositoryFileList()
 
-        SetEncryption(incoming, outgoing)
         ' An exception here stops the run with earlier files already rewritten;
         ' BackupRepository and RestoreRepository are the way back.
         For Each File As String In REFiles
@@ -154,7 +154,8 @@ Public Class RepositoryTransform
     End Sub
     ''' <summary>
     ''' Only .tpzx archives are handled, with the extension matched case-insensitively.
-    ''' Exceptions are caught and dropped; until Save runs, the archive on disk is unchanged.
+    ''' An exception releases the archive and is passed on; until Save runs, the archive on disk
+    ''' is unchanged.
     ''' </summary>
     Friend Sub UpdateSessionFile(ByVal path As String)
         If path.EndsWith(".tpzx", StringComparison.CurrentCultureIgnoreCase) AndAlso FileUtilities.Instance.FileExists(path) Then
@@ -169,6 +170,7 @@ Public Class RepositoryTransform
 
                 Dim TTSession As Byte() = Nothing
                 Dim Metadata As Byte() = Nothing
+                Dim Info As Byte() = Nothing
                 Dim foundInfo As Boolean = False
 
                 ' A plain archive holds TTSession.xml and Metadata.xml; an encrypted one holds
@@ -232,7 +234,7 @@ Public Class RepositoryTransform
                             foundInfo = True
                             filestream = New IO.MemoryStream
                             entry.Extract(filestream)
-                            TTSession = filestream.ToArray
+                            Info = filestream.ToArray
                             filestream.Close()
                         End If
                         If entry.FileName = "TTSession.dat" Then
@@ -293,6 +295,7 @@ Public Class RepositoryTransform
                 If output IsNot Nothing Then
                     output.Dispose()
                 End If
+                Throw
             End Try
         End If
     End Sub

@@ -61,13 +61,13 @@ Public Class frmValidateVersion
         Next
 
         'Fill in the responses grid
-        If oParticipant.ResponseCount > 0 Then dgvResponses.Rows.Add(oParticipant.ResponseCount)
+        If oParticipant.Responses.Count > 0 Then dgvResponses.Rows.Add(oParticipant.Responses.Count)
 
-        For i As Integer = 0 To oParticipant.ResponseCount - 1
+        For i As Integer = 0 To oParticipant.Responses.Count - 1
             ' All rows were added beforehand, so row i exists. Column 0 shows 1-based question
             ' numbers.
             dgvResponses.Rows(i).Cells(0).Value = (i + 1).ToString
-            dgvResponses.Rows(i).Cells(1).Value = oParticipant.Responses(i).Response
+            dgvResponses.Rows(i).Cells(1).Value = If(oParticipant.Responses(i) Is Nothing, "", oParticipant.Responses(i).Response)
         Next
 
         'Disable the OK button if the code hasn't yet been selected.
@@ -110,8 +110,17 @@ Public Class frmValidateVersion
 
         'Add the responses to the list
         For Each oResponse In oParticipant.Responses
-            aryResponses.Add(oResponse.Response)
+            aryResponses.Add(If(oResponse Is Nothing, "", oResponse.Response))
         Next
+
+        'Record them as the answers to the version's questions, in order; a skipped question
+        'replaces only a response already there
+        Dim oVersion As TTVersion = m_oSession.Version(sCode)
+        For i As Integer = 0 To Math.Min(oVersion.QuestionCount, aryResponses.Count) - 1
+            If aryResponses(i) <> "" OrElse oVersion.Questions(i).Base.ResponseOf(oParticipant) IsNot Nothing Then oVersion.Questions(i).AddResponse(GetParticipantDeviceID(oParticipant), aryResponses(i), Now)
+        Next
+        oParticipant.ValidVersionRef = oVersion
+        oParticipant.TestSubmitStatus = TTSubmitStatus.Submitted
 
         Me.Close()
     End Sub
@@ -127,6 +136,16 @@ Public Class frmValidateVersion
     Private Sub PreviewScore(ByVal Code As String)
 
         Dim dPoints As Double
+        Dim oVersion As TTVersion = m_oSession.Version(Code)
+        ' The i-th response is scored as the version's i-th question (its answers in the version's
+        ' order), on a copy of the question in a session of its own, so the session's responses stay.
+        Dim oPreview As TTVersion = New TTSession().AddVersion(Code)
+        For i As Integer = 0 To Math.Min(oVersion.QuestionCount, oParticipant.Responses.Count) - 1
+            If oParticipant.Responses(i) Is Nothing Then Continue For
+            Dim oQuestion As TTVersionedQuestion = oPreview.AddQuestion(oPreview.BaseSession.ExactCopyQuestion(oVersion.Questions(i).Base))
+            If TypeOf oQuestion Is TTVersionedMultiChoiceQuestion Then DirectCast(oQuestion, TTVersionedMultiChoiceQuestion).MapAnswers(DirectCast(oVersion.Questions(i), TTVersionedMultiChoiceQuestion).AnswerMap)
+            dPoints += oQuestion.AddResponse(GetParticipantDeviceID(oParticipant), oParticipant.Responses(i).Response, Now).Points
+        Next
 
         lblPointsData.Text = Math.Round(dPoints, 2)
 

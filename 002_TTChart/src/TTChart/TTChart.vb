@@ -662,10 +662,10 @@ Public Class TTChart
 
                     If dPercent1 > dPercent2 Then
                         dDiv = dGraphHeight / dElementMax
-                        dDiv2 = (dGraphHeight * (dPercent2 / dPercent1)) / dElementMax2
+                        If dElementMax2 > 0 Then dDiv2 = (dGraphHeight * (dPercent2 / dPercent1)) / dElementMax2
                     Else
                         dDiv2 = dGraphHeight / dElementMax2
-                        dDiv = (dGraphHeight * (dPercent1 / dPercent2)) / dElementMax
+                        If dElementMax > 0 Then dDiv = (dGraphHeight * (dPercent1 / dPercent2)) / dElementMax
                     End If
                 End If
             Else
@@ -1783,7 +1783,7 @@ Public Class TTChart
                 If Common.m_bRightToLeft Then
                     ' Left is the mirrored origin, the bar's right edge, and the mouse handler
                     ' tests leftwards from it.
-                    oRect = New Rectangle(pnlChartDisplay.Width - oOrigin.X, 0, CInt(dWidth + (ptOriginOffset2.X - (pnlChartDisplay.Width - oOrigin.X))), oOrigin.Y)
+                    oRect = New Rectangle(pnlChartDisplay.Width - oOrigin.X, 0, CInt(dWidth + (ptOriginOffset2.X - oOrigin.X)), oOrigin.Y)
 
                 Else
                     ' The width includes the back face's horizontal shift, so a click on the 3D

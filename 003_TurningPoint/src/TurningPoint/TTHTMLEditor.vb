@@ -631,7 +631,7 @@ Public Class TTHTMLEditor
     'IInternetSecurityManager implementation.
     Public Function GetSecurityID(ByVal pwszUrl As String, ByVal pbSecurityId As IntPtr, ByRef pcbSecurityID As UInteger, ByRef dwReserved As UInteger) As Integer Implements IInternetSecurityManager.GetSecurityID
 
-        If (pcbSecurityID >= MAX_SIZE_SECURITY_ID) Then
+        If IsEditorUrl(pwszUrl) AndAlso (pcbSecurityID >= MAX_SIZE_SECURITY_ID) Then
             Marshal.Copy(Me.m_SecurityID, 0, pbSecurityId, Me.MAX_SIZE_SECURITY_ID)
             pcbSecurityID = CType(Me.iSecurityIDSize - 1, UInt32)
 
@@ -653,6 +653,7 @@ Public Class TTHTMLEditor
     End Function
 
     Public Function MapUrlToZone(ByVal pwszUrl As String, ByRef pdwZone As UInteger, ByVal dwFlags As UInteger) As Integer Implements IInternetSecurityManager.MapUrlToZone
+        If Not IsEditorUrl(pwszUrl) Then Return CInt(INET_E_DEFAULT_ACTION)
         pdwZone = 0
         Return CInt(CType(S_OK, UInt32))
     End Function
@@ -667,7 +668,9 @@ Public Class TTHTMLEditor
             Dim bHasRequiredContextSize As Boolean = cbContext >= Marshal.SizeOf(GetType(Guid))
             ContextGUID = CType(IIf(bHasRequiredContextSize, Marshal.PtrToStructure(pContext, GetType(Guid)), Guid.Empty), Guid)
 
-            ' ignore the URL and the context and always return allow for the given action
+            ' Allowed only for the editor's own page and no object (a context names one); any other
+            ' URL or object gets the browser's default.
+            If Not IsEditorUrl(pwszUrl) OrElse ContextGUID <> Guid.Empty Then Return CInt(INET_E_DEFAULT_ACTION)
             Policy = URLPOLICY.ALLOW
             Marshal.WriteInt32(pPolicy, CType(Policy, Int32))
 
@@ -675,6 +678,12 @@ Public Class TTHTMLEditor
         Catch exc As Exception
             Return CInt(INET_E_DEFAULT_ACTION)
         End Try
+    End Function
+
+    ' The editor's page and scripts, in the program's TinyMCE folder.
+    Private Function IsEditorUrl(ByVal url As String) As Boolean
+        Dim oUri As Uri = Nothing
+        Return Uri.TryCreate(url, UriKind.Absolute, oUri) AndAlso New Uri(Windows.Forms.Application.StartupPath & "\TinyMCE\").IsBaseOf(oUri)
     End Function
 
     Public Function QueryCustomPolicy(ByVal pwszUrl As String, ByRef guidKey As Guid, ByRef ppPolicy As System.IntPtr, ByRef pcbPolicy As UInteger, ByVal pContext As System.IntPtr, ByVal cbContext As UInteger, ByVal dwReserved As UInteger) As Integer Implements IInternetSecurityManager.QueryCustomPolicy
@@ -708,7 +717,7 @@ Public Class TTHTMLEditor
 
     'iOLEClientSite implementation.
 
-    Public Function GetMoniker(ByVal dwAssign As UInteger, ByVal dwWhichMoniker As UInteger, ByVal ppmk As System.Runtime.InteropServices.ComTypes.IMoniker) As Integer Implements iOLEClientSite.GetMoniker
+    Public Function GetMoniker(ByVal dwAssign As UInteger, ByVal dwWhichMoniker As UInteger, ByRef ppmk As System.Runtime.InteropServices.ComTypes.IMoniker) As Integer Implements iOLEClientSite.GetMoniker
         ppmk = Nothing
         Return E_NOTIMPL
     End Function
@@ -728,7 +737,7 @@ Public Class TTHTMLEditor
         Return S_OK
     End Function
 
-    Public Function GetContainer(ByVal ppContainer As iOLEContainer) As Integer Implements iOLEClientSite.GetContainer
+    Public Function GetContainer(ByRef ppContainer As iOLEContainer) As Integer Implements iOLEClientSite.GetContainer
         ppContainer = Nothing
         Return E_NOTIMPL
     End Function
