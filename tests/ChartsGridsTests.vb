@@ -195,6 +195,18 @@ Public Class ChartsGridsTests
         End Try
     End Sub
 
+    ''' <summary>The moment-to-moment line chart draws the newest span of a longer set; a pixel
+    ''' column reads the period and value drawn there.</summary>
+    <Fact>
+    Public Sub LineChartReadsThePeriodDrawnAtAColumn()
+        Using chart As New TTChart.TTSimpleLineChart With {.Size = New Size(600, 205)}
+            chart.AddDataSet("Red", Enumerable.Range(0, 100).Select(Function(i) CDbl(i)).ToList(), Color.Red)
+            ' A span of 60 periods ending at the last of 100 points: the left edge is period 40.
+            Assert.Equal(40, chart.GetData("Time Slice", 0))
+            Assert.Equal(40, chart.GetData("Red", 0))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub PercentLabelsRoundToTheSettingsPlacesAndPad()
         Dim settings As New TTChart.BaseChartSettings With {.AWChartValueFormat = TTChart.ITTChartSettings.DataValueFormat.OneP}

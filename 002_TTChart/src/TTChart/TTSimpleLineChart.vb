@@ -129,13 +129,13 @@ Public Class TTSimpleLineChart
         If Point < 0 Then
             Return 0
         ElseIf Name = "Time Slice" Then
-            ' Needs at least one dataset, and uses the scale stored by the last draw.
-            Return CInt(oDataSets.Values(0).PointWidth * Point)
+            ' Needs at least one dataset, and uses the scale and window start stored by the last draw.
+            Return CInt(oDataSets.Values(0).PointWidth * Point + oDataSets.Values(0).WindowStart)
         ElseIf oDataSets.ContainsKey(Name) Then
-            ' Point is scaled by periods per pixel, so it is read as a pixel column: 250 at 0.1
-            ' gives index 25.
-            Point = CInt(Point * oDataSets(Name).PointWidth)
-            If oDataSets(Name).DataPoints.Count <= Point Then Return 0
+            ' Point is scaled by periods per pixel, so it is read as a pixel column counted from the
+            ' drawn window's start: 250 at 0.1 with the window at 440 gives index 465.
+            Point = CInt(Point * oDataSets(Name).PointWidth) + oDataSets(Name).WindowStart
+            If Point < 0 OrElse oDataSets(Name).DataPoints.Count <= Point Then Return 0
             Return CInt(oDataSets(Name).DataPoints(Point))
         Else : Return 0
         End If
