@@ -102,14 +102,10 @@ Partial Public Module TurningFileIO
             Next
         End Using
         Dim result As New Dictionary(Of String, Byte())(StringComparer.OrdinalIgnoreCase)
-        If Not raw.ContainsKey("Info.json") Then
-            For Each e In raw
-                If e.Key.EndsWith(".xml", StringComparison.OrdinalIgnoreCase) Then result(IO.Path.GetFileNameWithoutExtension(e.Key)) = e.Value
-            Next
-            Return result
-        End If
-        Dim type As TTEncryptionType
-        Dim id = ReadInfo(Text.Encoding.UTF8.GetString(raw("Info.json")), type)
+        ' A plain archive has no Info.json, or (made plain by RepositoryTransform) one naming no encryption.
+        Dim type As TTEncryptionType = TTEncryptionType.NONE
+        Dim id As String = Nothing
+        If raw.ContainsKey("Info.json") Then id = ReadInfo(Text.Encoding.UTF8.GetString(raw("Info.json")), type)
         Dim encryption As ITurningEncryption = Nothing
         Select Case type
             Case TTEncryptionType.NONE
@@ -143,7 +139,6 @@ Partial Public Module TurningFileIO
                     Throw New DecryptionFailedException(ex.Message)
                 End Try
             ElseIf type = TTEncryptionType.NONE AndAlso e.Key.EndsWith(".xml", StringComparison.OrdinalIgnoreCase) Then
-                ' An archive made plain by RepositoryTransform keeps its Info.json beside .xml entries.
                 result(IO.Path.GetFileNameWithoutExtension(e.Key)) = e.Value
             End If
         Next
